@@ -1,0 +1,323 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()>
+Partial Class Form1
+    Inherits System.Windows.Forms.Form
+
+    'Descartar substituições de formulário para limpar a lista de componentes.
+    <System.Diagnostics.DebuggerNonUserCode()>
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Exigido pelo Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'OBSERVAÇÃO: o procedimento a seguir é exigido pelo Windows Form Designer
+    'Pode ser modificado usando o Windows Form Designer.  
+    'Não o modifique usando o editor de códigos.
+    <System.Diagnostics.DebuggerStepThrough()>
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(Form1))
+        Me.Button1 = New System.Windows.Forms.Button()
+        Me.Button2 = New System.Windows.Forms.Button()
+        Me.check01 = New System.Windows.Forms.CheckBox()
+        Me.imagem1 = New System.Windows.Forms.PictureBox()
+        Me.valor01 = New System.Windows.Forms.TextBox()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.Label5 = New System.Windows.Forms.Label()
+        Me.valor04 = New System.Windows.Forms.TextBox()
+        Me.Label3 = New System.Windows.Forms.Label()
+        Me.Label2 = New System.Windows.Forms.Label()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.valor03 = New System.Windows.Forms.TextBox()
+        Me.valor02 = New System.Windows.Forms.TextBox()
+        Me.GroupBox2 = New System.Windows.Forms.GroupBox()
+        Me.check06 = New System.Windows.Forms.CheckBox()
+        Me.check05 = New System.Windows.Forms.CheckBox()
+        Me.check04 = New System.Windows.Forms.CheckBox()
+        Me.check03 = New System.Windows.Forms.CheckBox()
+        Me.check02 = New System.Windows.Forms.CheckBox()
+        Me.Label4 = New System.Windows.Forms.Label()
+        Me.nometabela = New System.Windows.Forms.Label()
+        CType(Me.imagem1, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.GroupBox1.SuspendLayout()
+        Me.GroupBox2.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'Button1
+        '
+        Me.Button1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button1.Location = New System.Drawing.Point(247, 231)
+        Me.Button1.Name = "Button1"
+        Me.Button1.Size = New System.Drawing.Size(229, 48)
+        Me.Button1.TabIndex = 9
+        Me.Button1.Text = "OK"
+        Me.Button1.UseVisualStyleBackColor = True
+        '
+        'Button2
+        '
+        Me.Button2.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.Button2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Button2.Location = New System.Drawing.Point(486, 231)
+        Me.Button2.Name = "Button2"
+        Me.Button2.Size = New System.Drawing.Size(229, 48)
+        Me.Button2.TabIndex = 10
+        Me.Button2.Text = "Cancelar"
+        Me.Button2.UseVisualStyleBackColor = True
+        '
+        'check01
+        '
+        Me.check01.AutoSize = True
+        Me.check01.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.check01.Location = New System.Drawing.Point(6, 22)
+        Me.check01.Name = "check01"
+        Me.check01.Size = New System.Drawing.Size(117, 19)
+        Me.check01.TabIndex = 3
+        Me.check01.Text = "Portas Especiais"
+        Me.check01.UseVisualStyleBackColor = True
+        '
+        'imagem1
+        '
+        Me.imagem1.Location = New System.Drawing.Point(486, 15)
+        Me.imagem1.Name = "imagem1"
+        Me.imagem1.Size = New System.Drawing.Size(229, 210)
+        Me.imagem1.SizeMode = System.Windows.Forms.PictureBoxSizeMode.StretchImage
+        Me.imagem1.TabIndex = 3
+        Me.imagem1.TabStop = False
+        '
+        'valor01
+        '
+        Me.valor01.Location = New System.Drawing.Point(6, 19)
+        Me.valor01.Name = "valor01"
+        Me.valor01.Size = New System.Drawing.Size(89, 20)
+        Me.valor01.TabIndex = 0
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Controls.Add(Me.Label5)
+        Me.GroupBox1.Controls.Add(Me.valor04)
+        Me.GroupBox1.Controls.Add(Me.Label3)
+        Me.GroupBox1.Controls.Add(Me.Label2)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Controls.Add(Me.valor03)
+        Me.GroupBox1.Controls.Add(Me.valor02)
+        Me.GroupBox1.Controls.Add(Me.valor01)
+        Me.GroupBox1.Location = New System.Drawing.Point(12, 15)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(229, 210)
+        Me.GroupBox1.TabIndex = 6
+        Me.GroupBox1.TabStop = False
+        Me.GroupBox1.Text = "Medidas"
+        '
+        'Label5
+        '
+        Me.Label5.AutoSize = True
+        Me.Label5.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label5.Location = New System.Drawing.Point(101, 132)
+        Me.Label5.Name = "Label5"
+        Me.Label5.Size = New System.Drawing.Size(40, 16)
+        Me.Label5.TabIndex = 11
+        Me.Label5.Text = "Base"
+        '
+        'valor04
+        '
+        Me.valor04.Location = New System.Drawing.Point(6, 131)
+        Me.valor04.Name = "valor04"
+        Me.valor04.Size = New System.Drawing.Size(89, 20)
+        Me.valor04.TabIndex = 10
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label3.Location = New System.Drawing.Point(101, 74)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(42, 16)
+        Me.Label3.TabIndex = 9
+        Me.Label3.Text = "Altura"
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label2.Location = New System.Drawing.Point(101, 46)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(89, 16)
+        Me.Label2.TabIndex = 8
+        Me.Label2.Text = "Profundidade"
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label1.Location = New System.Drawing.Point(101, 20)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(54, 16)
+        Me.Label1.TabIndex = 7
+        Me.Label1.Text = "Largura"
+        '
+        'valor03
+        '
+        Me.valor03.Location = New System.Drawing.Point(6, 73)
+        Me.valor03.Name = "valor03"
+        Me.valor03.Size = New System.Drawing.Size(89, 20)
+        Me.valor03.TabIndex = 2
+        '
+        'valor02
+        '
+        Me.valor02.Location = New System.Drawing.Point(6, 45)
+        Me.valor02.Name = "valor02"
+        Me.valor02.Size = New System.Drawing.Size(89, 20)
+        Me.valor02.TabIndex = 1
+        '
+        'GroupBox2
+        '
+        Me.GroupBox2.Controls.Add(Me.check06)
+        Me.GroupBox2.Controls.Add(Me.check05)
+        Me.GroupBox2.Controls.Add(Me.check04)
+        Me.GroupBox2.Controls.Add(Me.check03)
+        Me.GroupBox2.Controls.Add(Me.check02)
+        Me.GroupBox2.Controls.Add(Me.check01)
+        Me.GroupBox2.Location = New System.Drawing.Point(247, 15)
+        Me.GroupBox2.Name = "GroupBox2"
+        Me.GroupBox2.Size = New System.Drawing.Size(229, 210)
+        Me.GroupBox2.TabIndex = 7
+        Me.GroupBox2.TabStop = False
+        Me.GroupBox2.Text = "Detalhes"
+        '
+        'check06
+        '
+        Me.check06.AutoSize = True
+        Me.check06.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.check06.Location = New System.Drawing.Point(6, 131)
+        Me.check06.Name = "check06"
+        Me.check06.Size = New System.Drawing.Size(115, 19)
+        Me.check06.TabIndex = 8
+        Me.check06.Text = "Com Pingadeira"
+        Me.check06.UseVisualStyleBackColor = True
+        '
+        'check05
+        '
+        Me.check05.AutoSize = True
+        Me.check05.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.check05.Location = New System.Drawing.Point(6, 110)
+        Me.check05.Name = "check05"
+        Me.check05.Size = New System.Drawing.Size(107, 19)
+        Me.check05.TabIndex = 7
+        Me.check05.Text = "Porta de correr"
+        Me.check05.UseVisualStyleBackColor = True
+        '
+        'check04
+        '
+        Me.check04.AutoSize = True
+        Me.check04.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.check04.Location = New System.Drawing.Point(6, 87)
+        Me.check04.Name = "check04"
+        Me.check04.Size = New System.Drawing.Size(46, 19)
+        Me.check04.TabIndex = 6
+        Me.check04.Text = "Ilha"
+        Me.check04.UseVisualStyleBackColor = True
+        '
+        'check03
+        '
+        Me.check03.AutoSize = True
+        Me.check03.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.check03.Location = New System.Drawing.Point(6, 66)
+        Me.check03.Name = "check03"
+        Me.check03.Size = New System.Drawing.Size(92, 19)
+        Me.check03.TabIndex = 5
+        Me.check03.Text = "Inserir Cuba"
+        Me.check03.UseVisualStyleBackColor = True
+        '
+        'check02
+        '
+        Me.check02.AutoSize = True
+        Me.check02.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.check02.Location = New System.Drawing.Point(6, 43)
+        Me.check02.Name = "check02"
+        Me.check02.Size = New System.Drawing.Size(152, 19)
+        Me.check02.TabIndex = 4
+        Me.check02.Text = "Inserir Rodízios ou Pés"
+        Me.check02.UseVisualStyleBackColor = True
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Label4.Location = New System.Drawing.Point(15, 263)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(88, 16)
+        Me.Label4.TabIndex = 10
+        Me.Label4.Text = "Tabela Atual:"
+        '
+        'nometabela
+        '
+        Me.nometabela.AutoSize = True
+        Me.nometabela.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.nometabela.Location = New System.Drawing.Point(109, 263)
+        Me.nometabela.Name = "nometabela"
+        Me.nometabela.Size = New System.Drawing.Size(64, 16)
+        Me.nometabela.TabIndex = 10
+        Me.nometabela.Text = "tabelanet"
+        '
+        'Form1
+        '
+        Me.AcceptButton = Me.Button1
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.CancelButton = Me.Button2
+        Me.ClientSize = New System.Drawing.Size(730, 290)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.nometabela)
+        Me.Controls.Add(Me.Label4)
+        Me.Controls.Add(Me.GroupBox2)
+        Me.Controls.Add(Me.imagem1)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.Button1)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "Form1"
+        Me.ShowIcon = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.Text = "Quadro de Medidas - DomusCAD"
+        CType(Me.imagem1, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        Me.GroupBox2.ResumeLayout(False)
+        Me.GroupBox2.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+
+    Friend WithEvents Button1 As Button
+    Friend WithEvents Button2 As Button
+    Friend WithEvents check01 As CheckBox
+    Friend WithEvents imagem1 As PictureBox
+    Friend WithEvents valor01 As TextBox
+    Friend WithEvents GroupBox1 As GroupBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label1 As Label
+    Friend WithEvents valor03 As TextBox
+    Friend WithEvents valor02 As TextBox
+    Friend WithEvents GroupBox2 As GroupBox
+    Friend WithEvents check06 As CheckBox
+    Friend WithEvents check05 As CheckBox
+    Friend WithEvents check04 As CheckBox
+    Friend WithEvents check03 As CheckBox
+    Friend WithEvents check02 As CheckBox
+    Friend WithEvents Label4 As Label
+    Friend WithEvents nometabela As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents valor04 As TextBox
+End Class

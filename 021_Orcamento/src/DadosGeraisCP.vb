@@ -1,0 +1,125 @@
+Imports System.IO
+Imports System.IO.StreamReader
+Imports System
+Imports System.Data.odbc
+Imports System.Data.oledb
+Imports System.Data.SqlClient
+Imports System.Data.Common
+
+Public Class DadosGeraisCP
+    Public ConnString As String = "Data Source=(local); Initial Catalog=C:\ORCAMENTO\Orcamento.mdf;Integrated Security=True"
+    Public conexão As New SqlConnection(ConnString)
+    Public vlista(,) As String = New String(0, 0) {}
+    Public CPDir As String = "C:\CutPlanningFiles\"
+    Public NomeArquivo As String = "CutPlanFile.txt"
+
+
+    Private Sub DadosGeraisCP_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        If Not Directory.Exists(CPDir) Then
+            Try
+                ' Errors are ignored here. If the folder is still missing, creating the writer in
+                ' btnGravar_Click fails.
+                MkDir(CPDir)
+            Catch ex As Exception
+            End Try
+        End If
+
+        Dim lineo(), clienteatual, projetoatual As String
+        Dim nomearq As String = My.Application.Info.DirectoryPath + "\" + "clienteatual.txt"
+        Dim Sr As New IO.StreamReader(nomearq)
+        Dim Line = Sr.ReadLine()
+        ' Only the first semicolon-separated field of the client file is used.
+        lineo = Line.Split(";")
+        clienteatual = lineo(0)
+        Sr.Close()
+        nomearq = My.Application.Info.DirectoryPath + "\" + "projetoatual.txt"
+        Sr = New IO.StreamReader(nomearq)
+        Dim linha = Sr.ReadToEnd()
+        projetoatual = linha
+        Sr.Close()
+        txtCliente.Text = clienteatual
+        txtDescricao.Text = projetoatual.Replace(Chr(13), "").Replace(Chr(10), "")
+        ' "dwg" is replaced anywhere in the name, not only as the extension. For example,
+        ' "casa.dwg" becomes "casa.txt".
+        NomeArquivo = projetoatual.Replace(Chr(13), "").Replace(Chr(10), "").Replace("dwg", "txt")  ' mudamos o nome do projeto
+        Return
+    End Sub
+
+    Private Sub btnGravar_Click() Handles btnGravar.Click
+        Dim DataReader As DbDataReader
+        DataReader = Nothing
+        Dim varpar, varcomp, vardesenho, vardemao As String
+        varcomp = Nothing
+        vardesenho = Nothing
+        vardemao = Nothing
+        varpar = Nothing
+        Dim varqtde, varref, varorigem, varesp As String
+        varqtde = Nothing
+        varref = Nothing
+        varorigem = Nothing
+        varesp = Nothing
+        Dim varlinha As String
+        varlinha = Nothing
+        Dim cabeca As String
+        cabeca = Nothing
+        cabeca = (txtCliente.Text & ";" & txtDescricao.Text)
+        ' The file is created or overwritten here, before any checks. On the empty-list path it is
+        ' left holding only the header line.
+        Dim arquivo As New System.IO.StreamWriter(CPDir & NomeArquivo)
+        If Not cabeca = Nothing Then
+            arquivo.WriteLine(cabeca)
+        Else
+            MsgBox("Arquivo não existe")
+            Exit Sub
+        End If
+
+        ' A list whose upper bound is 0, such as the initial 0-by-0 array, counts as empty. The
+        ' row at the upper bound is never written.
+        If vlista.GetUpperBound(0) > 0 Then
+            For i = 0 To vlista.GetUpperBound(0) - 1
+                ' Each row needs at least ten columns, because index 9 is read.
+                If Not vlista(i, 0) = Nothing Then
+                    vardemao = vlista(i, 4)
+                    varpar = Trim(vlista(i, 3))
+                    ' For example, "12-A" gives pedido "12" and primeira "A". With "A-B-C", the
+                    ' part after the second dash is dropped.
+                    Dim vartraco() As String = varpar.Split("-")
+                    Dim primeira, pedido As String
+                    If vartraco.Count > 1 Then
+                        pedido = vartraco(0)
+                        primeira = vartraco(1)
+                    Else
+                        primeira = varpar
+                        pedido = ""
+                    End If
+
+                    varlinha = vlista(i, 0)
+                    varcomp = vlista(i, 1)
+                    vardesenho = vlista(i, 2)
+                    varref = vlista(i, 6)
+                    varorigem = vlista(i, 7)
+                    varqtde = vlista(i, 8)
+                    varesp = vlista(i, 9)
+                    Dim linha As String = Trim(primeira) & ";" & varpar & ";" & varcomp & ";" & vardesenho & ";" & varlinha & ";" & pedido & ";" & varqtde & ";" & varesp & ";" & varorigem & ";" & varref & ";" & Trim(vardemao) & ";" &
+                                        txtCliente.Text & ";" & txtDescricao.Text
+                    arquivo.WriteLine(linha) 'grava a linha no arquivo
+                End If
+            Next
+        Else
+            arquivo.Close()
+            MsgBox("Não há peças para exportar!", MsgBoxStyle.Exclamation)
+            Exit Sub
+        End If
+
+        arquivo.Close()
+        MsgBox("Nome do arquivo gerado -> " & CPDir & NomeArquivo, MsgBoxStyle.Information)
+        Me.Close()
+
+    End Sub
+
+    Private Sub btnSair_Click(sender As Object, e As EventArgs) Handles btnSair.Click
+        Me.Close()
+    End Sub
+
+
+End Class

@@ -1,0 +1,69 @@
+Namespace Orcamento.Quarovia
+Partial Class FrmAplicaMat
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnRevIntPta As Panel
+    Friend WithEvents GroupBox9 As GroupBox
+    Friend WithEvents btnDelRevexPta As PictureBox
+    Friend WithEvents btnRevExtPta As Panel
+    Friend WithEvents GroupBox11 As GroupBox
+    Friend WithEvents btnDelPux As PictureBox
+    Friend WithEvents btnPux As Panel
+    Friend WithEvents GroupBox10 As GroupBox
+    Friend WithEvents btnDelTravess As PictureBox
+    Friend WithEvents btnTrav As Panel
+    Friend WithEvents btnBordaFront As Panel
+    Friend WithEvents btnDelBordaFront As PictureBox
+    Friend WithEvents ChkBordasPt As CheckBox
+    Friend WithEvents cCh As DataGridViewTextBoxColumn
+    Friend WithEvents cf1 As DataGridViewTextBoxColumn
+    Friend WithEvents cf2 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn5 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn1 As DataGridViewTextBoxColumn
+    Friend WithEvents ch_col As DataGridViewTextBoxColumn
+    Friend WithEvents rex_col As DataGridViewTextBoxColumn
+    Friend WithEvents rin_col As DataGridViewTextBoxColumn
+    Friend WithEvents f1_col As DataGridViewTextBoxColumn
+    Friend WithEvents f2_col As DataGridViewTextBoxColumn
+    Friend WithEvents cRevBordas As DataGridViewTextBoxColumn
+    Friend WithEvents cBorda2 As DataGridViewTextBoxColumn
+    Friend WithEvents estesdited As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn2 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn3 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn4 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn6 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn7 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn8 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn9 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn10 As DataGridViewTextBoxColumn
+    Friend WithEvents porta As DataGridViewTextBoxColumn
+    Friend WithEvents cRevBordasPt As DataGridViewTextBoxColumn
+    Friend WithEvents fredited As DataGridViewTextBoxColumn
+    Friend WithEvents cCodigoMod As DataGridViewTextBoxColumn
+    Friend WithEvents CDescriMod As DataGridViewTextBoxColumn
+    Friend WithEvents cDescr As DataGridViewTextBoxColumn
+    Friend WithEvents colTipo As DataGridViewTextBoxColumn
+    Friend WithEvents cID As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn37 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn38 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn39 As DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn40 As DataGridViewTextBoxColumn
+    Friend WithEvents cHandle As DataGridViewTextBoxColumn
+    Friend WithEvents cPreview As DataGridViewImageColumn
+    Friend WithEvents cChapa As DataGridViewTextBoxColumn
+    Friend WithEvents cRevex As DataGridViewTextBoxColumn
+    Friend WithEvents cRevin As DataGridViewTextBoxColumn
+    Friend WithEvents cFitaAci As DataGridViewTextBoxColumn
+    Friend WithEvents cFitaAba As DataGridViewTextBoxColumn
+    Friend WithEvents cFitaEsq As DataGridViewTextBoxColumn
+    Friend WithEvents cFitaDir As DataGridViewTextBoxColumn
+    Friend WithEvents cOutros As DataGridViewTextBoxColumn
+    Friend WithEvents crotap As DataGridViewTextBoxColumn
+    Friend WithEvents cTipop As DataGridViewTextBoxColumn
+    Friend WithEvents cPosX As DataGridViewTextBoxColumn
+    Friend WithEvents cPosY As DataGridViewTextBoxColumn
+    Friend WithEvents cPosZ As DataGridViewTextBoxColumn
+    Friend WithEvents cTodos As DataGridViewButtonColumn
+    Friend WithEvents cRota As DataGridViewButtonColumn
+End Class
+End Namespace

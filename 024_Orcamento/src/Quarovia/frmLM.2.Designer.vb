@@ -1,0 +1,72 @@
+Namespace Quarovia
+Partial Class frmLM
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents DtvChapasEst As System.Windows.Forms.DataGridView
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents ImageList1 As System.Windows.Forms.ImageList
+    Friend WithEvents cbrevin As System.Windows.Forms.ComboBox
+    Friend WithEvents chkrevin As System.Windows.Forms.CheckBox
+    Friend WithEvents chkrevex As System.Windows.Forms.CheckBox
+    Friend WithEvents cbrevex As System.Windows.Forms.ComboBox
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
+    Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
+    Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents TextBox1 As System.Windows.Forms.TextBox
+    Friend WithEvents DtvEstrutura As System.Windows.Forms.DataGridView
+    Friend WithEvents DtvFrentes As System.Windows.Forms.DataGridView
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents TextBox2 As System.Windows.Forms.TextBox
+    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
+    Friend WithEvents chkptf1 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbptf1 As System.Windows.Forms.ComboBox
+    Friend WithEvents chkptf2 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbptf2 As System.Windows.Forms.ComboBox
+    Friend WithEvents cbptf4 As System.Windows.Forms.ComboBox
+    Friend WithEvents chkptf3 As System.Windows.Forms.CheckBox
+    Friend WithEvents chkptf4 As System.Windows.Forms.CheckBox
+    Friend WithEvents cbptf3 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
+    Friend WithEvents cbptrevex As System.Windows.Forms.ComboBox
+    Friend WithEvents chkptrevex As System.Windows.Forms.CheckBox
+    Friend WithEvents chkptrevin As System.Windows.Forms.CheckBox
+    Friend WithEvents cbptrevin As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents PictureBox2 As System.Windows.Forms.PictureBox
+    Friend WithEvents DtvChapasFre As System.Windows.Forms.DataGridView
+    Friend WithEvents lbModulo As System.Windows.Forms.Label
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents lbPorta As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents pctLoading1 As System.Windows.Forms.PictureBox
+    Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
+    Friend WithEvents DtvModulos As System.Windows.Forms.DataGridView
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents DtvPecas As System.Windows.Forms.DataGridView
+    Friend WithEvents GrFerragens As System.Windows.Forms.GroupBox
+    Friend WithEvents DtvOutros As System.Windows.Forms.DataGridView
+    Friend WithEvents Button5 As System.Windows.Forms.Button
+    Friend WithEvents txtQtde As System.Windows.Forms.TextBox
+    Friend WithEvents Button6 As System.Windows.Forms.Button
+    Friend WithEvents CbOutros As System.Windows.Forms.ComboBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents ImageList3 As System.Windows.Forms.ImageList
+    Friend WithEvents ImageList2 As System.Windows.Forms.ImageList
+    Friend WithEvents btnUpdate2 As System.Windows.Forms.Button
+    Friend WithEvents rdfitaba As System.Windows.Forms.RadioButton
+    Friend WithEvents rdfitdir As System.Windows.Forms.RadioButton
+    Friend WithEvents rdfitaci As System.Windows.Forms.RadioButton
+    Friend WithEvents rdfitesq As System.Windows.Forms.RadioButton
+    Friend WithEvents rdrevint As System.Windows.Forms.RadioButton
+    Friend WithEvents rdrevext As System.Windows.Forms.RadioButton
+    Friend WithEvents rdchapa As System.Windows.Forms.RadioButton
+    Friend WithEvents GrFerr As System.Windows.Forms.GroupBox
+End Class
+End Namespace
