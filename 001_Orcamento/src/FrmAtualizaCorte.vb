@@ -50,12 +50,12 @@ Public Class FrmAtualizaCorte
     Public Sub Atualizar()
         ' The DomusCAD20C catalogue is preferred when both installs exist. With neither, the
         ' method returns before any connection is opened.
-        If File.Exists("C:\Program Files (x86)\DomusCAD20C\cadastro.mdb") Then
+        If File.Exists("C:\Program Files (x86)\DomusCAD20C\cadastro.mdb".Replace("\", "/")) Then ' "/" also separates on Mono, which reads "\" as part of a name
             Cadastro = "C:\Program Files (x86)\DomusCAD20C\cadastro.mdb"
-            Arquivo = IIf(File.Exists(Cadastro), "Provider=Microsoft.ACE.OleDb.12.0; Data Source=" & Cadastro, Nothing)
-        ElseIf File.Exists("C:\Program Files (x86)\DomusCADC\cadastro.mdb") Then
+            Arquivo = IIf(File.Exists(Cadastro.Replace("\", "/")), "Provider=Microsoft.ACE.OleDb.12.0; Data Source=" & Cadastro, Nothing)
+        ElseIf File.Exists("C:\Program Files (x86)\DomusCADC\cadastro.mdb".Replace("\", "/")) Then
             Cadastro = "C:\Program Files (x86)\DomusCADC\cadastro.mdb"
-            Arquivo = IIf(File.Exists(Cadastro), "Provider=Microsoft.ACE.OleDb.12.0; Data Source=" & Cadastro, Nothing)
+            Arquivo = IIf(File.Exists(Cadastro.Replace("\", "/")), "Provider=Microsoft.ACE.OleDb.12.0; Data Source=" & Cadastro, Nothing)
         Else
             MsgBox("O banco de dados do plano de corte não foi encontrado!", MsgBoxStyle.Exclamation)
             Exit Sub

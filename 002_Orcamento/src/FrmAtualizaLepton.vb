@@ -27,7 +27,7 @@ Public Class FrmAtualizaLepton
     Public Sub Atualizar()
 
         ' Without the cutting-plan file, nothing is opened or copied.
-        If System.IO.File.Exists("C:\leptonfull\LEPTON.MDB") Then
+        If System.IO.File.Exists("C:\leptonfull\LEPTON.MDB".Replace("\", "/")) Then ' "/" also separates on Mono, which reads "\" as part of a name
             Arquivo = "Provider=Microsoft.ACE.OleDb.12.0; Data Source=C:\leptonfull\LEPTON.MDB"
         Else
             MsgBox("O banco de dados do plano de corte não foi encontrado!", MsgBoxStyle.Exclamation)
@@ -80,9 +80,9 @@ Public Class FrmAtualizaLepton
                 Me.Espessura = CInt(Me.drCurrent("Espessura")) * 10
                 Me.Preco = CDbl(Me.drCurrent("Preco"))
                 Me.Valor = CDbl(Me.drCurrent("Preco"))
-                ' Any Veio value other than 0 or 1 keeps veio from the previous plate. For the
-                ' first plate that value is "N".
-                Select Case Me.drCurrent("Veio")
+                ' Veio is a bit, and True converts to -1, hence Abs. Any other value keeps veio
+                ' from the previous plate. For the first plate that value is "N".
+                Select Case Math.Abs(CInt(Me.drCurrent("Veio")))
                     Case 0
                         Me.veio = "N"
                     Case 1

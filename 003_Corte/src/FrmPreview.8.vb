@@ -252,7 +252,7 @@ Partial Public Class FrmPreview
             Dim w = CInt(width)
             Dim h = CInt(height)
             _sz = New Size(w, h)
-            _rectC = New Rectangle(_pt, _sz)
+            _rectC = New System.Drawing.Rectangle(_pt, _sz)
             Dim rctHead = New Rectangle(CInt(xx + 1), CInt(yy + 1), w - 2, -1)
             _g.FillRectangle(c, _rectC)
             ' _pena must already be set; Graphics.DrawRectangle throws on a Nothing pen.

@@ -454,8 +454,8 @@ Module Globals
                             If Trim(par.Item(0).ToString) = "lcortemin" Then
                                 lcortemin = CSng(par.Item(2).ToString.Replace(".", SepDecimalNum))
                             End If
-                            If (par.Item(0).ToString) = "refila2lados" Then
-                                refila2lados = CInt(par.Item(1).ToString)
+                            If Trim(par.Item(0).ToString) = "refila2lados" Then
+                                refila2lados = CInt(par.Item(2).ToString)
                             End If
                             ' DoEvents lets UI events run between rows, while the globals are only
                             ' partly updated.

@@ -2067,12 +2067,11 @@ segue4:
 
 
     ''' <summary>
-    ''' Returns the row of ColorsFitas whose column 0 equals cod, first match wins, or -1. The loop
-    ''' stops one row before GetUpperBound(0), so a code held only in the last row returns -1.
+    ''' Returns the row of ColorsFitas whose column 0 equals cod, first match wins, or -1.
     ''' </summary>
-    Private Function GetFitaCount(cod As String) As Integer
+    Public Function GetFitaCount(cod As String) As Integer
         Dim idx As Integer = -1
-        For indx As Integer = 0 To ColorsFitas.GetUpperBound(0) - 1
+        For indx As Integer = 0 To ColorsFitas.GetUpperBound(0)
             If Not ColorsFitas(indx, 0) = Nothing Then
                 If ColorsFitas(indx, 0) = cod Then
                     idx = indx

@@ -224,4 +224,9 @@ Public Class Lista
             _Ok = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' Strip type, as Pedaco.Tira (0 none, 1 and 2 the two strip directions).
+    ''' </summary>
+    Public Property Tira As Integer
 End Class

@@ -598,4 +598,14 @@ Public Class Material
             _zz = value
         End Set
     End Property
+
+    ''' <summary>
+    ''' Material types drawn as thin strips (types 5 to 8, as Graficos tests them by number).
+    ''' </summary>
+    Public Enum Tipos
+        Faqueada = 5
+        BrancoTxt = 6
+        BeRusticoU = 7
+        BeRusticoL = 8
+    End Enum
 End Class

@@ -4,7 +4,7 @@ Imports System
 ''' Altura, X and Y, and nothing here keeps them in step.
 ''' </summary>
 Public Class PedacoView
-    Inherits Corte.Pedaco
+    Inherits Pedaco
 
 #Region "Propriedades"
 

@@ -356,10 +356,11 @@ Public Class ProcessMaterialCtrl
             'atualize as listas
             Dim vetBestCorte As VetorCortes
             vetBestCorte = vetCorte(ib)
-            ' AreaChapa comes from the last sheet of the chosen layout and is overwritten every
-            ' pass. A 2750 × 1830 sheet gives 503.25.
-            Dim cha As Chapa = vetBestCorte.vListaChapas.Item(vetBestCorte.vListaChapas.Count - 1)
-            AreaChapa = (cha.Base * cha.Altura) / 10000
+            ' AreaChapa adds up the plans of the chosen layout in m², as the areas below are. A
+            ' 2750 × 1830 sheet gives 5.0325.
+            For Each cha As Chapa In vetBestCorte.vListaChapas
+                AreaChapa += (cha.Base * cha.Altura) / 1000000
+            Next
             AtualizarVetores(vetBestCorte)
             i += 1
             ' The candidates are dropped here, and the next pass builds a fresh set from the

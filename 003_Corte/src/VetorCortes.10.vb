@@ -30,7 +30,7 @@ Partial Public Class VetorCortes
                     ' A zero stage is treated as the first.
                     If nCortes = 0 Then nCortes = 1
                     'Refila perpendicular as peças
-                    If Globals.RY > 0 And py = Globals.RY And flagRy = False Then
+                    If RY > 0 And py = RY And flagRy = False Then
                         ' With two-sided trim the offset is halved. Example: py = 10, aligns = 4,
                         ' Refila2Lados = 1 puts the cut at y = 8, labelled "RY5".
                         Dim pyn = py - aligns / If(Refila2Lados = 1, 2, 1)
@@ -113,7 +113,7 @@ Partial Public Class VetorCortes
                         ' A cross cut is still needed when width remains beside the piece or an X
                         ' edge trim is set. Otherwise the piece fills the strip and is placed
                         ' directly.
-                        If pw - w > 0 Or Globals.RX > 0 Then
+                        If pw - w > 0 Or RX > 0 Then
 
                             If ph - h > 0 Then
                                 nCortes = nCortes + 1
@@ -187,7 +187,7 @@ Partial Public Class VetorCortes
 
                     If nCortes = 0 Then nCortes = 1
                     'Refila perpendicular as peças
-                    If Globals.RX > 0 And px = Globals.RX And flagRx = False Then
+                    If RX > 0 And px = RX And flagRx = False Then
                         Dim pxn = px - aligns / If(Refila2Lados = 1, 2, 1)
                         corte = SetSerra(p, ccur, ir, 0, saw, pxn, py, pxn, ph + py, "RX" & px / If(Refila2Lados = 1, 2, 1), nCortes)
                         Idatual &= If(Idatual = Nothing, corte, ";" & corte)
@@ -251,7 +251,7 @@ Partial Public Class VetorCortes
                     SetNull(b)
                     If r = True Then
 
-                        If ph - h > 0 Or Globals.RY > 0 Then
+                        If ph - h > 0 Or RY > 0 Then
                             If pw - w > 0 Then
                                 nCortes = nCortes + 1
                             ElseIf pw - w = 0 And (tt = 0 Or tt = 1 And Refila2Lados = 1 And (px + w >= wChapa)) Or nCortes = 1 Then

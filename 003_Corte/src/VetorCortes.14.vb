@@ -769,4 +769,32 @@ Partial Public Class VetorCortes
 
 
 
+    ''' <summary>
+    ''' Predicates of MaxEncaixeXY_Busca over ListaPecas, measured against the current piece
+    ''' ListaPecas(vlcur). The *prud ones pick the other lines of the same material and the same
+    ''' size, which can share the run; hvprud and vvprud pick the other lines with stock that fit
+    ''' across the strip (height for "h", width for "v") to fill its leftover.
+    ''' </summary>
+    Private Function Lista_vprud(ByVal l As Lista) As Boolean
+        If vlcur < 0 OrElse vlcur > ListaPecas.Count - 1 Then Return False
+        Dim atual As Lista = ListaPecas(vlcur)
+        Return (l IsNot atual) And (l.Codigo = ccur) And (l.Quantidade > 0) And (l.Base = atual.Base) And (l.Altura = atual.Altura)
+    End Function
+
+    Private Function Lista_hprud(ByVal l As Lista) As Boolean
+        Return Lista_vprud(l)
+    End Function
+
+    Private Function Lista_hvprud(ByVal l As Lista) As Boolean
+        If vlcur < 0 OrElse vlcur > ListaPecas.Count - 1 Then Return False
+        Dim atual As Lista = ListaPecas(vlcur)
+        Return (l IsNot atual) And (l.Codigo = ccur) And (l.Quantidade > 0) And (l.Altura <= hpecas)
+    End Function
+
+    Private Function Lista_vvprud(ByVal l As Lista) As Boolean
+        If vlcur < 0 OrElse vlcur > ListaPecas.Count - 1 Then Return False
+        Dim atual As Lista = ListaPecas(vlcur)
+        Return (l IsNot atual) And (l.Codigo = ccur) And (l.Quantidade > 0) And (l.Base <= wpecas)
+    End Function
+
 End Class

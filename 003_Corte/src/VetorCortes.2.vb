@@ -52,7 +52,7 @@ Partial Public Class VetorCortes
         flagInitChapa = True
 
         ' Without Refilar no trim is applied. The sheet keeps its full size and the first area
-        ' starts at offset 0.
+        ' starts at offset 0. RX and RY are this candidate's copies.
         If Not Refilar Then
             RX = 0
             RY = 0
@@ -525,20 +525,12 @@ L0:
         '=======================================================================================================================================
         '=======================================================================================================================================
         If PecasTotal = 0 AndAlso Issobra = 1 Then
-            ' An offcut that received no pieces is taken out: its whole-area entry at index 0, its
-            ' entry in ListaSobras, and the matching entry (same Index as Idsobra) in
-            ' Globals.xListaSobras. The method then returns before the missing-piece totals are
+            ' An offcut that received no pieces is taken out: its whole-area entry at index 0 and
+            ' its entry in this candidate's ListaSobras (the chosen candidate's list replaces the
+            ' stock afterwards). The method then returns before the missing-piece totals are
             ' counted.
             ListaPedacos.RemoveAt(0)
             ListaSobras.RemoveAt(indexSob)
-
-            If Not IsNothing(Globals.xListaSobras) AndAlso Globals.xListaSobras.Count > 0 Then
-                Dim idx As Integer = Globals.xListaSobras.FindIndex(Function(ByVal sobra As Sobra) sobra.Index = Idsobra)
-
-                If idx > -1 Then
-                    Globals.xListaSobras.RemoveAt(idx)
-                End If
-            End If
 
             _Otimizado = True
 

@@ -490,6 +490,12 @@ Partial Public Class VetorCortes
     Dim wChRx As Single = 0
     Dim hChRy As Single = 0
     ''' <summary>
+    ''' This candidate's own trims, taken from the global RX and RY when it is built; Otimizar
+    ''' zeroes them for a material without Refilar, so the global settings stay as they are.
+    ''' </summary>
+    Dim RX As Single = Globals.RX
+    Dim RY As Single = Globals.RY
+    ''' <summary>
     ''' RxTemp and RyTemp take RX and RY once, when the object is built, before the constructor
     ''' body runs; later changes to RX or RY do not reach them.
     ''' </summary>

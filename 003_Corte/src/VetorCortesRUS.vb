@@ -86,26 +86,26 @@ comeco:
         If fase = FasesCorte And (FasesCorte > 0 AndAlso FasesCorte <= 5) Then
             Select Case TipoTira
                 Case 1
-                    Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And peca.Base <= wpeco And peca.Altura <= hpeco And peca.Tira <> 1 Or peca.Tira <> 2)
+                    Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco And (peca.Tira <> 1 Or peca.Tira <> 2))
                 Case 2
-                    Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And peca.Base <= wpeco And peca.Altura <= hpeco And peca.Tira <> 1 Or peca.Tira <> 2)
+                    Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco And (peca.Tira <> 1 Or peca.Tira <> 2))
             End Select
         ElseIf (fase < FasesCorte) Or (FasesCorte = 0) Then
 
             Select Case TipoTira
                 Case 1
-                    Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
+                    Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
                 Case 2
-                    Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
+                    Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
                 Case Else
                     If wpeco = wChapa And hpeco = hChapa Then
-                        Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
+                        Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
                     ElseIf wpeco = wChapa Then
-                        Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
+                        Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
                     ElseIf hpeco = hChapa Then
-                        Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
+                        Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
                     Else
-                        Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
+                        Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
                     End If
             End Select
 
@@ -130,9 +130,9 @@ comeco:
 
         Select Case TipoTira
             Case 1
-                Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And CSng(peca.Base) = wpeco And peca.Altura = hpeco And peca.Tira <> 1 Or peca.Tira <> 2)
+                Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And CSng(peca.Base) = wpeco And peca.Altura = hpeco And (peca.Tira <> 1 Or peca.Tira <> 2))
             Case 2
-                Prox = ListaPecas.FindIndex(Function(peca) peca.Id = ccur And CSng(peca.Base) = wpeco And peca.Altura = hpeco And peca.Tira <> 1 Or peca.Tira <> 2)
+                Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And CSng(peca.Base) = wpeco And peca.Altura = hpeco And (peca.Tira <> 1 Or peca.Tira <> 2))
             Case Else
                 Prox = -1
         End Select

@@ -89,8 +89,9 @@ Partial Public Class FrmPreview
 
         ' Labels per sheet. For example, 3 columns by 10 rows gives 30.
         quantPages = txtQtdColunas * txtQtdLinhas
-        ' Room for indexes 0 to 100, each with 9 fields (0 to 8).
+        ' Room for indexes 0 to 100, each with 9 fields (0 to 8), filled from index 0 on every run.
         ReDim retangulo(100, 8)
+        ind = 0
 
         Try
             conexão.Close()

@@ -176,7 +176,7 @@ Public Class FrmAce
                         If Exists(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
                             ' Image.FromFile keeps the .jpg open for as long as the Bitmap lives
                             ' in the grid.
-                            IconfiledwgX = Image.FromFile(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                            IconfiledwgX = Image.FromFile(Strings.Replace(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
                         tamd = CInt(Files.Length / 1024) & "KB"
                         DataGridView1.Rows.Add(IconfiledwgX, Files.Name, tamd, Files.FullName)
@@ -225,7 +225,7 @@ Public Class FrmAce
                     If LCase(Filesb.Extension) = ".dwg" Then
                         Dim ImgICO As Bitmap = Nothing
                         If Exists(ImgsWeb & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg") Then
-                            ImgICO = Image.FromFile(ImgsWeb & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg")
+                            ImgICO = Image.FromFile(Strings.Replace(ImgsWeb & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
                         tamd = CInt(Filesb.Length / 1024) & "KB"
                         DataGridView2.Rows.Add(ImgICO, Filesb.Name, tamd, Filesb.FullName)
@@ -282,9 +282,9 @@ Public Class FrmAce
                         ' in its own folder.
                         Dim ImgICO As Bitmap = My.Resources.sketchup
                         If Exists(skptx & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg") Then
-                            ImgICO = Image.FromFile(skptx & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg")
+                            ImgICO = Image.FromFile(Strings.Replace(skptx & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         ElseIf Exists(Filesb.FullName.Substring(0, Filesb.FullName.LastIndexOf(".")) & ".jpg") Then
-                            ImgICO = Image.FromFile(Filesb.FullName.Substring(0, Filesb.FullName.LastIndexOf(".")) & ".jpg")
+                            ImgICO = Image.FromFile(Strings.Replace(Filesb.FullName.Substring(0, Filesb.FullName.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
                         tamd = CInt(Filesb.Length / 1024) & "KB"
                         DataGridView3.Rows.Add(ImgICO, Filesb.Name, tamd, Filesb.FullName)
@@ -367,7 +367,7 @@ Public Class FrmAce
                 ' When the drawing has no thumbnail, the preview keeps whatever image it showed
                 ' before.
                 If Exists(Imgs & "\" & nomeArq.Substring(0, nomeArq.LastIndexOf(".")) & ".jpg") Then
-                    PictureBox1.Image = Image.FromFile(Imgs & "\" & nomeArq.Substring(0, nomeArq.LastIndexOf(".")) & ".jpg")
+                    PictureBox1.Image = Image.FromFile(Strings.Replace(Imgs & "\" & nomeArq.Substring(0, nomeArq.LastIndexOf(".")) & ".jpg", "\", "/"))
                 End If
             Else
                 PictureBox1.Image = Icones
@@ -393,7 +393,7 @@ Public Class FrmAce
 
             If Exists(dir) Then
                 If Exists(ImgsWeb & "\" & nomeArq.Substring(0, nomeArq.LastIndexOf(".")) & ".jpg") Then
-                    PictureBox1.Image = Image.FromFile(ImgsWeb & "\" & nomeArq.Substring(0, nomeArq.LastIndexOf(".")) & ".jpg")
+                    PictureBox1.Image = Image.FromFile(Strings.Replace(ImgsWeb & "\" & nomeArq.Substring(0, nomeArq.LastIndexOf(".")) & ".jpg", "\", "/"))
                 End If
             Else
                 PictureBox1.Image = Icones
@@ -420,7 +420,7 @@ Public Class FrmAce
 
             If Exists(dir) Then
                 If Exists(skptx & "\" & nomeArq.Substring(0, nomeArq.LastIndexOf(".")) & ".jpg") Then
-                    PictureBox1.Image = Image.FromFile(skptx & "\" & nomeArq.Substring(0, nomeArq.LastIndexOf(".")) & ".jpg")
+                    PictureBox1.Image = Image.FromFile(Strings.Replace(skptx & "\" & nomeArq.Substring(0, nomeArq.LastIndexOf(".")) & ".jpg", "\", "/"))
                 End If
             Else
                 PictureBox1.Image = Icones
@@ -498,7 +498,7 @@ Public Class FrmAce
                     If LCase(Files.Extension) = ".dwg" Then
                         tamd = CInt(Files.Length / 1024) & "KB"
                         If Exists(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                            Iconfiledwg = Image.FromFile(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                            Iconfiledwg = Image.FromFile(Strings.Replace(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
                         If _Click2 = False Then Exit Sub
                         DataGridView1.Rows.Add(Iconfiledwg, Files.Name, tamd, Files.FullName)
@@ -567,7 +567,7 @@ Public Class FrmAce
                         tamd = CInt(Filesb.Length / 1024) & "KB"
 
                         If Exists(ImgsWeb & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg") Then
-                            Iconfiledwg = Image.FromFile(ImgsWeb & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg")
+                            Iconfiledwg = Image.FromFile(Strings.Replace(ImgsWeb & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
 
                         If _Click2 = False Then Exit Sub
@@ -627,10 +627,10 @@ Public Class FrmAce
                 Next
                 For Each Filesb In dirb2.GetFiles
                     Application.DoEvents()
-                    If LCase(Filesb.Extension) = ".dwg" Then
+                    If LCase(Filesb.Extension) = ".skp" Then
                         tamd = CInt(Filesb.Length / 1024) & "KB"
                         If Exists(skptx & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg") Then
-                            Iconfiledwg = Image.FromFile(skptx & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg")
+                            Iconfiledwg = Image.FromFile(Strings.Replace(skptx & "\" & Filesb.Name.Substring(0, Filesb.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
                         If _Click2 = False Then Exit Sub
                         DataGridView3.Rows.Add(Iconfiledwg, Filesb.Name, tamd, Filesb.FullName)
@@ -669,7 +669,7 @@ Public Class FrmAce
             ' Label1 and lbCategoria1 move together. Each step up drops one path segment and one
             ' breadcrumb segment. For example, C:\Acessórios\Portas\Correr becomes
             ' C:\Acessórios\Portas while "... >> Portas >> Correr" becomes "... >> Portas".
-            dirremember = dirremember.Substring(0, dirremember.LastIndexOf("\"))
+            dirremember = dirremember.Substring(0, dirremember.LastIndexOf(IO.Path.DirectorySeparatorChar))
             part = part.Substring(0, part.LastIndexOf(seta))
 
             Label1.Text = dirremember
@@ -703,7 +703,7 @@ Public Class FrmAce
                         tamd = CInt(Files.Length / 1024) & "KB"
 
                         If Exists(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                            Iconfiledwg = Image.FromFile(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                            Iconfiledwg = Image.FromFile(Strings.Replace(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
 
                         If _Click = False Then Exit Sub
@@ -743,7 +743,7 @@ Public Class FrmAce
         Dim part = lbCategoria2.Text
         If dirremember <> DirectorioWeb Then
             Pic2.Visible = True
-            dirremember = dirremember.Substring(0, dirremember.LastIndexOf("\"))
+            dirremember = dirremember.Substring(0, dirremember.LastIndexOf(IO.Path.DirectorySeparatorChar))
             part = part.Substring(0, part.LastIndexOf(seta))
 
             Label3.Text = dirremember
@@ -774,7 +774,7 @@ Public Class FrmAce
                     If LCase(Files.Extension) = ".dwg" Then
                         tamd = CInt(Files.Length / 1024) & "KB"
                         If Exists(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                            Iconfile = Image.FromFile(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                            Iconfile = Image.FromFile(Strings.Replace(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
                         If _Click = False Then Exit Sub
                         DataGridView2.Rows.Add(Iconfile, Files.Name, tamd, Files.FullName)
@@ -807,9 +807,9 @@ Public Class FrmAce
         Me.Update()
 
         Dim dirremember = Label6.Text
-        If dirremember <> DirectorioWeb Then
+        If dirremember <> skp Then
             Pic2.Visible = True
-            dirremember = dirremember.Substring(0, dirremember.LastIndexOf("\"))
+            dirremember = dirremember.Substring(0, dirremember.LastIndexOf(IO.Path.DirectorySeparatorChar))
             Label6.Text = dirremember
             Label6.Update()
 
@@ -834,10 +834,10 @@ Public Class FrmAce
 
                 For Each Files In dir2.GetFiles
                     Application.DoEvents()
-                    If LCase(Files.Extension) = ".dwg" Then
+                    If LCase(Files.Extension) = ".skp" Then
                         tamd = CInt(Files.Length / 1024) & "KB"
                         If Exists(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                            Iconfiledwg = Image.FromFile(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                            Iconfiledwg = Image.FromFile(Strings.Replace(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
                         If _Click = False Then Exit Sub
                         DataGridView3.Rows.Add(Iconfiledwg, Files.Name, tamd, Files.FullName)
@@ -981,7 +981,7 @@ Public Class FrmAce
                         If LCase(Files.Extension) = ".dwg" Then
                             tamd = CInt(Files.Length / 1024) & "KB"
                             If Exists(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                                Iconfiledwg = Image.FromFile(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                                Iconfiledwg = Image.FromFile(Strings.Replace(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                             End If
                             If _Click2 = False Then Exit Sub
                             DataGridView1.Rows.Add(Iconfiledwg, Files.Name, tamd, Files.FullName)
@@ -1048,7 +1048,7 @@ Public Class FrmAce
                         If LCase(Files.Extension) = ".dwg" Then
                             tamd = CInt(Files.Length / 1024) & "KB"
                             If Exists(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                                Iconfiledwg = Image.FromFile(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                                Iconfiledwg = Image.FromFile(Strings.Replace(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                             End If
                             If _Click2 = False Then Exit Sub
                             DataGridView2.Rows.Add(Iconfiledwg, Files.Name, tamd, Files.FullName)
@@ -1107,7 +1107,7 @@ Public Class FrmAce
                         If LCase(Files.Extension) = ".skp" Then
                             tamd = CInt(Files.Length / 1024) & "KB"
                             If Exists(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                                Iconfiledwg = Image.FromFile(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                                Iconfiledwg = Image.FromFile(Strings.Replace(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                             End If
                             If _Click2 = False Then Exit Sub
                             DataGridView3.Rows.Add(Iconfiledwg, Files.Name, tamd, Files.FullName)
@@ -1201,24 +1201,24 @@ Public Class FrmAce
                 File.SetAttributes(DirectorioWeb, FileAttributes.Hidden)
             End If
 
-            If Directory.Exists(NuvemB & "photos") Then
-                Directory.Delete(NuvemB & "photos")
+            If Directory.Exists(NuvemB & "\photos") Then
+                Directory.Delete(NuvemB & "\photos")
             End If
 
-            If Directory.Exists(NuvemB & "music") Then
-                Directory.Delete(NuvemB & "music")
+            If Directory.Exists(NuvemB & "\music") Then
+                Directory.Delete(NuvemB & "\music")
             End If
 
-            If Directory.Exists(NuvemB & "documents") Then
-                Directory.Delete(NuvemB & "documents")
+            If Directory.Exists(NuvemB & "\documents") Then
+                Directory.Delete(NuvemB & "\documents")
             End If
 
-            If File.Exists(NuvemB & "ownCloudUserManual.pdf") Then
-                File.Delete(NuvemB & "ownCloudUserManual.pdf")
+            If File.Exists(NuvemB & "\ownCloudUserManual.pdf") Then
+                File.Delete(NuvemB & "\ownCloudUserManual.pdf")
             End If
 
-            If File.Exists(IcoNuvem & "ownCloud.lnk") Then
-                File.Delete(IcoNuvem & "ownCloud.lnk")
+            If File.Exists(IcoNuvem & "\ownCloud.lnk") Then
+                File.Delete(IcoNuvem & "\ownCloud.lnk")
             End If
 
         Else
@@ -1357,7 +1357,7 @@ Public Class FrmAce
                         If LCase(Files.Extension) = ".dwg" Then
                             tamd = CInt(Files.Length / 1024) & "KB"
                             If Exists(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                                Iconfiledwg = Image.FromFile(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                                Iconfiledwg = Image.FromFile(Strings.Replace(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                             End If
                             If _Click2 = False Then Exit Sub
                             DataGridView1.Rows.Add(Iconfiledwg, Files.Name, tamd, Files.FullName)
@@ -1435,7 +1435,7 @@ Public Class FrmAce
                         If LCase(Files.Extension) = ".dwg" Then
                             tamd = CInt(Files.Length / 1024) & "KB"
                             If Exists(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                                Iconfiledwg = Image.FromFile(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                                Iconfiledwg = Image.FromFile(Strings.Replace(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                             End If
                             If _Click2 = False Then Exit Sub
                             DataGridView2.Rows.Add(Iconfiledwg, Files.Name, tamd, Files.FullName)
@@ -1508,7 +1508,7 @@ Public Class FrmAce
                         If LCase(Files.Extension) = ".skp" Then
                             tamd = CInt(Files.Length / 1024) & "KB"
                             If Exists(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                                Iconfiledwg = Image.FromFile(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                                Iconfiledwg = Image.FromFile(Strings.Replace(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                             End If
                             If _Click2 = False Then Exit Sub
                             DataGridView3.Rows.Add(Iconfiledwg, Files.Name, tamd, Files.FullName)
@@ -1640,7 +1640,7 @@ Public Class FrmAce
                     If LCase(Files.Name).Contains(LCase(filtro)) Then
                         tamd = CInt(Files.Length / 1024) & "KB"
                         If Exists(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                            Iconfiledwg = Image.FromFile(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                            Iconfiledwg = Image.FromFile(Strings.Replace(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
 
                         ' The extension filter is applied after the name match. Results are flat,
@@ -1673,7 +1673,7 @@ Public Class FrmAce
                     If LCase(Files.Name).Contains(LCase(filtro)) Then
                         tamd = CInt(Files.Length / 1024) & "KB"
                         If Exists(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                            Iconfiledwg = Image.FromFile(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                            Iconfiledwg = Image.FromFile(Strings.Replace(ImgsWeb & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
                         If LCase(Files.Extension) = ".dwg" Then
                             DataGridView2.Rows.Add(Iconfiledwg, Files.Name, tamd, Files.FullName)
@@ -1699,7 +1699,7 @@ Public Class FrmAce
                     If LCase(Files.Name).Contains(LCase(filtro)) Then
                         tamd = CInt(Files.Length / 1024) & "KB"
                         If Exists(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                            Iconfiledwg = Image.FromFile(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                            Iconfiledwg = Image.FromFile(Strings.Replace(skptx & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
 
                         If LCase(Files.Extension) = ".skp" Then
@@ -1821,7 +1821,7 @@ Public Class FrmAce
                     If LCase(Files.Extension) = ".dwg" Then
                         Dim IconfiledwgX As Bitmap = Nothing
                         If Exists(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg") Then
-                            IconfiledwgX = Image.FromFile(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg")
+                            IconfiledwgX = Image.FromFile(Strings.Replace(Imgs & "\" & Files.Name.Substring(0, Files.Name.LastIndexOf(".")) & ".jpg", "\", "/"))
                         End If
                         tamd = CInt(Files.Length / 1024) & "KB"
                         DataGridView1.Rows.Add(IconfiledwgX, Files.Name, tamd, Files.FullName)

@@ -1,12 +1,10 @@
 Imports System.Data.OleDb
-Imports Autodesk.AutoCAD.Interop
 Imports Autodesk.AutoCAD.Interop.Common
 Imports Autodesk.AutoCAD.ApplicationServices
 Imports Autodesk.AutoCAD.DatabaseServices
 Imports Autodesk.AutoCAD.Geometry
 Imports Autodesk.AutoCAD.Runtime
 Imports Autodesk.AutoCAD.EditorInput
-Imports Autodesk.AutoCAD.Colors
 Imports Acad = Autodesk.AutoCAD.Interop.AcadApplication
 Imports OrcLib
 Imports System.Data.SqlClient

@@ -135,7 +135,7 @@ Module Globals
             controller.Status.ToString()
         Catch ex As Exception
             MsgBox("Serviço de banco de dados não encontrado. Provavelmente este recurso não está instalado. [exception=" & ex.Message & "]", MsgBoxStyle.Critical)
-            Application.Exit()
+            System.Windows.Forms.Application.Exit()
             Exit Sub
         End Try
 
@@ -149,11 +149,11 @@ Module Globals
                     ' result from this.
                     myProcess.WaitForExit()
                 Else
-                    Application.Exit()
+                    System.Windows.Forms.Application.Exit()
                 End If
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical)
-                Application.Exit()
+                System.Windows.Forms.Application.Exit()
             End Try
         End If
     End Sub
@@ -223,7 +223,7 @@ Module Globals
     ''' Returns True only when a row is found. On no row the outputs keep the reset values below. On
     ''' an error they get the placeholders "..." and mdfcru.
     ''' </summary>
-    Public Function GetMaterial(ByVal codigo As String, ByRef descri As String, ByRef texmat As String, ByRef refr As Double, ByRef refl As Double, ByRef opac As Double, ByRef clr As Integer) As Boolean
+    Public Function GetMaterial(ByVal codigo As String, ByRef descri As String, ByRef texmat As String, Optional ByRef refr As Double = 0, Optional ByRef refl As Double = 0, Optional ByRef opac As Double = 0, Optional ByRef clr As Integer = 0) As Boolean
         GetMaterial = False
         Try
             descri = Nothing

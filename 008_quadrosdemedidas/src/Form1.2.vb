@@ -45,7 +45,8 @@ Module Module1
             ' Reset on every pass because the previous call may have overwritten it; its length is
             ' the buffer size.
             retstring = "xxxx"
-            retlw = NeoKeyCall(3, retstring, i, Nothing, 0, Nothing, 0, retstruct)
+            ' The unused buffers go as empty strings: Mono can't marshal Nothing as VBByRefStr.
+            retlw = NeoKeyCall(3, retstring, i, "", 0, "", 0, retstruct)
             saida += retstring
         Next i
         LerMemoria = saida
@@ -98,6 +99,10 @@ Public Class MeasureForm2
         imagem10 = lerVar("imagem10")
 
         nometabela.Text = lerVar("tabelanet")
+        ' The stored options ("1" = ticked) tick their boxes, so OK keeps them.
+        check02.Checked = (vcheck02 = "1")
+        check03.Checked = (vcheck03 = "1")
+        check06.Checked = (vcheck06 = "1")
 
         ' Must run before finaliza, which reads dados.
         quadros_de_medidas.Module1.dados = quadros_de_medidas.Module1.LerMemoria(60, 61).ToString
@@ -147,22 +152,22 @@ Public Class MeasureForm2
     ''' </summary>
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     ''' <summary>
@@ -170,19 +175,19 @@ Public Class MeasureForm2
     ''' </summary>
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
 End Class

@@ -61,6 +61,13 @@ Public Class Form1
         imagem10 = insercao.lerVar("imagem10")
         ' The table name is only shown; finaliza never writes it back.
         nometabela.Text = insercao.lerVar("tabelanet")
+        ' The stored options ("1" = ticked) tick their boxes, so OK keeps them.
+        check01.Checked = (vcheck01 = "1")
+        check02.Checked = (vcheck02 = "1")
+        check03.Checked = (vcheck03 = "1")
+        check04.Checked = (vcheck04 = "1")
+        check05.Checked = (vcheck05 = "1")
+        check06.Checked = (vcheck06 = "1")
         dados = LerMemoria(60, 61).ToString
     End Sub
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
@@ -147,17 +154,17 @@ Public Class Form1
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
         ' Image.FromFile throws if the combined path does not name a readable image file.
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
     ''' <summary>
     ''' Base shows imagem10, not imagem04, because imagem04 to imagem09 belong to the six check
@@ -165,7 +172,7 @@ Public Class Form1
     ''' </summary>
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     ''' <summary>
@@ -174,32 +181,32 @@ Public Class Form1
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus + imagem04
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus + imagem07
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub Check05_CheckedChanged(sender As Object, e As EventArgs) Handles check05.CheckedChanged
         imagem = pastadomus + imagem08
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub valor01_TextChanged_1(sender As Object, e As EventArgs) Handles valor01.TextChanged

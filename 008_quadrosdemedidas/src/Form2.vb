@@ -47,6 +47,12 @@ Public Class Form2
         imagem09 = insercao.lerVar("imagem09")
         imagem10 = insercao.lerVar("imagem10")
         nometabela.Text = insercao.lerVar("tabelanet")
+        ' The stored options ("1" = ticked) tick their boxes, so OK keeps them.
+        check01.Checked = (vcheck01 = "1")
+        check02.Checked = (vcheck02 = "1")
+        check03.Checked = (vcheck03 = "1")
+        check04.Checked = (vcheck04 = "1")
+        check06.Checked = (vcheck06 = "1")
 
         dados = LerMemoria(60, 61).ToString
     End Sub
@@ -130,22 +136,22 @@ Public Class Form2
         imagem = pastadomus & imagem01
         ' FromFile throws if the file is missing or is not an image, and keeps the file locked
         ' while the bitmap lives.
-        imagem1.Image = Bitmap.FromFile(imagem)
+        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus & imagem02
-        imagem1.Image = Bitmap.FromFile(imagem)
+        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus & imagem03
-        imagem1.Image = Bitmap.FromFile(imagem)
+        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus & imagem10
-        imagem1.Image = Bitmap.FromFile(imagem)
+        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     ''' <summary>
@@ -153,24 +159,24 @@ Public Class Form2
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus & imagem04
-        imagem1.Image = Bitmap.FromFile(imagem)
+        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
     End Sub
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus & imagem05
-        imagem1.Image = Bitmap.FromFile(imagem)
+        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus & imagem06
-        imagem1.Image = Bitmap.FromFile(imagem)
+        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
     End Sub
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus & imagem07
-        imagem1.Image = Bitmap.FromFile(imagem)
+        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus & imagem09
-        imagem1.Image = Bitmap.FromFile(imagem)
+        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
     End Sub
 End Class

@@ -70,6 +70,12 @@ Public Class MeasureForm
         imagem11 = insercao.lerVar("imagem11")
         imagem12 = insercao.lerVar("imagem12")
         nometabela.Text = insercao.lerVar("tabelanet")
+        ' The stored options ("1" = ticked) tick their boxes, so OK keeps them.
+        check01.Checked = (vcheck01 = "1")
+        check02.Checked = (vcheck02 = "1")
+        check03.Checked = (vcheck03 = "1")
+        check04.Checked = (vcheck04 = "1")
+        check06.Checked = (vcheck06 = "1")
         Module1.dados = Module1.LerMemoria(60, 61).ToString
         ' Codes ending in g or gi enable the count field, and those ending in r or n disable it.
         ' Any other code leaves it as the designer set it, which is enabled.
@@ -165,37 +171,37 @@ Public Class MeasureForm
     ''' </summary>
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
 
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
 
     Private Sub valor05_TextChanged(sender As Object, e As EventArgs) Handles valor05.GotFocus
         imagem = pastadomus + imagem11
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
 
     Private Sub valor06_TextChanged(sender As Object, e As EventArgs) Handles valor06.GotFocus
         imagem = pastadomus + imagem12
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
     ''' <summary>
@@ -203,27 +209,27 @@ Public Class MeasureForm
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus + imagem04
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus + imagem07
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
 
     End Sub
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        imagem1.Image = Image.FromFile(imagem)
+        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
     End Sub
 
     Private Sub check05_CheckedChanged(sender As Object, e As EventArgs) Handles check05.CheckedChanged

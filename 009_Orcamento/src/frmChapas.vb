@@ -25,7 +25,7 @@ Public Class frmChapas
                 ' Codigo, Descricao and the other nchar columns are fixed-width and padded with
                 ' spaces, which is why values are trimmed on every read. Codigo is the primary
                 ' key, so inserting an existing code fails.
-                commandstring = "CREATE TABLE dbo.Chapas  (Codigo  nchar(10) NOT NULL, Descricao nchar(100) NOT NULL, Base numeric(18,2) NOT NULL, Altura numeric(18,2) NOT NULL, Espessura numeric(18,2) NOT NULL, Preco numeric(18,2) NOT NULL, Desperdicio numeric(18,3) NULL, Veio bit NULL, Grupo nchar(10) NULL, SubGrupo nchar(10) NULL, PlContas nchar(15) NULL, Textura nvarchar(MAX), Tipo int NULL, Fita nchar(10) NULL  PRIMARY KEY (Codigo))"
+                commandstring = "CREATE TABLE dbo.Chapas  (Codigo  nchar(10) NOT NULL, Descricao nchar(100) NOT NULL, Base numeric(18,2) NOT NULL, Altura numeric(18,2) NOT NULL, Espessura numeric(18,2) NOT NULL, Preco numeric(18,2) NOT NULL, Desperdicio numeric(18,3) NULL, Grupo nchar(10) NULL, SubGrupo nchar(10) NULL, PlContas nchar(15) NULL, Veio bit NULL, Textura nvarchar(MAX), Tipo int NULL, Fita nchar(10) NULL  PRIMARY KEY (Codigo))"
                 Dim com As New SqlCommand(commandstring, conexão)
                 Dim resp As Integer = com.ExecuteNonQuery()
                 commandstring = "CREATE UNIQUE INDEX IX_Chapas ON Chapas (Codigo ASC)"
@@ -110,9 +110,7 @@ Public Class frmChapas
                 Dim Altura As String = Form2.txtAltura.Text
                 Dim esp As String = Form2.txtEspessura.Text
                 Dim Preco As String = Form2.txtPreco.Text
-                ' CInt throws on empty or non-numeric text. The Catch below then shows the message
-                ' and nothing is inserted.
-                Dim desp As Integer = CInt(Form2.txtDesperdicio.Text)
+                Dim desp As String = Form2.txtDesperdicio.Text
 
                 Dim tipo As String = Form2.rtipo()
                 Dim subg As String = Form2.txtSubGrupo.Text
@@ -159,10 +157,11 @@ Public Class frmChapas
 
                 conexão.Close()
                 ' The list is reloaded by opening a fresh frmChapas modally. This instance stays
-                ' hidden underneath until that one closes, so each save nests one more instance.
+                ' hidden underneath until that one closes, and then closes too.
                 Me.Hide()
                 Dim nova As New frmChapas
                 nova.ShowDialog()
+                Me.Close()
 
             End If
         Catch ex As Exception
@@ -299,6 +298,7 @@ Public Class frmChapas
         Dim nova As New frmChapas
         conexão.Close()
         nova.ShowDialog()
+        Me.Close()
 
     End Sub
     ''' <summary>
@@ -336,6 +336,7 @@ Public Class frmChapas
                 Dim nova As New frmChapas
                 conexão.Close()
                 nova.ShowDialog()
+                Me.Close()
             Catch ex As Exception
                 MsgBox(ex.Message)
                 conexão.Close()
@@ -463,6 +464,7 @@ Public Class frmChapas
         Me.Hide()
         conexão.Close()
         nova.ShowDialog()
+        Me.Close()
 
     End Sub
 
@@ -480,11 +482,13 @@ Public Class frmChapas
         Dim txvar1 As String = Nothing
         Dim txvar2 As String = Nothing
         Dim imgC As New DataGridViewImageCell
+        ' Mono also refuses to hide the row at the binding position: that row stays until the end.
+        Dim p As Integer = ChapasBindingSource.Position
         If TextBox1.Text <> "" Then
             Do While i >= 0
                 ' All rows are hidden first; the loop below then shows only the rows with at least
                 ' one matching cell.
-                DataGridView1.Rows(i).Visible = False
+                If i <> p Then DataGridView1.Rows(i).Visible = False
                 i = i - 1
             Loop
             i = 0
@@ -502,6 +506,7 @@ Public Class frmChapas
                             txvar2 = LCase(LTrim(RTrim(TextBox1.Text)))
                             If txvar1.ToString.Contains(txvar2) Then
                                 DataGridView1.Rows(c).Visible = True
+                                If c = p Then p = -1
                                 Exit For
                             End If
                         End If
@@ -510,6 +515,13 @@ Public Class frmChapas
                 i = 0
                 c = c + 1
             Loop
+            ' The binding position moves to a shown row, then its unmatched row is hidden too.
+            If p >= 0 Then
+                For Each dgvr As DataGridViewRow In DataGridView1.Rows
+                    If dgvr.Visible And dgvr.Index <> p Then ChapasBindingSource.Position = dgvr.Index : Exit For
+                Next
+                If ChapasBindingSource.Position <> p Then DataGridView1.Rows(p).Visible = False
+            End If
         Else
             ' An empty filter shows every row again.
             For Each dgvr As DataGridViewRow In DataGridView1.Rows

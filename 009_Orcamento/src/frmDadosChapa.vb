@@ -35,13 +35,11 @@ Public Class frmDadosChapa
         ' File.Exists is false for Nothing or "", so the default picture shows and imgloc stays
         ' unset. The saved Textura is then "". Image.FromFile keeps the file open while the image
         ' lives.
-        If System.IO.File.Exists(imgloc) = True Then PictureBox1.Image = Image.FromFile(imgloc) Else If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\xres\especial.png") = True Then PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\xres\especial.png")
+        If System.IO.File.Exists(imgloc) = True Then PictureBox1.Image = Image.FromFile(Replace(imgloc, "\", "/")) Else If System.IO.File.Exists(My.Application.Info.DirectoryPath & "\xres\especial.png") = True Then PictureBox1.Image = Image.FromFile(Replace(My.Application.Info.DirectoryPath & "\xres\especial.png", "\", "/"))
     End Sub
     Sub btnSalvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSalvar.Click
         ' tr 1 updates an existing sheet and tr 2 inserts a new one; any other value saves
-        ' nothing. Only the update path looks up ffita from the combo box; the insert uses ffita
-        ' as it was set.
-        If tr = 1 Then
+        ' nothing here (the caller inserts on tr 0). Every path looks up ffita from the combo box.
             ' Blank or "Sem fita de borda" means the sheet has no edge tape and saves an empty
             ' Fita.
             If LTrim(RTrim(ComboBox1.SelectedItem.ToString())) = "Sem fita de borda" Or LTrim(RTrim(ComboBox1.SelectedItem.ToString())) = "" Then
@@ -68,6 +66,7 @@ Public Class frmDadosChapa
                 End Try
 
             End If
+        If tr = 1 Then
             Try
                 conexão.Open()
                 Dim a As String
@@ -140,7 +139,7 @@ Public Class frmDadosChapa
                         Dim altura As String
                         Dim espessura As String
                         Dim preco As String
-                        Dim desperdicio As Integer
+                        Dim desperdicio As String
                         Dim grupo As String
                         Dim subgrupo As String
                         Dim conta As String
@@ -155,9 +154,7 @@ Public Class frmDadosChapa
                         altura = txtAltura.Text
                         espessura = txtEspessura.Text
                         preco = txtPreco.Text
-                        ' Assigning the text to an Integer converts it implicitly. Empty text
-                        ' throws into the Catch below, and a comma fraction is converted or
-                        ' rounded by the current culture before it is sent.
+                        ' Sent as text with the comma swapped for a dot, like the other numbers.
                         desperdicio = txtDesperdicio.Text
                         grupo = rtipo()
                         subgrupo = txtSubGrupo.Text
@@ -300,7 +297,7 @@ Public Class frmDadosChapa
         If OpenFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Try
                 imgloc = OpenFileDialog1.FileName()
-                PictureBox1.Image = Image.FromFile(imgloc)
+                PictureBox1.Image = Image.FromFile(Replace(imgloc, "\", "/"))
                 PictureBox1.ImageLocation = imgloc
 
             Catch ex As Exception

@@ -264,22 +264,22 @@ Partial Public Class DadosMaterial
         listaMarca = If(namesplit.Count > 1, namesplit(0), 0)
 
         Dim fornecedor As String = CbFornecedor.Text
-        Dim preco As Double = Replace(txtValor.Text, ",", ".")
-        Dim markup As Double = Replace(txtMarkup.Text, ",", ".")
-        Dim desp As Double = Replace(txtDesp.Text, ",", ".")
+        Dim preco As Double = Val(Replace(txtValor.Text, ",", "."))
+        Dim markup As Double = Val(Replace(txtMarkup.Text, ",", "."))
+        Dim desp As Double = Val(Replace(txtDesp.Text, ",", "."))
 
         Dim valorFinal As String = Replace(txtValorFinal.Text, ",", ".")
         'B1
 
-        Dim par1 As Single = Replace(txtPar1.Text, ",", ".")
+        Dim par1 As Single = Val(Replace(txtPar1.Text, ",", "."))
         'B2
-        Dim par2 As Single = Replace(txtPar2.Text, ",", ".")
+        Dim par2 As Single = Val(Replace(txtPar2.Text, ",", "."))
         'B3
-        Dim par3 As Single = Replace(txtPar3.Text, ",", ".")
+        Dim par3 As Single = Val(Replace(txtPar3.Text, ",", "."))
         'BMin
-        Dim par4 As Single = Replace(txtPar4.Text, ",", ".")
+        Dim par4 As Single = Val(Replace(txtPar4.Text, ",", "."))
         'H min
-        Dim par5 As Single = Replace(txtPar5.Text, ",", ".")
+        Dim par5 As Single = Val(Replace(txtPar5.Text, ",", "."))
 
         Dim Veio As Integer = If(chkVeio.Checked, 1, 0)
 
@@ -361,6 +361,7 @@ Partial Public Class DadosMaterial
                 ",[MatWidth]" &
                 ",[MatHeight]" &
                 ",[MatRot]" &
+                ",[MatBritness]" &
                 ",[MatBrilho]" &
                 ",[MatReflection]" &
                 ",[MatTransp]" &
@@ -405,7 +406,7 @@ Partial Public Class DadosMaterial
                 "VALUES" &
                 " (@Codigo" &
                 ",@Descricao,@Fornecedor,'" & listaMarca & "','" & tipo & "','" & preco & "','" & desp & "','" & markup & "',@Valorfinal,'" & ModCalc & "','" & par1 & "','" & par2 & "','" & par3 & "','" & Custom & "',@Img,'" & Veio & "',@CodigoExt" &
-                              ",'','" & par4 & "','" & par5 & "','" & useColor & "','" & Color & "','" & matWidth & "','" & matHeight & "','" & matRot & "','" & matGlossness & "','" & matReflection & "','" & matTransparecy & "','" & matMap & "',@MatBumpImg,'" & matBump & "','" & 0 & "',@Dwg,@Custom,@BarCode,'" & 0 & "'" &
+                              ",'','" & par4 & "','" & par5 & "','" & useColor & "','" & Color & "','" & matWidth & "','" & matHeight & "','" & matRot & "','" & matBritness & "','" & matGlossness & "','" & matReflection & "','" & matTransparecy & "','" & matMap & "',@MatBumpImg,'" & matBump & "','" & 0 & "',@Dwg,@Custom,@BarCode,'" & 0 & "'" &
                               ",@A" &
                               ",@B" &
                               ",@C" &

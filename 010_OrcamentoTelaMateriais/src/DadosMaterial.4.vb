@@ -440,21 +440,21 @@ Partial Public Class DadosMaterial
             Dim nomeArq As String = LTrim(RTrim(row(3).ToString))
 
             If File.Exists(xres & "\tiposmat\" & nomeArq & ".jpg") Then
-                imageObject = Image.FromFile(xres & "\tiposmat\" & nomeArq & ".jpg")
+                imageObject = Image.FromFile(Replace(xres & "\tiposmat\" & nomeArq & ".jpg", "\", "/"))
             ElseIf File.Exists(xres & "\tiposmat\" & nomeArq & ".JPG") Then
-                imageObject = Image.FromFile(xres & "\tiposmat\" & nomeArq & ".JPG")
+                imageObject = Image.FromFile(Replace(xres & "\tiposmat\" & nomeArq & ".JPG", "\", "/"))
             ElseIf File.Exists(xres & "\tiposmat\" & nomeArq & ".jpeg") Then
-                imageObject = Image.FromFile(xres & "\tiposmat\" & nomeArq & ".jpeg")
+                imageObject = Image.FromFile(Replace(xres & "\tiposmat\" & nomeArq & ".jpeg", "\", "/"))
             ElseIf File.Exists(xres & "\tiposmat\" & nomeArq & ".JPEG") Then
-                imageObject = Image.FromFile(xres & "\tiposmat\" & nomeArq & ".JPEG")
+                imageObject = Image.FromFile(Replace(xres & "\tiposmat\" & nomeArq & ".JPEG", "\", "/"))
             ElseIf File.Exists(xres & "\tiposmat\" & nomeArq & ".png") Then
-                imageObject = Image.FromFile(xres & "\tiposmat\" & nomeArq & ".png")
+                imageObject = Image.FromFile(Replace(xres & "\tiposmat\" & nomeArq & ".png", "\", "/"))
             ElseIf File.Exists(xres & "\tiposmat\" & nomeArq & ".PNG") Then
-                imageObject = Image.FromFile(xres & "\tiposmat\" & nomeArq & ".PNG")
+                imageObject = Image.FromFile(Replace(xres & "\tiposmat\" & nomeArq & ".PNG", "\", "/"))
             ElseIf File.Exists(xres & "\tiposmat\" & nomeArq & ".bmp") Then
-                imageObject = Image.FromFile(xres & "\tiposmat\" & nomeArq & ".bmp")
+                imageObject = Image.FromFile(Replace(xres & "\tiposmat\" & nomeArq & ".bmp", "\", "/"))
             ElseIf File.Exists(xres & "\tiposmat\" & nomeArq & ".BMP") Then
-                imageObject = Image.FromFile(xres & "\tiposmat\" & nomeArq & ".BMP")
+                imageObject = Image.FromFile(Replace(xres & "\tiposmat\" & nomeArq & ".BMP", "\", "/"))
 
             End If
 

@@ -28,6 +28,8 @@ Public Class DadosRelacoes
         If vl = 0 Then
             lbId.Text = GerarId()
         End If
+        ' The material picker (024's FrmBusca) lists through 024's connection.
+        Orcamento.Quarovia.EditaMaterial.conexão = conexão
 
     End Sub
 
@@ -107,7 +109,7 @@ Public Class DadosRelacoes
 
     Private Sub btnSearch1_Click(sender As Object, e As EventArgs) Handles btnSearch1.Click
 
-        Dim searchCodMaterial As New FrmBusca
+        Dim searchCodMaterial As New FrmBusca With {.Tipo = "Materiais"}
         searchCodMaterial.ShowDialog()
 
         If searchCodMaterial.DialogResult = DialogResult.OK Then
@@ -119,7 +121,7 @@ Public Class DadosRelacoes
 
     Private Sub btnSearch2_Click(sender As Object, e As EventArgs) Handles btnSearch2.Click
 
-        Dim searchCodMaterial As New FrmBusca
+        Dim searchCodMaterial As New FrmBusca With {.Tipo = "Materiais"}
         searchCodMaterial.ShowDialog()
 
         If searchCodMaterial.DialogResult = DialogResult.OK Then

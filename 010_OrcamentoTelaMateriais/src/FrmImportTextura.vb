@@ -141,10 +141,10 @@ Public Class FrmImportTextura
                 'import files from dir
                 Dim dirF As New DirectoryInfo(dir)
                 For Each file As FileInfo In dirF.GetFiles()
-                    ' Renames every file on disk to its accent-free name before counting it. Any
-                    ' exception in this Try ends the count for the rest of this folder without a
-                    ' message.
-                    Rename(file.FullName, file.FullName.Substring(0, file.FullName.LastIndexOf("\")) & "\" & RemoveCaractEsp(file.Name))
+                    ' Renames a file whose name has accents to its accent-free name before counting
+                    ' it. Any exception in this Try ends the count for the rest of this folder
+                    ' without a message.
+                    If RemoveCaractEsp(file.Name) <> file.Name Then Rename(file.FullName, file.FullName.Substring(0, file.FullName.LastIndexOf(IO.Path.DirectorySeparatorChar)) & IO.Path.DirectorySeparatorChar & RemoveCaractEsp(file.Name))
                     ' Indexes 3 to 5 count only .dwg files, matching the files Cadastrar turns
                     ' into records for them.
                     If (tipoItem >= 3) And (tipoItem < 6) Then

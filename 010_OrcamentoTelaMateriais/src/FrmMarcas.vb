@@ -172,7 +172,7 @@ Public Class FrmMarcas
                 If Exists(dirTex & Trim(EnviaLeitor.Item(2))) Then
                     Form1.imgLoc = dirTex & Trim(EnviaLeitor.Item(2))
                     Form1.LbDiret.Text = Trim(EnviaLeitor.Item(2))
-                    Form1.PicTex.Image = System.Drawing.Image.FromFile(Form1.imgLoc)
+                    Form1.PicTex.Image = System.Drawing.Image.FromFile(Strings.Replace(Form1.imgLoc, "\", "/"))
                     Form1.btnRemoveImage.Visible = True
                 Else
                     Form1.PicTex.Image = My.Resources.especial

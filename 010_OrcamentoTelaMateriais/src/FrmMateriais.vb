@@ -474,15 +474,15 @@ Partial Public Class FrmMateriais
             imarca = If(tipoAtual.Count > 1, tipoAtual(0), 0)
 
             Dim forne As String = DadosMaterialForm.CbFornecedor.Text
-            Dim preco As Double = Replace(DadosMaterialForm.txtValor.Text, ",", ".")
-            Dim markp As Double = Replace(DadosMaterialForm.txtMarkup.Text, ",", ".")
-            Dim desp1 As Double = Replace(DadosMaterialForm.txtDesp.Text, ",", ".")
+            Dim preco As Double = Val(Replace(DadosMaterialForm.txtValor.Text, ",", "."))
+            Dim markp As Double = Val(Replace(DadosMaterialForm.txtMarkup.Text, ",", "."))
+            Dim desp1 As Double = Val(Replace(DadosMaterialForm.txtDesp.Text, ",", "."))
             Dim vf As String = Replace(DadosMaterialForm.txtValorFinal.Text, ",", ".")
-            Dim bs As Single = Replace(DadosMaterialForm.txtPar1.Text, ",", ".")
-            Dim al As Single = Replace(DadosMaterialForm.txtPar2.Text, ",", ".")
-            Dim esp As Single = Replace(DadosMaterialForm.txtPar3.Text, ",", ".")
-            Dim ac As Single = Replace(DadosMaterialForm.txtPar4.Text, ",", ".")
-            Dim bst As Single = Replace(DadosMaterialForm.txtPar5.Text, ",", ".")
+            Dim bs As Single = Val(Replace(DadosMaterialForm.txtPar1.Text, ",", "."))
+            Dim al As Single = Val(Replace(DadosMaterialForm.txtPar2.Text, ",", "."))
+            Dim esp As Single = Val(Replace(DadosMaterialForm.txtPar3.Text, ",", "."))
+            Dim ac As Single = Val(Replace(DadosMaterialForm.txtPar4.Text, ",", "."))
+            Dim bst As Single = Val(Replace(DadosMaterialForm.txtPar5.Text, ",", "."))
             Dim ve As Integer = If(DadosMaterialForm.chkVeio.Checked, 1, 0)
             Dim codf As String = DadosMaterialForm.TxtCodFornecedor.Text
             Dim unt As Integer = If(DadosMaterialForm.RdUnidTotal.Checked, 1, 0)
@@ -543,17 +543,17 @@ Partial Public Class FrmMateriais
                 conexão.Close()
                 conexão.Open()
 
-                ' This order must match the INSERT column list one to one: 66 values for 66
-                ' columns, from @p0 to Codigo through @p65 to mat3. Adding or removing a value
-                ' without its column shifts every later one. The "0" at position 35 is written to
+                ' This order must match the INSERT column list one to one: 67 values for 67
+                ' columns, from @p0 to Codigo through @p66 to mat3. Adding or removing a value
+                ' without its column shifts every later one. The "0" at position 36 is written to
                 ' Enable.
-                Dim valores As String() = {codigo, descr, forne, CStr(imarca), tipo, CStr(preco), CStr(desp1), CStr(markp), vf, CStr(unt), CStr(bs), CStr(al), CStr(esp), CStr(peso), h21, CStr(ve), codf, " ", CStr(ac), CStr(bst), CStr(h23), h25, CStr(bwh1), CStr(bwh2), CStr(bwh3), CStr(alpha2), CStr(alpha3), CStr(alpha4), CStr(bumpim), hbumplo1, CStr(hbumpval), "0", h22, h20, h24, "0", vp1, vp2, vp3, vp4, vp5, vp6, vp7, vp8, vp9, vp10, vp11, vp12, vp13, vp14, vp15, vp16, vp17, vp18, vp19, vp20, vp21, vp22, vp23, vp24, vp25, vp26, "0", Mat1, Mat2, Mat3}
+                Dim valores As String() = {codigo, descr, forne, CStr(imarca), tipo, CStr(preco), CStr(desp1), CStr(markp), vf, CStr(unt), CStr(bs), CStr(al), CStr(esp), CStr(peso), h21, CStr(ve), codf, " ", CStr(ac), CStr(bst), CStr(h23), h25, CStr(bwh1), CStr(bwh2), CStr(bwh3), CStr(alpha1), CStr(alpha2), CStr(alpha3), CStr(alpha4), CStr(bumpim), hbumplo1, CStr(hbumpval), "0", h22, h20, h24, "0", vp1, vp2, vp3, vp4, vp5, vp6, vp7, vp8, vp9, vp10, vp11, vp12, vp13, vp14, vp15, vp16, vp17, vp18, vp19, vp20, vp21, vp22, vp23, vp24, vp25, vp26, "0", Mat1, Mat2, Mat3}
                 Dim nomesParam As New List(Of String)
                 For i = 0 To valores.Length - 1
                     nomesParam.Add("@p" & i)
                 Next
 
-                Dim sql As String = "INSERT INTO Materiais ([Codigo],[Descricao],[Fornecedor],[Marca],[Tipo],[Preco],[Desp],[Markup],[Valorfinal],[ModCalc],[Base],[Altura],[Espessura],[Aumento],[Img],[Veio],[CodigoExt],[FiltroTabela],[BaseMin],[AlturaMin],[UseColor],[MatColor],[MatWidth],[MatHeight],[MatRot],[MatBrilho],[MatReflection],[MatTransp],[MatMap],[MatBumpImg],[MatBumpWidth],[MatBumpHeight],[Dwg],[Custom],[BarCode],[Enable],[A],[B],[C],[D],[E],[F],[G],[H],[I],[J],[K],[L],[M],[N],[O],[P],[Q],[R],[S],[T],[U],[V],[W],[X],[Y],[Z],[Selected],[mat1],[mat2],[mat3])VALUES (" & String.Join(",", nomesParam) & ")"
+                Dim sql As String = "INSERT INTO Materiais ([Codigo],[Descricao],[Fornecedor],[Marca],[Tipo],[Preco],[Desp],[Markup],[Valorfinal],[ModCalc],[Base],[Altura],[Espessura],[Aumento],[Img],[Veio],[CodigoExt],[FiltroTabela],[BaseMin],[AlturaMin],[UseColor],[MatColor],[MatWidth],[MatHeight],[MatRot],[MatBritness],[MatBrilho],[MatReflection],[MatTransp],[MatMap],[MatBumpImg],[MatBumpWidth],[MatBumpHeight],[Dwg],[Custom],[BarCode],[Enable],[A],[B],[C],[D],[E],[F],[G],[H],[I],[J],[K],[L],[M],[N],[O],[P],[Q],[R],[S],[T],[U],[V],[W],[X],[Y],[Z],[Selected],[mat1],[mat2],[mat3])VALUES (" & String.Join(",", nomesParam) & ")"
 
                 Dim command As SqlCommand
                 command = New SqlCommand(sql, conexão)
@@ -640,7 +640,7 @@ Partial Public Class FrmMateriais
                 If IO.File.Exists(dirTex & Trim(reader(14))) Then
                     DadosMaterialForm.imgLoc = dirTex & Trim(reader(14))
                     DadosMaterialForm.LbDiret.Text = Trim(reader(14))
-                    DadosMaterialForm.PicTex.Image = Image.FromFile(DadosMaterialForm.imgLoc)
+                    DadosMaterialForm.PicTex.Image = Image.FromFile(Replace(DadosMaterialForm.imgLoc, "\", "/"))
                     DadosMaterialForm.btnRemoveImage.Visible = True
                 Else
                     DadosMaterialForm.btnRemoveImage.Visible = False
@@ -1033,7 +1033,7 @@ Partial Public Class FrmMateriais
                 If IO.File.Exists(dirTex & Trim(reader(14))) Then
                     DadosMaterialForm.imgLoc = dirTex & Trim(reader(14))
                     DadosMaterialForm.LbDiret.Text = Trim(reader(14))
-                    DadosMaterialForm.PicTex.Image = Image.FromFile(DadosMaterialForm.imgLoc)
+                    DadosMaterialForm.PicTex.Image = Image.FromFile(Replace(DadosMaterialForm.imgLoc, "\", "/"))
                     DadosMaterialForm.btnRemoveImage.Visible = True
                 Else
                     DadosMaterialForm.btnRemoveImage.Visible = False

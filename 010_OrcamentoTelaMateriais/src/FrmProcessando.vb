@@ -211,6 +211,9 @@ Public Class FrmProcessando
                                     ' 15.
                                     Desp = CDbl(dia((indexDesp) - 1).Replace("%", "").Replace(".", sepDecimalNum))
                                 End If
+                                If indexMarkup > 0 Then
+                                    Markup = CDbl(dia((indexMarkup) - 1).Replace(".", sepDecimalNum))
+                                End If
                                 'Veio
                                 If indexVeio > 0 Then
                                     ' A blank grain field is stored as 0, not converted.
@@ -340,6 +343,9 @@ statuslabel:
                                 End If
                                 If indexDesp > 0 Then
                                     Desp = CDbl(dia((indexDesp) - 1).Replace("%", "").Replace(".", sepDecimalNum))
+                                End If
+                                If indexMarkup > 0 Then
+                                    Markup = CDbl(dia((indexMarkup) - 1).Replace(".", sepDecimalNum))
                                 End If
                                 'Veio
                                 If indexVeio > 0 Then

@@ -105,7 +105,7 @@ Friend NotInheritable Class ThumbnailReader
                 End Using
 
             End Using
-        Catch Exception As Autodesk.AutoCAD.Runtime.Exception
+        Catch Exception As System.Exception
             Return Nothing
         End Try
 

@@ -72,6 +72,7 @@ Public Class NomearPecas
                     ' description, type and table that the whole selection shares. Its
                     ' group-description and "npb" changes use acTrans, so the commit below keeps
                     ' them even if the dialog is cancelled.
+                    PopCodigoTipo()
                     GetInformationItens(acSSet, acTrans, frmMod.Codigo, frmMod.Descri, frmMod.Tipo, frmMod.Tabela)
                     If frmMod.ShowDialog() = DialogResult.OK Then
                         If frmMod.RdInf.Checked = False And frmMod.RdSup.Checked = False And frmMod.RdTot.Checked = False And frmMod.RdIrr.Checked = False Then
@@ -103,7 +104,7 @@ Public Class NomearPecas
 
                             ' Keeps the AutoCAD window responsive while large selections are
                             ' processed.
-                            Application.DoEvents()
+                            System.Windows.Forms.Application.DoEvents()
                             If Not IsDBNull(acSSObj) Then
                                 'Transform the Selected object into a DbObject
                                 Dim acEnt As Entity = acTrans.GetObject(acSSObj.ObjectId, OpenMode.ForWrite)
@@ -523,7 +524,7 @@ Public Class NomearPecas
                              trans.GetObject(db.GroupDictionaryId, OpenMode.ForWrite, False)
         For Each acSSObj As SelectedObject In acSSet
 
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
             If Not IsDBNull(acSSObj) Then
                 'Transform the Selected object into a DbObject
                 Dim acEnt As Entity = trans.GetObject(acSSObj.ObjectId, OpenMode.ForWrite)

@@ -93,7 +93,7 @@ Public Class DadosGeraisCP
         Dim tMaterial As String = Nothing
 
         If Not Directory.Exists(CPDir) Then
-            Directory.CreateDirectory(CPDir)
+            Directory.CreateDirectory(CPDir.Replace("\", "/")) ' "/" also separates on Mono, which reads "\" as part of a name
         End If
 
         Dim infoLinha As String = txtCliente.Text & ";" & txtDescricao.Text

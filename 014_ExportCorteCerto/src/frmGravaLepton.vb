@@ -15,7 +15,7 @@ Public Class frmGravaLepton
         'Testar se o diretório do Corte Certo foi criado
         If Directory.Exists(diretorioLepton) = False Then
             'O diretório não existe, então ele será criado
-            Directory.CreateDirectory(diretorioLepton)
+            Directory.CreateDirectory(diretorioLepton.Replace("\", "/")) ' "/" also separates on Mono, which reads "\" as part of a name
         End If
         Lote = txtLote.Text
 
@@ -42,7 +42,7 @@ Public Class frmGravaLepton
 
         'Testar se o diretório do Lepton foi criado
 
-        If Directory.Exists(diretorioLepton) = True Then
+        If Directory.Exists(diretorioLepton.Replace("\", "/")) = True Then
             ' This replaces any existing file of the same name.
             Dim fluxo As New StreamWriter(arquivoListaPecas)
             'Verificar se há peças a serem exportadas
@@ -180,7 +180,7 @@ Public Class frmGravaLepton
         lerArquivoPecas.Close()
 
         ' Only CR is split on, so each later line keeps a leading LF. That is why the blank tests
-        ' strip LF before comparing.
+        ' and the copy below strip LF.
         linhasListaPeças = listaPecas.Split(New Char() {ControlChars.Cr})
         ' A file with no CR is one piece, so nothing loads and saving reports that there are no
         ' parts.
@@ -195,7 +195,7 @@ Public Class frmGravaLepton
                     ReDim vlista(linhasListaPeças.Count, dadosListaPecas.Count)
                     For r = 0 To vlista.GetUpperBound(0) - 1
                         If Trim(linhasListaPeças(r)).Replace(ControlChars.Lf, "") <> Nothing Then
-                            dadosListaPecas = linhasListaPeças(r).Split(New Char() {ControlChars.Tab})
+                            dadosListaPecas = linhasListaPeças(r).Replace(ControlChars.Lf, "").Split(New Char() {ControlChars.Tab})
                             ' Any line with a tab must have at least ten fields, or reading index
                             ' 9 throws.
                             If dadosListaPecas.Count > 1 Then

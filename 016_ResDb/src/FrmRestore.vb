@@ -426,7 +426,7 @@ Public Class FrmRestore
             ' attach the chosen folder's file, copy the selected groups, then detach again so the
             ' next run can attach another folder under that name. When the folder has no
             ' ORCAMENTO.mdf, nothing is copied and the success message still shows.
-            If File.Exists(pastaBkp & "\ORCAMENTO.mdf") Then
+            If File.Exists((pastaBkp & "\ORCAMENTO.mdf").Replace("\", "/")) Then ' "/" also separates on Mono, which reads "\" as part of a name
                 If StartService() Then
                     Application.DoEvents()
 
@@ -1369,9 +1369,9 @@ Public Class FrmRestore
 
         Catch ex As Exception
 
-            ' Only failures with this HResult are retried as an UPDATE keyed on Codigo. Every
-            ' other exception is logged as failed and is never retried.
-            If ex.HResult = -2146232060 Then
+            ' Only a duplicate key (SQL Server error 2627) is retried as an UPDATE keyed on Codigo.
+            ' Every other exception is logged as failed and is never retried.
+            If TypeOf ex Is SqlException AndAlso CType(ex, SqlException).Number = 2627 Then
                 'tentando realizar update devido a falha de chave duplicada
                 Try
                     conexão.Close()

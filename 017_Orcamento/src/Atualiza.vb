@@ -43,12 +43,12 @@ Public Class Atualiza
 
     Public Sub Atualizar()
         ' The first path is preferred when both databases exist.
-        If System.IO.File.Exists("C:\Program Files (x86)\DomusCAD20C\cadastro.mdb") = True Then
+        If System.IO.File.Exists("C:\Program Files (x86)\DomusCAD20C\cadastro.mdb".Replace("\", "/")) = True Then ' "/" also separates on Mono, which reads "\" as part of a name
             Cadastro = "C:\Program Files (x86)\DomusCAD20C\cadastro.mdb"
-            Arquivo = IIf(System.IO.File.Exists(Cadastro), "Provider=Microsoft.ACE.OleDb.12.0; Data Source=" & Cadastro, Nothing)
-        ElseIf System.IO.File.Exists("C:\Program Files (x86)\DomusCADC\cadastro.mdb") = True Then
+            Arquivo = IIf(System.IO.File.Exists(Cadastro.Replace("\", "/")), "Provider=Microsoft.ACE.OleDb.12.0; Data Source=" & Cadastro, Nothing)
+        ElseIf System.IO.File.Exists("C:\Program Files (x86)\DomusCADC\cadastro.mdb".Replace("\", "/")) = True Then
             Cadastro = "C:\Program Files (x86)\DomusCADC\cadastro.mdb"
-            Arquivo = IIf(System.IO.File.Exists(Cadastro), "Provider=Microsoft.ACE.OleDb.12.0; Data Source=" & Cadastro, Nothing)
+            Arquivo = IIf(System.IO.File.Exists(Cadastro.Replace("\", "/")), "Provider=Microsoft.ACE.OleDb.12.0; Data Source=" & Cadastro, Nothing)
         Else
             MsgBox("O banco de dados do plano de corte não foi encontrado!", MsgBoxStyle.Exclamation)
             Exit Sub
@@ -188,9 +188,9 @@ xpp:
                 Base = 0
                 Altura = 0
                 veio = 0
-                ' Edge bands always store thickness 0, whether or not the source value is null.
-                If IsDBNull(drCurrent.Item("Espessura")) = False Then Espessura = 0 Else Espessura = 0
-                Descricao = CType(drCurrent.Item("Descricao"), String)
+                ' A null thickness is stored as 0.
+                If IsDBNull(drCurrent.Item("Espessura")) = False Then Espessura = CDbl(drCurrent.Item("Espessura")) Else Espessura = 0
+                Descricao = CType(drCurrent.Item("Descricao").ToString, String)
                 For Each dr As DataRow In ds.Tables("materiais").Rows
                     If LTrim(RTrim(dr.Item(0).ToString)) = LTrim(RTrim(Codigo)) Then
                         CodigoInterno = dr.Item(0).ToString

@@ -8,9 +8,10 @@ Partial Public Class DataEntryForm
     ''' </summary>
     Public Sub CarregaVariaveis()
         ' DirectoryPath has no trailing separator, and every file name below is appended straight
-        ' to pastadomus, so the backslash must be added first.
+        ' to pastadomus, so the separator must be added first (the system's own, as the pictures
+        ' are opened by GDI+, which does not map a backslash).
         pastadomus = My.Application.Info.DirectoryPath
-        pastadomus = pastadomus + "\"
+        pastadomus = pastadomus + System.IO.Path.DirectorySeparatorChar
 
         ' domuscadtemp.txt holds the current template type, read in full into tipoaju.
         arquivo = pastadomus + "domuscadtemp.txt"

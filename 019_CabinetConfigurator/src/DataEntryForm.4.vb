@@ -735,103 +735,103 @@ Partial Public Class DataEntryForm
     End Sub
 
 
-    Private Sub lco1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox1.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub lco2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox2.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub lco3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox3.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub lco4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox4.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub lco5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox5.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub lco6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox6.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub lco7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox7.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub lco8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox8.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub lco9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox9.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub lco10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub lco10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LeftCodeBox10.GotFocus
         imagem = pastadomus & "aj74x.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
 
-    Private Sub pco1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox1.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub pco2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox2.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub pco3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco3_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox3.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub pco4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco4_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox4.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub pco5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco5_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox5.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub pco6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco6_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox6.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub pco7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco7_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox7.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub pco8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco8_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox8.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub pco9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco9_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox9.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub
 
-    Private Sub pco10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub pco10_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrevCodeBox10.GotFocus
         imagem = pastadomus & "aj74xp.jpg"
         PictureBox1.Image = Image.FromFile(imagem)
     End Sub

@@ -96,7 +96,7 @@ Partial Public Class DataEntryForm
     ''' fires once, before the form is first shown, so whatever CarregaVariaveis sets is in place
     ''' before the user sees the fields.
     ''' </summary>
-    Private Sub aju2012_Load(sender As Object, e As EventArgs)
+    Private Sub aju2012_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         CarregaVariaveis()
     End Sub
 End Class

@@ -19,7 +19,7 @@ Public Class DadosGeraisCP
             Try
                 ' Errors are ignored here. If the folder is still missing, creating the writer in
                 ' btnGravar_Click fails.
-                MkDir(CPDir)
+                MkDir(CPDir.Replace("\", "/")) ' "/" also separates on Mono, which reads "\" as part of a name
             Catch ex As Exception
             End Try
         End If
@@ -42,6 +42,24 @@ Public Class DadosGeraisCP
         ' "dwg" is replaced anywhere in the name, not only as the extension. For example,
         ' "casa.dwg" becomes "casa.txt".
         NomeArquivo = projetoatual.Replace(Chr(13), "").Replace(Chr(10), "").Replace("dwg", "txt")  ' mudamos o nome do projeto
+        ' The parts list (exportar.txt, as 013 reads it): one part a line, ten TAB-separated fields.
+        ' Shorter lines are skipped; with no part at all, vlista stays (0, 0), "no parts".
+        nomearq = My.Application.Info.DirectoryPath + "\" + "exportar.txt"
+        Sr = New IO.StreamReader(nomearq)
+        Dim linhas() As String = Sr.ReadToEnd().Replace(Chr(13), "").Split(Chr(10))
+        Sr.Close()
+        Dim n As Integer = 0
+        vlista = New String(linhas.Count, 9) {}
+        For Each l In linhas
+            Dim campos() As String = Trim(l).Split(vbTab)
+            If campos.Count > 9 Then
+                For j = 0 To 9
+                    vlista(n, j) = campos(j)
+                Next
+                n += 1
+            End If
+        Next
+        If n = 0 Then vlista = New String(0, 0) {}
         Return
     End Sub
 

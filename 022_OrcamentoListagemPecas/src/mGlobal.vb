@@ -21,7 +21,7 @@ Module mGlobal
     Public db As Database
     Public export As String
     Public mpath As String = My.Application.Info.DirectoryPath & "\"
-    Public dirdomus As String = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf("\"))
+    Public dirdomus As String = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
     Public xres As String = mpath & "xres\"
     Public mdfcru As String = mpath & "mdf_cru.jpg"
     Public ListaPecas As List(Of Lista)

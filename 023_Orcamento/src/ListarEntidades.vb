@@ -203,8 +203,8 @@ Public Class ListarEntidades
 
                             ' ConfigDescontos queries the whole Parametros table on every call,
                             ' and here it is called once per typed value of each solid. When it
-                            ' returns 1, a 1000 string after the DOMUS_ORCA_NOME marker whose
-                            ' first ';' field is "tampo", in any case, sends the solid to zz, and
+                            ' returns 1, a 1000 string after the DOMUS_ORCA_NOME or DOMUS marker
+                            ' whose first ';' field is "tampo", in any case, sends the solid to zz, and
                             ' the solid is left out of the list.
                             If ConfigDescontos("Tampos") = 1 Then
                                 Dim cofe As String = Nothing
@@ -228,7 +228,7 @@ Public Class ListarEntidades
 
 
                                     If tv.TypeCode = 1001 And tv.Value = "DOMUS" Then
-                                        temXdata = True
+                                        temDomus = True
                                     End If
 
                                     If tv.TypeCode = 1000 And temDomus Then
@@ -505,7 +505,7 @@ Public Class ListarEntidades
                                 End If
 
                                 If tv0.TypeCode = 1001 And tv0.Value = "DOMUS" Then
-                                    temXdata = True
+                                    temDomus = True
                                 End If
 
                                 If tv0.TypeCode = 1000 And temDomus Then

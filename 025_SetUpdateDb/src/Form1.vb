@@ -495,8 +495,8 @@ Public Class Form1
         ' before the Try, so no message box catches it. Empty lines compare equal to Nothing and
         ' are skipped.
         For Each linha As String In My.Resources.Categorias.Split(vbNewLine)
-            If linha <> Nothing Then
-                linhas = linha.Split(";")
+            If linha.Replace(vbLf, "") <> Nothing Then
+                linhas = linha.Replace(vbLf, "").Split(";")
 
                 conexão.Close()
                 conexão.Open()
@@ -574,11 +574,11 @@ Public Class Form1
 
         Dim linhas() As String = Nothing
         For Each linha As String In My.Resources.Portas.Split(vbNewLine)
-            If linha <> Nothing Then
+            If linha.Replace(vbLf, "") <> Nothing Then
                 ' Each line needs at least 17 tab-separated fields, in the column order of the
                 ' INSERT. Valor and qtd are numeric columns, so those fields must convert to
                 ' numbers.
-                linhas = linha.Split(vbTab)
+                linhas = linha.Replace(vbLf, "").Split(vbTab)
 
                 conexão.Close()
                 conexão.Open()

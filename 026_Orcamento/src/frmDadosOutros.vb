@@ -36,6 +36,19 @@ Public Class frmDadosOutros
 
         CarrImgs()
 
+        ' The brand list: the names (column 1) of Marcas, after the item's own brand if the caller
+        ' put it there; Marca stores the name chosen.
+        Try
+            Dim marcas As New DataSet
+            Dim sdam As New SqlDataAdapter(New SqlCommand("SELECT * FROM dbo.Marcas", conexão))
+            sdam.Fill(marcas, "Marcas")
+            For Each marca As DataRow In marcas.Tables("Marcas").Rows
+                If Not ComboBox1.Items.Contains(Trim(marca(1).ToString)) Then ComboBox1.Items.Add(Trim(marca(1).ToString))
+            Next
+        Catch ex As Exception
+            MsgBox(ex.Message)
+        End Try
+
         If tr = 0 Then
             rdAcessorio.Checked = True
         End If
@@ -46,10 +59,10 @@ Public Class frmDadosOutros
         ' A missing file at imgloc falls back to especial.png. If that is missing too, the preview
         ' stays empty.
         If IO.File.Exists(imgloc) Then
-            PictureBox1.Image = Image.FromFile(imgloc)
+            PictureBox1.Image = Image.FromFile(Replace(imgloc, "\", "/"))
         Else
             If IO.File.Exists(My.Application.Info.DirectoryPath + "\xres\especial.png") Then
-                PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath + "\xres\especial.png")
+                PictureBox1.Image = Image.FromFile(Replace(My.Application.Info.DirectoryPath + "\xres\especial.png", "\", "/"))
             End If
         End If
 
@@ -460,37 +473,37 @@ sair1:
         Dim img As Image = Nothing
 
         If IO.File.Exists(xres + "dobr.jpg") Then
-            img = Image.FromFile(xres + "dobr.jpg")
+            img = Image.FromFile(Replace(xres + "dobr.jpg", "\", "/"))
             rdDobradica.Image = img
         End If
 
         If IO.File.Exists(xres + "corr.jpg") Then
-            img = Image.FromFile(xres + "corr.jpg")
+            img = Image.FromFile(Replace(xres + "corr.jpg", "\", "/"))
             rdCorredica.Image = img
         End If
 
         If IO.File.Exists(xres + "pux.jpg") Then
-            img = Image.FromFile(xres + "pux.jpg")
+            img = Image.FromFile(Replace(xres + "pux.jpg", "\", "/"))
             rdPuxador.Image = img
         End If
 
         If IO.File.Exists(xres + "mfixvb.jpg") Then
-            img = Image.FromFile(xres + "mfixvb.jpg")
+            img = Image.FromFile(Replace(xres + "mfixvb.jpg", "\", "/"))
             rdMinifix.Image = img
         End If
 
         If IO.File.Exists(xres + "cav.jpg") Then
-            img = Image.FromFile(xres + "cav.jpg")
+            img = Image.FromFile(Replace(xres + "cav.jpg", "\", "/"))
             rdParafuso.Image = img
         End If
 
         If IO.File.Exists(xres + "pes.jpg") Then
-            img = Image.FromFile(xres + "pes.jpg")
+            img = Image.FromFile(Replace(xres + "pes.jpg", "\", "/"))
             rdPes.Image = img
         End If
 
         If IO.File.Exists(xres + "linear.jpg") Then
-            img = Image.FromFile(xres + "linear.jpg")
+            img = Image.FromFile(Replace(xres + "linear.jpg", "\", "/"))
             rDLinear.Image = img
         End If
 
@@ -578,10 +591,12 @@ sair1:
     End Function
     ''' <summary>
     ''' counttela picks the drawing page. Types 2 and 4 have a page 0 and a page 1, type 1 loads a
-    ''' drawing only on page 0, and types 3 and 5 ignore it. Types 0 and 6 hide the measures group.
+    ''' drawing only on page 0, and types 3 and 5 ignore it. Types 0 and 6 hide the measures group;
+    ''' the others show it.
     ''' </summary>
     Public Sub FrmTela(ByVal v As Integer)
         Dim img As Image = Nothing
+        GrMedidas.Visible = True
 
         If v = 0 Then
             GrMedidas.Visible = False
@@ -589,47 +604,47 @@ sair1:
 
         If v = 1 And counttela = 0 Then
             If IO.File.Exists(xres + "dobradica.png") Then
-                img = Image.FromFile(xres + "dobradica.png")
+                img = Image.FromFile(Replace(xres + "dobradica.png", "\", "/"))
                 PbxDispositivo.Image = img
             End If
         End If
         If v = 2 Then
             If counttela = 0 Then
                 If IO.File.Exists(xres + "corrediça1.png") Then
-                    img = Image.FromFile(xres + "corrediça1.png")
+                    img = Image.FromFile(Replace(xres + "corrediça1.png", "\", "/"))
                     PbxDispositivo.Image = img
                 End If
             End If
             If counttela = 1 Then
                 If IO.File.Exists(xres + "corrediça2.png") Then
-                    img = Image.FromFile(xres + "corrediça2.png")
+                    img = Image.FromFile(Replace(xres + "corrediça2.png", "\", "/"))
                     PbxDispositivo.Image = img
                 End If
             End If
         End If
         If v = 3 Then
             If IO.File.Exists(xres + "puxador.png") Then
-                img = Image.FromFile(xres + "puxador.png")
+                img = Image.FromFile(Replace(xres + "puxador.png", "\", "/"))
                 PbxDispositivo.Image = img
             End If
         End If
         If v = 4 Then
             If counttela = 0 Then
                 If IO.File.Exists(xres + "minifix.png") Then
-                    img = Image.FromFile(xres + "minifix.png")
+                    img = Image.FromFile(Replace(xres + "minifix.png", "\", "/"))
                     PbxDispositivo.Image = img
                 End If
             End If
             If counttela = 1 Then
                 If IO.File.Exists(xres + "rafix.png") Then
-                    img = Image.FromFile(xres + "rafix.png")
+                    img = Image.FromFile(Replace(xres + "rafix.png", "\", "/"))
                     PbxDispositivo.Image = img
                 End If
             End If
         End If
         If v = 5 Then
             If IO.File.Exists(xres + "parafuso1.png") Then
-                img = Image.FromFile(xres + "parafuso1.png")
+                img = Image.FromFile(Replace(xres + "parafuso1.png", "\", "/"))
                 PbxDispositivo.Image = img
             End If
         End If
@@ -705,7 +720,7 @@ sair1:
 
     Public Sub BuscaArquivo(ByVal tipofile As Integer)
 
-        Dim imgpath As String = diret.Substring(0, diret.LastIndexOf("\"))
+        Dim imgpath As String = diret.Substring(0, diret.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
         ' Only tipofile 0 prepares the dialog. FileName is cleared so the designer's default name
         ' is not prefilled.
@@ -725,7 +740,7 @@ sair1:
                     ' The path is stored before the image is loaded, so a file that fails to load
                     ' is still saved as Textura on the next save.
                     imgloc = OpenFileDialog1.FileName
-                    PictureBox1.Image = Image.FromFile(imgloc)
+                    PictureBox1.Image = Image.FromFile(Replace(imgloc, "\", "/"))
                 Catch ex As Exception
                     MsgBox(ex.Message)
                 End Try

@@ -153,7 +153,7 @@ Public Class FrmListaClientes
                 ' The list is reopened as a new modal form so it reloads and shows the new client.
                 Me.Hide()
 
-                Dim frmClassificacao As New FrmListaClientes(doc, conexão)
+                Dim frmClassificacao As New FrmListaClientes(doc, conexão, Usuario)
                 conexão.Close()
                 frmClassificacao.ShowDialog()
 
@@ -282,7 +282,7 @@ Public Class FrmListaClientes
             MsgBox(ex.ToString)
             MyBase.Dispose()
         End Try
-        Dim frmClassificacao As New FrmListaClientes(doc, conexão)
+        Dim frmClassificacao As New FrmListaClientes(doc, conexão, Usuario)
         conexão.Close()
         frmClassificacao.ShowDialog()
     End Sub
@@ -312,7 +312,7 @@ Public Class FrmListaClientes
                 cmadesp2CO.ExecuteNonQuery()
 
                 Me.Hide()
-                Dim frmClassificacao As New FrmListaClientes(doc, conexão)
+                Dim frmClassificacao As New FrmListaClientes(doc, conexão, Usuario)
                 conexão.Close()
                 frmClassificacao.ShowDialog()
 
@@ -323,7 +323,7 @@ Public Class FrmListaClientes
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
 
             MsgBox(ex.Message)
-            Dim frmClassificacao As New FrmListaClientes(doc, conexão)
+            Dim frmClassificacao As New FrmListaClientes(doc, conexão, Usuario)
             conexão.Close()
             frmClassificacao.ShowDialog()
 

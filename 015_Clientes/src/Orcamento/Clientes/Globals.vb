@@ -18,7 +18,7 @@ Namespace Orcamento.Clientes
 
         Public tcon As Integer
         Public mpath As String = My.Application.Info.DirectoryPath & "\"
-        Public dirdomus As String = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf("\"))
+        Public dirdomus As String = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
         Public xres As String = mpath & "xres\"
         Public mdfcru As String = mpath & "mdf_cru.jpg"
 

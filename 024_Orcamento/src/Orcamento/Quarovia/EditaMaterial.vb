@@ -85,17 +85,18 @@ Partial Public Class EditaMaterial
     Friend WithEvents LbTipo As System.Windows.Forms.Label
     Friend WithEvents Label8 As System.Windows.Forms.Label
 
-    ''' <summary>
-    ''' Shared initializers run in declaration order, so this string must stay above the connection
-    ''' built from it. The connection copies the text when it is created, so changing ConnString
-    ''' later does not affect that connection.
-    ''' </summary>
     Public Shared ConnString As String = "Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True"
     ''' <summary>
-    ''' This connection is Shared, so every instance of this window uses the same connection object
-    ''' and the same open or closed state.
+    ''' The caller's connection (Globals.conexão), shared by every instance of this window.
     ''' </summary>
-    Public Shared conexão As New SqlConnection(ConnString)
+    Public Shared Property conexão As SqlConnection
+        Get
+            Return Globals.conexão
+        End Get
+        Set(value As SqlConnection)
+            Globals.conexão = value
+        End Set
+    End Property
     Public jjj As Integer
     ''' <summary>
     ''' This is Shared, so a value set through one instance of the window is seen by all others and

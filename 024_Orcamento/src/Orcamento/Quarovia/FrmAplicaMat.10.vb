@@ -97,8 +97,8 @@ Partial Public Class FrmAplicaMat
                             If acLyrTbl.Has(ent.Layer) Then
                                 acLyrTbl.UpgradeOpen()
                                 Dim acLyrTblRec As LayerTableRecord = trans.GetObject(acLyrTbl(ent.Layer), OpenMode.ForRead)
-                                If Not IsDBNull(MATDICTIONARY(Fex & If(rota = 1, "H", ""))) Then
-                                    acLyrTblRec.MaterialId = MATDICTIONARY(Fex & If(rota = 1, "H", ""))
+                                If Not IsDBNull(MATDICTIONARY(Fex & If(rota, "H", ""))) Then
+                                    acLyrTblRec.MaterialId = MATDICTIONARY(Fex & If(rota, "H", ""))
                                 End If
                             End If
                         End If

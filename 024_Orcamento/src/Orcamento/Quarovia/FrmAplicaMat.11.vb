@@ -227,7 +227,7 @@ Partial Public Class FrmAplicaMat
 
     End Sub
 
-    Private Sub btnDelBordaFront_Click(sender As Object, e As EventArgs)
+    Private Sub btnDelBordaFront_Click(sender As Object, e As EventArgs) Handles btnDelBordaFront.Click
 
         If MsgBox("Confirmar exclusão do material?", vbYesNo) = MsgBoxResult.Yes Then
 

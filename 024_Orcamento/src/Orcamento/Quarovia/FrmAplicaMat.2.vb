@@ -53,7 +53,7 @@ Partial Public Class FrmAplicaMat
         ed = doc.Editor
         db = doc.Database
         conexão = conexao
-
+        GetAllConfig()
 
     End Sub
 
@@ -126,9 +126,14 @@ Partial Public Class FrmAplicaMat
         frmAT.ShowDialog()
         AddListas(True)
         ' The parts list is opened with its associated program only if the file exists. If it is
-        ' missing, nothing is shown.
+        ' missing, nothing is shown. Where no program opens it (Mono without a desktop), the user is
+        ' told where it is.
         If IO.File.Exists(My.Application.Info.DirectoryPath & "\listapecas.txt") Then
-            System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\listapecas.txt")
+            Try
+                System.Diagnostics.Process.Start(My.Application.Info.DirectoryPath & "\listapecas.txt")
+            Catch ex As System.ComponentModel.Win32Exception
+                MsgBox("Lista de peças: " & My.Application.Info.DirectoryPath & "\listapecas.txt", MsgBoxStyle.Information)
+            End Try
         End If
     End Sub
 
@@ -191,6 +196,7 @@ Partial Public Class FrmAplicaMat
         End If
         If IO.File.Exists(xres & "redcross_mini.png") Then
             Dim w1 As New Drawing.Bitmap(xres & "redcross_mini.png")
+            Me.btnDelBordaFront.Image = CType(w1, Image)
         End If
 
         If IO.File.Exists(xres & "redcross_mini.png") Then
@@ -400,6 +406,12 @@ Partial Public Class FrmAplicaMat
         Next
         Return tipo
 
+    End Function
+    ''' <summary>
+    ''' The ListaMateriais.Find predicate of the slots: the material whose Codigo is NewHandle.
+    ''' </summary>
+    Private Function findMaterialHandle(ByVal m As Materiais) As Boolean
+        Return m.Codigo = NewHandle
     End Function
     ''' <summary>
     ''' Shows the current structure row in the five material slots. A slot's Tag becomes

@@ -8,7 +8,7 @@ Partial Public Class FrmAplicaMat
             Dim p As String = ModuloAtual.Codigo
             ' A RowIndex of -1 is the header row and is ignored.
             If e.ColumnIndex = 20 And e.RowIndex > -1 Then
-                Dim pecateste As Pecas = ModuloAtual.Pecas.Find(Function(pec As Pecas) pec.Codigo = DtvPecas.Item(5, e.RowIndex).Value)
+                Dim pecateste As Pecas = ModuloAtual.Pecas.Find(Function(pec As Pecas) pec.Handle = DtvPecas.Item(5, e.RowIndex).Value)
                 If Not pecateste Is Nothing Then
                     ' flagPorta is reset on every click, so a previous row's value cannot carry
                     ' over.

@@ -662,7 +662,7 @@ Namespace Orcamento.Quarovia
 
                                                     AddOrGetPartModulo()
 
-                                                    AplicaMatUpdate(Modulo, CodPeca, Tabela, Ch, F1, F2, F3, F4, Fex, Fin, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, travessa, pux, pospux, qtdtravess, pWidth, pHeight, Esp, db, MAIN_TRANS, Solido)
+                                                    AplicaMatUpdate(Modulo, CodPeca, Tabela, Ch, F1, F2, F3, F4, Fin, Fex, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, travessa, pux, pospux, qtdtravess, pWidth, pHeight, Esp, db, MAIN_TRANS, Solido)
 
                                                     ' The editor opens only if the module's part list
                                                     ' has an entry with this entity's handle. Otherwise
@@ -1421,7 +1421,7 @@ Namespace Orcamento.Quarovia
 
                                                         AddOrGetPartModulo()
 
-                                                        AplicaMatUpdate(Modulo, CodPeca, Tabela, Ch, F1, F2, F3, F4, Fex, Fin, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, travessa, pux, pospux, qtdtravess, pWidth, pHeight, Esp, db, MAIN_TRANS, blkref)
+                                                        AplicaMatUpdate(Modulo, CodPeca, Tabela, Ch, F1, F2, F3, F4, Fin, Fex, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, travessa, pux, pospux, qtdtravess, pWidth, pHeight, Esp, db, MAIN_TRANS, blkref)
 
                                                         '-----------
                                                         Dim ItemPeca As Pecas = ModuloAtual.Pecas.Find(Function(c) c.Handle = idHand)

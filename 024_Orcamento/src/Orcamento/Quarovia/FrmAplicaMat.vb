@@ -74,6 +74,5 @@ Partial Public Class FrmAplicaMat
     Dim nvalxdata As String
     Dim flag3 As Boolean
     Dim contFerragens() As String
-    Dim tipomovel As String
 End Class
 End Namespace

@@ -50,8 +50,8 @@ Partial Module Globals
             ' Materiais shifts every field. If several rows match, the last one wins.
             For Each linha As DataRow In ds.Tables("Materiais").Rows
                 descri = If(IsDBNull(linha.Item(1)), "", Trim(linha.Item(1)))
-                ' The texture name is appended directly to filetex, with no separator added.
-                texmat = If(IsDBNull(linha.Item(14)), "", filetex & Trim(linha.Item(14)))
+                ' The texture name is appended to the folder filetex after one "\".
+                texmat = If(IsDBNull(linha.Item(14)), "", filetex.TrimEnd("\"c) & "\" & Trim(linha.Item(14)))
                 clr = If(IsDBNull(linha.Item(21)), 0, Trim(linha.Item(21)))
                 refr = If(IsDBNull(linha.Item(26)), 0, Trim(linha.Item(26)))
                 refl = If(IsDBNull(linha.Item(27)), 0, Trim(linha.Item(27)))

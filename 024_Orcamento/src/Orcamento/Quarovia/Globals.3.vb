@@ -178,11 +178,10 @@ Partial Module Globals
                 ent.XData = rsc
                 ' If no module or part matches, only the XData is written and the list stays
                 ' unchanged.
-                Dim mod1 = ListaModulos.Find(Function(x) x.CodModulo = Modulo)
+                Dim mod1 = ListaModulos.Find(Function(x) x.Codigo = Modulo)
                 If Not IsNothing(mod1) Then
-                    ' Solid3d parts are matched by their handle, stored as hex text in Codigo.
-                    ' Block parts are matched through BR instead.
-                    Dim peca = mod1.Pecas.Find(Function(x) x.Codigo = kk)
+                    ' Parts are matched by their handle, stored as hex text in Handle.
+                    Dim peca = mod1.Pecas.Find(Function(x) x.Handle = kk)
                     If Not IsNothing(peca) Then
                         peca.Descricao = descriPeca
                         peca.Ch = Ch
@@ -236,9 +235,9 @@ Partial Module Globals
                     Dim m As String = CodPeca & ";" & Ch & ";" & Fex & ";" & Fin & ";" & F1 & ";" & F2 & ";" & F3 & ";" & F4 & ";" & outros & ";" & Tabela & ";" & rota & ";" & flagMat & ";" & RevBordas & ";" & descriPeca & ";" & Borda2 & ";" & travessa & ";" & pux & ";" & pospux & ";" & qtdtravess & ";" & tipopta
                     Dim rsc As ResultBuffer = New ResultBuffer(New TypedValue(1001, "DOMUS_ORCA_NOME"), New TypedValue(1000, m))
                     bloco.XData = rsc
-                    Dim mod1 = ListaModulos.Find(Function(x) x.CodModulo = Modulo)
+                    Dim mod1 = ListaModulos.Find(Function(x) x.Codigo = Modulo)
                     If Not IsNothing(mod1) Then
-                        Dim peca = mod1.Pecas.Find(Function(x) x.BR = kk)
+                        Dim peca = mod1.Pecas.Find(Function(x) x.Handle = kk)
                         If Not IsNothing(peca) Then
                             peca.Descricao = descriPeca
                             peca.Ch = Ch

@@ -110,9 +110,9 @@ Partial Module Globals
 
             StrFerragens = nvalxdata
             XdataFerr = StrFerragens
-            ' blkref must be open for write before its XData is assigned.
+            ' ENTIDADE (the block or solid being read) must be open for write before its XData is assigned.
             rb3 = New ResultBuffer(New TypedValue(DxfCode.ExtendedDataRegAppName, "FERRAGENS"), New TypedValue(DxfCode.ExtendedDataAsciiString, nvalxdata))    'XDATA
-            blkref.XData = rb3
+            ENTIDADE.XData = rb3
         ElseIf flagPorta Then
 
             Dim elemento = ListaFrentes.Find(Function(p) p.Layer = ENTIDADE.Layer)

@@ -629,7 +629,7 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
     ''' without a positive width and height returns Nothing instead of a bitmap. The returned bitmap
     ''' belongs to the caller.
     ''' </summary>
-    Public Function DrawPreviewFolhaEtiqueta(width, height, wetiq, hetiq, margsup, margesq, sephoriz, sepvert, qtdlinhas, qtdcoluns, c As Brush) As Bitmap
+    Public Function DrawPreviewFolhaEtiqueta(width As Object, height As Object, wetiq As Object, hetiq As Object, margsup As Object, margesq As Object, sephoriz As Object, sepvert As Object, qtdlinhas As Object, qtdcoluns As Object, c As Brush) As Bitmap
         If width = Nothing Then
             width = 0
         End If

@@ -101,6 +101,7 @@ Partial Class FrmPrint
         'btnPdf
         '
         Me.btnPdf.BackgroundImageLayout = System.Windows.Forms.ImageLayout.Center
+        Me.btnPdf.DialogResult = System.Windows.Forms.DialogResult.Yes
         Me.btnPdf.ImageAlign = System.Drawing.ContentAlignment.TopCenter
         Me.btnPdf.Location = New System.Drawing.Point(305, 12)
         Me.btnPdf.Margin = New System.Windows.Forms.Padding(4, 3, 4, 3)
@@ -157,12 +158,12 @@ Partial Class FrmPrint
 
     End Sub
 
-    Friend WithEvents PrintPreviewControl1 As System.Windows.Forms.PrintPreviewControl
+    Public WithEvents PrintPreviewControl1 As System.Windows.Forms.PrintPreviewControl
     Friend WithEvents btnImprimir As System.Windows.Forms.Button
     Friend WithEvents btnAnterior As System.Windows.Forms.Button
     Friend WithEvents btnProxima As System.Windows.Forms.Button
     Friend WithEvents btnZoom As System.Windows.Forms.Button
-    Friend WithEvents btnPdf As System.Windows.Forms.Button
+    Public WithEvents btnPdf As System.Windows.Forms.Button
     Friend WithEvents btnSair As System.Windows.Forms.Button
-    Friend WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
+    Public WithEvents PrintDialog1 As System.Windows.Forms.PrintDialog
 End Class

@@ -1,0 +1,2 @@
+-- cadastro.mdb (the cutting-plan program's material catalogue), table materiais as 001/017 write it.
+CREATE TABLE materiais ([Codigo] TEXT(50) NOT NULL PRIMARY KEY, [Descricao] TEXT(255), [Fornecedor] TEXT(50), [Categoria] TEXT(50), [Unidade] TEXT(10), [Preco] DOUBLE, [IPI] DOUBLE, [FRETE] DOUBLE, [Valor final] DOUBLE, [Parametro1] DOUBLE, [Parametro2] DOUBLE, [Parametro3] DOUBLE, [Img] TEXT(255), [Veio] BIT, [CodFornecedor] TEXT(50), [Data] TEXT(50), [Qtde] DOUBLE, [ValorEstoque] DOUBLE, [MinBase] DOUBLE, [MinAltura] DOUBLE)

@@ -1,0 +1,2 @@
+-- LEPTON.MDB (the glass/sheet cutting program's catalogue), table VIDRIOS as 002 writes it.
+CREATE TABLE VIDRIOS ([CODIGO] INT NOT NULL PRIMARY KEY, [PRECIO] DOUBLE, [BASE] DOUBLE, [ALTURA] DOUBLE, [ESPESOR] DOUBLE, [DIRECCION] TEXT(1), [BASE_MIN] DOUBLE, [ALTURA_MIN] DOUBLE, [COD_EXT] TEXT(50), [textura] TEXT(255), [descri] TEXT(255), [tipo] TEXT(1), [xcodigo] TEXT(100))

@@ -1,0 +1,209 @@
+Imports System.Data.SqlClient
+Imports System.Drawing.Printing
+Imports System.Reflection
+
+''' <summary>
+''' 003 Corte: the optimiser driven as 020 drives it (ListaPartes, Processar, ListaPedacos and
+''' ListaCortes, FrmPrw), on pieces of two materials, then the preview, the PDF plans and report and
+''' the labels through the preview's buttons.
+''' </summary>
+<TestFixture>
+Public Class CorteTests
+
+    Private Shared conn As SqlConnection
+    Private Shared opt As Corte.OtimizadorCtrl
+    Private Shared host As Form
+
+    ''' <summary>Answers the modal dialogs as they open, in order, and logs their titles.</summary>
+    Private Class Respostas
+        Public ReadOnly Fila As New Queue(Of DialogResult)
+        Public ReadOnly Vistos As New List(Of String)
+        Public AoVer As Action(Of Form)
+        Private WithEvents tm As New Timer With {.Interval = 200}
+        Public Sub New(ParamArray r() As DialogResult)
+            For Each x In r : Fila.Enqueue(x) : Next
+            tm.Start()
+        End Sub
+        Private Sub tm_Tick(sender As Object, e As EventArgs) Handles tm.Tick
+            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                If f.Modal AndAlso f.Visible AndAlso f.Tag IsNot "visto" Then
+                    f.Tag = "visto"
+                    Vistos.Add(f.GetType.Name & ":" & f.Text)
+                    If AoVer IsNot Nothing Then AoVer(f)
+                    f.DialogResult = If(Fila.Count > 0, Fila.Dequeue, DialogResult.Cancel)
+                    Exit For
+                End If
+            Next
+        End Sub
+        Public Sub Parar()
+            tm.Stop()
+        End Sub
+    End Class
+
+    Private Shared Sub Exec(sql As String, ParamArray p() As Object)
+        Using cmd As New SqlCommand(sql, conn)
+            For k As Integer = 0 To p.Length - 1
+                cmd.Parameters.AddWithValue("@p" & k, p(k))
+            Next
+            conn.Open()
+            cmd.ExecuteNonQuery()
+            conn.Close()
+        End Using
+    End Sub
+
+    Private Shared Function Peca(id As Integer, mat As String, qt As Integer, b As Single, a As Single, Optional borda As String = Nothing) As Corte.Lista
+        Return New Corte.Lista With {.Id = id, .Codigo = mat, .Quantidade = qt, .Base = b, .Altura = a, .Rotaciona = 1, .Descricao = "Peça " & id, .BordaS = borda, .BordaI = borda}
+    End Function
+
+    <OneTimeSetUp>
+    Public Sub Preparar()
+        Dim pasta As String = Path.Combine(Path.GetTempPath(), "corte-tests-" & Process.GetCurrentProcess().Id)
+        Directory.CreateDirectory(pasta)
+        Environment.SetEnvironmentVariable("ORCAMENTO_DATA", pasta)
+        conn = New SqlConnection("Data Source=.\SQLEXPRESS;Initial Catalog=Orcamento;Integrated Security=True")
+        ' Two sheet materials and the edge band.
+        Exec("DELETE FROM Materiais WHERE Codigo IN (@p0, @p1, @p2)", "MDF15T", "MDP18T", "FITA22T")
+        Exec("INSERT INTO Materiais (Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura, BaseMin, AlturaMin) VALUES (@p0, @p1, 0, 250, 2750, 1830, 15, 300, 300)", "MDF15T", "MDF branco 15")
+        Exec("INSERT INTO Materiais (Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura, BaseMin, AlturaMin) VALUES (@p0, @p1, 0, 200, 2750, 1850, 18, 0, 0)", "MDP18T", "MDP carvalho 18")
+        Exec("INSERT INTO Materiais (Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura) VALUES (@p0, @p1, 3, 100, 50000, 22, 1)", "FITA22T", "Fita 22")
+
+        opt = New Corte.OtimizadorCtrl
+        opt.ListaPartes.Add(Peca(1, "MDF15T", 4, 800, 500, "FITA22T"))
+        opt.ListaPartes.Add(Peca(2, "MDF15T", 3, 1200, 600))
+        opt.ListaPartes.Add(Peca(3, "MDF15T", 6, 400, 350, "FITA22T"))
+        opt.ListaPartes.Add(Peca(4, "MDP18T", 2, 1800, 900))
+        opt.ListaPartes.Add(Peca(5, "MDP18T", 5, 700, 450, "FITA22T"))
+        host = New Form With {.Width = 420, .Height = 120}
+        host.Show()
+        host.Controls.Add(opt)
+        opt.Processar(conn, False, False)
+        host.Controls.Remove(opt)
+    End Sub
+
+    <OneTimeTearDown>
+    Public Sub Fechar()
+        If opt.FrmPrw IsNot Nothing Then opt.FrmPrw.Close()
+        host.Close()
+    End Sub
+
+    <Test>
+    Public Sub OtimizaPecasDeDoisMateriais()
+        For Each mat In {"MDF15T", "MDP18T"}
+            Dim m As String = mat
+            Dim planos = opt.ListaChapas.FindAll(Function(c) c.Codigo = m)
+            Assert.That(planos, [Is].Not.Empty, m)
+            ' Every piece is placed: placed pieces times identical sheets give the quantities.
+            Dim pedidas As Integer = opt.ListaPartes.Where(Function(p) p.Codigo = m).Sum(Function(p) p.Quantidade)
+            Dim pecas = opt.ListaPedacos.FindAll(Function(p) p.Codigo = m And IsNumeric(p.Id) AndAlso CInt(p.Id) > 0)
+            Assert.That(pecas.Sum(Function(p) Math.Max(p.Duplicatas, 1)), [Is].EqualTo(pedidas), m)
+            For Each ch In planos
+                Dim areas = opt.ListaPedacos.FindAll(Function(p) p.Codigo = m And p.Plano = ch.Plano And p.Base > 0 And p.Altura > 0 And (IsNumeric(p.Id) AndAlso CInt(p.Id) > 0 Or p.Id = "s"))
+                For Each a In areas
+                    Assert.That(a.X >= 0 And a.Y >= 0 And a.X + a.Base <= ch.Base + 0.01 And a.Y + a.Altura <= ch.Altura + 0.01, "fora da chapa: " & a.Id & " em " & a.X & "," & a.Y)
+                    For Each b In areas
+                        If b Is a Then Continue For
+                        Dim sobrepoe As Boolean = a.X < b.X + b.Base - 0.01 And b.X < a.X + a.Base - 0.01 And a.Y < b.Y + b.Altura - 0.01 And b.Y < a.Y + a.Altura - 0.01
+                        Assert.That(sobrepoe, [Is].False, "sobreposição no plano " & ch.Plano & ": " & a.Id & " e " & b.Id)
+                    Next
+                Next
+            Next
+            ' The cuts each piece lists are cuts of the plan (what 020 reads as Numero).
+            For Each p In pecas.Where(Function(x) Not String.IsNullOrEmpty(x.Cortes))
+                For Each n In p.Cortes.Split(";"c)
+                    Dim c = opt.ListaCortes.Find(Function(x) x.Numero = CInt(n))
+                    Assert.That(c IsNot Nothing AndAlso c.Plano = p.Plano AndAlso c.Codigo = m, "corte " & n)
+                Next
+            Next
+        Next
+        ' Band use: both sides along the base of every banded piece.
+        Dim fita = opt.ListaFitas.Find(Function(f) f.Codigo = "FITA22T")
+        Assert.That(fita.Quantidade, [Is].EqualTo(2 * (4 * 800 + 6 * 400 + 5 * 700)).Within(1))
+    End Sub
+
+    <Test>
+    Public Sub PercentuaisDeAreaSomam100()
+        Dim pm = opt.Processos("MDF15T")
+        Dim placas = opt.ListaChapas.FindAll(Function(c) c.Codigo = "MDF15T")
+        Dim areaPecas As Double = opt.ListaPedacos.Where(Function(p) p.Codigo = "MDF15T" And IsNumeric(p.Id) AndAlso CInt(p.Id) > 0).Sum(Function(p) p.Base * p.Altura)
+        Dim areaPlacas As Double = placas.Sum(Function(c) c.Base * c.Altura)
+        Assert.That(pm.AreaUtilizada, [Is].EqualTo(areaPecas * 100 / areaPlacas).Within(0.5))
+        Assert.That(pm.AreaUtilizada + pm.AreaSobrante + pm.Desperdicio, [Is].EqualTo(100).Within(0.01))
+        Assert.That(pm.Desperdicio, [Is].GreaterThanOrEqualTo(0))
+    End Sub
+
+    <Test>
+    Public Sub PreviewNavegaSequenciaEMultiView()
+        Dim f = opt.FrmPrw
+        f.Show()
+        Application.DoEvents()
+        Assert.That(f.ToolCbxChapas.Items.Cast(Of Object).Select(Function(o) CStr(o)), [Is].EquivalentTo({"MDF15T", "MDP18T"}))
+        f.ToolCbxChapas.SelectedIndex = f.ToolCbxChapas.Items.IndexOf("MDF15T")
+        Dim n As Integer = opt.ListaChapas.FindAll(Function(c) c.Codigo = "MDF15T").Count
+        Dim lbPlano = CType(f.Controls.Find("lbNroPlano", True)(0), Label)
+        StringAssert.StartsWith("1 de " & n, lbPlano.Text)
+        Dim barra = f.ToolStrip2
+        CType(barra.Items("btnProxima"), ToolStripButton).PerformClick()
+        StringAssert.StartsWith(Math.Min(2, n) & " de " & n, lbPlano.Text)
+        CType(barra.Items("btnSequencia"), ToolStripButton).PerformClick()
+        Dim grid = CType(f.Controls.Find("DtvCortes", True)(0), DataGridView)
+        Assert.That(grid.Rows.Count, [Is].GreaterThan(0))
+        CType(barra.Items("btnSequencia"), ToolStripButton).PerformClick()
+        CType(barra.Items("btnMultiView"), ToolStripButton).PerformClick()
+        Dim painel = CType(f.Controls.Find("Panel1", True)(0), Panel)
+        Assert.That(painel.Controls.Count, [Is].EqualTo(n))
+        Assert.That(painel.Controls.Cast(Of Control).All(Function(c) c.BackgroundImage IsNot Nothing))
+        CType(barra.Items("btnMultiView"), ToolStripButton).PerformClick()
+    End Sub
+
+    Private Function PastaPrograma() As String
+        Return New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath
+    End Function
+
+    <Test>
+    Public Sub PlanosEmPdf()
+        Dim pdf As String = Path.Combine(PastaPrograma(), "Plano de Corte.pdf")
+        File.Delete(pdf)
+        opt.FrmPrw.Show()
+        ' All materials, then PDF in the preview, then the viewer's failure message (no viewer here).
+        Dim r As New Respostas(DialogResult.Yes, DialogResult.Yes, DialogResult.OK)
+        CType(opt.FrmPrw.ToolStrip2.Items("btnPrintPlanos"), ToolStripButton).PerformClick()
+        r.Parar()
+        Assert.That(r.Vistos.Any(Function(v) v.StartsWith("FrmPrint")), String.Join("|", r.Vistos))
+        Assert.That(File.Exists(pdf), pdf)
+        Dim rd As New iTextSharp.text.pdf.PdfReader(pdf)
+        Assert.That(rd.NumberOfPages, [Is].GreaterThanOrEqualTo(1))
+    End Sub
+
+    <Test>
+    Public Sub RelatorioEmPdf()
+        Dim pdf As String = Path.Combine(PastaPrograma(), "Relatório de Planos de cortes.pdf")
+        File.Delete(pdf)
+        opt.FrmPrw.Show()
+        Dim r As New Respostas(DialogResult.Yes, DialogResult.OK)
+        CType(opt.FrmPrw.ToolStrip2.Items("btnRelatorio"), ToolStripButton).PerformClick()
+        r.Parar()
+        Assert.That(File.Exists(pdf), String.Join("|", r.Vistos))
+        Assert.That(New iTextSharp.text.pdf.PdfReader(pdf).NumberOfPages, [Is].GreaterThanOrEqualTo(1))
+    End Sub
+
+    <Test>
+    Public Sub EtiquetasDoModeloPadrao()
+        opt.FrmPrw.Show()
+        Dim paginas As Integer = 0
+        Dim r As New Respostas(DialogResult.Yes, DialogResult.Cancel)
+        ' The label pages drawn for the preview, counted through a preview controller.
+        r.AoVer = Sub(f As Form)
+                      If TypeOf f Is Corte.FrmPrint Then
+                          Dim doc As PrintDocument = CType(f, Corte.FrmPrint).PrintPreviewControl1.Document
+                          Dim pc As New PreviewPrintController
+                          doc.PrintController = pc
+                          doc.Print()
+                          paginas = pc.GetPreviewPageInfo().Length
+                      End If
+                  End Sub
+        CType(opt.FrmPrw.ToolStrip2.Items("btnEtiquetas"), ToolStripButton).PerformClick()
+        r.Parar()
+        Assert.That(paginas, [Is].GreaterThan(0), String.Join("|", r.Vistos))
+    End Sub
+
+End Class

@@ -1,0 +1,179 @@
+Imports System.Data.SqlClient
+Imports Autodesk.AutoCAD.ApplicationServices
+
+''' <summary>019 "Ajustes de Medidas" (DataEntryForm) and the 006 piece-materials editor it opens
+''' (EditaMaterial, FrmPesquisa), on a stand-in drawing's LISP variables and a database of their own.</summary>
+<TestFixture>
+Public Class MateriaisTests
+    Private pasta, dados As String
+    Private doc As Document
+    Private ReadOnly criados As New List(Of String)
+
+    ''' <summary>Acts on each modal form as it shows (by type name); others get OK (message boxes).</summary>
+    Private Class Dialogos
+        Public ReadOnly Vistos As New List(Of String)
+        Public ReadOnly Acoes As New Dictionary(Of String, Action(Of Form))
+        Private WithEvents tm As New Timer With {.Interval = 200}
+        Public Sub New()
+            tm.Start()
+        End Sub
+        Private Sub tm_Tick(sender As Object, e As EventArgs) Handles tm.Tick
+            For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToList
+                If f.Modal AndAlso f.Visible AndAlso f.Tag IsNot "visto" Then
+                    f.Tag = "visto"
+                    Vistos.Add(f.GetType.Name)
+                    File.AppendAllText("/tmp/scr/vistos.log", f.GetType.Name & vbLf)
+                    Dim acao As Action(Of Form) = Nothing
+                    If Acoes.TryGetValue(f.GetType.Name, acao) Then
+                        f.BeginInvoke(Sub() acao(f))
+                    Else
+                        f.DialogResult = DialogResult.OK
+                    End If
+                    Exit For
+                End If
+            Next
+        End Sub
+        Public Sub Parar()
+            tm.Stop()
+        End Sub
+    End Class
+
+    Private Shared Function Ctl(Of T As Control)(f As Control, nome As String) As T
+        Return CType(f.Controls.Find(nome, True)(0), T)
+    End Function
+
+    ''' <summary>Brings the tab pages holding c to the front, as a user does before clicking it.</summary>
+    Private Shared Function Aberto(Of T As Control)(c As T) As T
+        Dim p As Control = c
+        While p IsNot Nothing
+            If TypeOf p Is TabPage Then CType(p.Parent, TabControl).SelectedTab = CType(p, TabPage)
+            p = p.Parent
+        End While
+        Return c
+    End Function
+
+    Private Sub Exec(sql As String, ParamArray p() As Object)
+        Using cn As New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")
+            cn.Open()
+            Dim cmd As New SqlCommand(sql, cn)
+            For k = 0 To p.Length - 1
+                cmd.Parameters.AddWithValue("@p" & k, p(k))
+            Next
+            cmd.ExecuteNonQuery()
+        End Using
+    End Sub
+
+    Private Function Ler(sql As String) As Object()
+        Using cn As New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")
+            cn.Open()
+            Dim dr = New SqlCommand(sql, cn).ExecuteReader()
+            If Not dr.Read() Then Return Nothing
+            Dim v(dr.FieldCount - 1) As Object
+            dr.GetValues(v)
+            Return v
+        End Using
+    End Function
+
+    Private Sub Arquivo(nome As String, texto As String)
+        Dim p = Path.Combine(pasta, nome)
+        If Not File.Exists(p) Then criados.Add(p)
+        File.WriteAllText(p, texto)
+    End Sub
+
+    <SetUp>
+    Public Sub Preparar()
+        dados = Path.Combine(Path.GetTempPath(), "materiais-tests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dados)
+        Environment.SetEnvironmentVariable("ORCAMENTO_DATA", dados)
+        ' What the AJU command leaves in the program folder: module table, codes, slides, picture.
+        pasta = New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath
+        Arquivo("domuscadtemp.txt", "cozinha")
+        Arquivo("listaaju.txt", "cozinha" & vbCrLf & "domus" & vbCrLf)
+        Arquivo("codigos.txt", String.Join(vbCrLf, Enumerable.Range(1, 56).Select(Function(i) "COD" & i)))
+        Arquivo("corredicas3.txt", String.Join(vbCrLf, Enumerable.Range(1, 10).Select(Function(i) "CORR" & i)))
+        If Not File.Exists(Path.Combine(pasta, "domuscad.jpg")) Then criados.Add(Path.Combine(pasta, "domuscad.jpg"))
+        Using b As New Bitmap(8, 8) : b.Save(Path.Combine(pasta, "domuscad.jpg")) : End Using
+        ' A database of its own: materials and the module table "cozinha".
+        Exec("INSERT INTO Marcas (id,descri) VALUES (1,@p0)", "Duratex")
+        For Each m In {({"MDFBR18", "MDF Branco 18mm", 0, 18}), ({"MDFCZ18", "MDF Cinza 18mm", 0, 18}), ({"MDF15", "MDF Cru 15mm", 0, 15}), ({"DOBRA35", "Dobradiça 35mm", 18, 0})}
+            Exec("INSERT INTO Materiais (Codigo,Descricao,Marca,Tipo,Espessura,Img) VALUES (@p0,@p1,'1',@p2,@p3,'')", m(0), m(1), m(2), m(3))
+        Next
+        Exec("INSERT INTO Pecas (NomeTabela,tipo,[Peça],NomePeca,Movel,EnderecoEspessura,Material,RevestimentoExt,RevestimentoInt,FitaEsq,FitaAcima,FitaDir,FitaAbaixo,Outros) SELECT @p0,tipo,[Peça],NomePeca,Movel,EnderecoEspessura,Material,RevestimentoExt,RevestimentoInt,FitaEsq,FitaAcima,FitaDir,FitaAbaixo,Outros FROM Pecas WHERE NomeTabela = 'domus'", "cozinha")
+        doc = Application.DocumentManager.Add("")
+        For Each kv In {({"aj3x", "12"}), ({"aj20x", "2"}), ({"fundoi", "0"}), ({"aj10x", "1.8"})}
+            doc.SetLispSymbol(kv(0), kv(1))
+        Next
+    End Sub
+
+    <TearDown>
+    Public Sub Limpar()
+        For Each p In criados : File.Delete(p) : Next
+        criados.Clear()
+        doc.CloseAndDiscard()
+    End Sub
+
+    <Test>
+    Public Sub AjustesLeEGravaAsVariaveis()
+        Dim frm As New CabinetConfigurator.DataEntryForm
+        frm.Show()
+        Assert.That(Ctl(Of TextBox)(frm, "TextBox1").Text, [Is].EqualTo("12"))
+        Assert.That(Ctl(Of TextBox)(frm, "TextBox267").Text, [Is].EqualTo("COD1"))
+        Assert.That(Ctl(Of RadioButton)(frm, "infportacorrer").Checked)
+        Ctl(Of TextBox)(frm, "TextBox1").Text = "30"
+        Ctl(Of RadioButton)(frm, "infportaemb").Checked = True
+        Ctl(Of Button)(frm, "Button1").PerformClick()
+        Assert.That(doc.GetLispSymbol("aj3x"), [Is].EqualTo("30"))
+        Assert.That(doc.GetLispSymbol("aj20x"), [Is].EqualTo("1"))
+        Assert.That(doc.GetLispSymbol("fundoi"), [Is].EqualTo("0"))
+        Assert.That(frm.IsDisposed)
+    End Sub
+
+    <Test>
+    Public Sub EditaMaterialGravaChapaEFerragens()
+        Dim frm As New CabinetConfigurator.DataEntryForm
+        frm.Show()
+        Dim ofertas As New List(Of String)
+        Dim d As New Dialogos
+        d.Acoes("EditaMaterial") = Sub(f)
+                                       Assert.That(Ctl(Of TextBox)(f, "txtEspessura").Text, [Is].EqualTo("18"))
+                                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of PictureBox)(f, "btnPlaca"), {EventArgs.Empty})
+                                       Ctl(Of Button)(f, "btnAddOutros").PerformClick()
+                                       Dim g = Ctl(Of DataGridView)(f, "DtvOutros")
+                                       g.Rows(0).Cells(0).Value = "DOBRA35"
+                                       g.Rows(0).Cells(3).Value = 4
+                                       Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                       f.Close()
+                                   End Sub
+        d.Acoes("FrmPesquisa") = Sub(f)
+                                     Dim bts = Ctl(Of TableLayoutPanel)(f, "TableLayoutPanel1").Controls.OfType(Of Button).Where(Function(b) b.Visible)
+                                     ofertas.AddRange(bts.Select(Function(b) b.Text))
+                                     bts.First(Function(b) b.Text = "MDF Cinza 18mm").PerformClick()
+                                 End Sub
+        Ctl(Of Button)(frm, "Button18").PerformClick()   ' 24 - Material - Porta A: panel 01
+        d.Parar()
+        frm.Close()
+        Assert.That(ofertas, [Is].EquivalentTo({"MDF Branco 18mm", "MDF Cinza 18mm"}))   ' sheets of the piece's thickness only
+        Assert.That(doc.GetLispSymbol("ntela"), [Is].EqualTo("01"))
+        Dim peca = Ler("SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'SUP' AND [Peça] = 'topo'")
+        Assert.That(peca(0).ToString.Trim, [Is].EqualTo("MDFCZ18"))
+        Dim outro = Ler("SELECT Codigo, Quantidade, Peca, TipoMovel FROM OutrosEscolhidosTabelas WHERE NomeTabela = 'cozinha'")
+        Assert.That(outro(0).ToString.Trim, [Is].EqualTo("DOBRA35"))
+        Assert.That(CDbl(outro(1)), [Is].EqualTo(4))
+        Assert.That(outro(2).ToString.Trim & "/" & outro(3).ToString.Trim, [Is].EqualTo("topo/SUP"))
+    End Sub
+
+    <Test>
+    Public Sub PainelGuardaAMenorMedidaPorValor()
+        ' Panel 06 keeps the smaller of thickness and height as numbers ("9" < "18").
+        Dim frm As New CabinetConfigurator.DataEntryForm
+        frm.Show()
+        Aberto(Ctl(Of TextBox)(frm, "TextBox31")).Text = "18"
+        Ctl(Of TextBox)(frm, "TextBox30").Text = "9"
+        Dim d As New Dialogos
+        Aberto(Ctl(Of Button)(frm, "Button25")).PerformClick()
+        d.Parar()
+        frm.Close()
+        Assert.That(doc.GetLispSymbol("espessura"), [Is].EqualTo("9"))
+        Assert.That(d.Vistos, [Is].EqualTo({"FrmTipoPorta"}))   ' panel 06 is a door: its chooser, closed without a pick, opens nothing
+    End Sub
+End Class

@@ -1,0 +1,182 @@
+Imports System.Data.SqlClient
+Imports Autodesk.AutoCAD.ApplicationServices
+Imports Autodesk.AutoCAD.DatabaseServices
+Imports Orcamento.Quarovia
+
+''' <summary>024 (Orcamento.Quarovia): the jobs of 012's APM, ATL, RTR, LTS, VEIO and REDX on
+''' FrmAplicaMat, as 012 calls them, on tests/data/quarovia.dwg (modules "balcao" and "aereo") and a
+''' database with their materials. Prompts and dialogs are answered through the stand-in.</summary>
+<TestFixture>
+Public Class QuaroviaTests
+    Private dados, pasta As String
+    Private doc As Document
+    Private frm As FrmAplicaMat
+    Private ReadOnly conexao As New SqlConnection("Data Source=(local); Initial Catalog=C:\Orcamento\Orcamento.mdf;Integrated Security=True")
+
+    Private Sub Exec(sql As String, ParamArray p() As Object)
+        Dim cmd As New SqlCommand(sql, conexao)
+        For k = 0 To p.Length - 1
+            cmd.Parameters.AddWithValue("@p" & k, p(k))
+        Next
+        cmd.ExecuteNonQuery()
+    End Sub
+
+    Private Shared Function Ctl(Of T As Control)(f As Control, nome As String) As T
+        Return CType(f.Controls.Find(nome, True)(0), T)
+    End Function
+
+    Private Shared Sub Clicar(c As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})
+    End Sub
+
+    ''' <summary>The drawing as saved: the line starting with ini and the indented lines under it.</summary>
+    Private Function Salvo(ini As String) As String
+        Dim f = Path.Combine(dados, "salvo.dwg")
+        doc.Database.SaveAs(f, DwgVersion.Current)
+        Dim ls = File.ReadAllLines(f)
+        Dim i = Array.FindIndex(ls, Function(l) l.StartsWith(ini))
+        Assert.That(i, [Is].GreaterThanOrEqualTo(0), ini)
+        Return String.Join(vbLf, {ls(i)}.Concat(ls.Skip(i + 1).TakeWhile(Function(l) l.StartsWith(" "))))
+    End Function
+
+    <OneTimeSetUp>
+    Public Sub Banco()
+        dados = Path.Combine(Path.GetTempPath(), "quarovia-tests-" & Guid.NewGuid().ToString("N"))
+        Directory.CreateDirectory(dados)
+        Environment.SetEnvironmentVariable("ORCAMENTO_DATA", dados)
+        pasta = New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath
+        conexao.Open()
+        For Each m In {({"MDF18", "MDF Branco 18", 0, 18, "mdf18.jpg", "FITA1"}), ({"MDF15", "MDF Branco 15", 0, 15, "", ""}),
+                       ({"MDF25", "MDF Carvalho 18", 0, 18, "", "FITA2"}), ({"LACA", "Laca branca", 26, 1, "", ""}), ({"FITA1", "Fita branca", 3, 1, "", ""}),
+                       ({"FITA2", "Fita carvalho", 3, 1, "", ""}), ({"PUX1", "Puxador perfil", 8, 2, "", ""}), ({"DOB1", "Dobradica", 10, 0, "", ""})}
+            Exec("INSERT INTO Materiais (Codigo,Descricao,Marca,Tipo,Espessura,Img,mat1) VALUES (@p0,@p1,'1',@p2,@p3,@p4,@p5)", m)
+        Next
+        ' The adjustment table "domus" of the lower modules (CodigoTipo "balcao" = INF).
+        For Each p In {({"lateral", "MDF25", "", "FITA2"}), ({"BASE", "MDF18", "", "FITA1"}), ({"ptabrir", "MDF18", "LACA", ""})}
+            Exec("UPDATE Pecas SET Material=@p1, RevestimentoExt=@p2, FitaAcima=@p3 WHERE NomeTabela='domus' AND tipo='INF' AND Peça=@p0", p)
+        Next
+        Exec("INSERT INTO OutrosEscolhidosTabelas VALUES ('domus',@p0,'INF','Dobradica','lateral','','',5,2,10,'NENHUM',10,0,0,0,3.5,1.2)", "DOB1")
+        Exec("INSERT INTO Portas (Codigo,Descricao,Tipo,Valor,img) VALUES (@p0,'Porta lisa','1',0,'')", "npA1")
+    End Sub
+
+    <SetUp>
+    Public Sub Abrir()
+        Environment.SetEnvironmentVariable("ORCAMENTO_DATA", dados)
+        Dim f = Path.Combine(dados, "quarovia.dwg")
+        File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "data", "quarovia.dwg"), f, True)
+        doc = Application.DocumentManager.Open(f)
+        AcadStandIn.ScreenUser.Answers.Clear()
+        AcadStandIn.ScreenUser.Seen.Clear()
+        AcadStandIn.ScreenUser.Start()
+        frm = New FrmAplicaMat(doc, conexao)
+    End Sub
+
+    <TearDown>
+    Public Sub Fechar()
+        AcadStandIn.ScreenUser.Stop()
+        frm.Dispose()
+        doc.CloseAndDiscard()
+        File.Delete(Path.Combine(pasta, "listapecas.txt"))
+    End Sub
+
+    <Test>
+    Public Sub ApmLeODesenhoEMostraAJanela()
+        frm.meload()
+        Assert.That(frm.Visible)
+        Dim est = Ctl(Of DataGridView)(frm, "DtvEstrutura"), mods = Ctl(Of DataGridView)(frm, "DtvModulos")
+        Assert.That(est.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value & " " & r.Cells(2).Value & " " & r.Cells(5).Value),
+                    [Is].EqualTo({"CAIXA$1.8 MDF18 FITA1", "CAIXA$1.5 MDF15 FITA1"}))
+        Assert.That(Ctl(Of DataGridView)(frm, "DtvFrentes").Rows(0).Cells(8).Value, [Is].EqualTo("npA1"))
+        ' Module type from CodigoTipo (tipomovel), description from the group.
+        Assert.That(mods.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & " " & r.Cells(1).Value & " " & r.Cells(3).Value),
+                    [Is].EqualTo({"balcao Balcao INF", "aereo Aereo SUP"}))
+        ' The texture lies in the folder of Parametros' dirtex.
+        Assert.That(Ctl(Of Panel)(frm, "btnPlaca").Tag, [Is].EqualTo("MDF18;MDF Branco 18;C:\DomusCADTexturas\mdf18.jpg"))
+        mods.CurrentCell = mods.Item(0, 0)
+        Dim base = Ctl(Of DataGridView)(frm, "DtvPecas").Rows(1)
+        Assert.That({base.Cells(0).Value, base.Cells(1).Value, base.Cells(5).Value, base.Cells(7).Value}, [Is].EqualTo({"BASE", "Base", "1A1", "MDF18"}))
+    End Sub
+
+    <Test>
+    Public Sub JanelaEscolheAChapaDaCamadaEAplica()
+        frm.meload()
+        AcadStandIn.ScreenUser.Answers.Enqueue("window: FrmPesquisa: MatSelect=MDF25; close=OK")
+        Clicar(Ctl(Of Panel)(frm, "btnPlaca"))
+        Dim est = Ctl(Of DataGridView)(frm, "DtvEstrutura")
+        Assert.That({est.Item(2, 0).Value, est.Item(5, 0).Value}, [Is].EqualTo({"MDF25", "FITA2"}))
+        Ctl(Of Button)(frm, "btnAplicarMat").PerformClick()
+        Assert.That(Salvo("solid #1A1"), Does.Contain("1000=BASE;balcao;MDF25;;;FITA2;"))
+        Assert.That(Salvo("insert lateral$CAIXA$1.8 #1B0"), Does.Contain("1000=lateral;MDF25;;;FITA2;"))
+        Assert.That(Salvo("layer CAIXA$1.8 "), Does.Contain("material=MDF25"))
+        Assert.That(Salvo("solid #1B6"), Does.Contain(";MDF15;"))
+    End Sub
+
+    <Test>
+    Public Sub JanelaLimpaABordaDaFrente()
+        frm.meload()
+        Dim est = Ctl(Of DataGridView)(frm, "DtvEstrutura")
+        est.Item(6, 0).Value = "FITA1"
+        AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+        Clicar(Ctl(Of PictureBox)(frm, "btnDelBordaFront"))
+        Assert.That(est.Item(6, 0).Value, [Is].EqualTo(""))
+    End Sub
+
+    <Test>
+    Public Sub JanelaEditaUmaPecaDaGrade()
+        frm.meload()
+        Ctl(Of DataGridView)(frm, "DtvModulos").CurrentCell = Ctl(Of DataGridView)(frm, "DtvModulos").Item(0, 0)
+        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: Chapa=MDF15; click=btnAltera")
+        Dim pecas = Ctl(Of DataGridView)(frm, "DtvPecas")
+        GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pecas, {New DataGridViewCellEventArgs(20, 0)})
+        Assert.That(pecas.Item(7, 0).Value, [Is].EqualTo("MDF15"))
+        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$MDF15").And.Contain("1000=lateral;balcao;MDF15;"))
+    End Sub
+
+    <Test>
+    Public Sub AtlLeSemMostrarEDaAsPecasSemMaterialOsDaTabela()
+        frm.atualizar()
+        Assert.That(frm.Visible, [Is].False)
+        Assert.That(Ctl(Of DataGridView)(frm, "DtvModulos").Rows.Count, [Is].EqualTo(2))
+        Assert.That(Salvo("solid #1A1"), Does.Contain("1000=BASE;balcao;MDF18;;;FITA1;;;;0;domus;0;0;0;Base;"))
+    End Sub
+
+    <Test>
+    Public Sub RtrRestauraPelaTabelaDeAjustes()
+        AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+        frm.restaurar()
+        Dim lateral = Salvo("solid #1A0")
+        Assert.That(lateral, Does.Contain("1000=lateral;balcao;MDF25;;;FITA2;"))
+        Assert.That(lateral, Does.Contain("xdata FERRAGENS 1000=DOB1;Dobradica;"))
+        Assert.That(Salvo("insert np01 #1A2"), Does.Contain("1000=""ptabrir;MDF18;LACA;;;;;;0;domus;0;0;0;Porta de abrir;"))
+    End Sub
+
+    <Test>
+    Public Sub LtsGravaEAbreAListaDePecas()
+        frm.listar()
+        Dim lista = File.ReadAllLines(Path.Combine(pasta, "listapecas.txt"))
+        Assert.That(lista.Length, [Is].EqualTo(5))
+        Assert.That(lista(4), Does.StartWith("aereo,56.40,33.00,1.50,prateleira,CAIXA$1.5,1B6,").And.EndWith(",MDF15,,,FITA1,,,,0,domus,0,0,0,Prateleira"))
+        ' No program opens a .txt here: the user is told where the list is.
+        Assert.That(AcadStandIn.ScreenUser.Seen, Has.Some.Contains("listapecas.txt"))
+    End Sub
+
+    <Test>
+    Public Sub VeioRotacionaOVeioDasPecas()
+        doc.Editor.Answers.Enqueue("1A0 1A2")
+        frm.RotacionarVeio()
+        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$MDF18H").And.Contain(";1;1;0;Lateral;"))
+        Assert.That(Salvo("layer CAIXA$MDF18H "), Does.Contain("material=MDF18H"))
+        ' A door takes the rotated ("H") material of its outer covering.
+        Assert.That(Salvo("layer FRENTE$MDF18H "), Does.Contain("material=LACAH"))
+    End Sub
+
+    <Test>
+    Public Sub RedxEditaUmaPecaEscolhida()
+        doc.Editor.Answers.Enqueue("1A2")
+        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: Chapa=MDF25; click=btnAltera")
+        frm.Props()
+        ' The outer covering stays in the outer slot.
+        Assert.That(Salvo("insert np01 #1A2"), Does.Contain("layer=FRENTE$npA1$MDF25").And.Contain("1000=ptabrir;MDF25;LACA;;FITA1;"))
+    End Sub
+
+End Class

@@ -1,0 +1,7 @@
+<TestFixture>
+Public Class Smoke
+    <Test>
+    Public Sub Placeholder()
+        Assert.Pass()
+    End Sub
+End Class
