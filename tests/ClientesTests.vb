@@ -25,9 +25,9 @@ Public Class ClientesTests
             Dim topo As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
             If topo Is Nothing OrElse passos.Count = 0 Then Return
             If passos.Count = 1 Then tm.Stop()
-            Console.WriteLine("STEP " & topo.GetType.Name & " " & passos.Count)
+            IO.File.AppendAllText("/tmp/t015/trace.txt", "STEP " & topo.GetType.Name & " " & passos.Count & vbLf)
             passos.Dequeue()(topo)
-            Console.WriteLine("STEP done")
+            IO.File.AppendAllText("/tmp/t015/trace.txt", "done" & vbLf)
         End Sub
     End Class
 

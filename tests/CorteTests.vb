@@ -13,6 +13,7 @@ Public Class CorteTests
     Private Shared conn As SqlConnection
     Private Shared opt As Corte.OtimizadorCtrl
     Private Shared host As Form
+    Private Shared avisos As Respostas
 
     ''' <summary>Answers the modal dialogs as they open, in order, and logs their titles.</summary>
     Private Class Respostas
@@ -76,7 +77,10 @@ Public Class CorteTests
         host = New Form With {.Width = 420, .Height = 120}
         host.Show()
         host.Controls.Add(opt)
+        avisos = New Respostas()
+        avisos.AoVer = Sub(f As Form) TestContext.Progress.WriteLine("dialog " & f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
         opt.Processar(conn, False, False)
+        avisos.Parar()
         host.Controls.Remove(opt)
     End Sub
 
@@ -88,6 +92,7 @@ Public Class CorteTests
 
     <Test>
     Public Sub OtimizaPecasDeDoisMateriais()
+        Assert.That(avisos.Vistos, [Is].Empty)
         For Each mat In {"MDF15T", "MDP18T"}
             Dim m As String = mat
             Dim planos = opt.ListaChapas.FindAll(Function(c) c.Codigo = m)

@@ -12,6 +12,7 @@ Public Class MateriaisTests
     ''' <summary>Acts on each modal form as it shows (by type name); others get OK (message boxes).</summary>
     Private Class Dialogos
         Public ReadOnly Vistos As New List(Of String)
+        Public ReadOnly Erros As New List(Of String)
         Public ReadOnly Acoes As New Dictionary(Of String, Action(Of Form))
         Private WithEvents tm As New Timer With {.Interval = 200}
         Public Sub New()
@@ -22,10 +23,16 @@ Public Class MateriaisTests
                 If f.Modal AndAlso f.Visible AndAlso f.Tag IsNot "visto" Then
                     f.Tag = "visto"
                     Vistos.Add(f.GetType.Name)
-                    File.AppendAllText("/tmp/scr/vistos.log", f.GetType.Name & vbLf)
                     Dim acao As Action(Of Form) = Nothing
                     If Acoes.TryGetValue(f.GetType.Name, acao) Then
-                        f.BeginInvoke(Sub() acao(f))
+                        f.BeginInvoke(Sub()
+                                          Try
+                                              acao(f)
+                                          Catch ex As Exception
+                                              Erros.Add(ex.ToString)
+                                              f.Close()
+                                          End Try
+                                      End Sub)
                     Else
                         f.DialogResult = DialogResult.OK
                     End If
@@ -137,7 +144,7 @@ Public Class MateriaisTests
         d.Acoes("EditaMaterial") = Sub(f)
                                        Assert.That(Ctl(Of TextBox)(f, "txtEspessura").Text, [Is].EqualTo("18"))
                                        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of PictureBox)(f, "btnPlaca"), {EventArgs.Empty})
-                                       Ctl(Of Button)(f, "btnAddOutros").PerformClick()
+                                       Aberto(Ctl(Of Button)(f, "btnAddOutros")).PerformClick()
                                        Dim g = Ctl(Of DataGridView)(f, "DtvOutros")
                                        g.Rows(0).Cells(0).Value = "DOBRA35"
                                        g.Rows(0).Cells(3).Value = 4
@@ -152,6 +159,7 @@ Public Class MateriaisTests
         Ctl(Of Button)(frm, "Button18").PerformClick()   ' 24 - Material - Porta A: panel 01
         d.Parar()
         frm.Close()
+        Assert.That(d.Erros, [Is].Empty)
         Assert.That(ofertas, [Is].EquivalentTo({"MDF Branco 18mm", "MDF Cinza 18mm"}))   ' sheets of the piece's thickness only
         Assert.That(doc.GetLispSymbol("ntela"), [Is].EqualTo("01"))
         Dim peca = Ler("SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'SUP' AND [Peça] = 'topo'")

@@ -21,14 +21,15 @@ Public Class TelaMateriaisTests
             tm.Start()
         End Sub
         Private Sub tm_Tick(sender As Object, e As EventArgs) Handles tm.Tick
-            For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+            For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToList
                 If f.Modal AndAlso f.Visible AndAlso f.Tag IsNot "visto" Then
                     f.Tag = "visto"
                     Dim acao As Action(Of Form) = Nothing
                     If Acoes.TryGetValue(f.GetType.Name, acao) Then
                         f.BeginInvoke(acao, f)
                     Else
-                        Textos.Add(String.Join(" ", f.Controls.OfType(Of Label).Select(Function(l) l.Text)))
+                        Dim fi = f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                        Textos.Add(If(fi Is Nothing, f.Text, CStr(fi.GetValue(f))))
                         f.DialogResult = Resposta
                     End If
                     Exit For
@@ -65,7 +66,8 @@ Public Class TelaMateriaisTests
     End Sub
 
     Private Shared Sub Linha(g As DataGridView, coluna As Integer, valor As String)
-        g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) Trim(r.Cells(coluna).Value) = valor).Cells(coluna)
+        Dim linha = g.Rows.Cast(Of DataGridViewRow).First(Function(r) Trim(r.Cells(coluna).Value) = valor)
+        g.CurrentCell = linha.Cells.Cast(Of DataGridViewCell).First(Function(c) c.Visible)
     End Sub
 
     Private Shared Function Codigos(g As DataGridView) As String()
@@ -75,7 +77,7 @@ Public Class TelaMateriaisTests
     Private Shared Sub Esperar(condicao As Func(Of Boolean))
         Dim fim = Now.AddSeconds(15)
         While Not condicao() AndAlso Now < fim
-            Application.DoEvents()
+            System.Windows.Forms.Application.DoEvents()
             Threading.Thread.Sleep(20)
         End While
     End Sub
@@ -205,12 +207,16 @@ Public Class TelaMateriaisTests
         ' The detail control of the material's type shows its letters; OK writes them back unchanged.
         Exec("UPDATE Materiais SET Tipo=9, A=128, B=160, D=1 WHERE Codigo='FITABR22'")
         Dim d As New Dialogos()
-        d.Acoes("DadosMaterial") = Sub(f) Ctl(Of Button)(f, "btnOkm").PerformClick()
+        d.Acoes("DadosMaterial") = Sub(f)
+                                       Ctl(Of TextBox)(f, "txtDescricao").Text = "Puxador alça 128mm"
+                                       Ctl(Of Button)(f, "btnOkm").PerformClick()
+                                   End Sub
         Linha(Grade(), 0, "FITABR22")
         Botao(frm, "btnEditar")
         d.Parar()
-        Dim m = Ler("SELECT Tipo, A, B, D FROM Materiais WHERE Codigo='FITABR22'")
-        Assert.That(m.Select(Function(v) CDbl(v)), [Is].EqualTo({9, 128, 160, 1}))
+        Dim m = Ler("SELECT Tipo, A, B, D, Descricao FROM Materiais WHERE Codigo='FITABR22'")
+        Assert.That({CDbl(m(0)), CDbl(m(1)), CDbl(m(2)), CDbl(m(3))}, [Is].EqualTo({9, 128, 160, 1}))
+        Assert.That(Trim(m(4)), [Is].EqualTo("Puxador alça 128mm"))
     End Sub
 
     <Test>
@@ -232,6 +238,7 @@ Public Class TelaMateriaisTests
     <Test>
     Public Sub ApagaVarios()
         Dim d As New Dialogos()
+        Grade().ClearSelection()
         Grade().Rows.Cast(Of DataGridViewRow).First(Function(r) Trim(r.Cells(0).Value) = "MDFBR15").Selected = True
         Grade().Rows.Cast(Of DataGridViewRow).First(Function(r) Trim(r.Cells(0).Value) = "FITABR22").Selected = True
         Botao(frm, "btnDel")
@@ -271,7 +278,8 @@ Public Class TelaMateriaisTests
         Botao(frm, "btnOpc")
         d.Parar()
         Assert.That(CDbl(Ler("SELECT Enable FROM Materiais WHERE Codigo='VIDRO4'")(0)), [Is].EqualTo(0))
-        Assert.That(d.Textos(1), Does.Contain("desocultar o material VIDRO4"))
+        Assert.That(d.Textos(0), Does.Contain("deseja ocultar o material MDFCV18"))
+        Assert.That(d.Textos(1), Does.Contain("deseja desocultar o material VIDRO4"))
     End Sub
 
     <Test>
@@ -295,6 +303,7 @@ Public Class TelaMateriaisTests
         Dim d As New Dialogos()
         d.Acoes("TipoImport") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
         d.Acoes("DialogForm") = Sub(f) Arquivo(f, arq)
+        d.Acoes("FrmProcessando") = Sub(f) f.Refresh()   ' works on its own
         d.Acoes("FrmImportCadastro") = Sub(f)
                                            Ctl(Of CheckBox)(f, "ChkPrimeiraLinha").Checked = True
                                            Ctl(Of ComboBox)(f, "TxtCodigo").SelectedIndex = 1
@@ -306,7 +315,8 @@ Public Class TelaMateriaisTests
         d.Acoes("FrmMateriais") = Sub(f) f.Close()   ' the fresh list the import opens
         Botao(frm, "btnImport")
         d.Parar()
-        Assert.That(Ler("SELECT Descricao, Preco, Markup FROM Materiais WHERE Codigo='TAMPO1'").Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"Tampo granito", "350,00", "1,50"}))
+        Dim m = Ler("SELECT Descricao, Preco, Markup FROM Materiais WHERE Codigo='TAMPO1'")
+        Assert.That({Trim(m(0)), CDbl(m(1)), CDbl(m(2))}, [Is].EqualTo({"Tampo granito", 350, 1.5}))
         Assert.That(Trim(Ler("SELECT Descricao FROM Materiais WHERE Codigo='MDFBR15'")(0)), [Is].EqualTo("MDF Branco TX 15mm"))
     End Sub
 
@@ -345,8 +355,8 @@ Public Class TelaMateriaisTests
         Dim d As New Dialogos()
         Tecla(frm, Keys.F12)
         d.Parar()
-        Assert.That(Ler("SELECT Codigo FROM Materiais WHERE Descricao='Sujo'")(0), [Is].EqualTo("SUJO1"))
-        Assert.That(Ler("SELECT Material FROM Pecas WHERE NomeTabela='domus' AND [Peça]='topo' AND tipo='SUP'")(0), [Is].EqualTo("SUJO1"))
+        Assert.That(Ler("SELECT Codigo FROM Materiais WHERE Descricao='Sujo'")(0).ToString.TrimEnd(" "c), [Is].EqualTo("SUJO1"))
+        Assert.That(Ler("SELECT Material FROM Pecas WHERE NomeTabela='domus' AND [Peça]='topo' AND tipo='SUP'")(0).ToString.TrimEnd(" "c), [Is].EqualTo("SUJO1"))
     End Sub
 
     <Test>
@@ -403,6 +413,6 @@ Public Class TelaMateriaisTests
         Botao(frm, "btnRelacoes")
         d.Parar()
         Dim r = Ler("SELECT id, Material, Relacao, Qt FROM MateriaisRelacoes")
-        Assert.That(r.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"1", "MDFBR15", "FITABR22", "3,00"}))
+        Assert.That({r(0).ToString, Trim(r(1)), Trim(r(2)), CDbl(r(3))}, [Is].EqualTo({"1", "MDFBR15", "FITABR22", 3}))
     End Sub
 End Class

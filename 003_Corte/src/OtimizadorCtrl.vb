@@ -25,6 +25,10 @@ Public Class OtimizadorCtrl
     ''' </summary>
     Public Sub Processar(conexao As SqlConnection, Selecionar As Boolean, Visualizar As Boolean)
         conexão = conexao
+        ' The optimising threads report through Invoke, so the handles are made here, on the
+        ' thread that waits for them.
+        CreateControl()
+        If ProgressBar1.Handle = IntPtr.Zero Or lbPercent.Handle = IntPtr.Zero Then Exit Sub
 
         xListaMateriais = New List(Of Material)
         xListaFitas = New List(Of Borda)

@@ -490,7 +490,8 @@ Partial Public Class VetorCortes
       End If
       Application.DoEvents()
     Next
-    Do While Flag
+    ' A plan with no piece has nothing to repeat.
+    Do While Flag And qp > 0
       For i As Integer = 0 To Me.ListaPedacos.Count - 1
         If IsNumeric(Me.ListaPedacos.Item(i).Id) Then
           If Me.ListaPedacos.Item(i).Plano = plano And Me.ListaPedacos.Item(i).Id <> 0 Then

@@ -6,7 +6,7 @@ Partial Public Class FrmAplicar
 
     ''' <summary>
     ''' Refreshes every door front in the current space that matches tipo. Values 1, 2 and 3 pick
-    ''' lower, upper and tall modules by their type; 4 picks only the module named ModSelect. cod
+    ''' lower, upper and tall modules by their type, 4 every front, 5 only the module ModSelect. cod
     ''' becomes the door model of each refreshed front. chapa, borda, trav and pux are material
     ''' codes. pos is the starting position, and 0 lets each front's position be derived. qtrav is
     ''' written as the last field of each front's data string. tipopta 1 bands every edge with
@@ -138,10 +138,12 @@ Partial Public Class FrmAplicar
                         bName = bref.Name
 
                         If (bName = "puxadorie" Or bName = "puxadorid" Or bName = "puxadorse" Or bName = "puxadorsd" Or bName = "puxadorte" Or bName = "puxadortd" Or bName = "puxadorm") Then
-                            ' The module type comes from ModSelect, not from the handle block. For
-                            ' tipo 1 to 3 every handle block is erased when the selected module is
-                            ' of the requested type, and for tipo 4 every handle block is erased.
-                            TipoModulo = GetTipoMovel(ModSelect)
+                            ' The module type is that of the handle's own group (its module); a
+                            ' handle of no module has none. Tipo 1 to 3 erase the handles of lower,
+                            ' upper or tall modules, 4 every handle, and 5 the handles of the
+                            ' picked module ModSelect.
+                            gr = FindGroup(ENT, db)
+                            TipoModulo = If(gr = "", "", GetTipoMovel(gr))
 
                             Select Case tipo
                                 Case 1 'INFERIOR
@@ -156,17 +158,13 @@ Partial Public Class FrmAplicar
                                     If TipoModulo = "tot" Then
                                         bref.Erase()
                                     End If
-                                Case 4 'ARMÁRIO
+                                Case 4 'TODOS
                                     bref.Erase()
+                                Case 5 'ARMÁRIO
+                                    If ModSelect <> "" AndAlso ModSelect = gr Then
+                                        bref.Erase()
+                                    End If
                             End Select
-
-                            gr = FindGroup(ENT, db)
-
-                            ' A handle block that belongs to the ModSelect group is erased as
-                            ' well.
-                            If ModSelect = gr Then
-                                bref.Erase()
-                            End If
                         End If
                         GoTo ProximoPux
                     End If
@@ -318,9 +316,9 @@ ProximoPux:
                                             MsgBox("Obteve o tipo de Módulo: " & TipoModulo)
                                         End If
 
-                                        ' obj becomes the layer suffix INF, SUP or TOT, or the
-                                        ' module name for tipo 4. A front that does not match tipo
-                                        ' goes to the next block.
+                                        ' obj becomes the layer suffix INF, SUP or TOT (tipo 4:
+                                        ' the front's own type), or the module name for tipo 5. A
+                                        ' front that does not match tipo goes to the next block.
                                         Select Case tipo
                                             Case 1 'INFERIOR
                                                 obj = "INF"
@@ -337,7 +335,9 @@ ProximoPux:
                                                 If TipoModulo <> "tot" Then
                                                     GoTo Proximo
                                                 End If
-                                            Case 4 'ARMÁRIO
+                                            Case 4 'TODOS
+                                                obj = UCase(TipoModulo)
+                                            Case 5 'ARMÁRIO
                                                 obj = Modulo
                                                 If ModSelect <> Modulo Then
                                                     GoTo Proximo
@@ -673,7 +673,7 @@ ProximoPux:
                                                 ' the call did, so outros is 0 and the hardware list
                                                 ' below is rebuilt.
                                                 If Ch = "" Or DescriPeca = "" Then
-                                                    UpdateMatsPecas(CodPeca, Tabela, tipomovel, Ch, Fex, Fin, F1, F2, F3, F4, rota, flagMat, DescriPeca)
+                                                    UpdateMatsPecas(CodPeca, Tabela, TipoModulo, Ch, Fex, Fin, F1, F2, F3, F4, rota, flagMat, DescriPeca)
                                                     rota = 0
                                                     flagMat = 0
                                                     RevBordas = 0
@@ -716,7 +716,7 @@ ProximoPux:
                                                     ' rebuilt and rewritten. Otherwise the stored
                                                     ' FERRAGENS text is kept unchanged in XdataFerr.
                                                     If outros = "0" Then
-                                                        nvalxdata = UpdateOutrosPecas(CodPeca, Tabela, tipomovel, La, Al)
+                                                        nvalxdata = UpdateOutrosPecas(CodPeca, Tabela, TipoModulo, La, Al)
                                                         If nvalxdata <> "" Then
                                                             ' A slide entry has twelve ";" fields: code,
                                                             ' description, value, quantity, total, "NENHUM" and
@@ -745,7 +745,7 @@ ProximoPux:
                                                 ' then the list is built from the table.
                                                 If flagFerr = False Then
                                                     AddRegAppTableRecord("FERRAGENS")
-                                                    nvalxdata = UpdateOutrosPecas(CodPeca, Tabela, tipomovel, La, Al)
+                                                    nvalxdata = UpdateOutrosPecas(CodPeca, Tabela, TipoModulo, La, Al)
                                                     If nvalxdata <> "" Then
                                                         nvalxdata &= If(flagCorr = False, Nothing, "|" & CodCorr & ";" & descCorr & ";" & valCorr & ";" & qtdCorr & ";" & valTotalCorr & ";" & "NENHUM" & ";" & 0 & ";" & 0 & ";" & 0 & ";" & 0 & ";" & 0 & ";" & 0)
                                                     Else
@@ -771,7 +771,7 @@ ProximoPux:
                                                 If TabelaAtual <> Tabela Then
                                                     TabelaAtual = Tabela
                                                     FrmLoad.LbCarregando.Text = CodPeca & "...Obtendo dados da tabela"
-                                                    Dim leitor As New StreamReader(My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf("\")) & "\" & Tabela & ".txt")
+                                                    Dim leitor As New StreamReader(My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "\" & Tabela & ".txt")
                                                     ContentTabela = leitor.ReadToEnd()
                                                     leitor.Close()
                                                     ' The split is on vbCr only, so every entry after
@@ -1114,13 +1114,13 @@ ProximoPux:
 
                                                 contlayer = idlayer.Split("$")
                                                 ' The new layer keeps the prefix before the first
-                                                ' "$" of the current layer. With tipo 1 to 3 it
+                                                ' "$" of the current layer. With tipo 1 to 4 it
                                                 ' becomes "<prefix>$<cPorta>$<obj>", plus "H" when
                                                 ' rota is 1, for example "COZ$np01$INF" and cPorta
-                                                ' "np02" giving "COZ$np02$INF". With tipo 4, or a
+                                                ' "np02" giving "COZ$np02$INF". With tipo 5, or a
                                                 ' layer without "$", it is "<prefix>$<cPorta>", so
                                                 ' "COZ" gives "COZ$np02".
-                                                If contlayer.Count > 1 And tipo <> 4 Then
+                                                If contlayer.Count > 1 And tipo <> 5 Then
                                                     ' Check if the layer exists and if not create a new one
                                                     Dim lt As LayerTable = MAIN_TRANS.GetObject(db.LayerTableId, OpenMode.ForWrite)
 
@@ -1339,9 +1339,7 @@ ProximoPux:
                                                 End If
 
                                                 FrmLoad.LbCarregando.Text = CodPeca & "...Atualizando os materiais..."
-                                                ' ENT is still the block read at the top of this
-                                                ' iteration, not the inserted block.
-                                                Call AplicaMatUpdate(Modulo, CodPeca, Tabela, Ch, F1, F2, F3, F4, Fin, Fex, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, Travessa, pux, pposition, qtrav, db, MAIN_TRANS, ENT)
+                                                Call AplicaMatUpdate(Modulo, CodPeca, Tabela, Ch, F1, F2, F3, F4, Fin, Fex, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, Travessa, pux, pposition, qtrav, db, MAIN_TRANS, bref)
 
                                             End If
                                         End If

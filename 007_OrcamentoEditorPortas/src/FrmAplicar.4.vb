@@ -431,7 +431,7 @@ Partial Public Class FrmAplicar
                                         ' width and height. Other pieces keep their stored
                                         ' FERRAGENS text untouched.
                                         If outros = "0" Then
-                                            nvalxdata = UpdateOutrosPecas(CodPeca, Tabela, tipomovel, La, Al)
+                                            nvalxdata = UpdateOutrosPecas(CodPeca, Tabela, TipoModulo, La, Al)
                                             If nvalxdata <> "" Then
                                                 ' The runner entry is joined with "|" only when the
                                                 ' list is not empty, so an empty list never starts
@@ -461,7 +461,7 @@ Partial Public Class FrmAplicar
                                     ' can only be attached under a registered application name.
                                     If flagFerr = False And outros = "0" Then
                                         AddRegAppTableRecord("FERRAGENS")
-                                        nvalxdata = UpdateOutrosPecas(CodPeca, Tabela, tipomovel, La, Al)
+                                        nvalxdata = UpdateOutrosPecas(CodPeca, Tabela, TipoModulo, La, Al)
                                         If nvalxdata <> "" Then
                                             nvalxdata += If(flagCorr = False, Nothing, "|" & CodCorr & ";" & descCorr & ";" & valCorr & ";" & qtdCorr & ";" & valTotalCorr & ";" & "NENHUM" & ";0;0;0;0;0;0")
                                         Else
@@ -478,7 +478,7 @@ Partial Public Class FrmAplicar
                                 ' directory and named after Tabela. For example, an application in
                                 ' "...\A\B" reads "...\A\" & Tabela & ".txt". A missing file
                                 ' throws into the outer handler.
-                                Dim srt As New StreamReader(My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf("\")) & "\" & Tabela & ".txt")
+                                Dim srt As New StreamReader(My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "\" & Tabela & ".txt")
                                 ContentTabela = srt.ReadToEnd()
                                 srt.Close()
 
@@ -494,6 +494,9 @@ Partial Public Class FrmAplicar
                                 posTotV = ItemTabela(192)
 
                                 Rt = blRef.Rotation
+                                ' The front's size, for the block name and the texture scale.
+                                pWidth = CDbl(La.Replace(".", ","))
+                                pHeight = CDbl(Al.Replace(".", ","))
                                 Dim posGroup As Group = Nothing
                                 Dim grExiste As Boolean = False
                                 Try
@@ -887,7 +890,7 @@ Partial Public Class FrmAplicar
                                 End If
 
 
-                                AplicaMatUpdate(Modulo, CodPeca, Tabela, Ch, F1, F2, F3, F4, Fin, Fex, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, Travessa, pux, pta, qtrav, db, trans, acEnt)
+                                AplicaMatUpdate(Modulo, CodPeca, Tabela, Ch, F1, F2, F3, F4, Fin, Fex, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, Travessa, pux, pta, qtrav, db, trans, blRef)
                             End If
 ProximaFrente:
                             Modulo = Nothing

@@ -184,7 +184,7 @@ Partial Public Class FrmAplicar
 
         CodPeca = codigo.Substring(0, 2) & baseP & alturaP & codigo.Substring(2)
 
-        caminho = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf("\")) & "\"
+        caminho = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "\"
 
         Dim pasta As DirectoryInfo
         pasta = New DirectoryInfo(caminho)

@@ -85,7 +85,7 @@ Partial Public Class FrmAplicar
 				End If
 				ContaHidden += 1
 				' Keeps the form responsive while rows are read.
-				Application.DoEvents()
+				System.Windows.Forms.Application.DoEvents()
 			Loop
 			conexão.Close()
 		Catch ex As Exception
@@ -121,7 +121,7 @@ Partial Public Class FrmAplicar
 								& ";" & Trim(iReader(15).ToString) & ";" & Trim(iReader(16).ToString))
 					End If
 					ContaHidden += 1
-					Application.DoEvents()
+					System.Windows.Forms.Application.DoEvents()
 				Loop
 				conexão.Close()
 			Catch ex As Exception

@@ -75,13 +75,13 @@ Partial Public Class FrmAplicar
 			' The search goes one level deep: faces inside directly nested block references, and
 			' faces placed in the door block itself.
 			For Each entId In blkRef1
-				Dim ent1 As Entity = tr.GetObject(entId, OpenMode.ForRead)
+				Dim ent1 As Entity = tr.GetObject(entId, OpenMode.ForWrite)
 				If TypeOf ent1 Is BlockReference Then
 					id = DirectCast(ent1, BlockReference).BlockTableRecord
 					Dim blkRef As BlockTableRecord
 					blkRef = id.GetObject(OpenMode.ForRead)
 					For Each id2 As ObjectId In blkRef
-						Dim ent2 As Entity = tr.GetObject(id2, OpenMode.ForRead)
+						Dim ent2 As Entity = tr.GetObject(id2, OpenMode.ForWrite)
 						If TypeOf ent2 Is Autodesk.AutoCAD.DatabaseServices.Face Then
 							Dim faceObj As Autodesk.AutoCAD.DatabaseServices.Face = CType(ent2, Autodesk.AutoCAD.DatabaseServices.Face)
 							resbufSearch = faceObj.XData

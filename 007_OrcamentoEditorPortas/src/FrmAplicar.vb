@@ -297,7 +297,7 @@ Partial Class FrmAplicar
     Dim ItemTabela() As String
     Dim ContentTabela As String
 
-    Dim grp As DatabaseServices.Group
+    Dim grp As AutoCAD.DatabaseServices.Group
     Dim flagEdit As Boolean = False
     Dim FrmLoad As FrmLoading
     Dim nome As String = String.Empty
@@ -391,6 +391,7 @@ Partial Class FrmAplicar
         ListaFitas = New List(Of Fitas)
 
         FrmLoad = New FrmLoading()
+        FrmLoad.mo = -1
 
         ' UpdatePortas writes to the drawing from this form rather than from a command, and
         ' AutoCAD requires the document to be locked for that. The lock is taken here, before the
@@ -403,32 +404,32 @@ Partial Class FrmAplicar
         ' Each button image is optional, and a missing file leaves the button showing text only. A
         ' Bitmap built from a file keeps that file locked while the image is alive.
         If File.Exists(xres & "ptas_todos.png") Then
-            Dim bmp As New Bitmap(xres & "ptas_todos.png")
+            Dim bmp As New Bitmap(Replace(xres & "ptas_todos.png", "\", "/"))
             btnTodo.Image = DirectCast(bmp, Image)
         End If
 
         If File.Exists(xres & "ptas_inf.png") Then
-            Dim bmp As New Bitmap(xres & "ptas_inf.png")
+            Dim bmp As New Bitmap(Replace(xres & "ptas_inf.png", "\", "/"))
             btnInf.Image = DirectCast(bmp, Image)
         End If
 
         If File.Exists(xres & "ptas_sup.png") Then
-            Dim bmp As New Bitmap(xres & "ptas_sup.png")
+            Dim bmp As New Bitmap(Replace(xres & "ptas_sup.png", "\", "/"))
             btnSup.Image = DirectCast(bmp, Image)
         End If
 
         If File.Exists(xres & "ptas_tot.png") Then
-            Dim bmp As New Bitmap(xres & "ptas_tot.png")
+            Dim bmp As New Bitmap(Replace(xres & "ptas_tot.png", "\", "/"))
             btnTot.Image = DirectCast(bmp, Image)
         End If
 
         If File.Exists(xres & "ptas_um_mov.png") Then
-            Dim bmp As New Bitmap(xres & "ptas_um_mov.png")
+            Dim bmp As New Bitmap(Replace(xres & "ptas_um_mov.png", "\", "/"))
             btnMovel.Image = DirectCast(bmp, Image)
         End If
 
         If File.Exists(xres & "ptas_uma.png") Then
-            Dim bmp As New Bitmap(xres & "ptas_uma.png")
+            Dim bmp As New Bitmap(Replace(xres & "ptas_uma.png", "\", "/"))
             btnUma.Image = DirectCast(bmp, Image)
         End If
 

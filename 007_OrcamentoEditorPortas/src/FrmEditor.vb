@@ -38,27 +38,27 @@ Public Class FrmEditor
         ' Lets F12 reach FrmEditor_KeyUp whatever control has focus.
         Me.KeyPreview = True
         If System.IO.File.Exists(xres & "add_file.png") Then
-            Dim bmp As New Bitmap(xres & "add_file.png")
+            Dim bmp As New Bitmap(Replace(xres & "add_file.png", "\", "/"))
             btnAdd.Image = bmp
         End If
         If System.IO.File.Exists(xres & "edit.png") Then
-            Dim bmp As New Bitmap(xres & "edit.png")
+            Dim bmp As New Bitmap(Replace(xres & "edit.png", "\", "/"))
             btnEdit.Image = bmp
         End If
         If System.IO.File.Exists(xres & "delete.png") Then
-            Dim bmp As New Bitmap(xres & "delete.png")
+            Dim bmp As New Bitmap(Replace(xres & "delete.png", "\", "/"))
             btnDelete.Image = bmp
         End If
         If System.IO.File.Exists(xres & "edit.png") Then
-            Dim bmp As New Bitmap(xres & "edit.png")
+            Dim bmp As New Bitmap(Replace(xres & "edit.png", "\", "/"))
             btnEdit.Image = bmp
         End If
         If System.IO.File.Exists(xres & "save.png") Then
-            Dim bmp As New Bitmap(xres & "save.png")
+            Dim bmp As New Bitmap(Replace(xres & "save.png", "\", "/"))
             btnSalvar.Image = bmp
         End If
         If System.IO.File.Exists(xres & "porta.png") Then
-            Dim bmp As New Bitmap(xres & "porta.png")
+            Dim bmp As New Bitmap(Replace(xres & "porta.png", "\", "/"))
             btnAplicar.Image = bmp
         End If
 
@@ -127,7 +127,7 @@ Public Class FrmEditor
                 ' Column 4 is the picture path. When the file is missing, the row shows the
                 ' especial resource instead.
                 If System.IO.File.Exists(DR(4).ToString) Then
-                    bmImage = Bitmap.FromFile((DR(4).ToString))
+                    bmImage = Bitmap.FromFile(Replace(DR(4).ToString, "\", "/"))
                 Else
                     bmImage = My.Resources.especial
                 End If
@@ -274,7 +274,7 @@ Public Class FrmEditor
                     Dim rect = New Rectangle(5, 5, btn.Height - 10, btn.Height - 10)
                     Dim bmImage As Bitmap = My.Resources.especial
                     If System.IO.File.Exists(txtImg) Then
-                        bmImage = Bitmap.FromFile(txtImg)
+                        bmImage = Bitmap.FromFile(Replace(txtImg, "\", "/"))
                     End If
                     ' Drawing goes through CreateGraphics instead of the Paint event's Graphics,
                     ' so this method also works when called outside the Paint handlers.
@@ -305,7 +305,7 @@ Public Class FrmEditor
                 Dim rect = New Rectangle(5, 5, btn.Height - 10, btn.Height - 10)
                 Dim bmImage As Bitmap = My.Resources.especial
                 If System.IO.File.Exists(txtImg) Then
-                    bmImage = Bitmap.FromFile(txtImg)
+                    bmImage = Bitmap.FromFile(Replace(txtImg, "\", "/"))
                 End If
                 btn.CreateGraphics.DrawImage(bmImage, rect)
 
@@ -340,6 +340,15 @@ Public Class FrmEditor
             If Not IsNothing(DtvFrentes.CurrentRow) Then
 
                 Dim i As Integer = DtvFrentes.CurrentRow.Index
+
+                ' For one picked front (TipoAplic 6) the row's empty material cells take the
+                ' front's current materials, or those last picked here (the *_Atual fields).
+                If TipoAplic = 6 Then
+                    If Trim(DtvFrentes.Item(6, i).Value) = "" Then DtvFrentes.Item(6, i).Value = Placa_Atual
+                    If Trim(DtvFrentes.Item(7, i).Value) = "" Then DtvFrentes.Item(7, i).Value = Borda_Atual
+                    If Trim(DtvFrentes.Item(8, i).Value) = "" Then DtvFrentes.Item(8, i).Value = Travessa_Atual
+                    If Trim(DtvFrentes.Item(9, i).Value) = "" Then DtvFrentes.Item(9, i).Value = Puxador_Atual
+                End If
 
                 ' Codes may carry line feeds. They are removed so lookups in ListaMateriais match.
                 Placa = Trim(DtvFrentes.Item(6, i).Value).Replace(vbLf, "")
@@ -380,7 +389,7 @@ Public Class FrmEditor
                         ' PicImg, so the previous model's picture stays.
                         If File.Exists(LTrim(RTrim(DR(4).ToString))) = 0 Then Exit For
 
-                        PicImg.Image = Image.FromFile(LTrim(RTrim(DR(4).ToString)))
+                        PicImg.Image = Image.FromFile(Replace(LTrim(RTrim(DR(4).ToString)), "\", "/"))
                         Exit For
                     End If
                 Next
@@ -581,7 +590,7 @@ Public Class FrmEditor
                 DtvFrentes.Item(13, DtvFrentes.CurrentRow.Index).Value = dwg
                 ' The preview cell changes only when the new picture file exists.
                 If File.Exists(img) <> 0 Then
-                    DtvFrentes.Item(0, DtvFrentes.CurrentRow.Index).Value = Bitmap.FromFile(img)
+                    DtvFrentes.Item(0, DtvFrentes.CurrentRow.Index).Value = Bitmap.FromFile(Replace(img, "\", "/"))
                 End If
 
             Catch ex As Exception

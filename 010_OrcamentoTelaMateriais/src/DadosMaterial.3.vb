@@ -264,22 +264,22 @@ Partial Public Class DadosMaterial
         listaMarca = If(namesplit.Count > 1, namesplit(0), 0)
 
         Dim fornecedor As String = CbFornecedor.Text
-        Dim preco As Double = Val(Replace(txtValor.Text, ",", "."))
-        Dim markup As Double = Val(Replace(txtMarkup.Text, ",", "."))
-        Dim desp As Double = Val(Replace(txtDesp.Text, ",", "."))
+        Dim preco As String = Replace(txtValor.Text, ",", ".")
+        Dim markup As String = Replace(txtMarkup.Text, ",", ".")
+        Dim desp As String = Replace(txtDesp.Text, ",", ".")
 
         Dim valorFinal As String = Replace(txtValorFinal.Text, ",", ".")
         'B1
 
-        Dim par1 As Single = Val(Replace(txtPar1.Text, ",", "."))
+        Dim par1 As String = Replace(txtPar1.Text, ",", ".")
         'B2
-        Dim par2 As Single = Val(Replace(txtPar2.Text, ",", "."))
+        Dim par2 As String = Replace(txtPar2.Text, ",", ".")
         'B3
-        Dim par3 As Single = Val(Replace(txtPar3.Text, ",", "."))
+        Dim par3 As String = Replace(txtPar3.Text, ",", ".")
         'BMin
-        Dim par4 As Single = Val(Replace(txtPar4.Text, ",", "."))
+        Dim par4 As String = Replace(txtPar4.Text, ",", ".")
         'H min
-        Dim par5 As Single = Val(Replace(txtPar5.Text, ",", "."))
+        Dim par5 As String = Replace(txtPar5.Text, ",", ".")
 
         Dim Veio As Integer = If(chkVeio.Checked, 1, 0)
 

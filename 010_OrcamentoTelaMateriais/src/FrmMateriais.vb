@@ -474,15 +474,15 @@ Partial Public Class FrmMateriais
             imarca = If(tipoAtual.Count > 1, tipoAtual(0), 0)
 
             Dim forne As String = DadosMaterialForm.CbFornecedor.Text
-            Dim preco As Double = Val(Replace(DadosMaterialForm.txtValor.Text, ",", "."))
-            Dim markp As Double = Val(Replace(DadosMaterialForm.txtMarkup.Text, ",", "."))
-            Dim desp1 As Double = Val(Replace(DadosMaterialForm.txtDesp.Text, ",", "."))
+            Dim preco As String = Replace(DadosMaterialForm.txtValor.Text, ",", ".")
+            Dim markp As String = Replace(DadosMaterialForm.txtMarkup.Text, ",", ".")
+            Dim desp1 As String = Replace(DadosMaterialForm.txtDesp.Text, ",", ".")
             Dim vf As String = Replace(DadosMaterialForm.txtValorFinal.Text, ",", ".")
-            Dim bs As Single = Val(Replace(DadosMaterialForm.txtPar1.Text, ",", "."))
-            Dim al As Single = Val(Replace(DadosMaterialForm.txtPar2.Text, ",", "."))
-            Dim esp As Single = Val(Replace(DadosMaterialForm.txtPar3.Text, ",", "."))
-            Dim ac As Single = Val(Replace(DadosMaterialForm.txtPar4.Text, ",", "."))
-            Dim bst As Single = Val(Replace(DadosMaterialForm.txtPar5.Text, ",", "."))
+            Dim bs As String = Replace(DadosMaterialForm.txtPar1.Text, ",", ".")
+            Dim al As String = Replace(DadosMaterialForm.txtPar2.Text, ",", ".")
+            Dim esp As String = Replace(DadosMaterialForm.txtPar3.Text, ",", ".")
+            Dim ac As String = Replace(DadosMaterialForm.txtPar4.Text, ",", ".")
+            Dim bst As String = Replace(DadosMaterialForm.txtPar5.Text, ",", ".")
             Dim ve As Integer = If(DadosMaterialForm.chkVeio.Checked, 1, 0)
             Dim codf As String = DadosMaterialForm.TxtCodFornecedor.Text
             Dim unt As Integer = If(DadosMaterialForm.RdUnidTotal.Checked, 1, 0)
@@ -616,7 +616,7 @@ Partial Public Class FrmMateriais
             DadosMaterialForm.txtDesp.Text = If(Not IsDBNull(reader(6)), reader(6), 0)
             DadosMaterialForm.txtMarkup.Text = If(Not IsDBNull(reader(7)), reader(7), 1)
             DadosMaterialForm.txtValorFinal.Text = If(Not IsDBNull(reader(8)), reader(8), 0)
-            If Not IsDBNull(reader(9)) And reader.Item(9) = 1 Then
+            If Not IsDBNull(reader(9)) AndAlso reader.Item(9) = 1 Then
                 DadosMaterialForm.RdUnidTotal.Checked = True
             Else
                 DadosMaterialForm.RdUnidIndividual.Checked = True
@@ -629,7 +629,7 @@ Partial Public Class FrmMateriais
             '12'
             DadosMaterialForm.txtPar3.Text = If(Not IsDBNull(reader(12)), reader(12), 0)
             '13'
-            If Not IsDBNull(Trim(reader(13))) Then
+            If Not IsDBNull(reader(13)) Then
                 DadosMaterialForm.txtPar6.Text = Trim(reader(13))
             End If
 
@@ -1011,7 +1011,7 @@ Partial Public Class FrmMateriais
             DadosMaterialForm.txtValorFinal.Text = If(Not IsDBNull(reader(8)), reader(8), 0)
 
             '9'
-            If Not IsDBNull(reader(9)) And reader.Item(9) = 1 Then
+            If Not IsDBNull(reader(9)) AndAlso reader.Item(9) = 1 Then
                 DadosMaterialForm.RdUnidTotal.Checked = True
             Else
                 DadosMaterialForm.RdUnidIndividual.Checked = True
@@ -1025,7 +1025,7 @@ Partial Public Class FrmMateriais
             '12'
             DadosMaterialForm.txtPar3.Text = If(Not IsDBNull(reader(12)), reader(12), 0)
             '13'
-            If Not IsDBNull(Trim(reader(13))) Then
+            If Not IsDBNull(reader(13)) Then
                 DadosMaterialForm.txtPar6.Text = Trim(reader(13))
             End If
             '14'
@@ -1552,7 +1552,7 @@ Partial Public Class FrmMateriais
                 Dim carcod As String = LTrim(RTrim(DtvMateriais.Item(0, index).Value))
                 Dim sadecodext As Integer = If(DtvMateriais.Item(6, index).Value = 0, 1, 0)
                 Dim SadeText As String = Nothing
-                If sadecodext = 0 Then
+                If sadecodext = 1 Then
                     SadeText = "Tem certeza que deseja ocultar o material " & carcod & "?  " & vbNewLine & "Descrição: " & DtvMateriais.Item(1, index).Value
                 Else
                     SadeText = "Tem certeza que deseja desocultar o material " & carcod & "?  " & vbNewLine & "Descrição: " & DtvMateriais.Item(1, index).Value

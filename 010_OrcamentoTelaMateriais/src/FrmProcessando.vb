@@ -424,8 +424,9 @@ statuslabel2:
             conexão.Open()
             ' The order here must match the column list in sSQL one to one, since values are bound
             ' by position as @p0, @p1 and so on. Adding a column means adding a value at the same
-            ' place. Numbers become strings in the current culture.
-            Dim valores As String() = {Codigo, Descricao, Fornecedor, Marca, Categoria, Valor, Desp, Markup, ValorFinal, ModCalc, Base, Altura, Espess, Aumento, Prev, Veio, CodFornecedor, "", BaseMin, AlturaMin, userColor, cColor, MatWidht, MatHeight, MatRot, MatGlossness, MatReflection, MatTransparency, MatUseBump, QuaroViaBump, "0", "0", Dwg, Custom, CodBar, "0", aa, bb, cc, dd, ee, ff, gg, hh, ii, jj, kk, ll, mm, nn, oo, pp, qq, rr, ss, tt, uu, vv, ww, xx, yy, zz, "0", mat1, mat2, mat3}
+            ' place. Numbers become strings in the current culture; price, waste and mark-up are
+            ' sent with a decimal point.
+            Dim valores As String() = {Codigo, Descricao, Fornecedor, Marca, Categoria, Replace(Valor, ",", "."), Replace(Desp, ",", "."), Replace(Markup, ",", "."), ValorFinal, ModCalc, Base, Altura, Espess, Aumento, Prev, Veio, CodFornecedor, "", BaseMin, AlturaMin, userColor, cColor, MatWidht, MatHeight, MatRot, MatGlossness, MatReflection, MatTransparency, MatUseBump, QuaroViaBump, "0", "0", Dwg, Custom, CodBar, "0", aa, bb, cc, dd, ee, ff, gg, hh, ii, jj, kk, ll, mm, nn, oo, pp, qq, rr, ss, tt, uu, vv, ww, xx, yy, zz, "0", mat1, mat2, mat3}
             Dim parametros As New List(Of String)
             For i As Integer = 0 To valores.Length - 1
                 parametros.Add("@p" & i)
@@ -466,9 +467,9 @@ statuslabel2:
                     cmd_insert1.Parameters.AddWithValue("@Descricao", If(Descricao, ""))
                     cmd_insert1.Parameters.AddWithValue("@Marca", If(Marca, ""))
                     cmd_insert1.Parameters.AddWithValue("@Tipo", If(Categoria, ""))
-                    cmd_insert1.Parameters.AddWithValue("@Preco", CStr(Valor))
-                    cmd_insert1.Parameters.AddWithValue("@Desp", CStr(Desp))
-                    cmd_insert1.Parameters.AddWithValue("@Markup", CStr(Markup))
+                    cmd_insert1.Parameters.AddWithValue("@Preco", Replace(Valor, ",", "."))
+                    cmd_insert1.Parameters.AddWithValue("@Desp", Replace(Desp, ",", "."))
+                    cmd_insert1.Parameters.AddWithValue("@Markup", Replace(Markup, ",", "."))
                     cmd_insert1.Parameters.AddWithValue("@ModCalc", CStr(ModCalc))
                     cmd_insert1.Parameters.AddWithValue("@Base", CStr(Base))
                     cmd_insert1.Parameters.AddWithValue("@Altura", CStr(Altura))

@@ -893,12 +893,12 @@ Namespace Relatorios
                             If Peca.TipoPorta <> 0 And Peca.VPorta > 0 Then
                             Else
                                 ' Cutting is charged only when cobrarscorte is 1. The cuts come
-                                ' from the optimiser piece with the same Numero; with no such
+                                ' from the optimiser piece with the same Id; with no such
                                 ' piece, or an empty Cortes, nothing is charged.
                                 If Globals.cobrarscorte = 1 Then
                                     Dim QtdCortes As Single = 0
                                     Dim MetrosCorte As Single = 0
-                                    Dim Pedaco = Globals.Opt.ListaPedacos.Find(Function(p) p.Numero = Peca.Numero)
+                                    Dim Pedaco = Globals.Opt.ListaPedacos.Find(Function(p) p.Id = CStr(Peca.Id))
                                     If Not IsNothing(Pedaco) Then
                                         If Pedaco.Cortes IsNot Nothing And Pedaco.Cortes IsNot String.Empty Then
                                             ' Cortes holds cut numbers separated by ";". Entries

@@ -338,10 +338,13 @@ Partial Public Class Carregando
     sw1.Close()
 
     nUsuario = ObterVar("mUser")
+    Usuario = nUsuario
     frmOrc.LbVendedor.Text = nUsuario
     frmRel.LbVendedor.Text = nUsuario
 
     nData = Date.Now.ToString("dd/MM/yyyy HH:mm")
+    ' A drawing with no order number of its own gets the next free one.
+    If Trim(arqped) = "" Then arqped = GerarCodigo()
     ' The connection is closed before the modal screen opens, so it is not held open for the whole
     ' session.
     conexão.Close()

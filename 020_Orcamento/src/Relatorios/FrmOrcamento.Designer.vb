@@ -128,6 +128,8 @@ Partial Class FrmOrcamento
         Me.ToolBtnImprimir = New System.Windows.Forms.ToolStripButton()
         Me.ToolBtnCliente = New System.Windows.Forms.ToolStripButton()
         Me.ToolBtnSair = New System.Windows.Forms.ToolStripButton()
+        Me.ToolBtnGerar = New System.Windows.Forms.ToolStripButton()
+        Me.ToolBtnDuplicar = New System.Windows.Forms.ToolStripButton()
         CType(Me.DtvOrca, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.GrFaturamento.SuspendLayout()
         Me.GroupBox3.SuspendLayout()
@@ -1216,7 +1218,7 @@ Partial Class FrmOrcamento
         'ToolStrip1
         '
         Me.ToolStrip1.ImageScalingSize = New System.Drawing.Size(30, 30)
-        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolBtnImprimir, Me.ToolBtnCliente, Me.ToolBtnSair})
+        Me.ToolStrip1.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolBtnImprimir, Me.ToolBtnCliente, Me.ToolBtnGerar, Me.ToolBtnDuplicar, Me.ToolBtnSair})
         Me.ToolStrip1.Location = New System.Drawing.Point(0, 0)
         Me.ToolStrip1.Name = "ToolStrip1"
         Me.ToolStrip1.Size = New System.Drawing.Size(902, 38)
@@ -1252,6 +1254,20 @@ Partial Class FrmOrcamento
         Me.ToolBtnSair.Name = "ToolBtnSair"
         Me.ToolBtnSair.Size = New System.Drawing.Size(35, 35)
         Me.ToolBtnSair.Text = "Sair"
+        '
+        'ToolBtnGerar
+        '
+        Me.ToolBtnGerar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolBtnGerar.Name = "ToolBtnGerar"
+        Me.ToolBtnGerar.Text = "Salvar"
+        Me.ToolBtnGerar.ToolTipText = "Salvar Pedido"
+        '
+        'ToolBtnDuplicar
+        '
+        Me.ToolBtnDuplicar.DisplayStyle = System.Windows.Forms.ToolStripItemDisplayStyle.Text
+        Me.ToolBtnDuplicar.Name = "ToolBtnDuplicar"
+        Me.ToolBtnDuplicar.Text = "Duplicar"
+        Me.ToolBtnDuplicar.ToolTipText = "Copiar para um novo orçamento"
         '
         'FrmOrcamento
         '
@@ -1369,6 +1385,8 @@ Partial Class FrmOrcamento
     Friend WithEvents ToolBtnImprimir As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolBtnCliente As System.Windows.Forms.ToolStripButton
     Friend WithEvents ToolBtnSair As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolBtnGerar As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolBtnDuplicar As System.Windows.Forms.ToolStripButton
     Friend WithEvents Label12 As System.Windows.Forms.Label
     Friend WithEvents Label11 As System.Windows.Forms.Label
     Friend WithEvents Label13 As System.Windows.Forms.Label

@@ -96,7 +96,7 @@ Public Class FrmOrcamento
             ' imagem is not reset for each module, so a module whose image file is missing shows
             ' the image of the last module that had one, or the resource image if none did yet.
             If File.Exists(ListaModulos(rows).Imagem) = True Then
-                imagem = Image.FromFile(ListaModulos(rows).Imagem)
+                imagem = Image.FromFile(Replace(ListaModulos(rows).Imagem, "\", "/"))
             End If
 
             Dim descricao As String = ListaModulos(rows).Descricao
@@ -756,7 +756,7 @@ Public Class FrmOrcamento
     End Function
 
 
-    Private Sub btnGerar_Click(sender As Object, e As EventArgs)
+    Private Sub btnGerar_Click(sender As Object, e As EventArgs) Handles ToolBtnGerar.Click
 
         ' VB treats Nothing and "" as equal here, so both checks catch an empty code.
         If TxtPedido.Text = Nothing Or TxtPedido.Text = "" Then
@@ -780,7 +780,7 @@ Public Class FrmOrcamento
         FormP.LbPedido.Text = TxtPedido.Text
         FormP.LbVendedor.Text = LbVendedor.Text
         FormP.LbData.Text = LbData.Text
-        FormP.LbCodCliente.Text = LbCodClient.Text
+        FormP.LbCodCliente.Text = LbCodCliente.Text
         FormP.LbNomeCliente.Text = LbNomeCliente.Text
 
         FormP.LbFrete.Text = LbFrete.Text
@@ -835,7 +835,7 @@ Public Class FrmOrcamento
                     cmd.Parameters.AddWithValue("@Pedido", TxtPedido.Text)
                     cmd.Parameters.AddWithValue("@Vendedor", LbVendedor.Text)
                     cmd.Parameters.AddWithValue("@Data", LbData.Text)
-                    cmd.Parameters.AddWithValue("@Cliente", LbCodClient.Text)
+                    cmd.Parameters.AddWithValue("@Cliente", LbCodCliente.Text)
                     cmd.Parameters.AddWithValue("@NomeCliente", LbNomeCliente.Text)
                     cmd.Parameters.AddWithValue("@Frete", LbFrete.Text.Replace(",", "."))
                     cmd.Parameters.AddWithValue("@DescPercent", TxtDesconto.Text.Replace(",", "."))
@@ -849,6 +849,8 @@ Public Class FrmOrcamento
                     cmd.Parameters.AddWithValue("@Nfe", txtNfe.Text)
                     Dim rowsAffected As Integer = cmd.ExecuteNonQuery()
                     conexão.Close()
+                    ' The drawing keeps its order number, so saving it again updates this row.
+                    CriarInfo("pedido", TxtPedido.Text)
                     MsgBox("Pedido salvo com sucesso!", MsgBoxStyle.Information)
 
 
@@ -1112,7 +1114,7 @@ Public Class FrmOrcamento
 
     End Sub
 
-    Private Sub btnDuplicar_Click(sender As Object, e As EventArgs)
+    Private Sub btnDuplicar_Click(sender As Object, e As EventArgs) Handles ToolBtnDuplicar.Click
         Dim reposta As DialogResult = MsgBox("Deseja copiar este formulário para um novo orçamento?", MsgBoxStyle.YesNo)
         If reposta = DialogResult.Yes Then
             ' Only the code changes; nothing is saved until the order is saved.
@@ -1132,8 +1134,8 @@ Public Class FrmOrcamento
 
     Private Sub OpenFileDialog1_FileOk(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles OpenFileDialog1.FileOk
         imgloc = OpenFileDialog1.FileName
-        DtvOrca(0, DtvOrca.CurrentRow.Index).Value = Image.FromFile(imgloc)
-        DtvOrca(8, DtvOrca.CurrentRow.Index).Value = imgloc
+        DtvOrca(0, DtvOrca.CurrentRow.Index).Value = Image.FromFile(Replace(imgloc, "\", "/"))
+        DtvOrca(6, DtvOrca.CurrentRow.Index).Value = imgloc
     End Sub
 
     Private Sub DtvOrca_CellMouseMove(sender As Object, e As DataGridViewCellMouseEventArgs) Handles DtvOrca.CellMouseMove

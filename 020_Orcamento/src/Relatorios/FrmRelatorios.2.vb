@@ -152,7 +152,7 @@ Partial Public Class FrmRelatorios
         Dim Count As Integer = 0
 
         Dim index As Integer = Globals.ListaFitas.FindIndex(Function(item)
-                                                                Return item.Cod = cod
+                                                                Return item.Codigo = cod
                                                             End Function)
         ' An unknown code also returns 0, so it gets the same colour as the first tape in the
         ' list.

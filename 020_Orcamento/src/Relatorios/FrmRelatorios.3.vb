@@ -166,7 +166,7 @@ Partial Public Class FrmRelatorios
 
 
                     RectPro = New Rectangle(Xs + 600, yPos, 95, 25)
-                    e.Graphics.DrawString("R$ " & DtvResumo.Item(3, LinhaAtual).Value, FonteNormalPequena, Brushes.Black, RectPro, stformat)
+                    e.Graphics.DrawString("R$ " & DtvServicos.Item(3, LinhaAtual).Value, FonteNormalPequena, Brushes.Black, RectPro, stformat)
                     e.Graphics.DrawLine(fora, (New Point(RectPro.X - 2, RectPro.Y)), (New Point(RectPro.X - 2, RectPro.Y + RectPro.Height)))
 
                     RectPro = New Rectangle(Xs + 700, yPos, 150, 25)

@@ -307,13 +307,13 @@ Partial Public Class FrmRelatorios
     End Sub
 
     ''' <summary>
-    ''' Counts the ListaPecas entries whose codmod equals codigo. List.FindAll returns an empty
+    ''' Counts the ListaPecas entries whose CodModulo equals codigo. List.FindAll returns an empty
     ''' list, never Nothing, when nothing matches, so the result is 0 in that case.
     ''' </summary>
     Private Function GetCountModulo(ByVal codigo As String) As Integer
 
         Dim counter = 0
-        Dim resultList = ListaPecas.FindAll(Function(y) y.codmod = codigo)
+        Dim resultList = ListaPecas.FindAll(Function(y) y.CodModulo = codigo)
         If Not IsNothing(resultList) Then
             counter = resultList.Count
         End If
@@ -328,7 +328,7 @@ Partial Public Class FrmRelatorios
 
         Dim counter As Single = 0
         Dim Sum As Single = 0
-        Dim resultList = ListaPecas.FindAll(Function(y) y.codmod = codigo)
+        Dim resultList = ListaPecas.FindAll(Function(y) y.CodModulo = codigo)
         If Not IsNothing(resultList) Then
             For i = 0 To resultList.Count - 1
                 Sum = Sum + resultList(i).Valor
@@ -396,7 +396,7 @@ Partial Public Class FrmRelatorios
         PreencherListaPecasTemp = Nothing
         Dim resultado As Integer = 0
         ListaPecasTemp = New List(Of Componentes)
-        Dim tempLista As List(Of Componentes) = ListaModulos.Find(Function(y) y.codigointerno = codigo).ListaComponentes
+        Dim tempLista As List(Of Componentes) = ListaModulos.Find(Function(y) y.Codigo = codigo).ListaComponentes
 
         If Not IsNothing(tempLista) Then
             For i = 0 To tempLista.Count - 1

@@ -9,9 +9,9 @@ Partial Public Class FrmRelatorios
 
     ''' <summary>
     ''' Either opens the parts listing or writes the current tab's grid to
-    ''' listasprojetos\&lt;project&gt;-&lt;report&gt;.csv and opens it. An existing file of that
-    ''' name is overwritten. A missing folder or a file locked by another program ends in the error
-    ''' message.
+    ''' listasprojetos\&lt;project&gt;-&lt;report&gt;.csv (the folder is made when missing) and opens
+    ''' it. An existing file of that name is overwritten. A file locked by another program ends in
+    ''' the error message.
     ''' </summary>
     Private Sub ToolBtnExportar_Click(sender As Object, e As EventArgs) Handles ToolBtnExportar.Click
         Dim frmT As New FrmTipoExport
@@ -26,6 +26,7 @@ Partial Public Class FrmRelatorios
                 Listagem.tipo = 1
                 Listagem.ShowDialog()
             Else
+                Directory.CreateDirectory(My.Application.Info.DirectoryPath + "\listasprojetos\")
                 Select Case tab
                     Case 0
                         If DtvResumo.Rows.Count > 0 Then
@@ -170,6 +171,7 @@ Partial Public Class FrmRelatorios
         ' Totalfrete and TotalDescontoProjeto are set here, before CalcularValorFinal runs.
         PreencherFrete(arqfrete)
         CalcularValorFinal()
+        PreencherCustos()
     End Sub
     ''' <summary>
     ''' Takes "distance;number of trips;discount %". A blank, whitespace or Nothing value falls back

@@ -264,11 +264,11 @@ Proximo:
         Return nome
     End Function
     ''' <summary>
-    ''' Returns column 2 of the last row whose first column equals nome, converted to Integer, or 0
-    ''' when none match.
+    ''' Returns column 2 (the user type, e.g. "Padrao") of the last row whose first column equals
+    ''' nome, or "" when none match.
     ''' </summary>
-    Function VerificaUser(nome As String) As Integer
-        Dim Result As Integer = 0
+    Function VerificaUser(nome As String) As String
+        Dim Result As String = ""
         For Each dRow As DataRow In UsuariosDS.Tables("Usuarios").Rows
             If dRow(0).ToString() = nome Then
                 Result = Trim(dRow(2).ToString())

@@ -103,7 +103,7 @@ Partial Module Globals
     Public pospux As Integer
     Public qtdtravess As Integer
     Public outros As Integer
-    Public bName As String
+    Public bName As String = ""
     Public idHand As String
     Public idlayer As String
     Public PecaOriginal() As String

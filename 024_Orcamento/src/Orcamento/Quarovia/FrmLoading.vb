@@ -140,6 +140,8 @@ Public Class FrmLoading
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         Timer1.Enabled = False
+        ' mo -1: only the progress window of a caller that does its own work (007's FrmAplicar).
+        If mo < 0 Then Exit Sub
         Atualizando(mo)
         ' The form closes after the update whether it finished or was cancelled with Esc.
         Me.Close()

@@ -489,5 +489,12 @@ Public Class Materiais
             zz = _zz
         End Get
     End Property
+    ' Quote totals and related materials, read and written by Orcamento.Relatorios (020).
+    Public Property Codigo2 As String
+    Public Property QtdUtilizada As Single
+    Public Property QtdUtilizadaM2 As Single
+    Public Property QtdPercent As Single
+    Public Property ValorUtilizado As Single
+    Public Property Relacoes As New List(Of MateriaisRelacoes)
 End Class
 End Namespace

@@ -119,6 +119,14 @@ Public Class Modulos
         End Set
     End Property
 
+    ' Price and quote data of the module, read and written by Orcamento.Relatorios (020).
+    Public Property Imagem As String
+    Public Property Quantidade As Integer
+    Public Property Valor As Single
+    Public Property ValorTotal As Single
+    Public Property ListaComponentes As New List(Of Componentes)
+    Public Property ListaDetalhes As New List(Of Detalhes)
+
 End Class
 
 End Namespace

@@ -408,6 +408,14 @@ Public Class Pecas
         End Set
     End Property
 
+    ' Read and written by Orcamento.Relatorios (020).
+    Public Property Id As Integer
+    Public Property Modulo As String = String.Empty
+    Public Property Ch2 As String = String.Empty
+    Public Property CPorta As String = String.Empty
+    Public Property VPorta As Single
+    Public Property Imagem As String = String.Empty
+
 End Class
 
 End Namespace

@@ -100,6 +100,12 @@ Public Class Usinagem
         End Set
     End Property
 
+    ' The piece's data, read and written by Orcamento.Relatorios (020).
+    Public Property IdPeca As Integer
+    Public Property Base As Single
+    Public Property Altura As Single
+    Public Property Contato As Integer
+
 End Class
 
 End Namespace
