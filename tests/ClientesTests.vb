@@ -13,21 +13,31 @@ Public Class ClientesTests
     Private doc As Document
     Private lista As FrmListaClientes
 
-    ''' <summary>Runs the steps in order, one per tick, each on the modal form that is then on top.</summary>
+    ''' <summary>
+    ''' Runs the steps in order, each on the modal form then on top once it has stayed there a tick.
+    ''' A step is posted, not run in the tick, so the dialogs it opens get ticks of their own.
+    ''' </summary>
     Private Class Roteiro
         Private ReadOnly passos As New Queue(Of Action(Of Form))
-        Private WithEvents tm As New Timer With {.Interval = 150}
+        Private visto As Form
+        Private ocupado As Boolean
+        Private WithEvents tm As New Timer With {.Interval = 350}
         Public Sub New(ParamArray p() As Action(Of Form))
             For Each x In p : passos.Enqueue(x) : Next
             tm.Start()
         End Sub
         Private Sub tm_Tick(sender As Object, e As EventArgs) Handles tm.Tick
             Dim topo As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
-            If topo Is Nothing OrElse passos.Count = 0 Then Return
-            If passos.Count = 1 Then tm.Stop()
-            IO.File.AppendAllText("/tmp/t015/trace.txt", "STEP " & topo.GetType.Name & " " & passos.Count & vbLf)
-            passos.Dequeue()(topo)
-            IO.File.AppendAllText("/tmp/t015/trace.txt", "done" & vbLf)
+            If ocupado OrElse topo Is Nothing OrElse passos.Count = 0 Then Return
+            If topo IsNot visto Then visto = topo : Return
+            visto = Nothing
+            Dim passo = passos.Dequeue()
+            If passos.Count = 0 Then tm.Stop()
+            ocupado = True
+            topo.BeginInvoke(New Action(Sub()
+                                            ocupado = False
+                                            passo(topo)
+                                        End Sub))
         End Sub
     End Class
 

@@ -78,6 +78,7 @@ Public Class CorteTests
         host.Show()
         host.Controls.Add(opt)
         avisos = New Respostas()
+        avisos.Parar()
         avisos.AoVer = Sub(f As Form) TestContext.Progress.WriteLine("dialog " & f.Text & ": " & String.Join(" ", f.Controls.Cast(Of Control).Select(Function(c) c.Text)))
         opt.Processar(conn, False, False)
         avisos.Parar()

@@ -20,6 +20,7 @@ Public Class RelatoriosTests
         Public ReadOnly Acoes As New Dictionary(Of String, Action(Of Form))
         Public ReadOnly Respostas As New Queue(Of DialogResult)
         Public ReadOnly Mensagens As New List(Of String)
+        Public ReadOnly Vistos As New List(Of String)
         Private WithEvents tm As New Timer With {.Interval = 100}
         Private ReadOnly inicio As Date = Now
         Public Sub New()
@@ -33,12 +34,11 @@ Public Class RelatoriosTests
                     Dim texto = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
                     If texto IsNot Nothing Then
                         Mensagens.Add(CStr(texto.GetValue(f)))
-                        Console.WriteLine("[msgbox] " & CStr(texto.GetValue(f)))
                         f.DialogResult = If(Respostas.Count > 0, Respostas.Dequeue(), DialogResult.OK)
                     ElseIf Acoes.TryGetValue(f.GetType.Name, acao) Then
                         f.BeginInvoke(acao, f)
                     Else
-                        Console.WriteLine("[form] " & f.GetType.Name)
+                        Vistos.Add(f.GetType.Name)
                         f.DialogResult = DialogResult.Cancel
                     End If
                     Exit For
@@ -46,7 +46,7 @@ Public Class RelatoriosTests
             Next
             If (Now - inicio).TotalSeconds > 60 Then
                 For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Reverse.ToList
-                    f.Close()
+                    If f.Modal Then f.DialogResult = DialogResult.Cancel Else f.Close()
                 Next
             End If
         End Sub
@@ -55,13 +55,15 @@ Public Class RelatoriosTests
         End Sub
     End Class
 
-    ''' <summary>An action on a screen that then closes it.</summary>
-    Private Shared Function Fechando(acao As Action(Of Form)) As Action(Of Form)
+    Private falha As Exception
+
+    ''' <summary>An action on a screen that then closes it; a failure is raised again by Rodar.</summary>
+    Private Function Fechando(acao As Action(Of Form)) As Action(Of Form)
         Return Sub(f)
                    Try
                        acao(f)
                    Catch ex As Exception
-                       Console.WriteLine(ex.ToString)
+                       If falha Is Nothing Then falha = ex
                    Finally
                        f.Close()
                    End Try
@@ -89,9 +91,68 @@ Public Class RelatoriosTests
     Private Sub Rodar(modo As Integer, dlg As Dialogos)
         Dim form As New Carregando(doc, conexao)
         form.Modo = modo
+        falha = Nothing
         form.ShowDialog()
         dlg.Parar()
+        If falha IsNot Nothing Then Throw New Exception(falha.Message, falha)
     End Sub
+
+    Private Shared Sub Clicar(barra As ToolStrip, botao As String)
+        CType(barra.Items(botao), ToolStripButton).PerformClick()
+    End Sub
+
+    ''' <summary>The controls of f and of all its children.</summary>
+    Private Shared Function Todos(f As Control) As List(Of Control)
+        Dim lista As New List(Of Control)
+        For Each c As Control In f.Controls
+            lista.Add(c)
+            lista.AddRange(Todos(c))
+        Next
+        Return lista
+    End Function
+
+    ''' <summary>Draws page 1 of the preview's document on a bitmap, as the printer would, and
+    ''' returns how many of its sampled pixels are not white.</summary>
+    Private Shared Function Pagina(f As Form) As Integer
+        Dim pd = Ctl(Of PrintPreviewControl)(f, "PrintPreviewControl1").Document
+        Using bmp As New Bitmap(850, 1100), g = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            Dim args As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+            GetType(Printing.PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pd, {args})
+            Dim n = 0
+            For x = 0 To 849 Step 3
+                For y = 0 To 1099 Step 3
+                    If bmp.GetPixel(x, y).ToArgb <> Color.White.ToArgb Then n += 1
+                Next
+            Next
+            Return n
+        End Using
+    End Function
+
+    ''' <summary>The value a quote screen stored in the drawing under tipo (an INFO text with DADOS).</summary>
+    Private Function Info(tipo As String) As String
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            For Each id As ObjectId In CType(tr.GetObject(doc.Database.CurrentSpaceId, OpenMode.ForRead), BlockTableRecord)
+                Dim t = TryCast(tr.GetObject(id, OpenMode.ForRead), DBText)
+                If t IsNot Nothing AndAlso t.TextString = tipo AndAlso t.XData IsNot Nothing Then
+                    Return t.XData.AsArray().Last().Value.ToString
+                End If
+            Next
+        End Using
+        Return Nothing
+    End Function
+
+    Private Function Ler(sql As String) As Object()
+        Dim dr = New SqlCommand(sql, conexao).ExecuteReader()
+        Try
+            If Not dr.Read() Then Return Nothing
+            Dim v(dr.FieldCount - 1) As Object
+            dr.GetValues(v)
+            Return v
+        Finally
+            dr.Close()
+        End Try
+    End Function
 
     <OneTimeSetUp>
     Public Sub Banco()
@@ -111,6 +172,9 @@ Public Class RelatoriosTests
         Exec("UPDATE Materiais SET A=48,B=9.5,C=3,D=37,E=32,G=3,H=35,I=5,J=10,K=12,L=10 WHERE Codigo='DOB1'")
         Exec("INSERT INTO OutrosEscolhidosTabelas VALUES ('domus','DOB1','INF','Dobradiça reta','ptabrir','','',5,2,10,'NENHUM',100,100,0,0,3.5,1.2)")
         Exec("INSERT INTO Portas (Codigo,Descricao,Tipo,Valor,img) VALUES ('npA1','Porta lisa','0',0,'')")
+        Exec("INSERT INTO ClientesN (Codigo,NomeEmpresa,NomeFantasia,CNPJ,Tipo) VALUES ('7','Maria Silva','Maria','123.456.789-00','F')")
+        Exec("INSERT INTO Clientes_contatos VALUES ('7','Maria','Dona','1199-0000','','maria@exemplo.com')")
+        Exec("INSERT INTO Clientes_enderecos VALUES ('7','Principal','Rua das Flores','10','casa','Centro','Campinas','SP','13000-000')")
         For Each p In {({"multiplicador", "2"}), ({"comissao", "5"}), ({"imposto", "10"}), ({"desconto", "10"}), ({"frete", "2"})}
             Exec("UPDATE Parametros SET Valor=@p1 WHERE Codigo=@p0", p)
         Next
@@ -138,47 +202,124 @@ Public Class RelatoriosTests
         For Each nome In {"listapecas.txt", "listaoutros.txt", "acessorios.txt", "projetoatual.txt", "clienteatual.txt"}
             File.Delete(Path.Combine(pasta, nome))
         Next
+        For Each nome In {"listasprojetos", "usinagem"}
+            If Directory.Exists(Path.Combine(pasta, nome)) Then Directory.Delete(Path.Combine(pasta, nome), True)
+        Next
     End Sub
 
+    ''' <summary>NORC: the quote lists the two modules priced by hand (sheets of 2.75 x 1.83 at 300,
+    ''' tape at 1.20/m, handle 12, two hinges at 5, multiplier 2; e.g. a side of 550 x 719 is 0.07858
+    ''' sheet = 23.574, plus 0.55 m of tape), takes a client, its contact and address, a 5 % discount
+    ''' and 10 km of freight, writes them into the drawing, prints and saves the order.</summary>
     <Test>
-    Public Sub RelmExplora()
+    Public Sub NorcOrcaEGravaOPedido()
         Dim dlg As New Dialogos
-        dlg.Acoes("FrmPrint") = Fechando(Sub(f)
-                                             Dim ppc = Ctl(Of PrintPreviewControl)(f, "PrintPreviewControl1")
-                                             For Each fi In GetType(PrintPreviewControl).GetFields(Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                                                 Console.WriteLine("   ppc." & fi.Name & " = " & If(fi.GetValue(ppc), "").ToString)
-                                             Next
-                                         End Sub)
-        dlg.Acoes("FrmTipoExport") = Sub(f) Ctl(Of Button)(f, "btnRelatorio").PerformClick()
-        dlg.Acoes("FrmRelatorios") = Fechando(Sub(f)
-                                                  For Each n In {"DtvResumo", "DtvServicos", "DtvMod", "DtvModulos", "DtvListaPecas", "DtvCustos"}
-                                                      Console.WriteLine(n & ":" & vbLf & "   " & String.Join(vbLf & "   ", Linhas(Ctl(Of DataGridView)(f, n))))
-                                                  Next
-                                                  For Each n In {"lbValorResumo", "lbValorServicos", "lbValorCApp", "lbDescontoMax", "LbDescontoProjeto", "lbLiquido", "LbFrete", "lbTributos", "lbGanhoPercent", "lbGanhoReal", "lbTotal", "lbValorTotalCustos"}
-                                                      Console.WriteLine(n & " = " & Ctl(Of Label)(f, n).Text)
-                                                  Next
-                                                  CType(Ctl(Of ToolStrip)(f, "ToolStrip1").Items("ToolBtnImprimir"), ToolStripButton).PerformClick()
-                                                  CType(Ctl(Of ToolStrip)(f, "ToolStrip1").Items("ToolBtnExportar"), ToolStripButton).PerformClick()
-                                              End Sub)
-        Rodar(1, dlg)
+        Dim impresso As Integer
+        dlg.Acoes("FrmAddCliente") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
+        dlg.Acoes("FrmContatos") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
+        dlg.Acoes("FrmEnderecos") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
+        dlg.Acoes("FrmPrint") = Fechando(Sub(f) impresso = Pagina(f))
+        dlg.Acoes("FrmAddPedido") = Sub(f) Ctl(Of Button)(f, "btnOkm").PerformClick()
+        dlg.Acoes("FrmOrcamento") = Fechando(
+            Sub(f)
+                Dim orca = Ctl(Of DataGridView)(f, "DtvOrca")
+                Assert.That(Linhas(orca).Select(Function(l) l.Split("|"c)(0) & " " & l.Split("|"c)(2) & " " & l.Split("|"c)(3)),
+                            [Is].EqualTo({"balcao 1 236,72", "aereo 1 85,16"}))
+                Assert.That(orca.Item(2, 0).Value, Does.Contain("- 1 Porta(s) em MDF Branco 18").And.Contain("- Puxador ponto").And.Contain("- Dobradiça reta"))
+                Assert.That(Ctl(Of Control)(f, "LbTotal").Text, [Is].EqualTo("321,88"))
+                Ctl(Of Button)(f, "btnCliente").PerformClick()
+                Ctl(Of Button)(f, "btnEditEnd").PerformClick()
+                Assert.That({Ctl(Of Control)(f, "LbNomeCliente").Text, Ctl(Of Control)(f, "LbTel").Text, Ctl(Of Control)(f, "LbEndereco").Text},
+                            [Is].EqualTo({"Maria Silva", "1199-0000", "Rua das Flores | casa"}))
+                Ctl(Of Button)(f, "BtnEditObs").PerformClick()
+                Ctl(Of TextBox)(f, "TxtObs").Text = "Entrega em 30 dias"
+                Ctl(Of Control)(f, "TxtDesconto").Text = "5"
+                Ctl(Of Control)(f, "txtDistancia").Text = "10"
+                ' 321,88 - 5 % (16,09) + 2,00/km x 10 km.
+                Assert.That({Ctl(Of Control)(f, "LbDesconto").Text, Ctl(Of Control)(f, "LbValor").Text}, [Is].EqualTo({"16,09", "325,79"}))
+                Ctl(Of Button)(f, "BtnSalvarObs").PerformClick()
+                Clicar(Ctl(Of ToolStrip)(f, "ToolStrip1"), "ToolBtnImprimir")
+                dlg.Respostas.Enqueue(DialogResult.Yes)
+                Clicar(Ctl(Of ToolStrip)(f, "ToolStrip1"), "ToolBtnGerar")
+            End Sub)
+        Rodar(0, dlg)
+        Assert.That(impresso, [Is].GreaterThan(100))
+        Assert.That(dlg.Mensagens, Has.Some.EqualTo("Pedido salvo com sucesso!"))
+        Dim pedido = Ler("SELECT Pedido, Vendedor, Cliente, NomeCliente, Valor, Status FROM Pedidos WHERE NomeCliente='Maria Silva'")
+        Assert.That(pedido.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"PD1", "joana", "7", "Maria Silva", "325.79", "Proposta"}))
+        Assert.That({Info("pedido"), Info("cliente"), Info("frete"), Info("obs")}, [Is].EqualTo({"PD1", "7;Maria Silva;", "10;1;5", "Entrega em 30 dias"}))
     End Sub
 
+    ''' <summary>RELM: the five report tabs filled from the pricing (materials 160,94 at cost; sale
+    ''' 321,87; commission 5 % and tax 10 % of it), a tab printed, two tabs exported to CSV, and the
+    ''' parts listing and the quote opened from the toolbar.</summary>
     <Test>
-    Public Sub UsiExplora()
+    Public Sub RelmMostraImprimeEExportaOsRelatorios()
+        Dim dlg As New Dialogos
+        Dim impresso As Integer
+        dlg.Acoes("FrmTipoExport") = Sub(f) Ctl(Of Button)(f, "btnRelatorio").PerformClick()
+        dlg.Acoes("FrmPrint") = Fechando(Sub(f) impresso = Pagina(f))
+        dlg.Acoes("FrmOrcamento") = Fechando(Sub(f) Assert.That(Ctl(Of Control)(f, "LbTotal").Text, [Is].EqualTo("321,88")))
+        dlg.Acoes("FrmRelatorios") = Fechando(
+            Sub(f)
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvResumo")), [Is].EqualTo({"MDF18|MDF Branco 18|0,441|300,00|132,26|0|0,441",
+                            "FITA1|Fita branca 22|5,560|1,20|6,67|3|5,560", "PUX1|Puxador ponto|1,000|12,00|12,00|9|1,000", "DOB1|Dobradiça reta|2,000|5,00|10,00|16|2,000"}))
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvMod")), [Is].EqualTo({"balcao|Balcao|domus|236,72|", "aereo|Aereo|domus|85,16|"}))
+                Assert.That(Ctl(Of DataGridView)(f, "DtvListaPecas").Rows.Count, [Is].EqualTo(7))
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvCustos")), Has.Member("3|COM|Comissão|5 %|16,09").And.Member("5|IMP|Impostos|10 %|32,19"))
+                Assert.That({"lbValorResumo", "lbValorServicos", "lbValorCApp", "lbTributos", "lbGanhoReal", "lbValorTotalCustos"}.Select(Function(n) Ctl(Of Label)(f, n).Text),
+                            [Is].EqualTo({"R$ 160,94", "R$ 0,00", "R$ 321,87", "R$ 209,22", "R$ 112,65", "R$ 209,22"}))
+                Dim barra = Ctl(Of ToolStrip)(f, "ToolStrip1")
+                Clicar(barra, "ToolBtnImprimir")
+                Clicar(barra, "ToolBtnExportar")
+                Ctl(Of TabControl)(f, "TabControl1").SelectedIndex = 2
+                Clicar(barra, "ToolBtnExportar")
+                dlg.Acoes("FrmTipoExport") = Sub(t) Ctl(Of Button)(t, "btnPecas").PerformClick()
+                Clicar(barra, "ToolBtnExportar")
+                Clicar(barra, "ToolBtnOrcamento")
+            End Sub)
+        Rodar(1, dlg)
+        Assert.That(impresso, [Is].GreaterThan(100))
+        Dim pastaCsv = Path.Combine(pasta, "listasprojetos")
+        Assert.That(File.ReadAllLines(Path.Combine(pastaCsv, "relatorios.dwg-Custo de Materiais.csv"))(0), [Is].EqualTo("MDF18;MDF Branco 18;0,441;300,00;132,26"))
+        Assert.That(File.ReadAllLines(Path.Combine(pastaCsv, "relatorios.dwg-Detalhamento dos Módulos.csv")), Has.Member("balcao;DOB1;Dobradiça reta;2;(Unidades);10"))
+        Assert.That(dlg.Vistos, Has.Member("TelaListagem"))
+    End Sub
+
+    ''' <summary>USI: with machining charged, the door's two hinges are drilled into the door (cup and
+    ''' screws) and into the left side (mounting plate); the screen steps through both pieces,
+    ''' prints the drilling plans and exports the .dcc file.</summary>
+    <Test>
+    Public Sub UsiMostraImprimeEExportaAsUsinagens()
         Exec("UPDATE Parametros SET Valor='1' WHERE Codigo='cobrarsusinagem'")
         Dim dlg As New Dialogos
-        dlg.Acoes("FrmUsinagens") = Fechando(Sub(f)
-                                                 Dim cb = CType(Ctl(Of ToolStrip)(f, "ToolStrip3").Items("CbModulos"), ToolStripComboBox)
-                                                 Console.WriteLine("modulos: " & String.Join(",", cb.Items.Cast(Of Object)))
-                                                 For Each n In {"DtvUsinagens"}
-                                                     Console.WriteLine(n & ":" & vbLf & "   " & String.Join(vbLf & "   ", Linhas(Ctl(Of DataGridView)(f, n))))
-                                                 Next
-                                             End Sub)
-        Rodar(2, dlg)
-        Exec("UPDATE Parametros SET Valor='0' WHERE Codigo='cobrarsusinagem'")
-        For Each a In Directory.GetFiles(Path.Combine(pasta, "usinagem"))
-            Console.WriteLine(a & ": " & String.Join(" ", File.ReadAllLines(a)))
-        Next
+        Dim impresso As Integer
+        Dim dcc = Path.Combine(dados, "relatorios.dcc")
+        dlg.Acoes("FrmPrint") = Fechando(Sub(f) impresso = Pagina(f))
+        dlg.Acoes("DialogForm") = Sub(f)
+                                      Todos(f).OfType(Of ComboBox).First(Function(c) c.Text.EndsWith(".dcc")).Text = dcc
+                                      Todos(f).OfType(Of Button).First(Function(b) b.Text = "Save").PerformClick()
+                                  End Sub
+        dlg.Acoes("FrmUsinagens") = Fechando(
+            Sub(f)
+                Dim barra = Ctl(Of ToolStrip)(f, "ToolStrip3")
+                Assert.That(CType(barra.Items("CbModulos"), ToolStripComboBox).Items.Cast(Of Object), [Is].EqualTo({"balcao"}))
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvUsinagens")), [Is].EqualTo({"Furo|0|X=37  Y=116  Diam=5  Prof=10", "Furo|0|X=37  Y=84  Diam=5  Prof=10",
+                                                                                          "Furo|0|X=37  Y=634  Diam=5  Prof=10", "Furo|0|X=37  Y=602  Diam=5  Prof=10"}))
+                Clicar(barra, "btnProxima")
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvUsinagens")), Has.Member("Furo|1|X=577,5  Y=100  Diam=35  Prof=12").And.Member("Furo|1|X=568  Y=642  Diam=3  Prof=10"))
+                dlg.Respostas.Enqueue(DialogResult.Yes)
+                Clicar(barra, "btnPrintPlanos")
+                Clicar(barra, "btnExport")
+            End Sub)
+        Try
+            Rodar(2, dlg)
+        Finally
+            Exec("UPDATE Parametros SET Valor='0' WHERE Codigo='cobrarsusinagem'")
+        End Try
+        Assert.That(impresso, [Is].GreaterThan(100))
+        Assert.That(File.ReadAllText(Path.Combine(pasta, "usinagem", "balcao-Porta-3.txt")), Does.StartWith("PEÇA" & vbLf & "598" & vbLf & "718"))
+        Assert.That(File.ReadAllText(dcc), Does.Contain("[LISTAUSI]"))
     End Sub
 
 End Class

@@ -78,6 +78,7 @@ Public Class OtimizadorCtrl
             If m.Otimizado Then OtimizarMaterial(m)
         Next
 
+        xListaPecas = New List(Of Lista)(ListaPartes)
         xListaChapas = ListaChapas
         xListaPedacos = ListaPedacos
         xListaCortes = ListaCortes
@@ -102,6 +103,8 @@ Public Class OtimizadorCtrl
         OtiPrss = 0
         OtiPercent = 0
         OtiProgress = 0
+        ' The candidates search the piece list by size only, so it holds this material's pieces.
+        xListaPecas = ListaPartes.FindAll(Function(pt) pt.Codigo = m.Codigo)
         Dim pm As New ProcessMaterialCtrl(0, indMat, Me)
         Processos(m.Codigo) = pm
         pm.Trd.Start()

@@ -596,7 +596,7 @@ Module Globals
                 If frm.ShowDialog = DialogResult.OK Then
                     ' A level of "0" in the user row means administrator. allow = True accepts any
                     ' user who has logged in.
-                    If VerificaUser(ObterVar("mUser")) = 0 Or allow = True Then
+                    If Trim(VerificaUser(ObterVar("mUser"))) = "0" Or allow = True Then
                         Rw = True
                     Else
                         MsgBox("Para acessar este recurso é necessário entrar como Administrador! ", MsgBoxStyle.Exclamation, "Atenção!")
@@ -613,13 +613,13 @@ Module Globals
 
             ' Already logged in but not an administrator: the user is warned and offered one more
             ' login before being refused.
-            If VerificaUser(ObterVar("mUser")) = 0 Or allow = True Then
+            If Trim(VerificaUser(ObterVar("mUser"))) = "0" Or allow = True Then
                 Rw = True
             Else
                 MsgBox("Para acessar este recurso é necessário entrar como Administrador! ", MsgBoxStyle.Exclamation, "Atenção!")
                 Dim frm As New Login.FrmLogin(doc, conexão)
                 If frm.ShowDialog = DialogResult.OK Then
-                    If VerificaUser(ObterVar("mUser")) = 0 Or allow = True Then
+                    If Trim(VerificaUser(ObterVar("mUser"))) = "0" Or allow = True Then
                         Rw = True
                     Else
                         MsgBox("Para acessar este recurso é necessário entrar como Administrador! ", MsgBoxStyle.Exclamation, "Atenção!")

@@ -135,7 +135,7 @@ Module Globals
 
                     If LoginForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
 
-                        If VerificaUser(ObterVar("mUser")) = 0 Or allow Then
+                        If Trim(VerificaUser(ObterVar("mUser"))) = "0" Or allow Then
                             'Login ok
                             Return True
 
@@ -155,7 +155,7 @@ Module Globals
 
             Else
                 'Já há login
-                If VerificaUser(ObterVar("mUser")) = 0 Or allow Then
+                If Trim(VerificaUser(ObterVar("mUser"))) = "0" Or allow Then
                     'Login ok
                     Return True
                 Else
@@ -164,7 +164,7 @@ Module Globals
                     Dim LoginForm As New FrmLogin(doc, conexão)
                     If LoginForm.ShowDialog = System.Windows.Forms.DialogResult.OK Then
 
-                        If VerificaUser(ObterVar("mUser")) = 0 Or allow Then
+                        If Trim(VerificaUser(ObterVar("mUser"))) = "0" Or allow Then
                             'Login ok
                             Return True
 

@@ -49,8 +49,8 @@ Module NeoKey
         If retValue <> 0 Then
             If retValue = -2000 Or retValue = -2001 Then
                 MsgBox("O Período de licença expirou! " & vbCrLf & "Solicite uma nova senha em nosso site: " & "www.empresa.example/solicitar-senha", vbOKOnly + vbInformation)
-                If File.Exists(Dir() & "NeoKey\NeoKeyUpdate.exe") Then
-                    Process.Start(Dir() & "NeoKey\NeoKeyUpdate.exe")
+                If File.Exists(mpath & "NeoKey\NeoKeyUpdate.exe") Then
+                    Process.Start(mpath & "NeoKey\NeoKeyUpdate.exe")
                 End If
             Else
                 MsgBox("Erro " & retValue & vbCrLf & "durante a leitura do hardlock!", vbOKOnly + vbCritical, "Ler Licença")
@@ -101,8 +101,8 @@ Module NeoKey
             t.Enabled = False
             If retValue = -2000 Or retValue = -2001 Then
                 MsgBox("O Período de licença expirou! " & vbCrLf & "Solicite uma nova senha em nosso site: " & "www.empresa.example/solicitar-senha", vbInformation + vbOKOnly)
-                If File.Exists(Dir() & "NeoKey\NeoKeyUpdate.exe") Then
-                    Process.Start(Dir() & "NeoKey\NeoKeyUpdate.exe")
+                If File.Exists(mpath & "NeoKey\NeoKeyUpdate.exe") Then
+                    Process.Start(mpath & "NeoKey\NeoKeyUpdate.exe")
                 End If
             Else
                 MsgBox("Erro " & retValue & vbCrLf & "Hardlock não detectado!", vbOKOnly + vbCritical, "Login")
@@ -132,8 +132,8 @@ Module NeoKey
 
                 If retValue = -2000 Or retValue = -2001 Then
                     MsgBox("O Período de licença expirou! " & vbCrLf & "Solicite uma nova senha em nosso site: " & "www.empresa.example/solicitar-senha", vbInformation + vbOKOnly)
-                    If File.Exists(Dir() & "NeoKey\NeoKeyUpdate.exe") Then
-                        Process.Start(Dir() & "NeoKey\NeoKeyUpdate.exe")
+                    If File.Exists(mpath & "NeoKey\NeoKeyUpdate.exe") Then
+                        Process.Start(mpath & "NeoKey\NeoKeyUpdate.exe")
                     End If
                 Else
                     MsgBox("Erro " & retValue & vbCrLf & "durante a leitura do hardlock!", vbOKOnly + vbCritical, "Hardlock")
@@ -164,8 +164,8 @@ Module NeoKey
 
                 If retValue = -2000 Or retValue = -2001 Then
                     MsgBox("O Período de licença expirou! " & vbCrLf & "Solicite uma nova senha em nosso site: " & "www.empresa.example/solicitar-senha", vbInformation + vbOKOnly)
-                    If File.Exists(Dir() & "NeoKey\NeoKeyUpdate.exe") Then
-                        Process.Start(Dir() & "NeoKey\NeoKeyUpdate.exe")
+                    If File.Exists(mpath & "NeoKey\NeoKeyUpdate.exe") Then
+                        Process.Start(mpath & "NeoKey\NeoKeyUpdate.exe")
                     End If
                 Else
                     MsgBox("Erro " & retValue & vbCrLf & "durante a leitura do hardlock!", vbOKOnly + vbCritical, "Memory")

@@ -263,7 +263,8 @@ Public Class Orca
             FrmLic = New FrmLicence
             FrmLic.VerificaLicenca()
             If FrmLic.DialogResult = DialogResult.OK AndAlso GetUser(True) Then
-                ' Only this command passes Usuario to its form.
+                ' Only this command passes Usuario to its form: the user logged in to this drawing.
+                Usuario = ObterVar("mUser")
                 Dim FrmCli As New Clientes.FrmListaClientes(doc, conexão, Usuario)
                 FrmCli.ShowDialog()
             End If

@@ -1,6 +1,6 @@
 ' The host example (stands in for AutoCAD running a plug-in): opens the drawing, loads the plug-in
 ' assemblies, runs the commands named on the command line as AutoCAD does (for an instance method,
-' one instance of the declaring class per document, made on its first command), then the commands
+' a new instance of the declaring class, then the method), then the commands
 ' those queued with SendStringToExecute, and saves the drawing.
 ' Answers file, one answer per line (blank lines and lines starting with # are skipped):
 '   (setq name "value")   sets a LISP variable of the document before the commands run
@@ -16,7 +16,6 @@ Imports Autodesk.AutoCAD.Runtime
 
 Public Module Program
     Private ReadOnly Commands As New Dictionary(Of String, MethodInfo)(StringComparer.OrdinalIgnoreCase)
-    Private ReadOnly Instances As New Dictionary(Of Type, Object)
 
     <STAThread>
     Public Function Main(args As String()) As Integer
@@ -90,13 +89,7 @@ Public Module Program
             Return True
         End If
         Try
-            Dim target As Object = Nothing
-            If Not m.IsStatic Then
-                If Not Instances.TryGetValue(m.DeclaringType, target) Then
-                    target = Activator.CreateInstance(m.DeclaringType, True)
-                    Instances(m.DeclaringType) = target
-                End If
-            End If
+            Dim target As Object = If(m.IsStatic, Nothing, Activator.CreateInstance(m.DeclaringType, True))
             m.Invoke(target, Nothing)
             CloseLeftWindows()
             Return True

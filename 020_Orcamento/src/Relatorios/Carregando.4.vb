@@ -124,7 +124,7 @@ Namespace Relatorios
                                         If Not IsNothing(ServicoColagem) Then
                                             ServicoColagem.QtdUtilizada += ((Altura / If(Globals.tipoexp = "cm", 100, 1000)) + If(Globals.somardespcol = 1, DF, 0))
                                             ServicoColagem.QtdUtilizada2 += 1
-                                            ValorCola += ServicoColagem.Valor * If(Globals.tiposcolagem = 1, 1, ((Base / If(Globals.tipoexp = "cm", 100, 1000)) + If(Globals.somardespcol = 1, DF, 0)))
+                                            ValorCola += ServicoColagem.Valor * If(Globals.tiposcolagem = 1, 1, ((Altura / If(Globals.tipoexp = "cm", 100, 1000)) + If(Globals.somardespcol = 1, DF, 0)))
                                         End If
                                     End If
 
@@ -402,7 +402,7 @@ Namespace Relatorios
                                         If Not IsNothing(ServicoColagem) Then
                                             ServicoColagem.QtdUtilizada += ((Altura / If(Globals.tipoexp = "cm", 100, 1000)) + If(Globals.somardespcol = 1, DI4, 0))
                                             ServicoColagem.QtdUtilizada2 += 1
-                                            ValorCola += ServicoColagem.Valor * If(Globals.tiposcolagem = 1, 1, ((Base / If(Globals.tipoexp = "cm", 100, 1000)) + If(Globals.somardespcol = 1, DI4, 0)))
+                                            ValorCola += ServicoColagem.Valor * If(Globals.tiposcolagem = 1, 1, ((Altura / If(Globals.tipoexp = "cm", 100, 1000)) + If(Globals.somardespcol = 1, DI4, 0)))
                                         End If
                                     End If
 

@@ -1972,13 +1972,13 @@ Public Class FrmUsinagens
 
     ''' <summary>
     ''' Lists only the modules that have at least one piece with operations. GetUsinagensModulo
-    ''' appends those pieces to MyListaAllPecas as it goes, and nothing here clears that list, so
-    ''' each call adds them again. Load calls this once, on a freshly created list. Setting
-    ''' SelectedIndex to 0 raises SelectedIndexChanged, which loads and shows the first piece of
-    ''' that module.
+    ''' appends those pieces to MyListaAllPecas as it goes; the list is emptied first, so each call
+    ''' lists every piece once. Setting SelectedIndex to 0 raises SelectedIndexChanged, which loads
+    ''' and shows the first piece of that module.
     ''' </summary>
     Public Sub PreencherListaModulos()
         Me.CbModulos.Items.Clear()
+        MyListaAllPecas.Clear()
         If ListaModulos.Count > 0 Then
             For i As Integer = 0 To ListaModulos.Count - 1
                 If GetUsinagensModulo(ListaModulos(i)) Then Me.CbModulos.Items.Add(ListaModulos(i).Codigo)

@@ -910,7 +910,7 @@ Public Class EditaMaterial_old
             ' Cell 12 holds the image path. A missing file keeps the bundled default image, and
             ' Bitmap.FromFile keeps the file open while the image is in use.
             If System.IO.File.Exists(row.Cells(12).Value) = True Then
-                image = System.Drawing.Bitmap.FromFile(row.Cells(12).Value)
+                image = System.Drawing.Bitmap.FromFile(Replace(row.Cells(12).Value, "\", "/"))
             End If
             row.Cells(0).Value = image
         Next

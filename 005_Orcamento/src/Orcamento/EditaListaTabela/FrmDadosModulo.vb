@@ -19,12 +19,12 @@ Public Class FrmDadosModulo
 
     Private Sub FrmDadosModulo_Load(sender As Object, e As EventArgs) Handles Me.Load
         If File.Exists(xres & "accept_database.png") = True Then
-            Dim dta As New Bitmap(xres & "accept_database.png")
+            Dim dta As New Bitmap(Replace(xres & "accept_database.png", "\", "/"))
             btnAltera.Image = dta
         End If
 
         If File.Exists(xres & "cancel.png") = True Then
-            Dim dtb As New Bitmap(xres & "cancel.png")
+            Dim dtb As New Bitmap(Replace(xres & "cancel.png", "\", "/"))
             btnSair.Image = dtb
         End If
 
@@ -45,7 +45,7 @@ Public Class FrmDadosModulo
         End Select
 
         If File.Exists(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg") Then
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg")
+            PictureBox1.Image = Image.FromFile(Replace(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg", "\", "/"))
         End If
 
     End Sub
@@ -64,22 +64,22 @@ Public Class FrmDadosModulo
 
     Private Sub btnAltera_Click(sender As Object, e As EventArgs) Handles btnAltera.Click
 
-        If Add = False Then
+        ' Index 4 is saved as "IRR", so a module loaded with any unlisted code is stored as
+        ' IRR on OK. When adding, the caller stores this Tipo.
+        Select Case CbTipos.SelectedIndex
+            Case 0
+                Tipo = "INF"
+            Case 1
+                Tipo = "SUP"
+            Case 2
+                Tipo = "TOT"
+            Case 3
+                Tipo = "INT"
+            Case Else
+                Tipo = "IRR"
+        End Select
 
-            ' Index 4 is saved as "IRR", so a module loaded with any unlisted code is stored as
-            ' IRR on OK.
-            Select Case CbTipos.SelectedIndex
-                Case 0
-                    Tipo = "INF"
-                Case 1
-                    Tipo = "SUP"
-                Case 2
-                    Tipo = "TOT"
-                Case 3
-                    Tipo = "INT"
-                Case Else
-                    Tipo = "IRR"
-            End Select
+        If Add = False Then
 
             Try
                 ' Closing first lets Open succeed even if the shared connection was left open.
@@ -109,7 +109,7 @@ Public Class FrmDadosModulo
         ' Clearing the image stops the previous module's picture from staying when the new code
         ' has no file.
         If File.Exists(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg") Then
-            PictureBox1.Image = Image.FromFile(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg")
+            PictureBox1.Image = Image.FromFile(Replace(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg", "\", "/"))
         Else
             PictureBox1.Image = Nothing
         End If

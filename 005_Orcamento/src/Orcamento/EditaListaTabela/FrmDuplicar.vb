@@ -8,7 +8,7 @@ Public Class FrmDuplicar
     ''' Parent of the executable folder: for "C:\App\bin" this is "C:\App", where the list and table
     ''' text files live.
     ''' </summary>
-    Dim diretorio As String = path.Substring(0, path.LastIndexOf("\"))
+    Dim diretorio As String = path.Substring(0, path.LastIndexOf(IO.Path.DirectorySeparatorChar))
     Dim listaaju As String = diretorio & "\listaaju.txt"
 
     Private Sub lbTabela_Click(sender As Object, e As EventArgs) Handles lbTabela.Click

@@ -12,9 +12,8 @@ Public Class FrmEditorLista
     Dim path As String = My.Application.Info.DirectoryPath
     ''' <summary>
     ''' The list file sits in the parent of the application folder: "X\bin" gives "X\listaaju.txt".
-    ''' A path without a backslash makes Substring throw.
     ''' </summary>
-    Dim diretorio As String = path.Substring(0, path.LastIndexOf("\")) + "\listaaju.txt"
+    Dim diretorio As String = path.Substring(0, path.LastIndexOf(IO.Path.DirectorySeparatorChar)) + "\listaaju.txt"
 
     ''' <summary>
     ''' Keeps the document, its editor and database, and the shared connection for later calls.
@@ -39,49 +38,49 @@ Public Class FrmEditorLista
 
         ' background form
         If System.IO.File.Exists(xres & "fundo-geral.jpg") = True Then
-            Dim bm As New Bitmap(xres & "fundo-geral.jpg")
+            Dim bm As New Bitmap(Replace(xres & "fundo-geral.jpg", "\", "/"))
             Me.BackgroundImage = bm
         End If
 
         ' icone adicionar
         If System.IO.File.Exists(xres & "add_file.png") = True Then
-            Dim bm As New Bitmap(xres & "add_file.png")
+            Dim bm As New Bitmap(Replace(xres & "add_file.png", "\", "/"))
             btnAdd.Image = bm
         End If
 
         ' icone editar
         If System.IO.File.Exists(xres & "edit.png") = True Then
-            Dim bm As New Bitmap(xres & "edit.png")
+            Dim bm As New Bitmap(Replace(xres & "edit.png", "\", "/"))
             btnEditar.Image = bm
         End If
 
         ' icone delete
         If System.IO.File.Exists(xres & "delete.png") = True Then
-            Dim bm As New Bitmap(xres & "delete.png")
+            Dim bm As New Bitmap(Replace(xres & "delete.png", "\", "/"))
             btnDel.Image = bm
         End If
 
         ' icone import
         If System.IO.File.Exists(xres & "import.png") = True Then
-            Dim bm As New Bitmap(xres & "import.png")
+            Dim bm As New Bitmap(Replace(xres & "import.png", "\", "/"))
             btnAlocar.Image = bm
         End If
 
         ' icone exit
         If System.IO.File.Exists(xres & "exit.png") = True Then
-            Dim bm As New Bitmap(xres & "exit.png")
+            Dim bm As New Bitmap(Replace(xres & "exit.png", "\", "/"))
             btnSair.Image = bm
         End If
 
         ' icone copy
         If System.IO.File.Exists(xres & "copy.png") = True Then
-            Dim bm As New Bitmap(xres & "copy.png")
+            Dim bm As New Bitmap(Replace(xres & "copy.png", "\", "/"))
             btnDuplicar.Image = bm
         End If
 
         ' icone delete
         If System.IO.File.Exists(xres & "delete.png") = True Then
-            Dim bm As New Bitmap(xres & "delete.png")
+            Dim bm As New Bitmap(Replace(xres & "delete.png", "\", "/"))
             btnDelTab.Image = bm
         End If
 
@@ -340,12 +339,16 @@ Public Class FrmEditorLista
         ' A row must be current; with an empty grid CurrentRow is Nothing.
         Dim linha As Integer = DtvPecas.CurrentRow.Index
 
-        Dim txtP As New EditaMaterial
+        Dim txtP As New Quarovia.EditaMaterial
+        Quarovia.EditaMaterial.conexão = conexão
+        txtP.PecaCurrent = New Quarovia.Pecas
         txtP.NomeTabela = Trim(DtvPecas.Item(0, linha).Value)
         txtP.Tipo = Trim(DtvPecas.Item(1, linha).Value)
         txtP.NomePeca1 = Trim(DtvPecas.Item(3, linha).Value)
         txtP.CodigoPeca = Trim(DtvPecas.Item(2, linha).Value)
         txtP.Chapa = Trim(DtvPecas.Item(5, linha).Value)
+        ' The board picker offers the boards of the piece's thickness, that of its board.
+        txtP.EspMat = CSng(GetValor("Materiais", txtP.Chapa, 12))
         txtP.RevestimentoExt = Trim(DtvPecas.Item(6, linha).Value).Replace("  ", "")
         txtP.RevestimentoInt = Trim(DtvPecas.Item(7, linha).Value).Replace("  ", "")
         txtP.FitaSup = Trim(DtvPecas.Item(8, linha).Value)
@@ -395,7 +398,7 @@ Public Class FrmEditorLista
 
                             If element.Count > 0 Then
 
-                                Dim ferr As New Ferragens
+                                Dim ferr As New Quarovia.Ferragens
                                 ferr.Codigo = element(0)
                                 ferr.Descicao = element(1)
                                 ferr.Valor = element(2)
@@ -434,8 +437,9 @@ Public Class FrmEditorLista
 
         txtP.LerPeca(True)
 
-        ' Only an OK result reloads the grid.
+        ' Only an OK result saves the piece and reloads the grid.
         If txtP.DialogResult = Windows.Forms.DialogResult.OK Then
+            GravarPeca(txtP.PecaCurrent, txtP.NomeTabela, Trim(DtvPecas.Item(1, linha).Value), txtP.Peca)
             Dim Tab As String = Trim(CbTabelas.SelectedItem.ToString.Replace(vbCr, "").Replace(vbLf, ""))
 
             Dim Tipo As String = CbTipos.SelectedItem.ToString
@@ -549,7 +553,7 @@ ApagarArquivo:
                     ' its own line.
                     If Tabela <> CbTabelas.SelectedItem And Tabela <> Nothing Then
 
-                        sw.WriteLine(Tabela)
+                        sw.Write(Tabela & vbCrLf)
 
                     End If
                 Next
@@ -576,6 +580,7 @@ ApagarArquivo:
 
         Dim nome As String = DtvPecas.Item(2, linha).Value
         Dim ntipo As String = DtvPecas.Item(1, linha).Value
+        Dim ntabela As String = DtvPecas.Item(0, linha).Value
 
 
         If MsgBox("Tem certeza que deseja apagar a peça?" & Chr(13) & Chr(10) & "Nome da Peça: " & nome, vbYesNo) = vbYes Then
@@ -586,14 +591,14 @@ ApagarArquivo:
 
                 conexão.Open()
 
-                ' The delete has no table condition, so every row with this code and type is
-                ' removed, in any table.
-                Dim cmdstrdel As String = "DELETE FROM dbo.Pecas WHERE Peca=@Peca AND Tipo=@Tipo"
+                ' Only the piece of the table listed is removed.
+                Dim cmdstrdel As String = "DELETE FROM dbo.Pecas WHERE Peça=@Peca AND Tipo=@Tipo AND NomeTabela=@NomeTabela"
                 Dim cmddel As New SqlCommand(cmdstrdel, conexão)
                 cmddel.Parameters.AddWithValue("@Peca", Trim(nome))
                 ' A missing type is sent as an empty string so the parameter always carries a
                 ' value.
                 cmddel.Parameters.AddWithValue("@Tipo", If(ntipo, ""))
+                cmddel.Parameters.AddWithValue("@NomeTabela", If(ntabela, ""))
                 cmddel.ExecuteNonQuery()
 
 
@@ -604,6 +609,7 @@ ApagarArquivo:
 
             End Try
 
+            PreencherLista(Trim(CbTabelas.Text), CbTipos.Text, TxtFiltro.Text)
         End If
 
 
@@ -616,16 +622,14 @@ ApagarArquivo:
         txtmaterial.listaTabelas = Nothing
 
 
-        ' Slots line up with combo positions and the selected table's slot is left Nothing. With
-        ' A, B, C and B selected the array is {A, Nothing, C, Nothing}.
+        ' Slots line up with combo positions, the selected table's too. With A, B and C the
+        ' array is {A, B, C, Nothing}; the new piece goes into every table.
         ReDim txtmaterial.listaTabelas(CbTabelas.Items.Count)
         Dim indexa As Integer = 0
         For Each Tabela As String In CbTabelas.Items
 
             Dim Tabelaa = Trim(Tabela.Replace(vbCrLf, "").Replace(vbLf, ""))
-            If Tabelaa <> CbTabelas.SelectedItem Then
-                txtmaterial.listaTabelas(indexa) = Tabelaa
-            End If
+            txtmaterial.listaTabelas(indexa) = Tabelaa
             indexa += 1
         Next
 
@@ -747,6 +751,69 @@ ApagarArquivo:
         stot2 = stot2
         Return stot2
     End Function
+
+    ''' <summary>
+    ''' Saves what the piece editor returns: the piece's sheet, coverings and tapes in Pecas, and its
+    ''' hardware in OutrosEscolhidosTabelas under the piece name that UpdateOutrosPecas reads
+    ''' (pecaOutros, the editor's base name of the piece).
+    ''' </summary>
+    Private Sub GravarPeca(peca As Quarovia.Pecas, tabela As String, tipomovel As String, pecaOutros As String)
+        Try
+            conexão.Close()
+            conexão.Open()
+
+            Dim sql As String = "UPDATE dbo.Pecas SET Material=@Material, RevestimentoExt=@RevestimentoExt, RevestimentoInt=@RevestimentoInt, " &
+                "FitaAcima=@FitaAcima, FitaAbaixo=@FitaAbaixo, FitaEsq=@FitaEsq, FitaDir=@FitaDir " &
+                "WHERE LTRIM(RTRIM(Peça))=@Peca AND LTRIM(RTRIM(NomeTabela))=@NomeTabela AND LTRIM(RTRIM(tipo))=@Tipo"
+            Dim cmd As New SqlCommand(sql, conexão)
+            cmd.Parameters.AddWithValue("@Material", Trim(peca.Ch))
+            cmd.Parameters.AddWithValue("@RevestimentoExt", Trim(peca.Rex))
+            cmd.Parameters.AddWithValue("@RevestimentoInt", Trim(peca.Rin))
+            cmd.Parameters.AddWithValue("@FitaAcima", Trim(peca.F1))
+            cmd.Parameters.AddWithValue("@FitaAbaixo", Trim(peca.F2))
+            cmd.Parameters.AddWithValue("@FitaEsq", Trim(peca.F3))
+            cmd.Parameters.AddWithValue("@FitaDir", Trim(peca.F4))
+            cmd.Parameters.AddWithValue("@Peca", Trim(peca.Codigo))
+            cmd.Parameters.AddWithValue("@NomeTabela", tabela)
+            cmd.Parameters.AddWithValue("@Tipo", tipomovel)
+            cmd.ExecuteNonQuery()
+
+            ' The hardware list is replaced by the editor's.
+            Dim del As New SqlCommand("DELETE FROM dbo.OutrosEscolhidosTabelas WHERE LTRIM(RTRIM(Peca))=@Peca AND LTRIM(RTRIM(NomeTabela))=@NomeTabela AND LTRIM(RTRIM(TipoMovel))=@TipoMovel", conexão)
+            del.Parameters.AddWithValue("@Peca", pecaOutros)
+            del.Parameters.AddWithValue("@NomeTabela", tabela)
+            del.Parameters.AddWithValue("@TipoMovel", tipomovel)
+            del.ExecuteNonQuery()
+
+            For Each f As Quarovia.Ferragens In peca.ListaFerragens
+                Dim ins As New SqlCommand("INSERT INTO dbo.OutrosEscolhidosTabelas (NomeTabela,Codigo,TipoMovel,Descricao,Peca,CodigoMovel,NomePeca,Valor,Quantidade,ValorTotal,TipoFix,Dist1,Dist2,Dist3,Lado,Diam,Prof) " &
+                    "VALUES (@NomeTabela,@Codigo,@TipoMovel,@Descricao,@Peca,@CodigoMovel,@NomePeca,@Valor,@Quantidade,@ValorTotal,@TipoFix,@Dist1,@Dist2,@Dist3,@Lado,@Diam,@Prof)", conexão)
+                ins.Parameters.AddWithValue("@NomeTabela", tabela)
+                ins.Parameters.AddWithValue("@Codigo", Trim(f.Codigo))
+                ins.Parameters.AddWithValue("@TipoMovel", tipomovel)
+                ins.Parameters.AddWithValue("@Descricao", If(f.Descicao, ""))
+                ins.Parameters.AddWithValue("@Peca", pecaOutros)
+                ins.Parameters.AddWithValue("@CodigoMovel", "")
+                ins.Parameters.AddWithValue("@NomePeca", Trim(peca.Descricao))
+                ins.Parameters.AddWithValue("@Valor", f.Valor)
+                ins.Parameters.AddWithValue("@Quantidade", f.Quant)
+                ins.Parameters.AddWithValue("@ValorTotal", f.Valor * f.Quant)
+                ins.Parameters.AddWithValue("@TipoFix", If(f.TipoFix, ""))
+                ins.Parameters.AddWithValue("@Dist1", f.Dist1)
+                ins.Parameters.AddWithValue("@Dist2", f.Dist2)
+                ins.Parameters.AddWithValue("@Dist3", f.Dist3)
+                ins.Parameters.AddWithValue("@Lado", f.Invert)
+                ins.Parameters.AddWithValue("@Diam", f.Diam)
+                ins.Parameters.AddWithValue("@Prof", f.Prof)
+                ins.ExecuteNonQuery()
+            Next
+
+            conexão.Close()
+        Catch ex As Exception
+            conexão.Close()
+            MsgBox(ex.Message, vbCritical)
+        End Try
+    End Sub
 
 End Class
 End Namespace

@@ -29,27 +29,27 @@ Public Class FrmEditorModulos
 
     Private Sub FrmEditorModulos_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If File.Exists(Globals.xres & "fundo-geral.jpg") Then
-            Dim b As New Bitmap(Globals.xres & "fundo-geral.jpg")
+            Dim b As New Bitmap(Replace(Globals.xres & "fundo-geral.jpg", "\", "/"))
             Me.BackgroundImage = b
         End If
         If File.Exists(Globals.xres & "add_file.png") Then
-            Dim b As New Bitmap(Globals.xres & "add_file.png")
+            Dim b As New Bitmap(Replace(Globals.xres & "add_file.png", "\", "/"))
             Me.btnAdd.Image = b
         End If
         If File.Exists(Globals.xres & "edit.png") Then
-            Dim b As New Bitmap(Globals.xres & "edit.png")
+            Dim b As New Bitmap(Replace(Globals.xres & "edit.png", "\", "/"))
             Me.btnEditar.Image = b
         End If
         If File.Exists(Globals.xres & "delete.png") Then
-            Dim b As New Bitmap(Globals.xres & "delete.png")
+            Dim b As New Bitmap(Replace(Globals.xres & "delete.png", "\", "/"))
             Me.btnDel.Image = b
         End If
         If File.Exists(Globals.xres & "exit.png") Then
-            Dim b As New Bitmap(Globals.xres & "exit.png")
+            Dim b As New Bitmap(Replace(Globals.xres & "exit.png", "\", "/"))
             Me.btnSair.Image = b
         End If
         If File.Exists(Globals.xres & "copy.png") Then
-            Dim b As New Bitmap(Globals.xres & "copy.png")
+            Dim b As New Bitmap(Replace(Globals.xres & "copy.png", "\", "/"))
             Me.btnDuplicar.Image = b
         End If
         PreencherTipos()
@@ -110,7 +110,7 @@ Public Class FrmEditorModulos
                 End If
             Else
                 'Filtra os tipos
-                If tipoSelec = "INF" AndAlso tipo = "INF" Or tipo = "GAG" Then
+                If tipoSelec = "INF" AndAlso (tipo = "INF" Or tipo = "GAG") Then
                     If Trim(filtro) = vbNullString Then
                         'Filtro vazio
                         AddItemDtv(codigo, tipo, nome)
@@ -119,7 +119,7 @@ Public Class FrmEditorModulos
                         AddItemDtv(codigo, tipo, nome)
                     End If
                 End If
-                If tipoSelec = "SUP" AndAlso tipo = "SUP" Or tipo = "SAG" Then
+                If tipoSelec = "SUP" AndAlso (tipo = "SUP" Or tipo = "SAG") Then
                     If Trim(filtro) = vbNullString Then
                         'Filtro vazio
                         AddItemDtv(codigo, tipo, nome)
@@ -128,7 +128,7 @@ Public Class FrmEditorModulos
                         AddItemDtv(codigo, tipo, nome)
                     End If
                 End If
-                If tipoSelec = "TOT" AndAlso tipo = "TOT" Or tipo = "ARG" Then
+                If tipoSelec = "TOT" AndAlso (tipo = "TOT" Or tipo = "ARG") Then
                     If Trim(filtro) = vbNullString Then
                         'Filtro vazio
                         AddItemDtv(codigo, tipo, nome)
@@ -253,9 +253,8 @@ Public Class FrmEditorModulos
         frm.ShowDialog()
         If frm.DialogResult = Windows.Forms.DialogResult.OK Then
             Dim codigoadd As String = frm.txtCodigoPeca.Text
-            ' The Tipo stored is the label now selected in the filter combo, such as "INFERIORES",
-            ' not a value from the dialog.
-            Dim tipoadd As String = CbTipos.SelectedItem.ToString
+            ' The Tipo stored is the code (INF, SUP, TOT, INT, IRR) of the type chosen in the dialog.
+            Dim tipoadd As String = frm.Tipo
             Dim pecaadd As String = frm.txtPeca.Text
             Try
                 ' Closing first makes Open work whether the shared connection was left open or
@@ -275,7 +274,7 @@ Public Class FrmEditorModulos
                 MsgBox(ex.Message, vbCritical)
             End Try
             ' The list is rebuilt from CodigoTipoDS after the insert, whether or not it succeeded.
-            PreencherLista(tipoadd, TxtFiltro.Text)
+            PreencherLista(CbTipos.SelectedItem.ToString, TxtFiltro.Text)
         End If
     End Sub
 

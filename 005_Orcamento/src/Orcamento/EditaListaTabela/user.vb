@@ -33,7 +33,7 @@ Module Globals
     ''' <summary>
     ''' Parent folder of the application directory, for example "C:\App\Bin" gives "C:\App".
     ''' </summary>
-    Public dirdomus As String = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf("\"))
+    Public dirdomus As String = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf(IO.Path.DirectorySeparatorChar))
 
     Public xres As String = mpath & "xres\"
     Public mdfcru As String = mpath & "mdf_cru.jpg"

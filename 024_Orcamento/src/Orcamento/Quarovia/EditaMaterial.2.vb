@@ -15,6 +15,15 @@ Partial Public Class EditaMaterial
         End Set
     End Property
 
+    ''' <summary>
+    ''' The furniture type shown on the window ("Tipo de Objeto"), as 005's list editor sets it.
+    ''' </summary>
+    Public ReadOnly Property txtTipo As Label
+        Get
+            Return LbTipo
+        End Get
+    End Property
+
     Private Sub EditaMaterial_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' The file name is appended directly to xres, so xres must end with a path separator. When
         ' an icon file is missing, the button silently keeps whatever image it already had and no

@@ -20,6 +20,11 @@ Partial Public Class EditaMaterial
         ' tapes.
         DtvOutros.Rows.Clear()
         CbFitas.Items.Clear()
+        ' Opened from 005's list editor, before FrmAplicaMat has made the material lists: the
+        ' piece's own materials are read in.
+        If IsNothing(Globals.ListaMateriais) Then Globals.ListaMateriais = New List(Of Materiais)
+        If IsNothing(Globals.ListaFitas) Then Globals.ListaFitas = New List(Of Fitas)
+        SetMat(PecaAtual.Ch) : SetMat(PecaAtual.Rex) : SetMat(PecaAtual.Rin)
 
         Tipo = PecaAtual.Tipo
         Peca = PecaAtual.Codigo

@@ -74,7 +74,7 @@ Partial Public Class EditaMaterial
     Friend WithEvents InvLado As Global.System.Windows.Forms.DataGridViewCheckBoxColumn
     Friend WithEvents cDiam As Global.System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents cProf As Global.System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents txtTabela As System.Windows.Forms.TextBox
+    Public WithEvents txtTabela As System.Windows.Forms.TextBox
     Friend WithEvents LbInfo As System.Windows.Forms.Label
     Friend WithEvents Label6 As System.Windows.Forms.Label
     Friend WithEvents txtEsp As System.Windows.Forms.TextBox
@@ -111,6 +111,11 @@ Partial Public Class EditaMaterial
     Public Dimensao, NomePeca1, Peca, NomeTabela, Tipo As String
     Public porta, gaveta As Integer
     Public CodigoPeca As String
+    ''' <summary>
+    ''' The adjustment tables of 005's list editor (FrmEditorLista), which opens this window for
+    ''' one piece of one of them.
+    ''' </summary>
+    Public listaTabelas() As String
     Dim PecaAtual As Quarovia.Pecas
     Public GvTipo, FGvTipo As Integer
     Public VisibFrm1 As Boolean

@@ -610,12 +610,13 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
     End Sub
     ''' <summary>
     ''' Returns the position of cod in Globals.ListaFitas, which picks its colour from the palette.
-    ''' A code that is not found gets 0, the same colour as the first tape. Globals.ListaFitas must
-    ''' not be Nothing.
+    ''' A code that is not found, or a list not loaded (a caller outside this module's loading, such
+    ''' as 020's machining screen), gets 0, the same colour as the first tape.
     ''' </summary>
     Private Function GetFitaCount(cod As String) As Integer
         Dim r As Integer
-        Dim index = Globals.ListaFitas.FindIndex(Function(c) c.Codigo = cod)
+        Dim index As Integer = -1
+        If Not IsNothing(Globals.ListaFitas) Then index = Globals.ListaFitas.FindIndex(Function(c) c.Codigo = cod)
         If index >= 0 Then
             r = index
         Else
