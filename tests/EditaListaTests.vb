@@ -14,11 +14,16 @@ Public Class EditaListaTests
     Private WithEvents tm As Timer
     Private ReadOnly acoes As New Dictionary(Of String, Action(Of Form))
 
-    ''' <summary>Acts on each modal form as it shows, by its class name (message boxes: AcadStandIn.ScreenUser).</summary>
+    Private ReadOnly vistos As New Dictionary(Of Form, DateTime)
+
+    ''' <summary>Acts on each modal form once it is up (its Load may pump messages), by its class
+    ''' name; message boxes are AcadStandIn.ScreenUser's.</summary>
     Private Sub tm_Tick(sender As Object, e As EventArgs) Handles tm.Tick
         For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToList
             Dim acao As Action(Of Form) = Nothing
             If f.Modal AndAlso f.Visible AndAlso acoes.TryGetValue(f.GetType.Name, acao) Then
+                If Not vistos.ContainsKey(f) Then vistos(f) = DateTime.Now
+                If (DateTime.Now - vistos(f)).TotalMilliseconds < 400 Then Exit For
                 acoes.Remove(f.GetType.Name)
                 f.BeginInvoke(Sub() acao(f))
                 Exit For
@@ -62,7 +67,7 @@ Public Class EditaListaTests
 
     ''' <summary>The grid's rows as "table;type;piece".</summary>
     Private Shared Function Grade(g As DataGridView) As String()
-        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & ";" & r.Cells(1).Value & ";" & r.Cells(2).Value).ToArray
+        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value & ";" & r.Cells(1).Value & ";" & r.Cells(2).Value)).ToArray
     End Function
 
     Private Shared Sub Linha(g As DataGridView, coluna As Integer, valor As String)
@@ -106,6 +111,7 @@ Public Class EditaListaTests
     Public Sub Limpar()
         tm.Stop()
         acoes.Clear()
+        vistos.Clear()
         AcadStandIn.ScreenUser.Stop()
         For Each f In System.Windows.Forms.Application.OpenForms.Cast(Of Form).ToList : f.Close() : Next
         For Each p In criados.Concat({"copia.txt"}.Select(Function(x) Path.Combine(acima, x)))
@@ -157,7 +163,7 @@ Public Class EditaListaTests
                                      Ctl(Of Button)(f, "btnAltera").PerformClick()
                                  End Sub
         Ctl(Of Button)(frm, "btnEditar").PerformClick()
-        Assert.That(Linhas("SELECT NomeTabela, Material, FitaAcima FROM Pecas WHERE [Peça] = 'ptabrir'"),
+        Assert.That(Linhas("SELECT NomeTabela, Material, FitaAcima FROM Pecas WHERE [Peça] = 'ptabrir' AND tipo = 'INF'"),
                     [Is].EquivalentTo({"domus;;", "cozinha;MDF25B;FITA1", "banheiro;MDF25;FITA1"}))
         Assert.That(Linhas("SELECT Codigo, Peca, TipoMovel FROM OutrosEscolhidosTabelas WHERE NomeTabela = 'cozinha'"),
                     [Is].EquivalentTo({"DOB1;ptabrir;INF", "PUX1;ptabrir;INF"}))
@@ -230,7 +236,7 @@ Public Class EditaListaTests
         frm.Show()
         Ctl(Of ComboBox)(frm, "CbTipos").SelectedItem = tipo
         Dim g = Ctl(Of DataGridView)(frm, "DtvPecas")
-        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(0).Value & ";" & r.Cells(1).Value).ToArray
+        Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(0).Value & ";" & r.Cells(1).Value)).ToArray
     End Function
 
     <Test>

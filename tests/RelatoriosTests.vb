@@ -13,9 +13,10 @@ Public Class RelatoriosTests
     Private cultura As Globalization.CultureInfo
     Private ReadOnly conexao As New SqlConnection("Data Source=(local); Initial Catalog=C:\Orcamento\Orcamento.mdf;Integrated Security=True")
 
-    ''' <summary>Acts on each modal form as it shows (by type name); message boxes are answered from
-    ''' Respostas (else OK) and their texts kept in Mensagens; other forms are cancelled. After a
-    ''' minute every open form is closed, so a test never hangs.</summary>
+    ''' <summary>Acts on each modal form as it shows (by type name), or as it hangs unshown after a
+    ''' failed Load; message boxes are answered from Respostas (else OK) and their texts kept in
+    ''' Mensagens; other forms are cancelled. After a minute every open form is closed, so a test
+    ''' never hangs.</summary>
     Private Class Dialogos
         Public ReadOnly Acoes As New Dictionary(Of String, Action(Of Form))
         Public ReadOnly Respostas As New Queue(Of DialogResult)
@@ -27,29 +28,45 @@ Public Class RelatoriosTests
             tm.Start()
         End Sub
         Private Sub tm_Tick(sender As Object, e As EventArgs) Handles tm.Tick
-            For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Reverse.ToList
-                If f.Modal AndAlso f.Visible AndAlso f.Tag IsNot "visto" AndAlso Not TypeOf f Is Carregando Then
-                    f.Tag = "visto"
-                    Dim acao As Action(Of Form) = Nothing
-                    Dim texto = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
-                    If texto IsNot Nothing Then
-                        Mensagens.Add(CStr(texto.GetValue(f)))
-                        f.DialogResult = If(Respostas.Count > 0, Respostas.Dequeue(), DialogResult.OK)
-                    ElseIf Acoes.TryGetValue(f.GetType.Name, acao) Then
-                        f.BeginInvoke(acao, f)
-                    Else
-                        Vistos.Add(f.GetType.Name)
-                        f.DialogResult = DialogResult.Cancel
-                    End If
-                    Exit For
-                End If
-            Next
-            If (Now - inicio).TotalSeconds > 60 Then
-                For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Reverse.ToList
-                    If f.Modal Then f.DialogResult = DialogResult.Cancel Else f.Close()
+            Try
+                For Each f As Form In System.Windows.Forms.Application.OpenForms
+                    If Not conhecidos.Contains(f) Then conhecidos.Add(f)
                 Next
-            End If
+                For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Reverse.ToList
+                    If f.Modal AndAlso (f.Visible OrElse Escondido(f)) AndAlso f.Tag IsNot "visto" AndAlso Not TypeOf f Is Carregando Then
+                        f.Tag = "visto"
+                        Dim acao As Action(Of Form) = Nothing
+                        Dim texto = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+                        If texto IsNot Nothing Then
+                            Mensagens.Add(CStr(texto.GetValue(f)))
+                            f.DialogResult = If(Respostas.Count > 0, Respostas.Dequeue(), DialogResult.OK)
+                        ElseIf Acoes.TryGetValue(f.GetType.Name, acao) Then
+                            f.BeginInvoke(acao, f)
+                        Else
+                            Vistos.Add(f.GetType.Name)
+                            f.DialogResult = DialogResult.Cancel
+                        End If
+                        Exit For
+                    End If
+                Next
+                If (Now - inicio).TotalSeconds > 60 Then
+                    For Each f As Form In conhecidos.AsEnumerable.Reverse.Where(Function(x) Not x.IsDisposed)
+                        If f.Modal Then f.DialogResult = DialogResult.Cancel Else f.Close()
+                    Next
+                End If
+            Catch ex As Exception
+                Mensagens.Add("tick: " & ex.Message)
+            End Try
         End Sub
+        ''' <summary>True once a modal form has stayed unshown for a second (its Load failed).</summary>
+        Private Function Escondido(f As Form) As Boolean
+            Dim n As Integer = 0
+            ocultos.TryGetValue(f, n)
+            ocultos(f) = n + 1
+            Return n >= 10
+        End Function
+        Private ReadOnly ocultos As New Dictionary(Of Form, Integer)
+        Private ReadOnly conhecidos As New List(Of Form)
         Public Sub Parar()
             tm.Stop()
         End Sub
@@ -143,6 +160,7 @@ Public Class RelatoriosTests
     End Function
 
     Private Function Ler(sql As String) As Object()
+        If conexao.State <> ConnectionState.Open Then conexao.Open()
         Dim dr = New SqlCommand(sql, conexao).ExecuteReader()
         Try
             If Not dr.Read() Then Return Nothing
@@ -165,7 +183,7 @@ Public Class RelatoriosTests
         ' Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura
         For Each m In {({"MDF18", "MDF Branco 18", 0, 300, 2750, 1830, 18}), ({"FITA1", "Fita branca 22", 3, 60, 50000, 22, 1}),
                        ({"PUX1", "Puxador ponto", 9, 12, 0, 0, 0}), ({"DOB1", "Dobradiça reta", 16, 5, 0, 0, 0})}
-            Exec("INSERT INTO Materiais (Codigo,Descricao,Marca,Tipo,Preco,Desp,Base,Altura,Espessura) VALUES (@p0,@p1,'1',@p2,@p3,0,@p4,@p5,@p6)", m)
+            Exec("INSERT INTO Materiais (Codigo,Descricao,Marca,Tipo,Preco,Desp,Base,Altura,Espessura,Veio,ModCalc,Img) VALUES (@p0,@p1,'1',@p2,@p3,0,@p4,@p5,@p6,0,0,'')", m)
         Next
         ' The hinge's drilling (mm): cup 35 x 12 at 3 from the edge, screws 3 x 10 48 apart, plate
         ' holes 5 x 10 32 apart at 37 in the side.
@@ -228,11 +246,14 @@ Public Class RelatoriosTests
                 Assert.That(orca.Item(2, 0).Value, Does.Contain("- 1 Porta(s) em MDF Branco 18").And.Contain("- Puxador ponto").And.Contain("- Dobradiça reta"))
                 Assert.That(Ctl(Of Control)(f, "LbTotal").Text, [Is].EqualTo("321,88"))
                 Ctl(Of Button)(f, "btnCliente").PerformClick()
+                Dim aba = Ctl(Of TabPage)(f, "TabPage2")
+                CType(aba.Parent, TabControl).SelectedTab = aba
+                Ctl(Of CheckBox)(f, "chkFaturamento").Checked = True
                 Ctl(Of Button)(f, "btnEditEnd").PerformClick()
                 Assert.That({Ctl(Of Control)(f, "LbNomeCliente").Text, Ctl(Of Control)(f, "LbTel").Text, Ctl(Of Control)(f, "LbEndereco").Text},
                             [Is].EqualTo({"Maria Silva", "1199-0000", "Rua das Flores | casa"}))
                 Ctl(Of Button)(f, "BtnEditObs").PerformClick()
-                Ctl(Of TextBox)(f, "TxtObs").Text = "Entrega em 30 dias"
+                Ctl(Of Control)(f, "TxtObs").Text = "Entrega em 30 dias"
                 Ctl(Of Control)(f, "TxtDesconto").Text = "5"
                 Ctl(Of Control)(f, "txtDistancia").Text = "10"
                 ' 321,88 - 5 % (16,09) + 2,00/km x 10 km.
@@ -246,7 +267,7 @@ Public Class RelatoriosTests
         Assert.That(impresso, [Is].GreaterThan(100))
         Assert.That(dlg.Mensagens, Has.Some.EqualTo("Pedido salvo com sucesso!"))
         Dim pedido = Ler("SELECT Pedido, Vendedor, Cliente, NomeCliente, Valor, Status FROM Pedidos WHERE NomeCliente='Maria Silva'")
-        Assert.That(pedido.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"PD1", "joana", "7", "Maria Silva", "325.79", "Proposta"}))
+        Assert.That(pedido.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"PD1", "joana", "7", "Maria Silva", "325,79", "Proposta"}))
         Assert.That({Info("pedido"), Info("cliente"), Info("frete"), Info("obs")}, [Is].EqualTo({"PD1", "7;Maria Silva;", "10;1;5", "Entrega em 30 dias"}))
     End Sub
 
@@ -320,6 +341,52 @@ Public Class RelatoriosTests
         Assert.That(impresso, [Is].GreaterThan(100))
         Assert.That(File.ReadAllText(Path.Combine(pasta, "usinagem", "balcao-Porta-3.txt")), Does.StartWith("PEÇA" & vbLf & "598" & vbLf & "718"))
         Assert.That(File.ReadAllText(dcc), Does.Contain("[LISTAUSI]"))
+    End Sub
+
+    ''' <summary>Sheets bought whole (ModCalc 1): the 0,441 sheet used is charged as 1; the extra
+    ''' 0,559 x 300 = 167,74 goes into the material's cost and, half each, into the two modules.</summary>
+    <Test>
+    Public Sub ChapaInteiraCobraASobra()
+        Exec("UPDATE Materiais SET ModCalc=1 WHERE Codigo='MDF18'")
+        Dim dlg As New Dialogos
+        dlg.Acoes("FrmRelatorios") = Fechando(
+            Sub(f)
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvResumo"))(0), [Is].EqualTo("MDF18|MDF Branco 18|1,000|300,00|300,00|0|0,441"))
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvMod")), [Is].EqualTo({"balcao|Balcao|domus|320,58|", "aereo|Aereo|domus|169,02|"}))
+                Assert.That({"lbValorResumo", "lbValorCApp"}.Select(Function(n) Ctl(Of Label)(f, n).Text), [Is].EqualTo({"R$ 328,67", "R$ 489,61"}))
+            End Sub)
+        Try
+            Rodar(1, dlg)
+        Finally
+            Exec("UPDATE Materiais SET ModCalc=0 WHERE Codigo='MDF18'")
+        End Try
+    End Sub
+
+    ''' <summary>Gluing charged by the metre (0,50/m): the service costs 5,56 m x 0,50 = 2,78 and each
+    ''' edge adds its own length to the piece; the tape's glue (a related material of type 23, 0,25
+    ''' kg/m² at 40) adds 0,022 m x 5,56 m x 0,25 x 40 = 1,22. Both go into the sale at the
+    ''' multiplier 2: 321,87 + 2 x (2,78 + 1,22) = 329,88.</summary>
+    <Test>
+    Public Sub ColagemCobraOServicoEACola()
+        Exec("INSERT INTO Materiais (Codigo,Descricao,Marca,Tipo,Preco,Desp,Veio,ModCalc,Img) VALUES ('COLA1','Cola PVA','1',23,40,0,0,0,'')")
+        Exec("INSERT INTO MateriaisRelacoes VALUES (1,'FITA1','COLA1',0.25)")
+        For Each p In {({"cobrarscolagem", "1"}), ({"valorscolagem", "0,5"})}
+            Exec("UPDATE Parametros SET Valor=@p1 WHERE Codigo=@p0", p)
+        Next
+        Dim dlg As New Dialogos
+        dlg.Acoes("FrmRelatorios") = Fechando(
+            Sub(f)
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvServicos"))(1), [Is].EqualTo("SCOL|Serviço de Colagem das fitas de bordas|5,560|0,50|2,78|1|10,000"))
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvResumo")), Has.Member("COLA1|Cola PVA|0,031|40,00|1,22|23|0,031"))
+                Assert.That({"lbValorResumo", "lbValorServicos", "lbValorCApp"}.Select(Function(n) Ctl(Of Label)(f, n).Text), [Is].EqualTo({"R$ 162,16", "R$ 2,78", "R$ 329,88"}))
+            End Sub)
+        Try
+            Rodar(1, dlg)
+        Finally
+            Exec("UPDATE Parametros SET Valor='0' WHERE Codigo='cobrarscolagem'")
+            Exec("DELETE FROM MateriaisRelacoes")
+            Exec("DELETE FROM Materiais WHERE Codigo='COLA1'")
+        End Try
     End Sub
 
 End Class

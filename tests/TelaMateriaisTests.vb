@@ -9,6 +9,7 @@ Public Class TelaMateriaisTests
     Private dados, tex As String
     Private doc As Document
     Private frm As FrmMateriais
+    Private cultura As Globalization.CultureInfo
     Private ReadOnly cs As String = "Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True"
 
     ''' <summary>Acts on each modal form as it shows (by type name); the others get Resposta (message boxes).</summary>
@@ -61,6 +62,11 @@ Public Class TelaMateriaisTests
     Private Shared Sub Arquivo(f As Form, caminho As String)
         Dim fl = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
         Dim dlg = f.GetType.GetField("owner", fl).GetValue(f)
+        ' Mono's dialog makes thumbnails of the folder it opens in; they are stopped first (else closing can deadlock).
+        Dim vista = GetType(FileDialog).GetField("mwfFileView", fl).GetValue(dlg)
+        Dim criador = vista.GetType.GetField("thumbCreator", fl).GetValue(vista)
+        If criador IsNot Nothing Then criador.GetType.GetField("stopped", fl).SetValue(criador, True)
+        Esperar(Function() False, 1)
         CType(GetType(FileDialog).GetField("fileNameComboBox", fl).GetValue(dlg), ComboBox).Text = caminho
         CType(GetType(FileDialog).GetField("openSaveButton", fl).GetValue(dlg), Button).PerformClick()
     End Sub
@@ -74,8 +80,8 @@ Public Class TelaMateriaisTests
         Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) Trim(r.Cells(0).Value)).OrderBy(Function(c) c).ToArray()
     End Function
 
-    Private Shared Sub Esperar(condicao As Func(Of Boolean))
-        Dim fim = Now.AddSeconds(15)
+    Private Shared Sub Esperar(condicao As Func(Of Boolean), Optional seg As Integer = 15)
+        Dim fim = Now.AddSeconds(seg)
         While Not condicao() AndAlso Now < fim
             System.Windows.Forms.Application.DoEvents()
             Threading.Thread.Sleep(20)
@@ -115,6 +121,8 @@ Public Class TelaMateriaisTests
         tex = Path.Combine(dados, "tex")
         Directory.CreateDirectory(tex)
         Environment.SetEnvironmentVariable("ORCAMENTO_DATA", dados)
+        cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
         Exec("UPDATE Parametros SET Valor=@p0 WHERE Codigo='dirtex'", tex)
         Exec("INSERT INTO Marcas VALUES (1, 'Duratex', ''), (2, 'Arauco', '')")
         For Each m In {({"MDFBR15", "MDF Branco 15mm", "1", 0, 100, 15, 0}), ({"MDFCV18", "MDF Carvalho 18mm", "2", 0, 200, 18, 0}),
@@ -132,6 +140,7 @@ Public Class TelaMateriaisTests
         frm.Dispose()
         doc.CloseAndDiscard()
         Environment.SetEnvironmentVariable("ORCAMENTO_DATA", Nothing)
+        Threading.Thread.CurrentThread.CurrentCulture = cultura
         Try
             Directory.Delete(dados, True)
         Catch ex As Exception
@@ -402,7 +411,7 @@ Public Class TelaMateriaisTests
                                            Ctl(Of TextBox)(f, "txtRelacao").Text = "FITABR22"
                                            Ctl(Of TextBox)(f, "txtQt").Text = "2,5"
                                        Else
-                                           Ctl(Of TextBox)(f, "txtQt").Text = "3"
+                                           Ctl(Of TextBox)(f, "txtRelacao").Text = "MDFCV18"
                                        End If
                                        Ctl(Of Button)(f, "btnOkm").PerformClick()
                                    End Sub
@@ -413,6 +422,6 @@ Public Class TelaMateriaisTests
         Botao(frm, "btnRelacoes")
         d.Parar()
         Dim r = Ler("SELECT id, Material, Relacao, Qt FROM MateriaisRelacoes")
-        Assert.That({r(0).ToString, Trim(r(1)), Trim(r(2)), CDbl(r(3))}, [Is].EqualTo({"1", "MDFBR15", "FITABR22", 3}))
+        Assert.That({r(0).ToString, Trim(r(1)), Trim(r(2)), CDbl(r(3))}, [Is].EqualTo({"1", "MDFBR15", "MDFCV18", 2.5}))
     End Sub
 End Class

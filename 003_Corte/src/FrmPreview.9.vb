@@ -113,6 +113,7 @@ Partial Public Class FrmPreview
     Private Sub MostrarPlano()
         If IsNothing(xIDsViewers) OrElse xIDsViewers.Count = 0 Then Exit Sub
         Dim ch As Chapa = xIDsViewers(ixch)
+        qtchapas = xIDsViewers.Count
         lbNroPlano.Text = CStr(ixch + 1) & " de " & CStr(qtchapas) & " - Quantidade ( " & If(ch.Duplicatas <> 0, ch.Duplicatas, 1) & " )"
         lbPBase.Text = ch.Base
         lbPAltura.Text = ch.Altura

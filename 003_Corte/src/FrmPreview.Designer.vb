@@ -80,6 +80,8 @@ Partial Class FrmPreview
         Me.Panel1.BackColor = System.Drawing.Color.White
         Me.Panel1.Location = New System.Drawing.Point(12, 32)
         Me.Panel1.Name = "Panel1"
+        ' The handlers invalidate Panel1.Region; a region covering any panel size stands for "all".
+        Me.Panel1.Region = New System.Drawing.Region(New System.Drawing.Rectangle(0, 0, 10000, 10000))
         Me.Panel1.Size = New System.Drawing.Size(760, 560)
         Me.Panel1.TabIndex = 0
         '

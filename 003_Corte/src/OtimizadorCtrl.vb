@@ -28,7 +28,8 @@ Public Class OtimizadorCtrl
         ' The optimising threads report through Invoke, so the handles are made here, on the
         ' thread that waits for them.
         CreateControl()
-        If ProgressBar1.Handle = IntPtr.Zero Or lbPercent.Handle = IntPtr.Zero Then Exit Sub
+        Dim h As IntPtr = ProgressBar1.Handle
+        h = lbPercent.Handle
 
         xListaMateriais = New List(Of Material)
         xListaFitas = New List(Of Borda)
@@ -109,6 +110,8 @@ Public Class OtimizadorCtrl
         Processos(m.Codigo) = pm
         pm.Trd.Start()
         Do While Not pm.Finalizado And pm.Trd.IsAlive
+            ' A message of our own keeps Mono's queue turning, so the thread's Invoke calls run.
+            BeginInvoke(New MethodInvoker(AddressOf Update))
             Application.DoEvents()
             Thread.Sleep(5)
         Loop

@@ -362,8 +362,6 @@ Public Class ProcessMaterialCtrl
                 AreaChapa += (cha.Base * cha.Altura) / 1000000
             Next
             AtualizarVetores(vetBestCorte)
-            Console.Error.WriteLine("DBG pass " & i & " cand " & ib & " chapas=" & vetBestCorte.vListaChapas.Count & " pecas: " & String.Join(",", ListaPecas.FindAll(Function(c) c.Codigo = Codigo).Select(Function(c) c.Id & "x" & c.Quantidade)) & " placed: " & String.Join(",", vetBestCorte.vListaPedacos.Select(Function(c) c.Id & "@" & c.X & "," & c.Y & " " & c.Base & "x" & c.Altura)))
-            If i > 6 Then Environment.Exit(3)
             i += 1
             ' The candidates are dropped here, and the next pass builds a fresh set from the
             ' updated lists.

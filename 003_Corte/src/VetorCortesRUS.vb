@@ -17,7 +17,7 @@ Partial Public Class VetorCortes
 
 
         ' Only leftover pieces of the current material are candidates.
-        ListaFiltradaTemp = ListaPedacos.FindAll(Function(ped2) ped2.Codigo = ccur And (ped2.Id = "0" Or ped2.Id = "s"))
+        ListaFiltradaTemp = ListaPedacos.FindAll(Function(ped2) ped2.Id = ccur)
 
         Dim ListaFiltradaTempOrder = ListaFiltradaTemp.OrderBy(Function(ped2) ((ped2.Base And ped2.Altura) And ped2.Tira)).OrderByDescending(Function(ped2) ped2.Tira)
 

@@ -160,7 +160,7 @@ Partial Class DadosMarca
         Me.LbDiret.Name = "LbDiret"
         Me.LbDiret.Size = New System.Drawing.Size(20, 16)
         Me.LbDiret.TabIndex = 39
-        Me.LbDiret.Text = "..."
+        Me.LbDiret.Text = ""
         Me.LbDiret.Visible = False
         '
         'DadosMarca

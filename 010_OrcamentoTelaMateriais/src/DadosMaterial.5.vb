@@ -41,11 +41,11 @@ Partial Public Class DadosMaterial
 
         Select Case tipoMat
             Case 0, 1, 2, 26, 27, 28
-                NomearParametros("Base (mm)", "Altura (mm)", "Espessura (mm)", "R$/m²", "Por m²", "Por chapa inteira")
+                NomearParametros("Base", "Altura", "Espessura", "R$/m²", "Por m²", "Por chapa inteira")
             Case 3, 4, 5, 6, 7, 9, 11
-                NomearParametros("Comprimento (mm)", "Largura (mm)", "Espessura (mm)", "R$/m", "Por metro", "Por barra inteira")
+                NomearParametros("Comprimento", "Largura", "Espessura", "R$/m", "Por metro", "Por barra inteira")
             Case Else
-                NomearParametros("Largura (mm)", "Altura (mm)", "Profundidade (mm)", "R$/un", "Por unidade", "Por conjunto")
+                NomearParametros("Largura", "Altura", "Profundidade", "R$/un", "Por unidade", "Por conjunto")
         End Select
 
         Dim ct As UserControl = Nothing
@@ -133,7 +133,7 @@ Partial Public Class DadosMaterial
         LbPar5.Text = "Altura mínima"
         LbPar6.Text = "Aumento"
         LbPar7.Text = "Personalizado"
-        LbPar8.Text = "Código de barras"
+        LbPar8.Text = "Cód. barras"
         lblUnidade.Text = unidade
         RdUnidIndividual.Text = individual
         RdUnidTotal.Text = total

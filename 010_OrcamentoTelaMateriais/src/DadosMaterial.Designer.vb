@@ -1071,7 +1071,7 @@ Partial Class DadosMaterial
         Me.LbDiret.Name = "LbDiret"
         Me.LbDiret.Size = New System.Drawing.Size(227, 34)
         Me.LbDiret.TabIndex = 30
-        Me.LbDiret.Text = "..."
+        Me.LbDiret.Text = ""
         '
         'PicTex
         '
@@ -1193,7 +1193,7 @@ Partial Class DadosMaterial
         Me.LbDiretDwg.Name = "LbDiretDwg"
         Me.LbDiretDwg.Size = New System.Drawing.Size(227, 34)
         Me.LbDiretDwg.TabIndex = 32
-        Me.LbDiretDwg.Text = "..."
+        Me.LbDiretDwg.Text = ""
         '
         'TxtProfdwg
         '

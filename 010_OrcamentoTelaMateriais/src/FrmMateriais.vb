@@ -187,7 +187,7 @@ Partial Public Class FrmMateriais
                         ' 16. The test is a case-insensitive substring match.
                         For ajimatch = 0 To 17
                             If ajimatch = 0 Or ajimatch = 1 Or ajimatch = 4 Or ajimatch = 5 Or ajimatch = 16 Or ajimatch = 18 Then
-                                If LCase(Trim(YC.Item(ajimatch))).Contains(LCase(filtroTxt)) Then
+                                If LCase(Trim(YC.Item(ajimatch).ToString)).Contains(LCase(filtroTxt)) Then
                                     matchTxt = True
                                     Exit For
                                 End If
@@ -201,7 +201,7 @@ Partial Public Class FrmMateriais
                         ' decimal mark, so 12.5 shows as "R$ 12,50" under pt-BR. Column 36 goes
                         ' into the hidden Enab column, which btnOpc and the cell click handler
                         ' read later.
-                        DtvMateriais.Rows.Add(YC.Item(0).ToString, If(Not IsDBNull(YC.Item(1).ToString), YC.Item(1).ToString, ""), If(Not IsDBNull(YC.Item(3).ToString), YC.Item(3).ToString, ""), If(Not IsDBNull(YC.Item(4).ToString), YC.Item(4).ToString, ""), If(Not IsDBNull(YC.Item(5).ToString), "R$ " & CDbl(YC.Item(5).ToString).ToString("0.00"), "R$ 0.00"), If(Not IsDBNull(YC.Item(16).ToString), YC.Item(16).ToString, ""), If(Not IsDBNull(YC.Item(36).ToString), YC.Item(36).ToString, 0), 0)
+                        DtvMateriais.Rows.Add(YC.Item(0).ToString, If(Not IsDBNull(YC.Item(1).ToString), YC.Item(1).ToString, ""), If(Not IsDBNull(YC.Item(3).ToString), YC.Item(3).ToString, ""), If(Not IsDBNull(YC.Item(4).ToString), YC.Item(4).ToString, ""), If(Not IsDBNull(YC.Item(5)), "R$ " & CDbl(YC.Item(5).ToString).ToString("0.00"), "R$ 0.00"), If(Not IsDBNull(YC.Item(16).ToString), YC.Item(16).ToString, ""), If(Not IsDBNull(YC.Item(36).ToString), YC.Item(36).ToString, 0), 0)
                         If YC.Item(36) = 1 Then
                             DtvMateriais.Rows(DtvMateriais.Rows.Count - 1).DefaultCellStyle.BackColor = Color.LightGray
                         End If

@@ -110,9 +110,9 @@ Public Class FrmRelacoes
             Crid = frm.lbId.Text
             codigo = Trim(frm.txtMaterial.Text)
             relacao = Trim(frm.txtRelacao.Text)
-            qt = frm.txtQt.Text
-            ' Both codes must be non-empty after trimming; the id and quantity are passed on as
-            ' typed.
+            qt = frm.txtQt.Text.Replace(",", ".")
+            ' Both codes must be non-empty after trimming; the id is passed on as typed and the
+            ' quantity with a decimal point, as Editando sends it.
             If codigo = "" Or relacao = "" Then
                 MsgBox("Não é possível salvar uma relação com o código vazio. Insira um código!", MsgBoxStyle.Exclamation)
                 Exit Sub

@@ -288,6 +288,7 @@ Partial Public Class Carregando
     arqendereco = Nothing
     arqendereco2 = Nothing
     arqendereco3 = Nothing
+    arqfrete = Nothing
 
     ltpValorChapa = 0.0
     ltpValorFita = 0.0
