@@ -74,6 +74,7 @@ Public Class CorteTests
         opt.ListaPartes.Add(Peca(3, "MDF15T", 6, 400, 350, "FITA22T"))
         opt.ListaPartes.Add(Peca(4, "MDP18T", 2, 900, 600))
         opt.ListaPartes.Add(Peca(5, "MDP18T", 5, 700, 450, "FITA22T"))
+        opt.ListaPartes.Add(Peca(6, "MDP18T", 1, 1800, 900))
         host = New Form With {.Width = 420, .Height = 120}
         host.Show()
         host.Controls.Add(opt)
@@ -122,6 +123,12 @@ Public Class CorteTests
         ' Band use: both sides along the base of every banded piece.
         Dim fita = opt.ListaFitas.Find(Function(f) f.Codigo = "FITA22T")
         Assert.That(fita.Quantidade, [Is].EqualTo(2 * (4 * 800 + 6 * 400 + 5 * 700)).Within(1))
+    End Sub
+
+    <Test>
+    Public Sub PecaQueSoCabeDeitadaEColocada()
+        ' 1800 x 900 on the 2750 x 1850 sheet leaves no minimum offcut standing up: it lies along the base.
+        Assert.That(opt.ListaPedacos.Exists(Function(p) p.Id = "6" And p.Codigo = "MDP18T"))
     End Sub
 
     <Test>

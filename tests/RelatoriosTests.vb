@@ -13,7 +13,7 @@ Public Class RelatoriosTests
     Private cultura As Globalization.CultureInfo
     Private ReadOnly conexao As New SqlConnection("Data Source=(local); Initial Catalog=C:\Orcamento\Orcamento.mdf;Integrated Security=True")
 
-    ''' <summary>Acts on each modal form as it shows (by type name), or as it hangs unshown after a
+    ''' <summary>Acts on each modal form once shown and loaded (by type name), or as it hangs unshown after a
     ''' failed Load; message boxes are answered from Respostas (else OK) and their texts kept in
     ''' Mensagens; other forms are cancelled. After a minute every open form is closed, so a test
     ''' never hangs.</summary>
@@ -33,7 +33,7 @@ Public Class RelatoriosTests
                     If Not conhecidos.Contains(f) Then conhecidos.Add(f)
                 Next
                 For Each f As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form).Reverse.ToList
-                    If f.Modal AndAlso (f.Visible OrElse Escondido(f)) AndAlso f.Tag IsNot "visto" AndAlso Not TypeOf f Is Carregando Then
+                    If f.Modal AndAlso If(f.Visible, Carregado(f), Escondido(f)) AndAlso f.Tag IsNot "visto" AndAlso Not TypeOf f Is Carregando Then
                         f.Tag = "visto"
                         Dim acao As Action(Of Form) = Nothing
                         Dim texto = f.GetType().GetField("msgbox_text", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
@@ -66,6 +66,13 @@ Public Class RelatoriosTests
             Return n >= 10
         End Function
         Private ReadOnly ocultos As New Dictionary(Of Form, Integer)
+        ''' <summary>False while the form's Load still runs: Mono shows it as Visible before Load,
+        ''' and a Load that calls DoEvents (FrmUsinagens drawing its first piece) lets this timer tick
+        ''' inside it, before the screen is filled.</summary>
+        Private Shared Function Carregado(f As Form) As Boolean
+            Dim p = GetType(Form).GetProperty("IsLoaded", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic)
+            Return p Is Nothing OrElse CBool(p.GetValue(f))
+        End Function
         Private ReadOnly conhecidos As New List(Of Form)
         Public Sub Parar()
             tm.Stop()

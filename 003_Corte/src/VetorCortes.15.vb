@@ -219,9 +219,10 @@ Partial Public Class VetorCortes
 
             ' General filter. Candidates are tested lying rotated: Base against the area
             ' height, Altura against its width, each leaving lsobramin. Example: 1000 × 500
-            ' with lsobramin 10 admits Base <= 490 and Altura <= 990.
+            ' with lsobramin 10 admits Base <= 490 and Altura <= 990. On the whole sheet a piece
+            ' that fits only as it lies (1800 × 900 on 2740 × 1840) is taken too, or it is never placed.
             If wpedaco = wChapa And hpedaco = hChapa Then 'no padrão horizontal
-                ListaEncaixe = ListaPecas.FindAll(Function(pe) pe.Base <= hpedaco - lsobramin And pe.Altura <= wpedaco - lsobramin)
+                ListaEncaixe = ListaPecas.FindAll(Function(pe) pe.Base <= hpedaco - lsobramin And pe.Altura <= wpedaco - lsobramin Or pe.Base <= wpedaco And pe.Altura <= hpedaco)
             ElseIf wpedaco = wChapa Then 'no padrão horizontal sem N.
                 ListaEncaixe = ListaPecas.FindAll(Function(pe) pe.Base <= hpedaco - lsobramin _
                                                         And pe.Altura <= wpedaco - lsobramin _
