@@ -283,16 +283,17 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Function
     End Class
 
-    Public NotInheritable Class ResultBufferEnumerator
+    ''' <summary>Walks an array, as AutoCAD's typed enumerators (ResultBuffer, dictionary, symbol table, block) do.</summary>
+    Public Class ArrayEnumerator(Of T)
         Implements IEnumerator
-        Private ReadOnly _values As TypedValue()
+        Private ReadOnly _items As T()
         Private _i As Integer = -1
-        Friend Sub New(values As TypedValue())
-            _values = values
+        Friend Sub New(items As T())
+            _items = items
         End Sub
-        Public ReadOnly Property Current As TypedValue
+        Public ReadOnly Property Current As T
             Get
-                Return _values(_i)
+                Return _items(_i)
             End Get
         End Property
         Private ReadOnly Property Current1 As Object Implements IEnumerator.Current
@@ -302,10 +303,17 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Property
         Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
             _i += 1
-            Return _i < _values.Length
+            Return _i < _items.Length
         End Function
         Public Sub Reset() Implements IEnumerator.Reset
             _i = -1
+        End Sub
+    End Class
+
+    Public NotInheritable Class ResultBufferEnumerator
+        Inherits ArrayEnumerator(Of TypedValue)
+        Friend Sub New(values As TypedValue())
+            MyBase.New(values)
         End Sub
     End Class
 

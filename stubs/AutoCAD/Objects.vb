@@ -1047,28 +1047,9 @@ Namespace Autodesk.AutoCAD.DatabaseServices
     End Class
 
     Public NotInheritable Class DbDictionaryEnumerator
-        Implements IEnumerator
-        Private ReadOnly _e As DBDictionaryEntry()
-        Private _i As Integer = -1
+        Inherits ArrayEnumerator(Of DBDictionaryEntry)
         Friend Sub New(e As DBDictionaryEntry())
-            _e = e
-        End Sub
-        Public ReadOnly Property Current As DBDictionaryEntry
-            Get
-                Return _e(_i)
-            End Get
-        End Property
-        Private ReadOnly Property Current1 As Object Implements IEnumerator.Current
-            Get
-                Return Current
-            End Get
-        End Property
-        Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
-            _i += 1
-            Return _i < _e.Length
-        End Function
-        Public Sub Reset() Implements IEnumerator.Reset
-            _i = -1
+            MyBase.New(e)
         End Sub
     End Class
 
@@ -1137,28 +1118,9 @@ Namespace Autodesk.AutoCAD.DatabaseServices
     End Class
 
     Public NotInheritable Class SymbolTableEnumerator
-        Implements IEnumerator
-        Private ReadOnly _ids As ObjectId()
-        Private _i As Integer = -1
+        Inherits ArrayEnumerator(Of ObjectId)
         Friend Sub New(ids As ObjectId())
-            _ids = ids
-        End Sub
-        Public ReadOnly Property Current As ObjectId
-            Get
-                Return _ids(_i)
-            End Get
-        End Property
-        Private ReadOnly Property Current1 As Object Implements IEnumerator.Current
-            Get
-                Return Current
-            End Get
-        End Property
-        Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
-            _i += 1
-            Return _i < _ids.Length
-        End Function
-        Public Sub Reset() Implements IEnumerator.Reset
-            _i = -1
+            MyBase.New(ids)
         End Sub
     End Class
 
@@ -1229,28 +1191,9 @@ Namespace Autodesk.AutoCAD.DatabaseServices
     End Class
 
     Public NotInheritable Class BlockTableRecordEnumerator
-        Implements IEnumerator
-        Private ReadOnly _ids As ObjectId()
-        Private _i As Integer = -1
+        Inherits ArrayEnumerator(Of ObjectId)
         Friend Sub New(ids As ObjectId())
-            _ids = ids
-        End Sub
-        Public ReadOnly Property Current As ObjectId
-            Get
-                Return _ids(_i)
-            End Get
-        End Property
-        Private ReadOnly Property Current1 As Object Implements IEnumerator.Current
-            Get
-                Return Current
-            End Get
-        End Property
-        Public Function MoveNext() As Boolean Implements IEnumerator.MoveNext
-            _i += 1
-            Return _i < _ids.Length
-        End Function
-        Public Sub Reset() Implements IEnumerator.Reset
-            _i = -1
+            MyBase.New(ids)
         End Sub
     End Class
 
