@@ -369,6 +369,36 @@ Public Class RelatoriosTests
         End Try
     End Sub
 
+    ''' <summary>RELM with cutting charged (2,00 a cut, trims free): the optimiser plans the 7 pieces
+    ''' (each of quantity 1 but the two alike sides) on 5 sheets, and each piece is charged the cuts
+    ''' of its part's first placed piece: 2 x 2 for the sides, 1 for the base (cut in the sides'
+    ''' strip), 2 for each of the 4 others = 13 cuts, 26,00, 14,71 m; the plans open from the toolbar.</summary>
+    <Test>
+    Public Sub RelmComCorteAbreOsPlanos()
+        ' The balcao's two sides made alike, so their parts merge into one entry of quantity 2.
+        Dim dwg = doc.Name
+        doc.CloseAndDiscard()
+        File.WriteAllText(dwg, File.ReadAllText(dwg).Replace("balcao;MDF18;;;FITA1;;;;0;domus;0;0;0;Lateral direita", "balcao;MDF18;;;FITA1;;;;0;domus;0;0;0;Lateral esquerda"))
+        doc = Application.DocumentManager.Open(dwg)
+        For Each p In {({"cobrarscorte", "1"}), ({"valorscorte", "2"})}
+            Exec("UPDATE Parametros SET Valor=@p1 WHERE Codigo=@p0", p)
+        Next
+        Dim dlg As New Dialogos
+        Dim plano As String = Nothing
+        dlg.Acoes("FrmPreview") = Fechando(Sub(f) plano = Ctl(Of Label)(f, "lbNroPlano").Text)
+        dlg.Acoes("FrmRelatorios") = Fechando(
+            Sub(f)
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvServicos"))(0), [Is].EqualTo("SCOR|Serviço de Corte das chapas, perfis e tubos|13,000|2,00|26,00|0|14,710"))
+                Clicar(Ctl(Of ToolStrip)(f, "ToolStrip1"), "ToolBtnPlanos")
+            End Sub)
+        Try
+            Rodar(1, dlg)
+        Finally
+            Exec("UPDATE Parametros SET Valor='0' WHERE Codigo IN ('cobrarscorte', 'valorscorte')")
+        End Try
+        StringAssert.StartsWith("1 de 5", plano)
+    End Sub
+
     ''' <summary>Gluing charged by the metre (0,50/m): the service costs 5,56 m x 0,50 = 2,78 and each
     ''' edge adds its own length to the piece; the tape's glue (a related material of type 23, 0,25
     ''' kg/m² at 40) adds 0,022 m x 5,56 m x 0,25 x 40 = 1,22. Both go into the sale at the

@@ -353,6 +353,8 @@ Partial Public Class VetorCortes
   ''' </summary>
   Private Sub CopiaLista()
     For i As Integer = 0 To tListaPecas.Count - 1
+      ' Parts with none left to cut are not copied.
+      If tListaPecas.Item(i).Quantidade = 0 Then Continue For
       iLista = New Lista
       With iLista
         .Index = 0

@@ -22,12 +22,12 @@ Partial Public Class Carregando
                             Lbdescri.Text = "Listando peça: " & mod1.Codigo & " - " & peca.Codigo
 
 
-                            ' The material is looked up again only when the piece code differs
-                            ' from the previous piece, so consecutive pieces with the same code
-                            ' reuse the lookup.
+                            ' The material is looked up again only when the piece's sheet code
+                            ' differs from the previous piece's, so consecutive pieces of one
+                            ' sheet reuse the lookup.
                             If Not IsNothing(material) Then
-                                If material.Codigo <> peca.Codigo Then
-                                    material = ListaMateriais.Find(Function(item As Materiais) item.Codigo = peca.Codigo)
+                                If material.Codigo <> peca.Ch Then
+                                    material = ListaMateriais.Find(Function(item As Materiais) item.Codigo = peca.Ch)
                                     If material Is Nothing Then
                                         ' A piece with no matching material is left out of the cut
                                         ' list, and cont is not advanced for it.
@@ -39,7 +39,7 @@ Partial Public Class Carregando
                                 End If
 
                             Else
-                                material = ListaMateriais.Find(Function(item As Materiais) item.Codigo = peca.Codigo)
+                                material = ListaMateriais.Find(Function(item As Materiais) item.Codigo = peca.Ch)
                                 If material Is Nothing Then
                                     Continue For
                                 End If
@@ -106,6 +106,8 @@ Partial Public Class Carregando
                 Next
                 Dim ique As Integer
                 Dim atual As Integer = 0
+                ' novoId(old Id) is the Id of the entry a part was merged into.
+                Dim novoId(Opt.ListaPartes.Count) As Integer
                 While atual < Opt.ListaPartes.Count
                     ique = Opt.ListaPartes(atual).Quantidade
                     Dim prox As Integer = atual + 1
@@ -114,6 +116,7 @@ Partial Public Class Carregando
                         ' the same module with the same description can merge.
                         If prox <> atual And Opt.ListaPartes(atual).Codigo = Opt.ListaPartes(prox).Codigo And Opt.ListaPartes(atual).Rotaciona = Opt.ListaPartes(prox).Rotaciona And Opt.ListaPartes(atual).Base = Opt.ListaPartes(prox).Base And Opt.ListaPartes(atual).Altura = Opt.ListaPartes(prox).Altura And Opt.ListaPartes(atual).Descricao = Opt.ListaPartes(prox).Descricao And Opt.ListaPartes(atual).BordaS = Opt.ListaPartes(prox).BordaS And Opt.ListaPartes(atual).BordaI = Opt.ListaPartes(prox).BordaI And Opt.ListaPartes(atual).BordaE = Opt.ListaPartes(prox).BordaE And Opt.ListaPartes(atual).BordaD = Opt.ListaPartes(prox).BordaD Then
                             ique = ique + Opt.ListaPartes(prox).Quantidade
+                            novoId(Opt.ListaPartes(prox).Id) = atual + 1
                             ' prox is not advanced after a removal, because the next entry shifts
                             ' down into that index.
                             Opt.ListaPartes.RemoveAt(prox)
@@ -125,9 +128,16 @@ Partial Public Class Carregando
                     Opt.ListaPartes(atual).Quantidade = ique
                     ' Merged entries are renumbered 1..n in list order, so the ids are consecutive
                     ' once merging ends.
+                    novoId(Opt.ListaPartes(atual).Id) = atual + 1
                     Opt.ListaPartes(atual).Id = atual + 1
                     atual += 1
                 End While
+                ' Each piece takes its merged entry's Id, the one the optimiser's pieces carry.
+                For Each md As Modulos In ListaModulos
+                    For Each pc As Pecas In md.Pecas
+                        If pc.Id > 0 Then pc.Id = novoId(pc.Id)
+                    Next
+                Next
 
                 ' Opt is hosted on this form only while Processar runs, and View1 is hidden during
                 ' that time.
