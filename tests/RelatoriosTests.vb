@@ -370,9 +370,10 @@ Public Class RelatoriosTests
     End Sub
 
     ''' <summary>RELM with cutting charged (2,00 a cut, trims free): the optimiser plans the 7 pieces
-    ''' (each of quantity 1 but the two alike sides) on 5 sheets, and each piece is charged the cuts
-    ''' of its part's first placed piece: 2 x 2 for the sides, 1 for the base (cut in the sides'
-    ''' strip), 2 for each of the 4 others = 13 cuts, 26,00, 14,71 m; the plans open from the toolbar.</summary>
+    ''' (each of quantity 1 but the two alike sides) on 5 sheets, the base at its own size in the
+    ''' sides' strip, and each piece is charged the cuts of its part's first placed piece: 2 each =
+    ''' 14 cuts, 28,00; 2,54 m for a side, 1,27 for the base, ... = 15,26 m. The plans open from the
+    ''' toolbar.</summary>
     <Test>
     Public Sub RelmComCorteAbreOsPlanos()
         ' The balcao's two sides made alike, so their parts merge into one entry of quantity 2.
@@ -388,7 +389,7 @@ Public Class RelatoriosTests
         dlg.Acoes("FrmPreview") = Fechando(Sub(f) plano = Ctl(Of Label)(f, "lbNroPlano").Text)
         dlg.Acoes("FrmRelatorios") = Fechando(
             Sub(f)
-                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvServicos"))(0), [Is].EqualTo("SCOR|Serviço de Corte das chapas, perfis e tubos|13,000|2,00|26,00|0|14,710"))
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvServicos"))(0), [Is].EqualTo("SCOR|Serviço de Corte das chapas, perfis e tubos|14,000|2,00|28,00|0|15,260"))
                 Clicar(Ctl(Of ToolStrip)(f, "ToolStrip1"), "ToolBtnPlanos")
             End Sub)
         Try

@@ -243,6 +243,8 @@ Partial Public Class VetorCortes
 
       If a1 > -1 Then
         idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(a1).Id)
+        ' The chosen piece's size, turned as MaxEncaixeBuscaPeca finds it fits best.
+        MaxEncaixeBuscaPeca(pp.Item(a1), tipo)
         wpeca = wpecas
         hpeca = hpecas
       End If
