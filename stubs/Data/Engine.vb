@@ -169,7 +169,7 @@ Namespace DataStandIn
                     ElseIf t.Kind = Dialect.Access Then
                         CreateAccess(file)
                     Else
-                        err = New EngineError With {.Number = 5120, .Message = "Unable to open the physical file """ & t.File & """. Operating system error 2: ""2(The system cannot find the file specified.)""."}
+                        err = MissingFile(t.File)
                         Return Nothing
                     End If
                 End If
@@ -253,8 +253,7 @@ Namespace DataStandIn
             Dim positional = 0
             Try
                 For Each stmt In Translator.Split(sql)
-                    Dim special = ServerStatement(stmt, target)
-                    If special IsNot Nothing Then Continue For
+                    If ServerStatement(stmt, target) Then Continue For
                     Dim tr = Translator.Translate(stmt, target.Kind)
                     If tr.Text.Trim() = "" Then Continue For
                     Using cmd = db.CreateCommand()
@@ -266,10 +265,7 @@ Namespace DataStandIn
                                 value = params(positional).Value
                                 positional += 1
                             Else
-                                Dim found As DbParameter = Nothing
-                                For Each q In params
-                                    If ParamKey(q.ParameterName) = p.Key Then found = q : Exit For
-                                Next
+                                Dim found = params.Find(Function(q) ParamKey(q.ParameterName) = p.Key)
                                 If found Is Nothing Then Throw New EngineException(New EngineError With {.Number = 137, .Severity = 15, .Message = "Must declare the scalar variable ""@" & p.Key & """."})
                                 value = found.Value
                             End If
@@ -307,12 +303,11 @@ Namespace DataStandIn
         End Class
 
         ''' <summary>Statements about databases (attach, detach, single user) and nothing else: those
-        ''' the server does itself. Returns Nothing when the statement is an ordinary one.</summary>
-        Private Shared Function ServerStatement(stmt As List(Of Token), target As DbTarget) As Object
-            Dim w = Translator.Words(stmt)
-            If w.Count = 0 Then Return Nothing
+        ''' the server does itself. Returns False when the statement is an ordinary one.</summary>
+        Private Shared Function ServerStatement(stmt As List(Of Token), target As DbTarget) As Boolean
+            Dim w = Translator.Called(stmt)
+            If w.Count = 0 Then Return False
             Dim first = w(0).ToLowerInvariant()
-            If first = "exec" OrElse first = "execute" Then w.RemoveAt(0) : first = If(w.Count > 0, w(0).ToLowerInvariant(), "")
             If first = "alter" AndAlso w.Count > 1 AndAlso w(1).ToLowerInvariant() = "database" Then Return True
             If first = "use" Then Return True
             If first = "sp_detach_db" Then
@@ -330,7 +325,7 @@ Namespace DataStandIn
                 Dim file As String
                 If m.Success Then
                     file = MapPath(m.Groups(1).Value.Replace("''", "'"))
-                    If Not IO.File.Exists(file) Then Throw New EngineException(New EngineError With {.Number = 5120, .Message = "Unable to open the physical file """ & m.Groups(1).Value & """. Operating system error 2: ""2(The system cannot find the file specified.)""."})
+                    If Not IO.File.Exists(file) Then Throw New EngineException(MissingFile(m.Groups(1).Value))
                 Else
                     file = Path.Combine(DataFolder, Path.GetFileNameWithoutExtension(name.Replace("\"c, "/"c)) & ".db")
                 End If
@@ -346,7 +341,11 @@ Namespace DataStandIn
                 End SyncLock
                 Return True
             End If
-            Return Nothing
+            Return False
+        End Function
+
+        Private Shared Function MissingFile(file As String) As EngineError
+            Return New EngineError With {.Number = 5120, .Message = "Unable to open the physical file """ & file & """. Operating system error 2: ""2(The system cannot find the file specified.)""."}
         End Function
 
         Private Shared Function ToSqlite(value As Object) As Object

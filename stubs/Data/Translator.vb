@@ -177,23 +177,26 @@ Namespace DataStandIn
             Return stmt.Where(Function(t) t.Kind <> TokenKind.Space).Select(Function(t) t.Text).ToList()
         End Function
 
+        ''' <summary>The statement's words, a leading EXEC / EXECUTE left out.</summary>
+        Public Shared Function Called(stmt As List(Of Token)) As List(Of String)
+            Dim w = Words(stmt)
+            If w.Count > 0 AndAlso (w(0).Equals("exec", StringComparison.OrdinalIgnoreCase) OrElse w(0).Equals("execute", StringComparison.OrdinalIgnoreCase)) Then w.RemoveAt(0)
+            Return w
+        End Function
+
         Public Shared Function Text(stmt As List(Of Token)) As String
             Return String.Concat(stmt.Select(Function(t) t.Text))
         End Function
 
         ''' <summary>The arguments of a procedure call ("EXEC proc a, b" / "proc a, b"), as written.</summary>
         Public Shared Function Args(stmt As List(Of Token)) As List(Of String)
-            Dim sig = stmt.Where(Function(t) t.Kind <> TokenKind.Space).ToList()
-            Dim k = 0
-            If k < sig.Count AndAlso (sig(k).Text.Equals("exec", StringComparison.OrdinalIgnoreCase) OrElse sig(k).Text.Equals("execute", StringComparison.OrdinalIgnoreCase)) Then k += 1
-            k += 1
             Dim result As New List(Of String)
             Dim cur As New StringBuilder
-            For i = k To sig.Count - 1
-                If sig(i).Text = "," Then
+            For Each word In Called(stmt).Skip(1)
+                If word = "," Then
                     result.Add(cur.ToString()) : cur.Clear()
                 Else
-                    cur.Append(sig(i).Text)
+                    cur.Append(word)
                 End If
             Next
             If cur.Length > 0 Then result.Add(cur.ToString())
@@ -215,15 +218,14 @@ Namespace DataStandIn
 
         Friend Shared Function Translate(stmt As List(Of Token), kind As Dialect) As Translated
             Dim r As New Translated
-            Dim sig = stmt.Where(Function(t) t.Kind <> TokenKind.Space).ToList()
-            Dim first = If(sig.Count > 0, sig(0).Text.ToLowerInvariant(), "")
-            If first = "exec" OrElse first = "execute" Then first = If(sig.Count > 1, sig(1).Text.ToLowerInvariant(), "")
+            Dim sig = Called(stmt)
+            Dim first = If(sig.Count > 0, sig(0).ToLowerInvariant(), "")
 
             If first = "sp_rename" Then
                 Dim a = Args(stmt).Select(Function(x) Unquote(x)).ToList()
                 Dim oldName = a(0)
                 If oldName.StartsWith("dbo.", StringComparison.OrdinalIgnoreCase) Then oldName = oldName.Substring(4)
-                Dim newName = Unquote(a(1))
+                Dim newName = a(1)
                 If a.Count > 2 AndAlso a(2).Equals("column", StringComparison.OrdinalIgnoreCase) Then
                     Dim dot = oldName.LastIndexOf("."c)
                     r.Text = "ALTER TABLE " & Quote(oldName.Substring(0, dot)) & " RENAME COLUMN " & Quote(oldName.Substring(dot + 1)) & " TO " & Quote(newName)
@@ -236,7 +238,7 @@ Namespace DataStandIn
             r.IsQuery = first = "select" OrElse first = "with" OrElse first = "pragma" OrElse first = "values"
             r.CountsRows = first = "insert" OrElse first = "update" OrElse first = "delete"
             Dim dml = r.IsQuery OrElse r.CountsRows
-            Dim createTable = first = "create" AndAlso sig.Count > 1 AndAlso sig(1).Text.Equals("table", StringComparison.OrdinalIgnoreCase)
+            Dim createTable = first = "create" AndAlso sig.Count > 1 AndAlso sig(1).Equals("table", StringComparison.OrdinalIgnoreCase)
             Dim ddl = first = "create" OrElse first = "alter" OrElse first = "drop"
 
             Dim toks = stmt.ToList()
