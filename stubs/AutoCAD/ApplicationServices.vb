@@ -105,7 +105,7 @@ Namespace Autodesk.AutoCAD.ApplicationServices
         Friend LockCount As Integer
         ''' <summary>Stand-in addition: the command strings SendStringToExecute queued, for the host to run after the current command.</summary>
         Public ReadOnly PendingCommands As New Queue(Of String)
-        Private _name As String
+        Private ReadOnly _name As String
 
         Friend Sub New(db As Database, name As String)
             _db = db
@@ -173,14 +173,7 @@ Namespace Autodesk.AutoCAD.ApplicationServices
         Public Sub SendStringToExecute(command As String, activate As Boolean, wrapUpInactiveDoc As Boolean, echoCommand As Boolean)
             PendingCommands.Enqueue(command)
         End Sub
-        Friend Sub SetName(name As String)
-            _name = name
-        End Sub
         Public Sub CloseAndDiscard()
-            Core.Application.DocumentManager.Remove(Me)
-        End Sub
-        Public Sub CloseAndSave(fileName As String)
-            _db.SaveAs(fileName, DwgVersion.Current)
             Core.Application.DocumentManager.Remove(Me)
         End Sub
     End Class

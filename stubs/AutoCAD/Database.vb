@@ -499,7 +499,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 XDataInternal = current.SelectMany(Function(c) c).ToList()
             End Set
         End Property
-        Private Shared Function SplitXData(values As TypedValue()) As List(Of List(Of TypedValue))
+        ''' <summary>The values cut into one list per application, each starting with its 1001 group.</summary>
+        Friend Shared Function SplitXData(values As TypedValue()) As List(Of List(Of TypedValue))
             Dim groups As New List(Of List(Of TypedValue))
             For Each v In values
                 If v.TypeCode = 1001 Then
@@ -511,11 +512,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 End If
             Next
             Return groups
-        End Function
-        Public Function GetXDataForApplication(appName As String) As ResultBuffer
-            Dim g = SplitXData(XDataInternal.ToArray()).FirstOrDefault(Function(c) String.Equals(CStr(c(0).Value), appName, StringComparison.OrdinalIgnoreCase))
-            If g Is Nothing Then Return Nothing
-            Return New ResultBuffer(g.ToArray())
         End Function
 
         Public Function GetPersistentReactorIds() As ObjectIdCollection

@@ -131,9 +131,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             Dim t = _tm.TopTransaction
             If t IsNot Nothing Then t.RecordChange(o)
         End Sub
-        Friend Function AllObjects() As IEnumerable(Of DBObject)
-            Return Objects.Values.ToList()
-        End Function
 
         Public ReadOnly Property TransactionManager As TransactionManager
             Get
@@ -229,28 +226,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Return Nothing
             End Get
         End Property
-        Public ReadOnly Property Extmin As Point3d
-            Get
-                Dim e = ModelExtents()
-                Return If(e.HasValue, e.Value.MinPoint, New Point3d(1.0E+20, 1.0E+20, 1.0E+20))
-            End Get
-        End Property
-        Public ReadOnly Property Extmax As Point3d
-            Get
-                Dim e = ModelExtents()
-                Return If(e.HasValue, e.Value.MaxPoint, New Point3d(-1.0E+20, -1.0E+20, -1.0E+20))
-            End Get
-        End Property
-        Private Function ModelExtents() As Extents3d?
-            Dim pts As New List(Of Point3d)
-            For Each id In ModelSpaceInternal.EntityIds
-                If id.IsErased Then Continue For
-                Dim b = CType(id.Obj, Entity).Bounds
-                If b.HasValue Then pts.Add(b.Value.MinPoint) : pts.Add(b.Value.MaxPoint)
-            Next
-            If pts.Count = 0 Then Return Nothing
-            Return Extents3d.FromPoints(pts)
-        End Function
 
         ''' <summary>The object with this handle; eUnknownHandle when there is none.</summary>
         Public Function GetObjectId(createIfNotFound As Boolean, objHandle As Handle, identifier As Integer) As ObjectId
@@ -341,28 +316,51 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Private Sub CopySupport(src As Database, e As Entity, map As Dictionary(Of DBObject, ObjectId))
             If Not LayerTableInternal.Has(e.LayerName) AndAlso src.LayerTableInternal.Has(e.LayerName) Then
                 Dim sl = CType(src.LayerTableInternal(e.LayerName).Obj, LayerTableRecord)
-                Dim l As New LayerTableRecord With {.NameValue = sl.NameValue, .ColorValue = sl.ColorValue}
-                If sl.MaterialIdValue.Obj IsNot Nothing Then
-                    CopyMaterial(src, CType(sl.MaterialIdValue.Obj, Material).NameValue)
-                    l.MaterialIdValue = MaterialDictInternal.GetAt(CType(sl.MaterialIdValue.Obj, Material).NameValue)
+                Dim sm = CType(sl.MaterialIdValue.Obj, Material)
+                Dim matId = ObjectId.Null
+                If sm IsNot Nothing Then
+                    CopyMaterial(src, sm.NameValue)
+                    matId = MaterialDictInternal.GetAt(sm.NameValue)
                 End If
-                LayerTableInternal.NotifyChange()
-                LayerTableInternal.Records.Add(Register(l, LayerTableInternal.ObjectId))
+                EnsureLayer(sl.NameValue, 0, matId).ColorValue = sl.ColorValue
             End If
             CopyMaterial(src, e.MaterialName)
             For Each v In e.XDataInternal
-                If v.TypeCode = 1001 AndAlso Not RegAppTableInternal.Has(CStr(v.Value)) Then
-                    RegAppTableInternal.NotifyChange()
-                    RegAppTableInternal.Records.Add(Register(New RegAppTableRecord With {.NameValue = CStr(v.Value)}, RegAppTableInternal.ObjectId))
-                End If
+                If v.TypeCode = 1001 Then EnsureRegApp(CStr(v.Value), 0)
             Next
         End Sub
         Private Sub CopyMaterial(src As Database, name As String)
             If String.IsNullOrEmpty(name) OrElse MaterialDictInternal.Contains(name) OrElse Not src.MaterialDictInternal.Contains(name) Then Return
-            Dim m = CType(CType(src.MaterialDictInternal.GetAt(name).Obj, Material).Clone(), Material)
+            EnsureMaterial(name, 0, CType(src.MaterialDictInternal.GetAt(name).Obj, Material))
+        End Sub
+
+        ' ---- find-or-add, for drawing files and Insert ----
+        Friend Function EnsureRegApp(name As String, handle As Long) As RegAppTableRecord
+            Dim id = RegAppTableInternal.Find(name)
+            If Not id.IsNull Then Return CType(id.Obj, RegAppTableRecord)
+            Dim r As New RegAppTableRecord With {.NameValue = name, .HandleValue = handle}
+            RegAppTableInternal.NotifyChange()
+            RegAppTableInternal.Records.Add(Register(r, RegAppTableInternal.ObjectId))
+            Return r
+        End Function
+        ''' <summary>A new layer gets material materialId (Global when not given).</summary>
+        Friend Function EnsureLayer(name As String, handle As Long, Optional materialId As ObjectId? = Nothing) As LayerTableRecord
+            Dim id = LayerTableInternal.Find(name)
+            If Not id.IsNull Then Return CType(id.Obj, LayerTableRecord)
+            Dim r As New LayerTableRecord With {.NameValue = name, .HandleValue = handle}
+            r.MaterialIdValue = If(materialId, MaterialDictInternal.GetAt("Global"))
+            LayerTableInternal.NotifyChange()
+            LayerTableInternal.Records.Add(Register(r, LayerTableInternal.ObjectId))
+            Return r
+        End Function
+        ''' <summary>A new material is a copy of template when one is given (and then gets a new handle).</summary>
+        Friend Function EnsureMaterial(name As String, handle As Long, Optional template As Material = Nothing) As Material
+            If MaterialDictInternal.Contains(name) Then Return CType(MaterialDictInternal.GetAt(name).Obj, Material)
+            Dim m = If(template Is Nothing, New Material With {.NameValue = name, .HandleValue = handle}, CType(template.Clone(), Material))
             MaterialDictInternal.NotifyChange()
             MaterialDictInternal.Entries.Add(New DBDictionaryEntry(name, Register(m, MaterialDictInternal.ObjectId)))
-        End Sub
+            Return m
+        End Function
 
         Protected Overrides Sub DeleteUnmanagedObject()
         End Sub

@@ -143,14 +143,14 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                         Case "nexthandle"
                             db.NextHandle = Math.Max(db.NextHandle, Long.Parse(l.Words(1), NumberStyles.HexNumber, Inv))
                         Case "regapp"
-                            EnsureRegApp(db, l.Words(1), l.Handle)
+                            db.EnsureRegApp(l.Words(1), l.Handle)
                         Case "layer"
-                            Dim lr = EnsureLayer(db, l.Words(1), l.Handle)
+                            Dim lr = db.EnsureLayer(l.Words(1), l.Handle)
                             If l.Opt("color") IsNot Nothing Then lr.ColorValue = Color.Parse(l.Opt("color"))
-                            If l.Opt("material") IsNot Nothing Then lr.MaterialIdValue = EnsureMaterial(db, l.Opt("material"), 0).ObjectId
+                            If l.Opt("material") IsNot Nothing Then lr.MaterialIdValue = db.EnsureMaterial(l.Opt("material"), 0).ObjectId
                             lr.IsOff = l.Has("off") : lr.IsFrozen = l.Has("frozen") : lr.IsLocked = l.Has("locked")
                         Case "material"
-                            Dim m = EnsureMaterial(db, l.Words(1), l.Handle)
+                            Dim m = db.EnsureMaterial(l.Words(1), l.Handle)
                             m.Description = l.Opt("description", "")
                             If l.Opt("texture") IsNot Nothing Then
                                 m.Diffuse = New MaterialDiffuseComponent(New MaterialColor(),
@@ -181,7 +181,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                             Dim owner As Entity = If(lastAttrib IsNot Nothing AndAlso indent > attribIndent, lastAttrib, lastEnt)
                             If owner Is Nothing Then Fail(l, "xdata without an entity before it")
                             Dim app = l.Words(1)
-                            EnsureRegApp(db, app, 0)
+                            db.EnsureRegApp(app, 0)
                             Dim vals As New List(Of TypedValue) From {New TypedValue(1001, app)}
                             ' values in the order written: re-tokenize to keep the order of repeated codes
                             For Each t In Tokens(raw).Skip(2)
@@ -197,7 +197,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                             Dim a As New AttributeReference With {.HandleValue = l.Handle}
                             a.TagValue = l.Words(1).ToUpperInvariant()
                             a.TextValue = If(l.Words.Count > 2, l.Words(2), "")
-                            a.PositionValue = P3(l.Opt("at", lastInsert.PositionValue.X.ToString("R", Inv) & "," & lastInsert.PositionValue.Y.ToString("R", Inv) & "," & lastInsert.PositionValue.Z.ToString("R", Inv)))
+                            a.PositionValue = If(l.Opt("at") Is Nothing, lastInsert.PositionValue, P3(l.Opt("at")))
                             If l.Opt("height") IsNot Nothing Then a.HeightValue = Double.Parse(l.Opt("height"), Inv)
                             a.Invisible = l.Has("invisible")
                             Common(db, a, l)
@@ -225,12 +225,12 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             Next
             For Each g In groups
                 For Each hx In g.Item2.Split({","c, " "c}, StringSplitOptions.RemoveEmptyEntries)
-                    Dim o As DBObject = Nothing
-                    If Not db.Objects.TryGetValue(Long.Parse(hx, NumberStyles.HexNumber, Inv), o) Then
+                    Dim id As ObjectId
+                    If Not db.TryGetObjectId(New Handle(Long.Parse(hx, NumberStyles.HexNumber, Inv)), id) Then
                         Throw New Runtime.Exception(ErrorStatus.FilerError, "group " & g.Item1.NameValue & ": no object with handle " & hx)
                     End If
-                    g.Item1.Members.Add(o.ObjectId)
-                    o.Reactors.Add(g.Item1.ObjectId)
+                    g.Item1.Members.Add(id)
+                    id.Obj.Reactors.Add(g.Item1.ObjectId)
                 Next
             Next
         End Sub
@@ -313,32 +313,10 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Function
 
         Private Sub Common(db As Database, e As Entity, l As DLine)
-            If l.Opt("layer") IsNot Nothing Then e.LayerName = EnsureLayer(db, l.Opt("layer"), 0).NameValue
+            If l.Opt("layer") IsNot Nothing Then e.LayerName = db.EnsureLayer(l.Opt("layer"), 0).NameValue
             If l.Opt("color") IsNot Nothing Then e.ColorValue = Color.Parse(l.Opt("color"))
-            If l.Opt("material") IsNot Nothing Then e.MaterialName = EnsureMaterial(db, l.Opt("material"), 0).NameValue
+            If l.Opt("material") IsNot Nothing Then e.MaterialName = db.EnsureMaterial(l.Opt("material"), 0).NameValue
         End Sub
-
-        Private Function EnsureRegApp(db As Database, name As String, handle As Long) As RegAppTableRecord
-            Dim id = db.RegAppTableInternal.Find(name)
-            If Not id.IsNull Then Return CType(id.Obj, RegAppTableRecord)
-            Dim r As New RegAppTableRecord With {.NameValue = name, .HandleValue = handle}
-            db.RegAppTableInternal.Records.Add(db.Register(r, db.RegAppTableId))
-            Return r
-        End Function
-        Private Function EnsureLayer(db As Database, name As String, handle As Long) As LayerTableRecord
-            Dim id = db.LayerTableInternal.Find(name)
-            If Not id.IsNull Then Return CType(id.Obj, LayerTableRecord)
-            Dim r As New LayerTableRecord With {.NameValue = name, .HandleValue = handle}
-            r.MaterialIdValue = db.MaterialDictInternal.GetAt("Global")
-            db.LayerTableInternal.Records.Add(db.Register(r, db.LayerTableId))
-            Return r
-        End Function
-        Private Function EnsureMaterial(db As Database, name As String, handle As Long) As Material
-            If db.MaterialDictInternal.Contains(name) Then Return CType(db.MaterialDictInternal.GetAt(name).Obj, Material)
-            Dim m As New Material With {.NameValue = name, .HandleValue = handle}
-            db.MaterialDictInternal.Entries.Add(New DBDictionaryEntry(name, db.Register(m, db.MaterialDictionaryId)))
-            Return m
-        End Function
 
         ' ------------------------------------------------------------------ writing
         Private Function Q(s As String) As String
@@ -347,9 +325,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Return """" & s.Replace("""", """""") & """"
             End If
             Return s
-        End Function
-        Private Function N(d As Double) As String
-            Return d.ToString("R", Inv)
         End Function
         Private Function P(pt As Point3d) As String
             Return N(pt.X) & "," & N(pt.Y) & "," & N(pt.Z)
@@ -485,12 +460,9 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Function
 
         Private Sub WriteXData(w As StringBuilder, o As DBObject, indent As String)
-            Dim line As StringBuilder = Nothing
-            For Each v In o.XDataInternal
-                If v.TypeCode = 1001 Then
-                    If line IsNot Nothing Then w.AppendLine(line.ToString())
-                    line = New StringBuilder(indent & "xdata " & Q(CStr(v.Value)))
-                ElseIf line IsNot Nothing Then
+            For Each g In DBObject.SplitXData(o.XDataInternal.ToArray())
+                Dim line As New StringBuilder(indent & "xdata " & Q(CStr(g(0).Value)))
+                For Each v In g.Skip(1)
                     Dim text As String
                     If TypeOf v.Value Is Point3d Then
                         text = P(CType(v.Value, Point3d))
@@ -498,9 +470,9 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                         text = TypedValue.ValueText(v.Value)
                     End If
                     line.Append(" " & v.TypeCode.ToString(Inv) & "=" & Q(text))
-                End If
+                Next
+                w.AppendLine(line.ToString())
             Next
-            If line IsNot Nothing Then w.AppendLine(line.ToString())
         End Sub
     End Module
 

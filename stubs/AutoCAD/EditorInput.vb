@@ -5,8 +5,7 @@
 ' Answer lines:  *CANCEL* = Esc for any prompt (an empty queue answers the same).
 '   GetSelection: hex handles separated by spaces or commas ("2A 2B"), or ALL (every entity of the
 '                 current space); an empty line selects nothing (status Error).
-'   GetEntity: one hex handle.   GetPoint: x,y[,z].   GetString: the text.   GetKeywords: a keyword.
-'   GetInteger / GetDouble: a number (invariant culture). An empty line gives status None.
+'   GetEntity: one hex handle.   GetPoint: x,y[,z] (an empty line gives status None).   GetString: the text.
 Imports System.Globalization
 Imports System.Text.RegularExpressions
 Imports Autodesk.AutoCAD.ApplicationServices
@@ -61,24 +60,6 @@ Namespace Autodesk.AutoCAD.EditorInput
         Public ReadOnly Property Value As Point3d
     End Class
 
-    Public Class PromptIntegerResult
-        Inherits PromptResult
-        Friend Sub New(status As PromptStatus, value As Integer, text As String)
-            MyBase.New(status, text)
-            Me.Value = value
-        End Sub
-        Public ReadOnly Property Value As Integer
-    End Class
-
-    Public Class PromptDoubleResult
-        Inherits PromptResult
-        Friend Sub New(status As PromptStatus, value As Double, text As String)
-            MyBase.New(status, text)
-            Me.Value = value
-        End Sub
-        Public ReadOnly Property Value As Double
-    End Class
-
     Public Class Keyword
         Friend Sub New(globalName As String)
             Me.GlobalName = globalName : Me.LocalName = globalName : Me.DisplayName = globalName
@@ -100,7 +81,6 @@ Namespace Autodesk.AutoCAD.EditorInput
         Public Sub Add(globalName As String, localName As String, displayName As String)
             _k.Add(New Keyword(globalName))
         End Sub
-        Public Property [Default] As String
         Public ReadOnly Property Count As Integer
             Get
                 Return _k.Count
@@ -130,12 +110,6 @@ Namespace Autodesk.AutoCAD.EditorInput
         Public Property Message As String
         Public ReadOnly Property Keywords As New KeywordCollection()
         Public Property AppendKeywordsToMessage As Boolean = True
-        Public Sub SetMessageAndKeywords(messageAndKeywords As String, globalKeywords As String)
-            Message = messageAndKeywords
-            For Each k In globalKeywords.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-                Keywords.Add(k)
-            Next
-        End Sub
     End Class
 
     Public Class PromptSelectionOptions
@@ -185,45 +159,6 @@ Namespace Autodesk.AutoCAD.EditorInput
         End Sub
         Public Property AllowSpaces As Boolean
         Public Property DefaultValue As String = ""
-        Public Property UseDefaultValue As Boolean
-    End Class
-
-    Public Class PromptKeywordOptions
-        Inherits PromptOptions
-        Public Sub New(message As String)
-            MyBase.New(message)
-        End Sub
-        Public Sub New(messageAndKeywords As String, globalKeywords As String)
-            MyBase.New(messageAndKeywords)
-            SetMessageAndKeywords(messageAndKeywords, globalKeywords)
-        End Sub
-        Public Property AllowNone As Boolean
-        Public Property AllowArbitraryInput As Boolean
-    End Class
-
-    Public Class PromptIntegerOptions
-        Inherits PromptOptions
-        Public Sub New(message As String)
-            MyBase.New(message)
-        End Sub
-        Public Property AllowNone As Boolean
-        Public Property AllowZero As Boolean = True
-        Public Property AllowNegative As Boolean = True
-        Public Property DefaultValue As Integer
-        Public Property UseDefaultValue As Boolean
-        Public Property LowerLimit As Integer = Integer.MinValue
-        Public Property UpperLimit As Integer = Integer.MaxValue
-    End Class
-
-    Public Class PromptDoubleOptions
-        Inherits PromptOptions
-        Public Sub New(message As String)
-            MyBase.New(message)
-        End Sub
-        Public Property AllowNone As Boolean
-        Public Property AllowZero As Boolean = True
-        Public Property AllowNegative As Boolean = True
-        Public Property DefaultValue As Double
         Public Property UseDefaultValue As Boolean
     End Class
 
@@ -302,7 +237,6 @@ Namespace Autodesk.AutoCAD.EditorInput
         Private ReadOnly _doc As Document
         ''' <summary>Stand-in addition: the answers to the coming prompts, one line each (see the file header).</summary>
         Public ReadOnly Answers As New Queue(Of String)
-        Private _implied As ObjectId() = {}
         Private _ucs As Matrix3d = Matrix3d.Identity
         Private _view As New ViewTableRecord()
 
@@ -341,9 +275,14 @@ Namespace Autodesk.AutoCAD.EditorInput
         Private Function ByHandle(text As String) As DBObject
             Dim h As Long
             If Not Long.TryParse(text.Trim(), NumberStyles.HexNumber, CultureInfo.InvariantCulture, h) Then Return Nothing
-            Dim o As DBObject = Nothing
-            If _doc.Database.Objects.TryGetValue(h, o) AndAlso Not o.IsErased Then Return o
+            Dim id As ObjectId
+            If _doc.Database.TryGetObjectId(New Handle(h), id) AndAlso Not id.IsErased Then Return id.Obj
             Return Nothing
+        End Function
+        ''' <summary>Status Error when nothing is selected, else OK with the set.</summary>
+        Private Shared Function SelectionResult(ids As IEnumerable(Of ObjectId)) As PromptSelectionResult
+            If Not ids.Any() Then Return New PromptSelectionResult(PromptStatus.Error, Nothing)
+            Return New PromptSelectionResult(PromptStatus.OK, New SelectionSet(ids))
         End Function
 
         Public Function GetSelection() As PromptSelectionResult
@@ -373,8 +312,7 @@ Namespace Autodesk.AutoCAD.EditorInput
             End If
             If filter IsNot Nothing Then ents = ents.Where(Function(e) filter.Accepts(e)).ToList()
             If options.SingleOnly AndAlso ents.Count > 1 Then ents = ents.Take(1).ToList()
-            If ents.Count = 0 Then Return New PromptSelectionResult(PromptStatus.Error, Nothing)
-            Return New PromptSelectionResult(PromptStatus.OK, New SelectionSet(ents.Select(Function(e) e.ObjectId)))
+            Return SelectionResult(ents.Select(Function(e) e.ObjectId))
         End Function
         ''' <summary>Every entity of the drawing's model space that the filter keeps (no prompt).</summary>
         Public Function SelectAll() As PromptSelectionResult
@@ -382,23 +320,8 @@ Namespace Autodesk.AutoCAD.EditorInput
         End Function
         Public Function SelectAll(filter As SelectionFilter) As PromptSelectionResult
             Dim ents = ModelEntities().Where(Function(e) filter Is Nothing OrElse filter.Accepts(e)).ToList()
-            If ents.Count = 0 Then Return New PromptSelectionResult(PromptStatus.Error, Nothing)
-            Return New PromptSelectionResult(PromptStatus.OK, New SelectionSet(ents.Select(Function(e) e.ObjectId)))
+            Return SelectionResult(ents.Select(Function(e) e.ObjectId))
         End Function
-        ''' <summary>The objects Internal.Utils.SelectObjects selected (the pick-first set).</summary>
-        Public Function SelectImplied() As PromptSelectionResult
-            Dim ids = _implied.Where(Function(i) i.IsValid AndAlso Not i.IsErased).ToArray()
-            If ids.Length = 0 Then Return New PromptSelectionResult(PromptStatus.Error, Nothing)
-            Return New PromptSelectionResult(PromptStatus.OK, New SelectionSet(ids))
-        End Function
-        Public Sub SetImpliedSelection(selectedObjects As ObjectId())
-            _implied = If(selectedObjects, New ObjectId() {})
-        End Sub
-        Friend ReadOnly Property ImpliedSelection As ObjectId()
-            Get
-                Return _implied
-            End Get
-        End Property
 
         Public Function GetEntity(message As String) As PromptEntityResult
             Return GetEntity(New PromptEntityOptions(message))
@@ -436,58 +359,6 @@ Namespace Autodesk.AutoCAD.EditorInput
             If a = "" AndAlso options.UseDefaultValue Then a = options.DefaultValue
             If Not options.AllowSpaces AndAlso a.Contains(" ") Then a = a.Substring(0, a.IndexOf(" "c))
             Return New PromptResult(PromptStatus.OK, a)
-        End Function
-
-        Public Function GetKeywords(message As String, ParamArray globalKeywords As String()) As PromptResult
-            Dim o As New PromptKeywordOptions(message)
-            For Each k In globalKeywords
-                o.Keywords.Add(k)
-            Next
-            Return GetKeywords(o)
-        End Function
-        Public Function GetKeywords(options As PromptKeywordOptions) As PromptResult
-            Dim a = NextAnswer(options.Message)
-            If a Is Nothing Then Return New PromptResult(PromptStatus.Cancel, "")
-            If a.Trim() = "" Then
-                If Not String.IsNullOrEmpty(options.Keywords.Default) Then Return New PromptResult(PromptStatus.OK, options.Keywords.Default)
-                Return New PromptResult(PromptStatus.None, "")
-            End If
-            Dim kw = options.Keywords.Match(a.Trim())
-            If kw Is Nothing Then
-                If options.AllowArbitraryInput Then Return New PromptResult(PromptStatus.OK, a)
-                Return New PromptResult(PromptStatus.Error, a)
-            End If
-            Return New PromptResult(PromptStatus.OK, kw)
-        End Function
-
-        Public Function GetInteger(message As String) As PromptIntegerResult
-            Return GetInteger(New PromptIntegerOptions(message))
-        End Function
-        Public Function GetInteger(options As PromptIntegerOptions) As PromptIntegerResult
-            Dim a = NextAnswer(options.Message)
-            If a Is Nothing Then Return New PromptIntegerResult(PromptStatus.Cancel, 0, "")
-            If a.Trim() = "" Then
-                If options.UseDefaultValue Then Return New PromptIntegerResult(PromptStatus.OK, options.DefaultValue, "")
-                Return New PromptIntegerResult(PromptStatus.None, 0, "")
-            End If
-            Dim kw = options.Keywords.Match(a.Trim())
-            If kw IsNot Nothing Then Return New PromptIntegerResult(PromptStatus.Keyword, 0, kw)
-            Return New PromptIntegerResult(PromptStatus.OK, Integer.Parse(a.Trim(), CultureInfo.InvariantCulture), "")
-        End Function
-
-        Public Function GetDouble(message As String) As PromptDoubleResult
-            Return GetDouble(New PromptDoubleOptions(message))
-        End Function
-        Public Function GetDouble(options As PromptDoubleOptions) As PromptDoubleResult
-            Dim a = NextAnswer(options.Message)
-            If a Is Nothing Then Return New PromptDoubleResult(PromptStatus.Cancel, 0, "")
-            If a.Trim() = "" Then
-                If options.UseDefaultValue Then Return New PromptDoubleResult(PromptStatus.OK, options.DefaultValue, "")
-                Return New PromptDoubleResult(PromptStatus.None, 0, "")
-            End If
-            Dim kw = options.Keywords.Match(a.Trim())
-            If kw IsNot Nothing Then Return New PromptDoubleResult(PromptStatus.Keyword, 0, kw)
-            Return New PromptDoubleResult(PromptStatus.OK, Double.Parse(a.Trim(), CultureInfo.InvariantCulture), "")
         End Function
 
         Public Property CurrentUserCoordinateSystem As Matrix3d

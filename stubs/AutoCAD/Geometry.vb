@@ -368,26 +368,6 @@ Namespace Autodesk.AutoCAD.Geometry
                                  -2 * n.X * n.Z, -2 * n.Y * n.Z, 1 - 2 * n.Z * n.Z, -2 * n.Z * d,
                                  0, 0, 0, 1})
         End Function
-        Public Shared Function AlignCoordinateSystem(fromOrigin As Point3d, fromX As Vector3d, fromY As Vector3d, fromZ As Vector3d,
-                                                     toOrigin As Point3d, toX As Vector3d, toY As Vector3d, toZ As Vector3d) As Matrix3d
-            Return PlaneToWorldCs(toOrigin, toX, toY, toZ) * PlaneToWorldCs(fromOrigin, fromX, fromY, fromZ).Inverse()
-        End Function
-        Public Shared Function WorldToPlane(normal As Vector3d) As Matrix3d
-            Return PlaneToWorld(normal).Inverse()
-        End Function
-        Public Shared Function PlaneToWorld(normal As Vector3d) As Matrix3d
-            Dim z = normal.GetNormal()
-            Dim x As Vector3d
-            If Math.Abs(z.X) < 1.0 / 64 AndAlso Math.Abs(z.Y) < 1.0 / 64 Then
-                x = Vector3d.YAxis.CrossProduct(z).GetNormal()
-            Else
-                x = Vector3d.ZAxis.CrossProduct(z).GetNormal()
-            End If
-            Return PlaneToWorldCs(Point3d.Origin, x, z.CrossProduct(x), z)
-        End Function
-        Private Shared Function PlaneToWorldCs(o As Point3d, x As Vector3d, y As Vector3d, z As Vector3d) As Matrix3d
-            Return New Matrix3d({x.X, y.X, z.X, o.X, x.Y, y.Y, z.Y, o.Y, x.Z, y.Z, z.Z, o.Z, 0, 0, 0, 1})
-        End Function
 
         Public ReadOnly Property CoordinateSystem3d As CoordinateSystem3d
             Get

@@ -191,11 +191,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             Me.Transform(transform)
         End Sub
         Friend MustOverride Sub Transform(m As Matrix3d)
-        Public Function GetTransformedCopy(transform As Matrix3d) As Entity
-            Dim c = CType(Clone(), Entity)
-            c.Transform(transform)
-            Return c
-        End Function
         Public Sub Draw()
         End Sub
         Public Sub Highlight()
@@ -274,18 +269,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Public Sub New()
         End Sub
         Public Sub New(vertices As Integer)
-        End Sub
-        Public Sub AddVertexAt(index As Integer, pt As Point2d, bulge As Double, startWidth As Double, endWidth As Double)
-            WriteCheck()
-            Vertices.Insert(index, pt) : Bulges.Insert(index, bulge)
-        End Sub
-        Public Sub RemoveVertexAt(index As Integer)
-            WriteCheck()
-            Vertices.RemoveAt(index) : Bulges.RemoveAt(index)
-        End Sub
-        Public Sub SetPointAt(index As Integer, pt As Point2d)
-            WriteCheck()
-            Vertices(index) = pt
         End Sub
         Public ReadOnly Property NumberOfVertices As Integer
             Get
@@ -424,13 +407,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Friend MinPt, MaxPt As Point3d
         Public Sub New()
         End Sub
-        ''' <summary>A box of the given sizes centred on the origin, as AutoCAD's CreateBox.</summary>
-        Public Sub CreateBox(xLen As Double, yLen As Double, zLen As Double)
-            WriteCheck()
-            HasBody = True
-            MinPt = New Point3d(-xLen / 2, -yLen / 2, -zLen / 2)
-            MaxPt = New Point3d(xLen / 2, yLen / 2, zLen / 2)
-        End Sub
         ''' <summary>Records the sweep as a box: the path's extents grown by the profile's size.</summary>
         Public Sub CreateSweptSolid(sweepEntity As Entity, pathEntity As Entity, sweepOptions As SweepOptions)
             WriteCheck()
@@ -466,14 +442,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Public Sub New(pt0 As Point3d, pt1 As Point3d, pt2 As Point3d, pt3 As Point3d,
                        edge1Visibility As Boolean, edge2Visibility As Boolean, edge3Visibility As Boolean, edge4Visibility As Boolean)
             V = {pt0, pt1, pt2, pt3}
-        End Sub
-        Public Function GetVertexAt(index As Short) As Point3d
-            Return V(index)
-        End Function
-        Public Sub SetVertexAt(index As Short, value As Point3d)
-            WriteCheck()
-            V = CType(V.Clone(), Point3d())
-            V(index) = value
         End Sub
         Public Overrides ReadOnly Property Bounds As Extents3d?
             Get
@@ -746,9 +714,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Public Property BlockTransform As Matrix3d
             Get
                 Dim o = BlockOrigin()
-                Dim s As New Matrix3d({ScaleValue.X, 0, 0, 0, 0, ScaleValue.Y, 0, 0, 0, 0, ScaleValue.Z, 0, 0, 0, 0, 1})
                 Return Matrix3d.Displacement(PositionValue.GetAsVector()) * Matrix3d.Rotation(RotationValue, Vector3d.ZAxis, Point3d.Origin) *
-                       s * Matrix3d.Displacement(o.GetAsVector().Negate())
+                       ScaleMatrix(ScaleValue.X, ScaleValue.Y, ScaleValue.Z) * Matrix3d.Displacement(o.GetAsVector().Negate())
             End Get
             Set(value As Matrix3d)
                 WriteCheck()
@@ -763,9 +730,12 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             If RotationValue < 0 Then RotationValue += 2 * Math.PI
             ScaleValue = New Scale3d(sx, sy, sz)
             Dim o = BlockOrigin()
-            Dim rs = Matrix3d.Rotation(RotationValue, Vector3d.ZAxis, Point3d.Origin) * New Matrix3d({sx, 0, 0, 0, 0, sy, 0, 0, 0, 0, sz, 0, 0, 0, 0, 1})
+            Dim rs = Matrix3d.Rotation(RotationValue, Vector3d.ZAxis, Point3d.Origin) * ScaleMatrix(sx, sy, sz)
             PositionValue = cs.Origin.Add(o.TransformBy(rs).GetAsVector())
         End Sub
+        Private Shared Function ScaleMatrix(x As Double, y As Double, z As Double) As Matrix3d
+            Return New Matrix3d({x, 0, 0, 0, 0, y, 0, 0, 0, 0, z, 0, 0, 0, 0, 1})
+        End Function
         Friend Overrides Sub Transform(m As Matrix3d)
             Decompose(m * BlockTransform)
             MoveAttributes(m)
@@ -991,11 +961,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 Return GetAt(key)
             End Get
         End Property
-        Public Function NameAt(id As ObjectId) As String
-            Dim i = Entries.FindIndex(Function(e) e.Value = id)
-            If i < 0 Then Throw New Runtime.Exception(ErrorStatus.KeyNotFound)
-            Return Entries(i).Key
-        End Function
         Public ReadOnly Property Count As Integer
             Get
                 Return Entries.Where(Function(e) Not e.Value.IsErased).Count()
@@ -1255,16 +1220,6 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Property
         Public Property Comments As String = ""
         Public Property Explodable As Boolean = True
-        Public Function GetBlockReferenceIds(directOnly As Boolean, forceValidity As Boolean) As ObjectIdCollection
-            Dim ids As New ObjectIdCollection()
-            If DbInternal IsNot Nothing Then
-                For Each o In DbInternal.AllObjects()
-                    Dim br = TryCast(o, BlockReference)
-                    If br IsNot Nothing AndAlso Not br.IsErased AndAlso br.BtrId.Obj Is Me Then ids.Add(br.ObjectId)
-                Next
-            End If
-            Return ids
-        End Function
     End Class
 
     Public Class LayerTableRecord

@@ -8,10 +8,8 @@ Namespace Autodesk.AutoCAD.Internal
     Public NotInheritable Class Utils
         Private Sub New()
         End Sub
-        ''' <summary>Selects the objects in the active document (its pick-first set: Editor.SelectImplied).</summary>
+        ''' <summary>Selects the objects on screen; the stand-in keeps no pick-first set.</summary>
         Public Shared Sub SelectObjects(ids As ObjectId())
-            Dim doc = ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument
-            If doc IsNot Nothing Then doc.Editor.SetImpliedSelection(ids)
         End Sub
         Public Shared Sub SetFocusToDwgView()
         End Sub
