@@ -8,7 +8,7 @@ Imports AcadStandIn
 ''' the screen's queues.</summary>
 <TestFixture>
 Public Class AcadTests
-    Private pasta, dados, trabalho As String
+    Private pasta, trabalho As String
     Private doc As Document
     Private ReadOnly criados As New List(Of String)
 
@@ -43,7 +43,7 @@ Public Class AcadTests
     <SetUp>
     Public Sub Preparar()
         trabalho = Path.Combine(Path.GetTempPath(), "acad-tests-" & Guid.NewGuid().ToString("N"))
-        dados = Path.Combine(trabalho, "dados")
+        Dim dados = Path.Combine(trabalho, "dados")
         Directory.CreateDirectory(dados)
         Environment.SetEnvironmentVariable("ORCAMENTO_DATA", dados)
         pasta = New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath

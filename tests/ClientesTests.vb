@@ -41,10 +41,6 @@ Public Class ClientesTests
         End Sub
     End Class
 
-    Private Shared Function Ctl(Of T As Control)(f As Form, nome As String) As T
-        Return CType(f.Controls.Find(nome, True)(0), T)
-    End Function
-
     Private Shared Function Botao(f As Form, nome As String) As ToolStripButton
         Return CType(Ctl(Of ToolStrip)(f, "ToolStrip1").Items(nome), ToolStripButton)
     End Function

@@ -29,27 +29,12 @@ Public Class DialogosTests
         End Sub
     End Class
 
-    Private Shared Function Ctl(Of T As Control)(f As Control, nome As String) As T
-        Return CType(f.Controls.Find(nome, True)(0), T)
-    End Function
-
     Private Sub Exec(sql As String)
         Using cn As New System.Data.SqlClient.SqlConnection(cs)
             cn.Open()
             Call New System.Data.SqlClient.SqlCommand(sql, cn).ExecuteNonQuery()
         End Using
     End Sub
-
-    Private Function Ler(sql As String) As Object()
-        Using cn As New System.Data.SqlClient.SqlConnection(cs)
-            cn.Open()
-            Dim dr = New System.Data.SqlClient.SqlCommand(sql, cn).ExecuteReader()
-            If Not dr.Read() Then Return Nothing
-            Dim v(dr.FieldCount - 1) As Object
-            dr.GetValues(v)
-            Return v
-        End Using
-    End Function
 
     <SetUp>
     Public Sub Preparar()
@@ -118,7 +103,7 @@ Public Class DialogosTests
                                        Ctl(Of Button)(f, "btnSalvar").PerformClick()
                                    End Sub
         NaTelaDeChapas(Nothing, "btnAdicionar", d)
-        Dim r = Ler("SELECT Descricao, Preco, Desperdicio, Fita, Tipo FROM Chapas WHERE Codigo = 'MDF6BR'")
+        Dim r = Ler(cs, "SELECT Descricao, Preco, Desperdicio, Fita, Tipo FROM Chapas WHERE Codigo = 'MDF6BR'")
         Assert.AreEqual({"MDF Branco 6mm", 89.9D, 12.5D, "FB01", 1}, {Trim(r(0)), CDec(r(1)), CDec(r(2)), Trim(r(3)), CInt(r(4))})
     End Sub
 
@@ -136,7 +121,7 @@ Public Class DialogosTests
                                    End Sub
         NaTelaDeChapas("MDF15BR", "btnEditar", d)
         Assert.AreEqual("True|SG1|PC1|True|Fita Carvalho 22mm", vistos)
-        Dim r = Ler("SELECT Preco, Grupo, SubGrupo, PlContas, Veio, Tipo, Fita FROM Chapas WHERE Codigo = 'MDF15BR'")
+        Dim r = Ler(cs, "SELECT Preco, Grupo, SubGrupo, PlContas, Veio, Tipo, Fita FROM Chapas WHERE Codigo = 'MDF15BR'")
         Assert.AreEqual({199.9D, "1", "SG1", "PC1", True, 2, "FC02"}, {CDec(r(0)), Trim(r(1)), Trim(r(2)), Trim(r(3)), CBool(r(4)), CInt(r(5)), Trim(r(6))})
     End Sub
 
@@ -148,15 +133,15 @@ Public Class DialogosTests
                                        Ctl(Of Button)(f, "btnSalvar").PerformClick()
                                    End Sub
         NaTelaDeChapas("MDF15BR", "btnDuplicar", d)
-        Dim r = Ler("SELECT Descricao, Grupo, SubGrupo, Fita FROM Chapas WHERE Codigo = 'MDF15B2'")
+        Dim r = Ler(cs, "SELECT Descricao, Grupo, SubGrupo, Fita FROM Chapas WHERE Codigo = 'MDF15B2'")
         Assert.AreEqual({"MDF Branco 15mm", "1", "SG1", "FC02"}, r.Select(Function(v) Trim(v.ToString)).ToArray())
     End Sub
 
     <Test>
     Public Sub Chapas_Elimina()
         NaTelaDeChapas("MDF18CV", "btnEliminar", New Dialogos() With {.Resposta = DialogResult.Yes})
-        Assert.IsNull(Ler("SELECT * FROM Chapas WHERE Codigo = 'MDF18CV'"))
-        Assert.IsNotNull(Ler("SELECT * FROM Chapas WHERE Codigo = 'MDF15BR'"))
+        Assert.IsNull(Ler(cs, "SELECT * FROM Chapas WHERE Codigo = 'MDF18CV'"))
+        Assert.IsNotNull(Ler(cs, "SELECT * FROM Chapas WHERE Codigo = 'MDF15BR'"))
     End Sub
 
     ''' <summary>A new item (tr = 2): the type shows the measures, the brand comes from Marcas.</summary>
@@ -182,9 +167,9 @@ Public Class DialogosTests
         End Using
         d.Parar()
         Assert.IsTrue(medidasVisiveis)
-        Dim r = Ler("SELECT Preco, Tipo, Marca, Dwg FROM Outros WHERE Codigo = 'PUX128'")
+        Dim r = Ler(cs, "SELECT Preco, Tipo, Marca, Dwg FROM Outros WHERE Codigo = 'PUX128'")
         Assert.AreEqual({8.75D, 3, "Hettich", "puxador128"}, {CDec(r(0)), CInt(r(1)), Trim(r(2)), Trim(r(3))})
-        Dim m = Ler("SELECT A, B, C FROM OutrosFuracao WHERE Codigo = 'PUX128'")
+        Dim m = Ler(cs, "SELECT A, B, C FROM OutrosFuracao WHERE Codigo = 'PUX128'")
         Assert.AreEqual({128D, 32.5D, 0D}, m.Select(Function(v) CDec(v)).ToArray())
     End Sub
 
@@ -206,8 +191,8 @@ Public Class DialogosTests
             tela.ShowDialog()
         End Using
         d.Parar()
-        Assert.AreEqual(14.9D, CDec(Ler("SELECT Preco FROM Outros WHERE Codigo = 'DOB35'")(0)))
-        Assert.AreEqual({1D, 35D, 24.5D}, Ler("SELECT Tipo, A, B FROM OutrosFuracao WHERE Codigo = 'DOB35'").Select(Function(v) CDec(v)).ToArray())
+        Assert.AreEqual(14.9D, CDec(Ler(cs, "SELECT Preco FROM Outros WHERE Codigo = 'DOB35'")(0)))
+        Assert.AreEqual({1D, 35D, 24.5D}, Ler(cs, "SELECT Tipo, A, B FROM OutrosFuracao WHERE Codigo = 'DOB35'").Select(Function(v) CDec(v)).ToArray())
     End Sub
 
     ''' <summary>The stored values of a new drawing for the measure dialogs; pictures in the program folder.</summary>

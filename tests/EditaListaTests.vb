@@ -31,10 +31,6 @@ Public Class EditaListaTests
         Next
     End Sub
 
-    Private Shared Function Ctl(Of T As Control)(f As Control, nome As String) As T
-        Return CType(f.Controls.Find(nome, True)(0), T)
-    End Function
-
     ''' <summary>Clicks c as the user does (also a button the designer leaves disabled: its handler).</summary>
     Private Shared Sub Clicar(c As Control)
         GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(c, {EventArgs.Empty})

@@ -12,6 +12,7 @@ Public Class EditorPortasTests
     Private dados, pasta, pai As String
     Private doc As Document
     Private frm As Form
+    Private paciencia As Integer
     Private ReadOnly conexao As New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")
 
     Private Sub Exec(sql As String, ParamArray p() As Object)
@@ -30,10 +31,6 @@ Public Class EditorPortasTests
             cmd.Parameters.AddWithValue("@p" & k, p(k))
         Next
         Return cmd.ExecuteScalar()
-    End Function
-
-    Private Shared Function Ctl(Of T As Control)(f As Control, nome As String) As T
-        Return CType(f.Controls.Find(nome, True)(0), T)
     End Function
 
     Private Shared Sub Clicar(c As Control)
@@ -123,6 +120,7 @@ Public Class EditorPortasTests
         doc = Application.DocumentManager.Open(f)
         ScreenUser.Answers.Clear()
         ScreenUser.Seen.Clear()
+        paciencia = ScreenUser.Patience
         ScreenUser.Patience = 10000
         ScreenUser.Start()
         frm = New Orcamento.EditorPortas.FrmAplicar(doc, conexao)
@@ -132,7 +130,7 @@ Public Class EditorPortasTests
     <TearDown>
     Public Sub Fechar()
         ScreenUser.Stop()
-        ScreenUser.Patience = 1500
+        ScreenUser.Patience = paciencia
         frm.Dispose()
         doc.CloseAndDiscard()
     End Sub

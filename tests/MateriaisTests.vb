@@ -6,6 +6,7 @@ Imports Autodesk.AutoCAD.ApplicationServices
 <TestFixture>
 Public Class MateriaisTests
     Private pasta, dados As String
+    Private ReadOnly cs As String = "Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True"
     Private doc As Document
     Private ReadOnly criados As New List(Of String)
 
@@ -45,10 +46,6 @@ Public Class MateriaisTests
         End Sub
     End Class
 
-    Private Shared Function Ctl(Of T As Control)(f As Control, nome As String) As T
-        Return CType(f.Controls.Find(nome, True)(0), T)
-    End Function
-
     ''' <summary>Brings the tab pages holding c to the front, as a user does before clicking it.</summary>
     Private Shared Function Aberto(Of T As Control)(c As T) As T
         Dim p As Control = c
@@ -69,17 +66,6 @@ Public Class MateriaisTests
             cmd.ExecuteNonQuery()
         End Using
     End Sub
-
-    Private Function Ler(sql As String) As Object()
-        Using cn As New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")
-            cn.Open()
-            Dim dr = New SqlCommand(sql, cn).ExecuteReader()
-            If Not dr.Read() Then Return Nothing
-            Dim v(dr.FieldCount - 1) As Object
-            dr.GetValues(v)
-            Return v
-        End Using
-    End Function
 
     Private Sub Arquivo(nome As String, texto As String)
         Dim p = Path.Combine(pasta, nome)
@@ -162,9 +148,9 @@ Public Class MateriaisTests
         Assert.That(d.Erros, [Is].Empty)
         Assert.That(ofertas, [Is].EquivalentTo({"MDF Branco 18mm", "MDF Cinza 18mm"}))   ' sheets of the piece's thickness only
         Assert.That(doc.GetLispSymbol("ntela"), [Is].EqualTo("01"))
-        Dim peca = Ler("SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'SUP' AND [Peça] = 'topo'")
+        Dim peca = Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'SUP' AND [Peça] = 'topo'")
         Assert.That(peca(0).ToString.Trim, [Is].EqualTo("MDFCZ18"))
-        Dim outro = Ler("SELECT Codigo, Quantidade, Peca, TipoMovel FROM OutrosEscolhidosTabelas WHERE NomeTabela = 'cozinha'")
+        Dim outro = Ler(cs, "SELECT Codigo, Quantidade, Peca, TipoMovel FROM OutrosEscolhidosTabelas WHERE NomeTabela = 'cozinha'")
         Assert.That(outro(0).ToString.Trim, [Is].EqualTo("DOBRA35"))
         Assert.That(CDbl(outro(1)), [Is].EqualTo(4))
         Assert.That(outro(2).ToString.Trim & "/" & outro(3).ToString.Trim, [Is].EqualTo("topo/SUP"))

@@ -94,10 +94,6 @@ Public Class RelatoriosTests
                End Sub
     End Function
 
-    Private Shared Function Ctl(Of T As Control)(f As Control, nome As String) As T
-        Return CType(f.Controls.Find(nome, True)(0), T)
-    End Function
-
     Private Shared Function Linhas(g As DataGridView) As List(Of String)
         Return g.Rows.Cast(Of DataGridViewRow).Select(Function(r) String.Join("|", r.Cells.Cast(Of DataGridViewCell).Where(Function(c) Not TypeOf c Is DataGridViewImageCell).Select(Function(c) If(c.Value, "").ToString))).ToList
     End Function

@@ -42,10 +42,6 @@ Public Class TelaMateriaisTests
         End Sub
     End Class
 
-    Private Shared Function Ctl(Of T As Control)(f As Control, nome As String) As T
-        Return CType(f.Controls.Find(nome, True)(0), T)
-    End Function
-
     Private Shared Sub Botao(f As Form, nome As String)
         Ctl(Of ToolStrip)(f, "ToolStrip1").Items.Find(nome, False)(0).PerformClick()
     End Sub
@@ -98,17 +94,6 @@ Public Class TelaMateriaisTests
             cmd.ExecuteNonQuery()
         End Using
     End Sub
-
-    Private Function Ler(sql As String) As Object()
-        Using cn As New SqlConnection(cs)
-            cn.Open()
-            Dim dr = New SqlCommand(sql, cn).ExecuteReader()
-            If Not dr.Read() Then Return Nothing
-            Dim v(dr.FieldCount - 1) As Object
-            dr.GetValues(v)
-            Return v
-        End Using
-    End Function
 
     ''' <summary>The list as the user sees it once the first fill is done.</summary>
     Private Function Grade() As DataGridView
@@ -174,7 +159,7 @@ Public Class TelaMateriaisTests
                                    End Sub
         Botao(frm, "btnAdd")
         d.Parar()
-        Dim m = Ler("SELECT Descricao, Marca, Tipo, Preco, A, D, MatBritness FROM Materiais WHERE Codigo='PUX96'")
+        Dim m = Ler(cs, "SELECT Descricao, Marca, Tipo, Preco, A, D, MatBritness FROM Materiais WHERE Codigo='PUX96'")
         Assert.That(Trim(m(0)) & "|" & Trim(m(1)) & "|" & m(2), [Is].EqualTo("Puxador alça 96mm|2|9"))
         Assert.That({CDbl(m(3)), CDbl(m(4)), CDbl(m(5)), CDbl(m(6))}, [Is].EqualTo({12.5, 96, 1, 100}))
         Assert.That(Codigos(Grade()), Does.Contain("PUX96"))
@@ -207,7 +192,7 @@ Public Class TelaMateriaisTests
         Botao(frm, "btnEditar")
         d.Parar()
         Assert.That(tamanhos, [Is].EqualTo({New Size(6, 4), New Size(5, 3)}))
-        Dim m = Ler("SELECT Descricao, Img, Dwg FROM Materiais WHERE Codigo='MDFBR15'")
+        Dim m = Ler(cs, "SELECT Descricao, Img, Dwg FROM Materiais WHERE Codigo='MDFBR15'")
         Assert.That({Trim(m(0)), m(1), m(2)}, [Is].EqualTo({"MDF Branco Diamante 15mm", "/carvalho.png", "\pux.dwg"}))
     End Sub
 
@@ -223,7 +208,7 @@ Public Class TelaMateriaisTests
         Linha(Grade(), 0, "FITABR22")
         Botao(frm, "btnEditar")
         d.Parar()
-        Dim m = Ler("SELECT Tipo, A, B, D, Descricao FROM Materiais WHERE Codigo='FITABR22'")
+        Dim m = Ler(cs, "SELECT Tipo, A, B, D, Descricao FROM Materiais WHERE Codigo='FITABR22'")
         Assert.That({CDbl(m(0)), CDbl(m(1)), CDbl(m(2)), CDbl(m(3))}, [Is].EqualTo({9, 128, 160, 1}))
         Assert.That(Trim(m(4)), [Is].EqualTo("Puxador alça 128mm"))
     End Sub
@@ -239,7 +224,7 @@ Public Class TelaMateriaisTests
         Linha(Grade(), 0, "MDFCV18")
         Botao(frm, "btnDuplicar")
         d.Parar()
-        Dim m = Ler("SELECT Descricao, Marca, Preco, Espessura, MatBritness FROM Materiais WHERE Codigo='MDFCV25'")
+        Dim m = Ler(cs, "SELECT Descricao, Marca, Preco, Espessura, MatBritness FROM Materiais WHERE Codigo='MDFCV25'")
         Assert.That(Trim(m(0)) & "|" & Trim(m(1)), [Is].EqualTo("MDF Carvalho 18mm|2"))
         Assert.That({CDbl(m(2)), CDbl(m(3)), CDbl(m(4))}, [Is].EqualTo({200, 25, 80}))
     End Sub
@@ -253,7 +238,7 @@ Public Class TelaMateriaisTests
         Botao(frm, "btnDel")
         d.Parar()
         Assert.That(d.Textos.Single, Does.Contain("excluir os materiais selecionados"))
-        Assert.That(Ler("SELECT COUNT(*) FROM Materiais")(0), [Is].EqualTo(2))
+        Assert.That(Ler(cs, "SELECT COUNT(*) FROM Materiais")(0), [Is].EqualTo(2))
         Assert.That(Codigos(Grade()), [Is].EqualTo({"MDFCV18"}))
     End Sub
 
@@ -270,9 +255,9 @@ Public Class TelaMateriaisTests
                                End Sub
         Botao(frm, "btnPrecos")
         d.Parar()
-        Assert.That(Ler("SELECT Preco, Markup FROM Materiais WHERE Codigo='MDFBR15'").Select(Function(v) CDbl(v)), [Is].EqualTo({110, 1.8}))
-        Assert.That(CDbl(Ler("SELECT Preco FROM Materiais WHERE Codigo='FITABR22'")(0)), [Is].EqualTo(2.75))
-        Assert.That(Ler("SELECT Preco, Markup FROM Materiais WHERE Codigo='MDFCV18'").Select(Function(v) CDbl(v)), [Is].EqualTo({200, 1}))
+        Assert.That(Ler(cs, "SELECT Preco, Markup FROM Materiais WHERE Codigo='MDFBR15'").Select(Function(v) CDbl(v)), [Is].EqualTo({110, 1.8}))
+        Assert.That(CDbl(Ler(cs, "SELECT Preco FROM Materiais WHERE Codigo='FITABR22'")(0)), [Is].EqualTo(2.75))
+        Assert.That(Ler(cs, "SELECT Preco, Markup FROM Materiais WHERE Codigo='MDFCV18'").Select(Function(v) CDbl(v)), [Is].EqualTo({200, 1}))
     End Sub
 
     <Test>
@@ -280,13 +265,13 @@ Public Class TelaMateriaisTests
         Dim d As New Dialogos()
         Linha(Grade(), 0, "MDFCV18")
         Botao(frm, "btnOpc")
-        Assert.That(CDbl(Ler("SELECT Enable FROM Materiais WHERE Codigo='MDFCV18'")(0)), [Is].EqualTo(1))
+        Assert.That(CDbl(Ler(cs, "SELECT Enable FROM Materiais WHERE Codigo='MDFCV18'")(0)), [Is].EqualTo(1))
         Assert.That(Codigos(Grade()), [Is].EqualTo({"FITABR22", "MDFBR15"}))
         Ctl(Of CheckBox)(frm, "chkOcultos2").Checked = True
         Linha(Grade(), 0, "VIDRO4")
         Botao(frm, "btnOpc")
         d.Parar()
-        Assert.That(CDbl(Ler("SELECT Enable FROM Materiais WHERE Codigo='VIDRO4'")(0)), [Is].EqualTo(0))
+        Assert.That(CDbl(Ler(cs, "SELECT Enable FROM Materiais WHERE Codigo='VIDRO4'")(0)), [Is].EqualTo(0))
         Assert.That(d.Textos(0), Does.Contain("deseja ocultar o material MDFCV18"))
         Assert.That(d.Textos(1), Does.Contain("deseja desocultar o material VIDRO4"))
     End Sub
@@ -324,9 +309,9 @@ Public Class TelaMateriaisTests
         d.Acoes("FrmMateriais") = Sub(f) f.Close()   ' the fresh list the import opens
         Botao(frm, "btnImport")
         d.Parar()
-        Dim m = Ler("SELECT Descricao, Preco, Markup FROM Materiais WHERE Codigo='TAMPO1'")
+        Dim m = Ler(cs, "SELECT Descricao, Preco, Markup FROM Materiais WHERE Codigo='TAMPO1'")
         Assert.That({Trim(m(0)), CDbl(m(1)), CDbl(m(2))}, [Is].EqualTo({"Tampo granito", 350, 1.5}))
-        Assert.That(Trim(Ler("SELECT Descricao FROM Materiais WHERE Codigo='MDFBR15'")(0)), [Is].EqualTo("MDF Branco TX 15mm"))
+        Assert.That(Trim(Ler(cs, "SELECT Descricao FROM Materiais WHERE Codigo='MDFBR15'")(0)), [Is].EqualTo("MDF Branco TX 15mm"))
     End Sub
 
     <Test>
@@ -352,9 +337,9 @@ Public Class TelaMateriaisTests
         File.Delete(log)
         Assert.That(d.Textos, Has.Some.Contains("Processo concluído"))
         Assert.That(File.Exists(Path.Combine(tex, "Madeiras", "Nogal Ebano.png")))
-        Dim m = Ler("SELECT Descricao, Marca, Tipo, Img, mat1 FROM Materiais WHERE Codigo='DuMACARNA15'")
+        Dim m = Ler(cs, "SELECT Descricao, Marca, Tipo, Img, mat1 FROM Materiais WHERE Codigo='DuMACARNA15'")
         Assert.That(m.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"MDF 15MM MADEIRAS - CARVALHO NATURAL", "1", "0", "/Madeiras/Carvalho Natural.png", "DuMACARNAP22"}))
-        Assert.That(Ler("SELECT Codigo FROM Materiais WHERE Codigo='DuMANOGEB18'"), [Is].Not.Null)
+        Assert.That(Ler(cs, "SELECT Codigo FROM Materiais WHERE Codigo='DuMANOGEB18'"), [Is].Not.Null)
     End Sub
 
     <Test>
@@ -364,8 +349,8 @@ Public Class TelaMateriaisTests
         Dim d As New Dialogos()
         Tecla(frm, Keys.F12)
         d.Parar()
-        Assert.That(Ler("SELECT Codigo FROM Materiais WHERE Descricao='Sujo'")(0).ToString.TrimEnd(" "c), [Is].EqualTo("SUJO1"))
-        Assert.That(Ler("SELECT Material FROM Pecas WHERE NomeTabela='domus' AND [Peça]='topo' AND tipo='SUP'")(0).ToString.TrimEnd(" "c), [Is].EqualTo("SUJO1"))
+        Assert.That(Ler(cs, "SELECT Codigo FROM Materiais WHERE Descricao='Sujo'")(0).ToString.TrimEnd(" "c), [Is].EqualTo("SUJO1"))
+        Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela='domus' AND [Peça]='topo' AND tipo='SUP'")(0).ToString.TrimEnd(" "c), [Is].EqualTo("SUJO1"))
     End Sub
 
     <Test>
@@ -387,9 +372,9 @@ Public Class TelaMateriaisTests
                                 End Sub
         Tecla(frm, Keys.F11)
         d.Parar()
-        Assert.That(Ler("SELECT COUNT(*) FROM Marcas")(0), [Is].EqualTo(2))
-        Assert.That(Trim(Ler("SELECT descri FROM Marcas WHERE id=1")(0)), [Is].EqualTo("Duratex SA"))
-        Assert.That(Trim(Ler("SELECT descri FROM Marcas WHERE id=3")(0)), [Is].EqualTo("Guararapes"))
+        Assert.That(Ler(cs, "SELECT COUNT(*) FROM Marcas")(0), [Is].EqualTo(2))
+        Assert.That(Trim(Ler(cs, "SELECT descri FROM Marcas WHERE id=1")(0)), [Is].EqualTo("Duratex SA"))
+        Assert.That(Trim(Ler(cs, "SELECT descri FROM Marcas WHERE id=3")(0)), [Is].EqualTo("Guararapes"))
         Dim marca = CType(Ctl(Of ToolStrip)(frm, "ToolStrip1").Items.Find("CbFornecedor", False)(0), ToolStripComboBox)
         Assert.That(marca.Items.Cast(Of String), [Is].EqualTo({"SEM FILTRO", "1-Duratex SA", "3-Guararapes"}))
     End Sub
@@ -421,7 +406,7 @@ Public Class TelaMateriaisTests
                               End Sub
         Botao(frm, "btnRelacoes")
         d.Parar()
-        Dim r = Ler("SELECT id, Material, Relacao, Qt FROM MateriaisRelacoes")
+        Dim r = Ler(cs, "SELECT id, Material, Relacao, Qt FROM MateriaisRelacoes")
         Assert.That({r(0).ToString, Trim(r(1)), Trim(r(2)), CDbl(r(3))}, [Is].EqualTo({"1", "MDFBR15", "MDFCV18", 2.5}))
     End Sub
 End Class

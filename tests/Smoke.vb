@@ -1,7 +1,0 @@
-<TestFixture>
-Public Class Smoke
-    <Test>
-    Public Sub Placeholder()
-        Assert.Pass()
-    End Sub
-End Class
