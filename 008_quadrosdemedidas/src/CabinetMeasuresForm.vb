@@ -41,9 +41,9 @@ Public Class CabinetMeasuresForm
 
 
         pastadomus = My.Application.Info.DirectoryPath
-        ' DirectoryPath has no trailing backslash, so one is added before the image names are
+        ' DirectoryPath has no trailing separator, so one is added before the image names are
         ' appended, e.g. "C:\addin" becomes "C:\addin\".
-        pastadomus = pastadomus & "\"
+        pastadomus = pastadomus & System.IO.Path.DirectorySeparatorChar
 
         'carrega o atalho
         atalho = insercao.lerVar("atalho")
@@ -193,19 +193,19 @@ Public Class CabinetMeasuresForm
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
 
         imagem = pastadomus & imagem01
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
 
         imagem = pastadomus & imagem02
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
 
         imagem = pastadomus & imagem03
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
 
@@ -213,13 +213,13 @@ Public Class CabinetMeasuresForm
 
         ' Base and drawer count use images 10 and 11; images 04 to 09 belong to the checks.
         imagem = pastadomus & imagem10
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
     Private Sub valor05_TextChanged(sender As Object, e As EventArgs) Handles valor05.GotFocus
 
         imagem = pastadomus & imagem11
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
 
@@ -229,35 +229,35 @@ Public Class CabinetMeasuresForm
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
 
         imagem = pastadomus & imagem04
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
 
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
 
         imagem = pastadomus & imagem05
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
 
         imagem = pastadomus & imagem06
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
 
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
 
         imagem = pastadomus & imagem07
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
 
         imagem = pastadomus & imagem09
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     ''' <summary>
@@ -266,7 +266,7 @@ Public Class CabinetMeasuresForm
     Private Sub Check05_CheckedChanged(sender As Object, e As EventArgs) Handles check05.CheckedChanged
 
         imagem = pastadomus & imagem08
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
 
     End Sub
 End Class

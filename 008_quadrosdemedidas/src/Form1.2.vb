@@ -81,7 +81,7 @@ Public Class MeasureForm2
 
         pastadomus = My.Application.Info.DirectoryPath
         ' Trailing separator lets the image names be appended directly.
-        pastadomus = pastadomus + "\"
+        pastadomus = pastadomus + System.IO.Path.DirectorySeparatorChar
 
         valor01.Text = lerVar("largura")
         valor02.Text = lerVar("profundidade")
@@ -152,22 +152,22 @@ Public Class MeasureForm2
     ''' </summary>
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
-        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = System.Drawing.Image.FromFile(imagem)
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = System.Drawing.Image.FromFile(imagem)
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = System.Drawing.Image.FromFile(imagem)
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = System.Drawing.Image.FromFile(imagem)
     End Sub
 
     ''' <summary>
@@ -175,19 +175,19 @@ Public Class MeasureForm2
     ''' </summary>
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = System.Drawing.Image.FromFile(imagem)
 
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = System.Drawing.Image.FromFile(imagem)
 
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        imagem1.Image = System.Drawing.Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = System.Drawing.Image.FromFile(imagem)
 
     End Sub
 End Class

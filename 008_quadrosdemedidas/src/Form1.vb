@@ -36,8 +36,8 @@ Public Class Form1
     Public Sub CarregaVariaveis()
         'Pasta do Domus = pastadomus.
         pastadomus = My.Application.Info.DirectoryPath
-        ' Image names are appended straight to this folder, so the trailing backslash is needed.
-        pastadomus = pastadomus + "\"
+        ' Image names are appended straight to this folder, so the trailing separator is needed.
+        pastadomus = pastadomus + System.IO.Path.DirectorySeparatorChar
 
         valor01.Text = insercao.lerVar("largura")
         valor02.Text = insercao.lerVar("profundidade")
@@ -154,17 +154,17 @@ Public Class Form1
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
         ' Image.FromFile throws if the combined path does not name a readable image file.
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
     ''' <summary>
     ''' Base shows imagem10, not imagem04, because imagem04 to imagem09 belong to the six check
@@ -172,7 +172,7 @@ Public Class Form1
     ''' </summary>
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     ''' <summary>
@@ -181,32 +181,32 @@ Public Class Form1
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus + imagem04
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus + imagem07
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     Private Sub Check05_CheckedChanged(sender As Object, e As EventArgs) Handles check05.CheckedChanged
         imagem = pastadomus + imagem08
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        imagem1.Image = Image.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Image.FromFile(imagem)
     End Sub
 
     Private Sub valor01_TextChanged_1(sender As Object, e As EventArgs) Handles valor01.TextChanged

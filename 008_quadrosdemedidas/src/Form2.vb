@@ -26,7 +26,7 @@ Public Class Form2
     Public Sub CarregaVariaveis()
         pastadomus = My.Application.Info.DirectoryPath
         ' The trailing backslash lets stored image names be appended directly.
-        pastadomus = pastadomus & "\"
+        pastadomus = pastadomus & System.IO.Path.DirectorySeparatorChar
         valor01.Text = insercao.lerVar("largura")
         valor02.Text = insercao.lerVar("profundidade")
         valor03.Text = insercao.lerVar("altura")
@@ -136,22 +136,22 @@ Public Class Form2
         imagem = pastadomus & imagem01
         ' FromFile throws if the file is missing or is not an image, and keeps the file locked
         ' while the bitmap lives.
-        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Bitmap.FromFile(imagem)
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus & imagem02
-        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Bitmap.FromFile(imagem)
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus & imagem03
-        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Bitmap.FromFile(imagem)
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus & imagem10
-        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Bitmap.FromFile(imagem)
     End Sub
 
     ''' <summary>
@@ -159,24 +159,24 @@ Public Class Form2
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus & imagem04
-        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Bitmap.FromFile(imagem)
     End Sub
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus & imagem05
-        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Bitmap.FromFile(imagem)
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus & imagem06
-        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Bitmap.FromFile(imagem)
     End Sub
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus & imagem07
-        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Bitmap.FromFile(imagem)
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus & imagem09
-        imagem1.Image = Bitmap.FromFile(Replace(imagem, "\", "/"))
+        imagem1.Image = Bitmap.FromFile(imagem)
     End Sub
 End Class

@@ -1,5 +1,3 @@
-Imports System.Data.SqlClient
-
 Namespace Relatorios
 ''' <summary>
 ''' Picks the quote's client from ClientesN (search by name or code). OK sets arqclient to
@@ -7,19 +5,18 @@ Namespace Relatorios
 ''' </summary>
 Public Class FrmAddCliente
 
+    ' ClientesN, read once; the search filters it as the user types.
+    Private clientes As DataTable
+
     Private Sub FrmAddCliente_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+        clientes = ClientesDS().Tables("Clientes")
         PreencherLista()
     End Sub
 
     Private Sub PreencherLista()
         DtvClientes.Rows.Clear()
-        Dim busca As String = "%" & LCase(Trim(txtBusca.Text)) & "%"
-        Dim cmd As New SqlCommand("SELECT * FROM ClientesN WHERE LOWER(NomeEmpresa) LIKE @busca OR LOWER(NomeFantasia) LIKE @busca OR LOWER(Codigo) LIKE @busca ORDER BY NomeEmpresa", conexão)
-        cmd.Parameters.AddWithValue("@busca", busca)
-        Dim ds As New DataSet
-        Dim da As New SqlDataAdapter(cmd)
-        da.Fill(ds, "ClientesN")
-        For Each row As DataRow In ds.Tables("ClientesN").Rows
+        Dim busca As String = LCase(Trim(txtBusca.Text))
+        For Each row In clientes.Rows.Cast(Of DataRow).Where(Function(r) {0, 2, 3}.Any(Function(c) LCase(r(c).ToString).Contains(busca))).OrderBy(Function(r) r(2).ToString)
             DtvClientes.Rows.Add(Trim(row(0).ToString), Trim(row(2).ToString), Trim(row(3).ToString), Trim(row(5).ToString))
         Next
     End Sub

@@ -134,7 +134,7 @@ Partial Module Globals
     ''' valor percent of valorOrig: CalcDesp(250, 1) is 2.5.
     ''' </summary>
     Function CalcDesp(valorOrig As Double, valor As Double) As Double
-        Return valorOrig * valor / 100
+        Return CalcPercentual(valorOrig, valor)
     End Function
 
     ''' <summary>
@@ -212,7 +212,8 @@ Partial Module Globals
     ''' it is charged: cutting (cobrarscorte; by metres when tiposcorte = 1, else by cuts), gluing
     ''' (cobrarscolagem; by edges when tiposcolagem = 1, else by metres), machining
     ''' (cobrarsusinagem; by volume when tiposusinagem = 1, else by operations), fabrication hours
-    ''' (tipocalc 0 or 4) and area (tipocalc 0 or 3). Then works out the project totals.
+    ''' (tipocalc 0 or 4) and area (tipocalc 0 or 3). VerificarQtdMats, run next, works out the
+    ''' project totals.
     ''' </summary>
     Sub SomaServicos()
         For Each s As Servicos In ListaServicos
@@ -229,7 +230,6 @@ Partial Module Globals
                     s.ValorUtilizado = If(tipocalc = 0 Or tipocalc = 3, s.Valor * s.QtdUtilizada, 0)
             End Select
         Next
-        CalcularTotais()
     End Sub
 
     ''' <summary>

@@ -188,17 +188,11 @@ Public Class FrmCliente
         End Try
     End Sub
 
-    ' Values go as text ("" for Nothing), as FrmListaClientes.AddParametros sends them; "?" markers
-    ' under OleDb (tcon = 1).
+    ' Values go through FrmListaClientes.AddParametros; "?" markers under OleDb (tcon = 1).
     Private Function Comando(sql As String, ParamArray valores() As Object) As DbCommand
         Dim cmd As DbCommand = conexão.CreateCommand()
         cmd.CommandText = If(tcon = 1, System.Text.RegularExpressions.Regex.Replace(sql, "@p\d+", "?"), sql)
-        For i As Integer = 0 To valores.Length - 1
-            Dim par As DbParameter = cmd.CreateParameter()
-            par.ParameterName = "@p" & i
-            par.Value = If(IsNothing(valores(i)), "", valores(i).ToString())
-            cmd.Parameters.Add(par)
-        Next
+        FrmListaClientes.AddParametros(cmd, valores)
         Return cmd
     End Function
 End Class

@@ -467,7 +467,7 @@ Public Class FrmListaClientes
         Return String.Join(",", lista)
     End Function
 
-    Private Sub AddParametros(cmd As DbCommand, ParamArray valores() As Object)
+    Friend Shared Sub AddParametros(cmd As DbCommand, ParamArray valores() As Object)
         For i As Integer = 0 To valores.Length - 1
             Dim par As DbParameter = cmd.CreateParameter()
             par.ParameterName = "@p" & i
