@@ -180,6 +180,8 @@ Public Class ProgramasTests
         Entradas("2|720|560|MDF18|P01|1|F1|F1||" & vbCrLf &
                  "1|720|300,5|MDF18|P01|1|||F2|" & vbCrLf &
                  "3|720|560|MDF18|P01|2|F1|F1||" & vbCrLf)
+        ' The project name as 023's LNV writes it, with a line end: no line end in the label.
+        File.WriteAllText(Path.Combine(PastaPrograma(), "projetoatual.txt"), "Cozinha.dwg" & vbCrLf)
         Dim f = Tela("ExportCorteCerto.frmGravaLepton, ExportCorteCerto")
         f.Show()
         Dim r As New Respostas()

@@ -165,8 +165,7 @@ Public Class frmGravaLepton
         'Preencher o Cliente e o Nome do Projeto
         '****************************************
         txtCliente.Text = ocliente.Replace(ControlChars.Cr, "")
-        ' Only CR is removed here. The export file name strips ".dwg", CR and LF separately.
-        txtDescricao.Text = projeto.Replace(ControlChars.Cr, "")
+        txtDescricao.Text = projeto.Replace(ControlChars.Cr, "").Replace(ControlChars.Lf, "")
 
         ' abrir arquivo de lista de peças a serem exportadas
         '***************************************************
