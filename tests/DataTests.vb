@@ -70,6 +70,21 @@ Public Class DataTests
     End Sub
 
     <Test>
+    Public Sub SetUpdateDbRebuildsPortasOfTheOlderLayout()
+        ' Portas with the 16 columns before qtd, and a row of its own: made again with 17 and seeded.
+        Run("DROP TABLE Portas")
+        Run("CREATE TABLE Portas (Codigo nchar(10),Descricao nchar(50),Tipo nchar(30),Valor numeric(18,2),img nvarchar(max),chapa nvarchar(30),revex nvarchar(30),revin nvarchar(30),b1 nvarchar(30),b2 nvarchar(30),b3 nvarchar(30),b4 nvarchar(30),dwg nvarchar(max),pux nvarchar(max),pos nchar(10),trav nvarchar(30))")
+        Run("INSERT INTO Portas (Codigo,Descricao,Tipo,Valor,img) VALUES ('MINHA','Minha porta','1','12.5','')")
+
+        Using p = Start("025_SetUpdateDb", "SetUpdateDb.exe")
+            Assert.IsTrue(p.WaitForExit(60000), "Update DB did not close")
+        End Using
+
+        Assert.AreEqual(4, Run("SELECT COUNT(*) FROM Portas WHERE qtd = 1 AND Codigo <> 'MINHA'"))
+        Assert.AreEqual(4, Run("SELECT COUNT(*) FROM Portas"))
+    End Sub
+
+    <Test>
     Public Sub FixDbMovesPecasToBackupAndCopiesEachKeyOnce()
         Run("INSERT INTO Pecas (NomeTabela,tipo,Peça,NomePeca,Movel,EnderecoEspessura,Material,Valor,RevestimentoExt,RevestimentoInt,FitaEsq,FitaAcima,FitaDir,FitaAbaixo,Outros) VALUES ('cozinha','INF','lateral','Lateral','BALCAO',1,'MDF15','10.5','REV','REV','F1','F2','F3','F4',2)")
         Run("INSERT INTO Pecas (NomeTabela,tipo,Peça,NomePeca,Material,RevestimentoExt,RevestimentoInt,FitaEsq,FitaAcima,FitaDir,FitaAbaixo,Outros) VALUES ('cozinha  ','inf','LATERAL','Repetida','MDF18','','','','','','',0)")

@@ -319,10 +319,27 @@ Public Class Form1
             End Try
         End If
 
-        ' Portas is created only when CountColunas returns True: the first row has other than 16
-        ' fields, or the table is empty. There is no DROP first, so an existing table makes CREATE
-        ' fail. The empty Catch then shows nothing and skips PreencherPortas.
+        ' Portas is rebuilt only when CountColunas returns False: the first row has exactly 16
+        ' fields (the older layout), or the table can't be read. The old table is dropped first in
+        ' its own Try, so CREATE still runs when there is none.
         If CountColunas("Portas") = False Then
+            conexão.Close()
+            conexão.Open()
+            Dim comando0 As String
+            comando0 = "DROP TABLE [dbo].[Portas]"
+
+            Dim objCmd0 As New SqlCommand(comando0, conexão)
+
+            Dim numLinhas0 As Integer
+
+            Try
+                numLinhas0 = objCmd0.ExecuteNonQuery()
+                conexão.Close()
+
+            Catch ex As Exception
+
+            End Try
+
             conexão.Close()
             conexão.Open()
             Dim comando As String
