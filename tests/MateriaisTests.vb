@@ -137,6 +137,7 @@ Public Class MateriaisTests
                                        Ctl(Of Button)(f, "btnAltera").PerformClick()
                                        f.Close()
                                    End Sub
+        d.Acoes("FrmTipoPorta") = Sub(f) Ctl(Of Button)(f, "btnAbrir").PerformClick()
         d.Acoes("FrmPesquisa") = Sub(f)
                                      Dim bts = Ctl(Of TableLayoutPanel)(f, "TableLayoutPanel1").Controls.OfType(Of Button).Where(Function(b) b.Visible)
                                      ofertas.AddRange(bts.Select(Function(b) b.Text))
@@ -148,12 +149,12 @@ Public Class MateriaisTests
         Assert.That(d.Erros, [Is].Empty)
         Assert.That(ofertas, [Is].EquivalentTo({"MDF Branco 18mm", "MDF Cinza 18mm"}))   ' sheets of the piece's thickness only
         Assert.That(doc.GetLispSymbol("ntela"), [Is].EqualTo("01"))
-        Dim peca = Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'SUP' AND [Peça] = 'topo'")
+        Dim peca = Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'INF' AND [Peça] = 'ptabrir'")
         Assert.That(peca(0).ToString.Trim, [Is].EqualTo("MDFCZ18"))
         Dim outro = Ler(cs, "SELECT Codigo, Quantidade, Peca, TipoMovel FROM OutrosEscolhidosTabelas WHERE NomeTabela = 'cozinha'")
         Assert.That(outro(0).ToString.Trim, [Is].EqualTo("DOBRA35"))
         Assert.That(CDbl(outro(1)), [Is].EqualTo(4))
-        Assert.That(outro(2).ToString.Trim & "/" & outro(3).ToString.Trim, [Is].EqualTo("topo/SUP"))
+        Assert.That(outro(2).ToString.Trim & "/" & outro(3).ToString.Trim, [Is].EqualTo("ptabrir/INF"))
     End Sub
 
     <Test>
@@ -164,10 +165,15 @@ Public Class MateriaisTests
         Aberto(Ctl(Of TextBox)(frm, "TextBox31")).Text = "18"
         Ctl(Of TextBox)(frm, "TextBox30").Text = "9"
         Dim d As New Dialogos
+        Dim peca As String = Nothing
+        d.Acoes("EditaMaterial") = Sub(f)
+                                       peca = Ctl(Of TextBox)(f, "txtTipo").Text & "/" & Ctl(Of TextBox)(f, "txtCodigoPeca").Text
+                                       f.Close()
+                                   End Sub
         Aberto(Ctl(Of Button)(frm, "Button25")).PerformClick()
         d.Parar()
         frm.Close()
         Assert.That(doc.GetLispSymbol("espessura"), [Is].EqualTo("9"))
-        Assert.That(d.Vistos, [Is].EqualTo({"FrmTipoPorta"}))   ' panel 06 is a door: its chooser, closed without a pick, opens nothing
+        Assert.That(peca, [Is].EqualTo("INF/topo"))   ' panel 06 is the lower cabinet's Topo: the editor opens on it
     End Sub
 End Class
