@@ -109,23 +109,28 @@ Partial Public Class EditaMaterial
         Dim indd As String = Nothing
         indd = AcadFunctions.LerVar("ntela").ToString
         Dim espsup As String = AcadFunctions.LerVar("espessura").ToString
-        ' Screens 52 to 56 take their materials from top A, so the user is told and the form is
-        ' disposed.
+        ' Screens 52 to 56 take their materials from top A, so the user is told, the form is
+        ' disposed and nothing more is done.
         If indd = "52" Then 'Tela exec_corte_copia
             MsgBox("Os materiais são definidos sobre o topo A.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
             Me.Dispose()
+            Exit Sub
         ElseIf indd = "53" Then 'Tela exec_corte_copia
             MsgBox("Os materiais são definidos sobre o topo A.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
             Me.Dispose()
+            Exit Sub
         ElseIf indd = "54" Then 'Tela exec_corte_copia
             MsgBox("Os materiais são definidos sobre o topo A.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
             Me.Dispose()
+            Exit Sub
         ElseIf indd = "55" Then 'Tela exec_corte_copia
             MsgBox("Os materiais são definidos sobre o topo A.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
             Me.Dispose()
+            Exit Sub
         ElseIf indd = "56" Then 'Tela exec_corte_copia
             MsgBox("Os materiais são definidos sobre o topo A.", MsgBoxStyle.Information + MsgBoxStyle.OkOnly)
             Me.Dispose()
+            Exit Sub
         End If
         ' Open throws if the shared connection is already open, so it is closed first. Closing an
         ' already closed SqlConnection does nothing.
