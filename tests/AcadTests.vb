@@ -94,6 +94,15 @@ Public Class AcadTests
     End Sub
 
     <Test>
+    Public Sub LnvDaACadaPecaSuasFerragens()
+        ' Each line ends with its own piece's FERRAGENS value; a solid with FERRAGENS only is no piece.
+        Abrir("ferragens.dwg")
+        Call New Orcamento.ListarEntidades().Entidades()
+        Dim linhas = File.ReadAllLines(Arquivo("listaelementos.txt"))
+        Assert.That(linhas.Select(Function(l) l.Split(","c).Last()), [Is].EqualTo({"DOB1;Dobradica;2", "", "SUP4;Suporte;4", "CORR1;Corredica;1", ""}))
+    End Sub
+
+    <Test>
     Public Sub LtpListaEAbreALista()
         Abrir("modulo-nomeado.dwg")
         Try

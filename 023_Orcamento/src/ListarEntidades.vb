@@ -352,6 +352,31 @@ Public Class ListarEntidades
                     ' se item da entidade possui extenção
                     If tipodestino <> "" Then
 
+                        temDomus = False
+                        capturadados = False
+                        Tampo = Nothing
+
+                        ' tipodestino is set only inside the xdata loop, so ResultBuffer is not
+                        ' Nothing here. The first 1000 string after the FERRAGENS marker becomes
+                        ' Tampo.
+                        For Each DTV2 As Autodesk.AutoCAD.DatabaseServices.TypedValue In ResultBuffer
+
+                            If TypeOf DTV2.Value Is String Then
+
+                                ' capturar os dados das ferragens
+                                If Trim(DTV2.TypeCode.ToString) = "1001" And Trim(CStr(DTV2.Value)) = "FERRAGENS" Then
+                                    capturadados = True
+                                End If
+
+                                If Trim(DTV2.TypeCode.ToString) = "1000" And capturadados = True Then
+                                    Tampo = Trim(CStr(DTV2.Value))
+
+                                    Exit For
+                                End If
+                            End If
+
+                        Next
+
                         ' determinação do limite da extenção
                         ' somente itens com extenção
                         If AcBlkRef.Bounds.HasValue Then
@@ -382,30 +407,6 @@ Public Class ListarEntidades
                             escrita.WriteLine(linha)
 
                         End If
-                        temDomus = False
-                        capturadados = False
-                        Tampo = Nothing
-
-                        ' tipodestino is set only inside the xdata loop, so ResultBuffer is not
-                        ' Nothing here. The first 1000 string after the FERRAGENS marker becomes
-                        ' Tampo.
-                        For Each DTV2 As Autodesk.AutoCAD.DatabaseServices.TypedValue In ResultBuffer
-
-                            If TypeOf DTV2.Value Is String Then
-
-                                ' capturar os dados das ferragens
-                                If Trim(DTV2.TypeCode.ToString) = "1001" And Trim(CStr(DTV2.Value)) = "FERRAGENS" Then
-                                    capturadados = True
-                                End If
-
-                                If Trim(DTV2.TypeCode.ToString) = "1000" And capturadados = True Then
-                                    Tampo = Trim(CStr(DTV2.Value))
-
-                                    Exit For
-                                End If
-                            End If
-
-                        Next
 
 
                     End If
@@ -443,6 +444,7 @@ Public Class ListarEntidades
                     correto = Nothing
                     nomes = Nothing
                     tamponumero = "1"
+                    Tampo = Nothing
                     nomebloco = AcBlkRef.Name
 
                     ' codigo no interior do bloco
@@ -596,8 +598,9 @@ Public Class ListarEntidades
 
 zz:
                 ' Every entity passes here, whether it was listed or skipped through GoTo zz, so
-                ' the tampo flag, handle and layer do not carry over.
+                ' the tampo and DOMUS flags, handle and layer do not carry over.
                 temXdata = False
+                temDomus = False
                 acId = Nothing
                 layer = Nothing
 
