@@ -95,6 +95,26 @@ Public Class PluginTests
         End Try
     End Sub
 
+    ''' <summary>The licence form (behind the gate), opened as VerificaLicenca does, shows the key
+    ''' picture when xres\icone_chave.png is there.</summary>
+    <Test>
+    Public Sub LicencaAbreComAFiguraDaChave()
+        Dim xres = CStr(Globals.GetField("xres", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)).Replace("\", "/")
+        Directory.CreateDirectory(xres)
+        Using bmp As New Bitmap(16, 16)
+            bmp.Save(xres & "icone_chave.png")
+        End Using
+        Try
+            ScreenUser.Answers.Enqueue("window: FrmLicence: close=Cancel")
+            Dim frm As New Orcamento.FrmLicence
+            Assert.That(frm.ShowDialog(), [Is].EqualTo(DialogResult.Cancel))
+            Assert.That(Ctl(Of PictureBox)(frm, "PictureBox1").Image, [Is].Not.Null)
+            frm.Dispose()
+        Finally
+            Directory.Delete(xres, True)
+        End Try
+    End Sub
+
     <Test>
     Public Sub PrmGravaParametrosEUsuarios()
         Using cn As New SqlConnection(cs)

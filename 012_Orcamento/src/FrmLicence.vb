@@ -6,7 +6,7 @@ Public Class FrmLicence
     Friend flagCNC As Boolean = False
     Private Sub FrmLicence_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         If File.Exists(xres & "icone_chave.png") Then
-            Dim bmp As Bitmap = New Bitmap(xres & "icone_chave.png")
+            Dim bmp As Bitmap = New Bitmap(Replace(xres & "icone_chave.png", "\", "/"))
             PictureBox1.Image = bmp
         End If
         If flagCNC = True Then
