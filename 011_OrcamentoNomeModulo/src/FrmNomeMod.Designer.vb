@@ -79,6 +79,7 @@ Partial Class FrmNomeMod
         Me.RdInf.AutoSize = True
         Me.RdInf.Location = New System.Drawing.Point(10, 20)
         Me.RdInf.Name = "RdInf"
+        Me.RdInf.Size = New System.Drawing.Size(75, 17)
         Me.RdInf.Text = "Inferior"
         '
         'RdSup
@@ -86,6 +87,7 @@ Partial Class FrmNomeMod
         Me.RdSup.AutoSize = True
         Me.RdSup.Location = New System.Drawing.Point(90, 20)
         Me.RdSup.Name = "RdSup"
+        Me.RdSup.Size = New System.Drawing.Size(75, 17)
         Me.RdSup.Text = "Superior"
         '
         'RdTot
@@ -93,13 +95,15 @@ Partial Class FrmNomeMod
         Me.RdTot.AutoSize = True
         Me.RdTot.Location = New System.Drawing.Point(170, 20)
         Me.RdTot.Name = "RdTot"
+        Me.RdTot.Size = New System.Drawing.Size(75, 17)
         Me.RdTot.Text = "Total"
         '
         'RdIrr
         '
         Me.RdIrr.AutoSize = True
-        Me.RdIrr.Location = New System.Drawing.Point(240, 20)
+        Me.RdIrr.Location = New System.Drawing.Point(250, 20)
         Me.RdIrr.Name = "RdIrr"
+        Me.RdIrr.Size = New System.Drawing.Size(75, 17)
         Me.RdIrr.Text = "Irregular"
         '
         'Label3
