@@ -121,7 +121,15 @@ Namespace AcadStandIn
                 Case "click"
                     Dim b = TryCast(f.Controls.Find(value, True).FirstOrDefault(), Button)
                     If b Is Nothing Then Throw New ArgumentException("no button " & value & " in " & f.Name)
-                    b.PerformClick()
+                    ' Clicked after this tick: a window the click opens is answered by the ticks of its
+                    ' own modal loop (Mono fires no tick of a timer while its tick runs).
+                    f.BeginInvoke(New MethodInvoker(Sub()
+                                                        Try
+                                                            b.PerformClick()
+                                                        Catch ex As Exception
+                                                            Console.WriteLine("[screen] " & ex.Message)
+                                                        End Try
+                                                    End Sub))
                     Return
                 Case "close"
                     f.DialogResult = CType([Enum].Parse(GetType(DialogResult), value, True), DialogResult)
