@@ -269,8 +269,8 @@ Public Class RelatoriosTests
         Rodar(0, dlg)
         Assert.That(impresso, [Is].GreaterThan(100))
         Assert.That(dlg.Mensagens, Has.Some.EqualTo("Pedido salvo com sucesso!"))
-        Dim pedido = Ler("SELECT Pedido, Vendedor, Cliente, NomeCliente, Valor, Status FROM Pedidos WHERE NomeCliente='Maria Silva'")
-        Assert.That(pedido.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"PD1", "joana", "7", "Maria Silva", "325,79", "Proposta"}))
+        Dim pedido = Ler("SELECT Pedido, Vendedor, Cliente, NomeCliente, Valor, Status, Obs FROM Pedidos WHERE NomeCliente='Maria Silva'")
+        Assert.That(pedido.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"PD1", "joana", "7", "Maria Silva", "325,79", "Proposta", "Entrega em 30 dias"}))
         Assert.That({Info("pedido"), Info("cliente"), Info("frete"), Info("obs")}, [Is].EqualTo({"PD1", "7;Maria Silva;", "10;1;5", "Entrega em 30 dias"}))
     End Sub
 

@@ -812,7 +812,7 @@ Public Class FrmOrcamento
                             cmdupd.Parameters.AddWithValue("@DescPercent", Replace(TxtDesconto.Text, ",", "."))
                             cmdupd.Parameters.AddWithValue("@Desconto", Replace(LbDesconto.Text, ",", "."))
                             cmdupd.Parameters.AddWithValue("@Valor", Replace(LbValor.Text, ",", "."))
-                            cmdupd.Parameters.AddWithValue("@Obs", If(obbs, ""))
+                            cmdupd.Parameters.AddWithValue("@Obs", TxtObs.Text)
                             cmdupd.Parameters.AddWithValue("@Ordem", txtOrdComp.Text)
                             cmdupd.Parameters.AddWithValue("@Nfe", txtNfe.Text)
                             cmdupd.Parameters.AddWithValue("@Pedido", TxtPedido.Text)
@@ -843,7 +843,7 @@ Public Class FrmOrcamento
                     cmd.Parameters.AddWithValue("@Valor", LbValor.Text.Replace(",", "."))
                     ' An empty status is sent when CheckStatus is Nothing.
                     cmd.Parameters.AddWithValue("@Status", If(FormP.CheckStatus, ""))
-                    cmd.Parameters.AddWithValue("@Obs", If(obbs, ""))
+                    cmd.Parameters.AddWithValue("@Obs", TxtObs.Text)
                     cmd.Parameters.AddWithValue("@LocalFile", lfile)
                     cmd.Parameters.AddWithValue("@Ordem", txtOrdComp.Text)
                     cmd.Parameters.AddWithValue("@Nfe", txtNfe.Text)
