@@ -18,4 +18,12 @@ Friend Module Comum
             Return v
         End Using
     End Function
+
+    ''' <summary>The last job number CUPS gave (lpstat), so a test sees its print reach the printer.</summary>
+    Friend Function UltimoTrabalho() As Integer
+        Dim p = Process.Start(New ProcessStartInfo("lpstat", "-W all -o") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim linhas = p.StandardOutput.ReadToEnd().Split({vbLf}, StringSplitOptions.RemoveEmptyEntries)
+        p.WaitForExit()
+        Return linhas.Select(Function(l) CInt(Val(l.Split(" "c)(0).Split("-"c).Last))).DefaultIfEmpty(0).Max
+    End Function
 End Module

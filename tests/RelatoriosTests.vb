@@ -239,7 +239,12 @@ Public Class RelatoriosTests
         dlg.Acoes("FrmAddCliente") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
         dlg.Acoes("FrmContatos") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
         dlg.Acoes("FrmEnderecos") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
-        dlg.Acoes("FrmPrint") = Fechando(Sub(f) impresso = Pagina(f))
+        dlg.Acoes("FrmPrint") = Sub(f)
+                                    impresso = Pagina(f)
+                                    Ctl(Of Button)(f, "btnImprimir").PerformClick()
+                                End Sub
+        dlg.Acoes("DialogForm") = Sub(f) Todos(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+        Dim antes = UltimoTrabalho()
         dlg.Acoes("FrmAddPedido") = Sub(f) Ctl(Of Button)(f, "btnOkm").PerformClick()
         dlg.Acoes("FrmOrcamento") = Fechando(
             Sub(f)
@@ -268,6 +273,7 @@ Public Class RelatoriosTests
             End Sub)
         Rodar(0, dlg)
         Assert.That(impresso, [Is].GreaterThan(100))
+        Assert.That(UltimoTrabalho(), [Is].GreaterThan(antes))
         Assert.That(dlg.Mensagens, Has.Some.EqualTo("Pedido salvo com sucesso!"))
         Dim pedido = Ler("SELECT Pedido, Vendedor, Cliente, NomeCliente, Valor, Status, Obs FROM Pedidos WHERE NomeCliente='Maria Silva'")
         Assert.That(pedido.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"PD1", "joana", "7", "Maria Silva", "325,79", "Proposta", "Entrega em 30 dias"}))

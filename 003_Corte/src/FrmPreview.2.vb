@@ -382,7 +382,7 @@ Partial Public Class FrmPreview
             result = PrintDialog1.ShowDialog()
             If result = Windows.Forms.DialogResult.OK Then
                 pd.DocumentName = "Planos de cortes"
-                pd.PrintController = PrintDialog1.Document.PrintController
+                pd.PrintController = New StandardPrintController
                 pd.Print()
             End If
         End If
@@ -650,7 +650,7 @@ Partial Public Class FrmPreview
             result = PrintDialog1.ShowDialog()
             If result = Windows.Forms.DialogResult.OK Then
                 pd.DocumentName = "Relatório de Planos de cortes"
-                pd.PrintController = PrintDialog1.Document.PrintController
+                pd.PrintController = New StandardPrintController
                 pd.Print()
             End If
         End If

@@ -205,6 +205,7 @@ Partial Public Class FrmPreview
             Else
                 pdEtiquetas.PrinterSettings.PrinterName = GetDesconto("printereti")
             End If
+            pdEtiquetas.PrintController = New StandardPrintController
             pdEtiquetas.Print()
             flagRetEti = False
         End If

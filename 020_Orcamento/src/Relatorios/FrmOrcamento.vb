@@ -1184,7 +1184,7 @@ Public Class FrmOrcamento
             PrintDialog1.Document = pd
             If (PrintDialog1.ShowDialog() = DialogResult.OK) Then
                 pd.DocumentName = "Orçamento"
-                pd.PrintController = PrintDialog1.Document.PrintController
+                pd.PrintController = New StandardPrintController
                 pd.Print()
             End If
         End If

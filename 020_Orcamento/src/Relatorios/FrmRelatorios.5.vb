@@ -445,7 +445,7 @@ Partial Public Class FrmRelatorios
             PrintDialog1.Document = pd
             If PrintDialog1.ShowDialog() = DialogResult.OK Then
                 pd.DocumentName = "Relatório Geral do Projeto"
-                pd.PrintController = PrintDialog1.Document.PrintController
+                pd.PrintController = New Printing.StandardPrintController
                 pd.Print()
             End If
         End If
@@ -483,7 +483,7 @@ Partial Public Class FrmRelatorios
                         PrintDialog1.Document = pd
                         If PrintDialog1.ShowDialog() = DialogResult.OK Then
                             pd.DocumentName = lbRelatório.Text
-                            pd.PrintController = PrintDialog1.Document.PrintController
+                            pd.PrintController = New Printing.StandardPrintController
                             pd.Print()
                         End If
                     End If
@@ -512,7 +512,7 @@ Partial Public Class FrmRelatorios
                         PrintDialog1.Document = pd
                         If PrintDialog1.ShowDialog() = DialogResult.OK Then
                             pd.DocumentName = lbRelatório.Text
-                            pd.PrintController = PrintDialog1.Document.PrintController
+                            pd.PrintController = New Printing.StandardPrintController
                             pd.Print()
                         End If
                     End If
@@ -554,7 +554,7 @@ Partial Public Class FrmRelatorios
                         PrintDialog1.Document = pd
                         If PrintDialog1.ShowDialog() = DialogResult.OK Then
                             pd.DocumentName = lbRelatório.Text
-                            pd.PrintController = PrintDialog1.Document.PrintController
+                            pd.PrintController = New Printing.StandardPrintController
                             pd.Print()
                         End If
                     End If
@@ -585,7 +585,7 @@ Partial Public Class FrmRelatorios
                         PrintDialog1.Document = pd
                         If PrintDialog1.ShowDialog() = DialogResult.OK Then
                             pd.DocumentName = lbRelatório.Text
-                            pd.PrintController = PrintDialog1.Document.PrintController
+                            pd.PrintController = New Printing.StandardPrintController
                             pd.Print()
                         End If
                     End If
@@ -614,7 +614,7 @@ Partial Public Class FrmRelatorios
                         PrintDialog1.Document = pd
                         If PrintDialog1.ShowDialog() = DialogResult.OK Then
                             pd.DocumentName = lbRelatório.Text
-                            pd.PrintController = PrintDialog1.Document.PrintController
+                            pd.PrintController = New Printing.StandardPrintController
                             pd.Print()
                         End If
                     End If

@@ -2464,7 +2464,7 @@ Public Class FrmUsinagens
             If (result = DialogResult.OK) Then
 
                 pdPlanos.DocumentName = "Planos de usinagens"
-                pdPlanos.PrintController = PrintDialog1.Document.PrintController
+                pdPlanos.PrintController = New StandardPrintController
                 pdPlanos.Print()
             End If
         End If
