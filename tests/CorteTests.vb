@@ -203,7 +203,8 @@ Public Class CorteTests
         Assume.That(PrinterSettings.InstalledPrinters.Count, [Is].GreaterThan(0), "no printer installed")
         opt.FrmPrw.Show()
         Dim paginas As Integer = 0
-        Dim r As New Respostas(DialogResult.Yes, DialogResult.Cancel)
+        Dim antes = UltimoTrabalho()
+        Dim r As New Respostas(DialogResult.Yes, DialogResult.OK)
         ' The label pages drawn for the preview, counted through a preview controller.
         r.AoVer = Sub(f As Form)
                       If TypeOf f Is Corte.FrmPrint Then
@@ -217,6 +218,8 @@ Public Class CorteTests
         CType(opt.FrmPrw.ToolStrip2.Items("btnEtiquetas"), ToolStripButton).PerformClick()
         r.Parar()
         Assert.That(paginas, [Is].GreaterThan(0), String.Join("|", r.Vistos))
+        ' Printed with the seeded empty printereti: the job goes to the default printer.
+        Assert.That(UltimoTrabalho(), [Is].GreaterThan(antes))
     End Sub
 
 End Class

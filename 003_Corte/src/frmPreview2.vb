@@ -200,10 +200,10 @@ Partial Public Class FrmPreview
                     srReader.Close()
                     pdEtiquetas.PrinterSettings.PrinterName = printername
                 Else
-                    pdEtiquetas.PrinterSettings.PrinterName = GetDesconto("printereti")
+                    If GetDesconto("printereti") <> "" Then pdEtiquetas.PrinterSettings.PrinterName = GetDesconto("printereti")
                 End If
             Else
-                pdEtiquetas.PrinterSettings.PrinterName = GetDesconto("printereti")
+                If GetDesconto("printereti") <> "" Then pdEtiquetas.PrinterSettings.PrinterName = GetDesconto("printereti")
             End If
             pdEtiquetas.PrintController = New StandardPrintController
             pdEtiquetas.Print()
