@@ -314,6 +314,11 @@ Public Class RelatoriosTests
         Assert.That(File.ReadAllLines(Path.Combine(pastaCsv, "relatorios.dwg-Custo de Materiais.csv"))(0), [Is].EqualTo("MDF18;MDF Branco 18;0,441;300,00;132,26"))
         Assert.That(File.ReadAllLines(Path.Combine(pastaCsv, "relatorios.dwg-Detalhamento dos Módulos.csv")), Has.Member("balcao;DOB1;Dobradiça reta;2;(Unidades);10"))
         Assert.That(dlg.Vistos, Has.Member("TelaListagem"))
+        ' The solids read after the door keep their thickness layer, as those before it; the door's row keeps its columns.
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            Assert.That(CType(tr.GetObject(doc.Database.CurrentSpaceId, OpenMode.ForRead), BlockTableRecord).Cast(Of ObjectId).Select(Function(id) tr.GetObject(id, OpenMode.ForRead)).OfType(Of Solid3d).Select(Function(s) s.Layer).Distinct, Has.Exactly(1).Items)
+        End Using
+        Assert.That(File.ReadAllLines(Path.Combine(pasta, "listapecas.txt")), Has.Some.StartsWith("balcao,59.80,71.80,1.80,ptabrir_se,FRENTE$npA1,"))
     End Sub
 
     ''' <summary>USI: with machining charged, the door's two hinges are drilled into the door (cup and

@@ -144,6 +144,7 @@ Partial Public Class Carregando
                     flagAju = False
                     flagFerr = False
                     flagCorr = False
+                    flagPorta = False
                     grDescri = ""
                     Esp = 0.0
                     ValM2Modulo = 0.0
@@ -1294,11 +1295,11 @@ JumpNp:
                                         ' The block row has the same columns as the solid row, but
                                         ' with the object id in the eighth column and the sizes
                                         ' formatted with two decimals.
-                                        registro = Modulo & "," & CSng(pWidth).ToString("0.00") & "," & CSng(pHeight).ToString("0.00") & "," & CSng(Esp).ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                        registro = Modulo & "," & CSng(pWidth).ToString("0.00").Replace(",", ".") & "," & CSng(pHeight).ToString("0.00").Replace(",", ".") & "," & CSng(Esp).ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                         "," & Ch & "," & Fex & "," & Fin & "," & F1 & "," & F2 & "," & F3 & "," & F4 & "," & outros & "," & Tabela & "," & rota & "," & flagMat & "," & RevBordas & "," & DescriPeca
                                         sw1.WriteLine(registro)
                                     Else
-                                        registro = Modulo & "," & CSng(pWidth).ToString("0.00") & "," & CSng(pHeight).ToString("0.00") & "," & CSng(Esp).ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                        registro = Modulo & "," & CSng(pWidth).ToString("0.00").Replace(",", ".") & "," & CSng(pHeight).ToString("0.00").Replace(",", ".") & "," & CSng(Esp).ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                         "," & Ch & "," & Fex & "," & Fin & "," & F1 & "," & F2 & "," & F3 & "," & F4 & "," & outros & "," & Tabela & "," & rota & "," & flagMat & "," & RevBordas & "," & DescriPeca
                                         sw1.WriteLine(registro)
                                     End If
@@ -1313,7 +1314,7 @@ JumpNp:
                                             ' and F4 the height. Height and thickness are 0, and
                                             ' the code goes in the Ch column.
                                             If juntF1.Tipo = 5 Then 'verificar
-                                                registro = Modulo & "," & CSng(pWidth).ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                                registro = Modulo & "," & CSng(pWidth).ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                                             "," & juntF1.Codigo & "," & "," & "," & "," & "," & "," & "," & outros & "," & Tabela & "," & 0 & "," & flagMat & "," & RevBordas & "," & DescriPeca & " PERF. SUP."
                                                 sw1.WriteLine(registro)
                                             End If
@@ -1326,7 +1327,7 @@ JumpNp:
                                                                          End Function)
                                         If Not IsNothing(juntF2) Then
                                             If juntF2.Tipo = 5 Then 'verificar
-                                                registro = Modulo & "," & CSng(pWidth).ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                                registro = Modulo & "," & CSng(pWidth).ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                                             "," & juntF2.Codigo & "," & "," & "," & "," & "," & "," & "," & outros & "," & Tabela & "," & 0 & "," & flagMat & "," & RevBordas & "," & DescriPeca & " PERF. INF."
                                                 sw1.WriteLine(registro)
                                             End If
@@ -1339,7 +1340,7 @@ JumpNp:
                                                                          End Function)
                                         If Not IsNothing(juntF3) Then
                                             If juntF3.Tipo = 5 Then 'verificar
-                                                registro = Modulo & "," & CSng(pHeight).ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                                registro = Modulo & "," & CSng(pHeight).ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                                             "," & juntF3.Codigo & "," & "," & "," & "," & "," & "," & "," & outros & "," & Tabela & "," & 0 & "," & flagMat & "," & RevBordas & "," & DescriPeca & " PERF. ESQ."
                                                 sw1.WriteLine(registro)
                                             End If
@@ -1352,7 +1353,7 @@ JumpNp:
                                                                          End Function)
                                         If Not IsNothing(juntF4) Then
                                             If juntF4.Tipo = 5 Then 'verificar
-                                                registro = Modulo & "," & CSng(pHeight).ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                                registro = Modulo & "," & CSng(pHeight).ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                                             "," & juntF4.Codigo & "," & "," & "," & "," & "," & "," & "," & outros & "," & Tabela & "," & 0 & "," & flagMat & "," & RevBordas & "," & DescriPeca & " PERF. DIR."
                                                 sw1.WriteLine(registro)
                                             End If
@@ -1371,18 +1372,18 @@ JumpNp:
                                                 ' none.
                                                 Select Case pospux
                                                     Case 1, 2
-                                                        registro = Modulo & "," & CSng(pWidth).ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                                        registro = Modulo & "," & CSng(pWidth).ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                                         "," & juntPuxador.Codigo & "," & "," & "," & "," & "," & "," & "," & outros & "," & Tabela & "," & 0 & "," & flagMat & "," & RevBordas & "," & DescriPeca & " PERF. PUXADOR."
                                                         sw1.WriteLine(registro)
                                                     Case 4
-                                                        registro = Modulo & "," & CSng(pHeight).ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                                        registro = Modulo & "," & CSng(pHeight).ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                                         "," & juntPuxador.Codigo & "," & "," & "," & "," & "," & "," & "," & outros & "," & Tabela & "," & 0 & "," & flagMat & "," & RevBordas & "," & DescriPeca & " PERF. PUXADOR."
                                                         sw1.WriteLine(registro)
                                                     Case 3
-                                                        registro = Modulo & "," & CSng(pHeight).ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                                        registro = Modulo & "," & CSng(pHeight).ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                                         "," & juntPuxador.Codigo & "," & "," & "," & "," & "," & "," & "," & outros & "," & Tabela & "," & 0 & "," & flagMat & "," & RevBordas & "," & DescriPeca & " PERF. PUXADOR."
                                                         sw1.WriteLine(registro)
-                                                        registro = Modulo & "," & CSng(pHeight).ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & 0.0F.ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
+                                                        registro = Modulo & "," & CSng(pHeight).ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & 0.0F.ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id & _
                                                         "," & juntPuxador.Codigo & "," & "," & "," & "," & "," & "," & "," & outros & "," & Tabela & "," & 0 & "," & flagMat & "," & RevBordas & "," & DescriPeca & " PERF. PUXADOR."
                                                         sw1.WriteLine(registro)
                                                 End Select
