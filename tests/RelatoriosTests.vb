@@ -289,6 +289,8 @@ Public Class RelatoriosTests
         Dim impresso As Integer
         dlg.Acoes("FrmTipoExport") = Sub(f) Ctl(Of Button)(f, "btnRelatorio").PerformClick()
         dlg.Acoes("FrmPrint") = Fechando(Sub(f) impresso = Pagina(f))
+        Dim listagem As List(Of String) = Nothing
+        dlg.Acoes("TelaListagem") = Fechando(Sub(f) listagem = Linhas(Ctl(Of DataGridView)(f, "DtvCorte")))
         dlg.Acoes("FrmOrcamento") = Fechando(Sub(f) Assert.That(Ctl(Of Control)(f, "LbTotal").Text, [Is].EqualTo("321,88")))
         dlg.Acoes("FrmRelatorios") = Fechando(
             Sub(f)
@@ -313,7 +315,8 @@ Public Class RelatoriosTests
         Dim pastaCsv = Path.Combine(pasta, "listasprojetos")
         Assert.That(File.ReadAllLines(Path.Combine(pastaCsv, "relatorios.dwg-Custo de Materiais.csv"))(0), [Is].EqualTo("MDF18;MDF Branco 18;0,441;300,00;132,26"))
         Assert.That(File.ReadAllLines(Path.Combine(pastaCsv, "relatorios.dwg-Detalhamento dos Módulos.csv")), Has.Member("balcao;DOB1;Dobradiça reta;2;(Unidades);10"))
-        Assert.That(dlg.Vistos, Has.Member("TelaListagem"))
+        ' The parts listing counts the door block as the Peças tab does: 7 pieces, the door at its cut size.
+        Assert.That(listagem, Has.Count.EqualTo(7).And.Member("1|Porta|MDF18|598|718|18|FITA1|FITA1|FITA1|FITA1|1|balcao"))
         ' The solids read after the door keep their thickness layer, as those before it; the door's row keeps its columns.
         Using tr = doc.Database.TransactionManager.StartTransaction()
             Assert.That(CType(tr.GetObject(doc.Database.CurrentSpaceId, OpenMode.ForRead), BlockTableRecord).Cast(Of ObjectId).Select(Function(id) tr.GetObject(id, OpenMode.ForRead)).OfType(Of Solid3d).Select(Function(s) s.Layer).Distinct, Has.Exactly(1).Items)

@@ -8,7 +8,8 @@ Imports Autodesk.AutoCAD.DatabaseServices
 ''' ShowDialog) and its export to exportar.txt (MEXP: StartExportar), which the cutting-list
 ''' exporters (ExportarListas, ExportCorteCerto, ExportarListasCP) read from the program folder.
 ''' Parts are the model space solids carrying DOMUS XData "Parte;Movel;Ch;Fex;Fin;F1;F2;F3;F4;
-''' outros;;rota;flagMat;RevBordas;DescriPeca", as the other readers of the drawing take them.
+''' outros;;rota;flagMat;RevBordas;DescriPeca", as the other readers of the drawing take them,
+''' and the door blocks, read as 020 reads them.
 ''' </summary>
 Public Class TelaListagem
     ''' <summary>0 opens on the parts, 1 (report export) on the cutting list.</summary>
@@ -56,7 +57,7 @@ Public Class TelaListagem
             Dim espaco As BlockTableRecord = tr.GetObject(db.CurrentSpaceId, OpenMode.ForRead)
             For Each id As ObjectId In espaco
                 Dim ent As Entity = tr.GetObject(id, OpenMode.ForRead)
-                If TypeOf ent Is Solid3d Then
+                If TypeOf ent Is Solid3d OrElse TypeOf ent Is BlockReference Then
                     Dim peca As Lista = LerPeca(ent)
                     If Not IsNothing(peca) Then
                         peca.Index = ListaPecas.Count
@@ -72,26 +73,48 @@ Public Class TelaListagem
 
     Private Function LerPeca(ent As Entity) As Lista
         If IsNothing(ent.XData) Then Return Nothing
+        ' A door block, as 020 reads it: named np... or fre..., or NOME np...; its code (or
+        ' "code;module") in CODIGO, its sizes in LARGURA, PROFUNDIDADE and ALTURA, and its data in
+        ' DOMUS_ORCA_NOME: the DOMUS fields without Movel.
+        Dim blk As BlockReference = TryCast(ent, BlockReference)
+        Dim at As New Dictionary(Of String, String)
+        If Not IsNothing(blk) Then
+            For Each aid As ObjectId In blk.AttributeCollection
+                Dim ar As AttributeReference = aid.GetObject(OpenMode.ForRead)
+                at(UCase(ar.Tag)) = ar.TextString
+            Next
+            If Not {"NOME", "CODIGO", "LARGURA", "ALTURA", "PROFUNDIDADE"}.All(Function(t) at.ContainsKey(t)) OrElse at("CODIGO") = "" OrElse at("NOME").Length < 3 Then Return Nothing
+            If Not (blk.Name.StartsWith("np") OrElse blk.Name.StartsWith("fre") OrElse at("NOME").StartsWith("np")) Then Return Nothing
+        End If
         Dim dados As String = Nothing
         Dim domus As Boolean = False
         For Each tv As TypedValue In ent.XData
             If tv.TypeCode = 1001 Then
-                domus = (Trim(CStr(tv.Value)) = "DOMUS")
+                domus = (Trim(CStr(tv.Value)) = If(IsNothing(blk), "DOMUS", "DOMUS_ORCA_NOME"))
             ElseIf tv.TypeCode = 1000 AndAlso domus AndAlso IsNothing(dados) Then
                 dados = CStr(tv.Value)
             End If
         Next
         If IsNothing(dados) Then Return Nothing
         Dim f() As String = Split(dados, ";")
+        If Not IsNothing(blk) Then
+            Dim cod() As String = Split(at("CODIGO"), ";")
+            f = {cod(0), If(cod.Length > 1, cod(1), at("NOME"))}.Concat(f.Skip(1)).ToArray
+        End If
         Dim parte As String = Campo(f, 0)
         ' Worktops and backsplashes are not cut from sheets; a one-field value names no module.
         If f.Length < 2 OrElse LCase(parte) = "tampo" OrElse LCase(parte) = "espelho" Then Return Nothing
-        If Not ent.Bounds.HasValue Then Return Nothing
+        If IsNothing(blk) AndAlso Not ent.Bounds.HasValue Then Return Nothing
 
         ' The smallest extent is the thickness; the other two, in X, Y, Z order, are base and height.
-        Dim mn = ent.Bounds.Value.MinPoint
-        Dim mx = ent.Bounds.Value.MaxPoint
-        Dim dx As Double = Math.Abs(mx.X - mn.X), dy As Double = Math.Abs(mx.Y - mn.Y), dz As Double = Math.Abs(mx.Z - mn.Z)
+        Dim dx As Double, dy As Double, dz As Double
+        If IsNothing(blk) Then
+            Dim mn = ent.Bounds.Value.MinPoint
+            Dim mx = ent.Bounds.Value.MaxPoint
+            dx = Math.Abs(mx.X - mn.X) : dy = Math.Abs(mx.Y - mn.Y) : dz = Math.Abs(mx.Z - mn.Z)
+        Else
+            dx = Math.Abs(CDbl(at("LARGURA"))) : dy = Math.Abs(CDbl(at("PROFUNDIDADE"))) : dz = Math.Abs(CDbl(at("ALTURA")))
+        End If
         Dim b As Double, a As Double, e As Double
         If dx <= dy And dx <= dz Then
             e = dx : b = dy : a = dz
