@@ -239,7 +239,12 @@ Public Class RelatoriosTests
         dlg.Acoes("FrmAddCliente") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
         dlg.Acoes("FrmContatos") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
         dlg.Acoes("FrmEnderecos") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
-        dlg.Acoes("FrmPrint") = Fechando(Sub(f) impresso = Pagina(f))
+        dlg.Acoes("FrmPrint") = Sub(f)
+                                    impresso = Pagina(f)
+                                    Ctl(Of Button)(f, "btnImprimir").PerformClick()
+                                End Sub
+        dlg.Acoes("DialogForm") = Sub(f) Todos(f).OfType(Of Button).First(Function(b) b.Text = "OK").PerformClick()
+        Dim antes = UltimoTrabalho()
         dlg.Acoes("FrmAddPedido") = Sub(f) Ctl(Of Button)(f, "btnOkm").PerformClick()
         dlg.Acoes("FrmOrcamento") = Fechando(
             Sub(f)
@@ -268,9 +273,10 @@ Public Class RelatoriosTests
             End Sub)
         Rodar(0, dlg)
         Assert.That(impresso, [Is].GreaterThan(100))
+        Assert.That(UltimoTrabalho(), [Is].GreaterThan(antes))
         Assert.That(dlg.Mensagens, Has.Some.EqualTo("Pedido salvo com sucesso!"))
-        Dim pedido = Ler("SELECT Pedido, Vendedor, Cliente, NomeCliente, Valor, Status FROM Pedidos WHERE NomeCliente='Maria Silva'")
-        Assert.That(pedido.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"PD1", "joana", "7", "Maria Silva", "325,79", "Proposta"}))
+        Dim pedido = Ler("SELECT Pedido, Vendedor, Cliente, NomeCliente, Valor, Status, Obs FROM Pedidos WHERE NomeCliente='Maria Silva'")
+        Assert.That(pedido.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"PD1", "joana", "7", "Maria Silva", "325,79", "Proposta", "Entrega em 30 dias"}))
         Assert.That({Info("pedido"), Info("cliente"), Info("frete"), Info("obs")}, [Is].EqualTo({"PD1", "7;Maria Silva;", "10;1;5", "Entrega em 30 dias"}))
     End Sub
 
@@ -283,6 +289,8 @@ Public Class RelatoriosTests
         Dim impresso As Integer
         dlg.Acoes("FrmTipoExport") = Sub(f) Ctl(Of Button)(f, "btnRelatorio").PerformClick()
         dlg.Acoes("FrmPrint") = Fechando(Sub(f) impresso = Pagina(f))
+        Dim listagem As List(Of String) = Nothing
+        dlg.Acoes("TelaListagem") = Fechando(Sub(f) listagem = Linhas(Ctl(Of DataGridView)(f, "DtvCorte")))
         dlg.Acoes("FrmOrcamento") = Fechando(Sub(f) Assert.That(Ctl(Of Control)(f, "LbTotal").Text, [Is].EqualTo("321,88")))
         dlg.Acoes("FrmRelatorios") = Fechando(
             Sub(f)
@@ -307,7 +315,13 @@ Public Class RelatoriosTests
         Dim pastaCsv = Path.Combine(pasta, "listasprojetos")
         Assert.That(File.ReadAllLines(Path.Combine(pastaCsv, "relatorios.dwg-Custo de Materiais.csv"))(0), [Is].EqualTo("MDF18;MDF Branco 18;0,441;300,00;132,26"))
         Assert.That(File.ReadAllLines(Path.Combine(pastaCsv, "relatorios.dwg-Detalhamento dos Módulos.csv")), Has.Member("balcao;DOB1;Dobradiça reta;2;(Unidades);10"))
-        Assert.That(dlg.Vistos, Has.Member("TelaListagem"))
+        ' The parts listing counts the door block as the Peças tab does: 7 pieces, the door at its cut size.
+        Assert.That(listagem, Has.Count.EqualTo(7).And.Member("1|Porta|MDF18|598|718|18|FITA1|FITA1|FITA1|FITA1|1|balcao"))
+        ' The solids read after the door keep their thickness layer, as those before it; the door's row keeps its columns.
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            Assert.That(CType(tr.GetObject(doc.Database.CurrentSpaceId, OpenMode.ForRead), BlockTableRecord).Cast(Of ObjectId).Select(Function(id) tr.GetObject(id, OpenMode.ForRead)).OfType(Of Solid3d).Select(Function(s) s.Layer).Distinct, Has.Exactly(1).Items)
+        End Using
+        Assert.That(File.ReadAllLines(Path.Combine(pasta, "listapecas.txt")), Has.Some.StartsWith("balcao,59.80,71.80,1.80,ptabrir_se,FRENTE$npA1,"))
     End Sub
 
     ''' <summary>USI: with machining charged, the door's two hinges are drilled into the door (cup and

@@ -200,11 +200,12 @@ Partial Public Class FrmPreview
                     srReader.Close()
                     pdEtiquetas.PrinterSettings.PrinterName = printername
                 Else
-                    pdEtiquetas.PrinterSettings.PrinterName = GetDesconto("printereti")
+                    If GetDesconto("printereti") <> "" Then pdEtiquetas.PrinterSettings.PrinterName = GetDesconto("printereti")
                 End If
             Else
-                pdEtiquetas.PrinterSettings.PrinterName = GetDesconto("printereti")
+                If GetDesconto("printereti") <> "" Then pdEtiquetas.PrinterSettings.PrinterName = GetDesconto("printereti")
             End If
+            pdEtiquetas.PrintController = New StandardPrintController
             pdEtiquetas.Print()
             flagRetEti = False
         End If
