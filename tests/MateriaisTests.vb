@@ -157,6 +157,30 @@ Public Class MateriaisTests
     End Sub
 
     <Test>
+    Public Sub EditaMaterialGravaDepoisDeSairDaPesquisa()
+        ' Sair of the search closes it, so EditaMaterial, its owner, takes clicks again.
+        Dim frm As New CabinetConfigurator.DataEntryForm
+        frm.Show()
+        Dim clique = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim d As New Dialogos
+        d.Acoes("EditaMaterial") = Sub(f)
+                                       clique.Invoke(Ctl(Of PictureBox)(f, "btnPlaca"), {EventArgs.Empty})
+                                       clique.Invoke(Ctl(Of PictureBox)(f, "btnRevExt"), {EventArgs.Empty})
+                                       Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                       f.Close()
+                                   End Sub
+        d.Acoes("FrmPesquisa") = Sub(f)
+                                     Dim b = Ctl(Of TableLayoutPanel)(f, "TableLayoutPanel1").Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Visible AndAlso x.Text = "MDF Cinza 18mm")
+                                     If b IsNot Nothing Then b.PerformClick() Else Ctl(Of Button)(f, "BtnCancel").PerformClick()
+                                 End Sub
+        Ctl(Of Button)(frm, "Button18").PerformClick()   ' panel 01
+        d.Parar()
+        frm.Close()
+        Assert.That(d.Erros, [Is].Empty)
+        Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'SUP' AND [Peça] = 'topo'")(0).ToString.Trim, [Is].EqualTo("MDFCZ18"))
+    End Sub
+
+    <Test>
     Public Sub PainelGuardaAMenorMedidaPorValor()
         ' Panel 06 keeps the smaller of thickness and height as numbers ("9" < "18").
         Dim frm As New CabinetConfigurator.DataEntryForm

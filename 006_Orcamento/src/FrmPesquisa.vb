@@ -55,9 +55,9 @@ Public Class FrmPesquisa
         Dim aux2() As String = CbFornecedor.Text.Split("-")
         Dim auxF As String = If(aux2.Count > 1, aux2(0), "SEM FILTRO")
 
-        ' Callers must fill TipoMat, since with no entries the form disposes itself.
+        ' Callers must fill TipoMat, since with no entries the form closes itself.
         If TipoMat.Count <= 0 Then
-            Me.Dispose()
+            Me.Close()
         End If
 
         For Each row In Ds2.Tables("Materiais").Rows
@@ -265,7 +265,7 @@ Public Class FrmPesquisa
     ''' Closing here leaves MatSelect unset.
     ''' </summary>
     Private Sub BtnCancel_Click(sender As Object, e As EventArgs) Handles BtnCancel.Click
-        Me.Dispose()
+        Me.Close()
     End Sub
 
     ''' <summary>
