@@ -181,6 +181,29 @@ Public Class MateriaisTests
     End Sub
 
     <Test>
+    Public Sub CaixaMolduraGravaAPrateleira()
+        ' The frame chooser's pick ends its dialog: the shelf is edited and saved, and the caller takes clicks again.
+        Dim frm As New CabinetConfigurator.DataEntryForm
+        frm.Show()
+        doc.SetLispSymbol("ntela", Ler(cs, "SELECT TabelaAjuste FROM TabelasAjusteTipoPeca WHERE Peca = 'cxmoldura'")(0).ToString)
+        doc.SetLispSymbol("espessura", "1.8")
+        Dim d As New Dialogos
+        d.Acoes("FrmCXM") = Sub(f) Ctl(Of Button)(f, "btnPrat").PerformClick()
+        d.Acoes("EditaMaterial") = Sub(f)
+                                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of PictureBox)(f, "btnPlaca"), {EventArgs.Empty})
+                                       Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                       f.Close()
+                                   End Sub
+        d.Acoes("FrmPesquisa") = Sub(f) Ctl(Of TableLayoutPanel)(f, "TableLayoutPanel1").Controls.OfType(Of Button).First(Function(b) b.Text = "MDF Cinza 18mm").PerformClick()
+        Call New Orcamento.EditaMaterial().Prepara_EditaMaterial()   ' as 019's panel buttons do
+        d.Parar()
+        Assert.That(Ctl(Of Button)(frm, "Button1").CanSelect)
+        frm.Close()
+        Assert.That(d.Erros, [Is].Empty)
+        Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'CXM' AND [Peça] = 'prateleira'")(0).ToString.Trim, [Is].EqualTo("MDFCZ18"))
+    End Sub
+
+    <Test>
     Public Sub PainelGuardaAMenorMedidaPorValor()
         ' Panel 06 keeps the smaller of thickness and height as numbers ("9" < "18").
         Dim frm As New CabinetConfigurator.DataEntryForm

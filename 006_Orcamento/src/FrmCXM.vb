@@ -18,11 +18,13 @@ Public Class FrmCXM
 
     Private Sub btnLat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnLat.Click
         peca = 0
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
     End Sub
 
     Private Sub btnPrat_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrat.Click
         peca = 1
+        Me.DialogResult = System.Windows.Forms.DialogResult.OK
         Me.Hide()
     End Sub
 End Class
