@@ -266,12 +266,13 @@ Public Class DialogosTests
         Environment.SetEnvironmentVariable("HOMEPATH", Path.Combine(raiz, "home"))
         Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.Add("")
         Dim tela As New FennoVan.FrmAce()
-        tela.Directorio = raiz & "\Acessórios"
+        tela.Directorio = Path.Combine(raiz, "Acessórios")
         tela.Imgs = raiz
-        tela.skp = raiz & "\iskp\skp"
+        tela.skp = Path.Combine(raiz, "iskp", "skp")
         tela.skptx = raiz & "\iskp\jpg"
         AddHandler tela.Shown, Sub()
                                    tela.AddListaLocal()
+                                   tela.AddListaNuvem()
                                    tela.AddListaSkp()
                                End Sub
         Return tela
@@ -331,6 +332,31 @@ Public Class DialogosTests
         Assert.AreEqual("MesaRedonda.skp", lista)
         StringAssert.Contains("insert MesaRedonda", File.ReadAllText(desenho))
         StringAssert.Contains("at=10,20,0", File.ReadAllText(desenho))
+    End Sub
+
+    ''' <summary>On each tab, Back climbs from a subfolder and, at the root, lists the root again.</summary>
+    <Test>
+    Public Sub Acessorios_Volta()
+        Dim d As New Dialogos()
+        Dim listas As New List(Of String)
+        d.Acoes("FrmAce") = Sub(f)
+                                For Each aba In {({"DataGridView1", "Puxadores", "Button1"}), ({"DataGridView2", "Cadeiras", "Button3"}), ({"DataGridView3", "Mesas", "Button4"})}
+                                    Ctl(Of TabControl)(f, "TabControl1").SelectedIndex = listas.Count
+                                    Escolhe(f, aba(0), aba(1))
+                                    Ctl(Of Button)(f, "Button6").PerformClick()
+                                    For i = 1 To 2   ' OnClick: the SketchUp tab's Back is hidden by the designer
+                                        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of Button)(f, aba(2)), {EventArgs.Empty})
+                                    Next
+                                    listas.Add(String.Join(",", Ctl(Of DataGridView)(f, aba(0)).Rows.Cast(Of DataGridViewRow).Select(Function(r) r.Cells(1).Value)))
+                                Next
+                                f.Close()
+                            End Sub
+        Using tela = Acessorios()
+            Directory.CreateDirectory(Path.Combine(tela.DirectorioWeb, "Cadeiras"))
+            tela.ShowDialog()
+        End Using
+        d.Parar()
+        Assert.AreEqual({"Puxadores,Lixeira.dwg", "Cadeiras", "Mesas"}, listas)
     End Sub
 
     <Test>

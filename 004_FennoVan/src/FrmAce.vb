@@ -4,7 +4,7 @@ Imports System.IO.File
 
 Public Class FrmAce
 
-    Public Nuvem As String = Environ("HOMEDRIVE") & Environ("HOMEPATH") & "\ownCloud\CyneVexacessorios"
+    Public Nuvem As String = Environ("HOMEDRIVE") & Environ("HOMEPATH") & IO.Path.DirectorySeparatorChar & "ownCloud" & IO.Path.DirectorySeparatorChar & "CyneVexacessorios"
     Public NuvemB As String = Environ("HOMEDRIVE") & Environ("HOMEPATH") & "\ownCloud"
     Public IcoNuvem As String = Environ("HOMEDRIVE") & Environ("HOMEPATH") & "\Links"
     ''' <summary>
@@ -12,13 +12,13 @@ Public Class FrmAce
     ''' from the add-in folder itself through Imgs.
     ''' </summary>
     Public Diretorio As String = My.Application.Info.DirectoryPath
-    Public Directorio As String = Diretorio & "\Acessórios"
+    Public Directorio As String = Diretorio & IO.Path.DirectorySeparatorChar & "Acessórios"
     Public Imgs As String = My.Application.Info.DirectoryPath
     ''' <summary>
     ''' Cloud drawings and their thumbnails sit in the Modelos and Imagens subfolders of the synced
     ''' folder.
     ''' </summary>
-    Public DirectorioWeb As String = Nuvem & "\Modelos"
+    Public DirectorioWeb As String = Nuvem & IO.Path.DirectorySeparatorChar & "Modelos"
     Public ImgsWeb As String = Nuvem & "\Imagens"
 
 
@@ -26,7 +26,7 @@ Public Class FrmAce
     ''' SketchUp models are read from iskp\skp and their thumbnails from iskp\jpg, both under the
     ''' add-in folder.
     ''' </summary>
-    Public skp As String = Diretorio & "\iskp\skp"
+    Public skp As String = Diretorio & IO.Path.DirectorySeparatorChar & "iskp" & IO.Path.DirectorySeparatorChar & "skp"
     Public skptx As String = Diretorio & "\iskp\jpg"
 
     Public NLB1 As String
