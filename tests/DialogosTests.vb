@@ -307,8 +307,8 @@ Public Class DialogosTests
         Assert.IsFalse(File.Exists(Path.Combine(dados, "app/home/ownCloud/ownCloudUserManual.pdf")))
     End Sub
 
-    ''' <summary>A SketchUp subfolder lists its .skp models (not .dwg); Inserir places the model at the point
-    ''' given.</summary>
+    ''' <summary>A SketchUp subfolder lists its .skp models (not .dwg); Inserir hands the model and the point
+    ''' given to AutoCAD's IMPORT.</summary>
     <Test>
     Public Sub Acessorios_InsereSkp()
         Dim d As New Dialogos()
@@ -321,17 +321,16 @@ Public Class DialogosTests
                                 Escolhe(f, "DataGridView3", "MesaRedonda.skp")
                                 Ctl(Of Button)(f, "Button6").PerformClick()
                             End Sub
-        Dim desenho = Path.Combine(dados, "acessorios.dwg")
+        Dim comandos As String
         Using tela = Acessorios()
             Dim doc = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument
             doc.Editor.Answers.Enqueue("10,20,0")
             tela.ShowDialog()
-            doc.Database.SaveAs(desenho, Autodesk.AutoCAD.DatabaseServices.DwgVersion.Current)
+            comandos = String.Join(vbLf, doc.PendingCommands)
         End Using
         d.Parar()
         Assert.AreEqual("MesaRedonda.skp", lista)
-        StringAssert.Contains("insert MesaRedonda", File.ReadAllText(desenho))
-        StringAssert.Contains("at=10,20,0", File.ReadAllText(desenho))
+        Assert.AreEqual("(command ""_.IMPORT"" """ & Path.Combine(dados, "app", "iskp", "skp", "Mesas", "MesaRedonda.skp") & """ '(10 20 0)) ", comandos)
     End Sub
 
     ''' <summary>On each tab, Back climbs from a subfolder and, at the root, lists the root again.</summary>

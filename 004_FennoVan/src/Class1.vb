@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The AutoCAD side of the accessories dialog. EscreveVar hands the chosen drawing to the insert
-''' command through the value store (the drawing's LISP variables); InsertSkp inserts a chosen
-''' SketchUp model into the active drawing at a point the user picks.
+''' command through the value store (the drawing's LISP variables); InsertSkp hands a chosen
+''' SketchUp model to AutoCAD's own import at a point the user picks.
 ''' </summary>
 Public Class Class1
 
@@ -10,33 +10,14 @@ Public Class Class1
     End Sub
 
     ''' <summary>
-    ''' The model becomes a block named after its file (defined once in the drawing), and a
-    ''' reference to it is placed in model space.
+    ''' Reading the model is AutoCAD's work: the file and the point picked go to its IMPORT command,
+    ''' called from LISP so that it prompts instead of opening its file dialog, when this command ends.
     ''' </summary>
     Public Shared Sub InsertSkp(ByVal caminho As String)
         Dim doc As Autodesk.AutoCAD.ApplicationServices.Document = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument
         Dim ponto As Autodesk.AutoCAD.EditorInput.PromptPointResult = doc.Editor.GetPoint(New Autodesk.AutoCAD.EditorInput.PromptPointOptions(vbLf & "Ponto de inserção: "))
         If ponto.Status <> Autodesk.AutoCAD.EditorInput.PromptStatus.OK Then Exit Sub
-        Dim nome As String = IO.Path.GetFileNameWithoutExtension(caminho)
-        Using trava As Autodesk.AutoCAD.ApplicationServices.DocumentLock = doc.LockDocument()
-            Using tr As Autodesk.AutoCAD.DatabaseServices.Transaction = doc.Database.TransactionManager.StartTransaction()
-                Dim bt As Autodesk.AutoCAD.DatabaseServices.BlockTable = tr.GetObject(doc.Database.BlockTableId, Autodesk.AutoCAD.DatabaseServices.OpenMode.ForWrite)
-                Dim idBloco As Autodesk.AutoCAD.DatabaseServices.ObjectId
-                If bt.Has(nome) Then
-                    idBloco = bt(nome)
-                Else
-                    Dim bloco As New Autodesk.AutoCAD.DatabaseServices.BlockTableRecord()
-                    bloco.Name = nome
-                    idBloco = bt.Add(bloco)
-                    tr.AddNewlyCreatedDBObject(bloco, True)
-                End If
-                Dim ms As Autodesk.AutoCAD.DatabaseServices.BlockTableRecord = tr.GetObject(bt(Autodesk.AutoCAD.DatabaseServices.BlockTableRecord.ModelSpace), Autodesk.AutoCAD.DatabaseServices.OpenMode.ForWrite)
-                Dim ref As New Autodesk.AutoCAD.DatabaseServices.BlockReference(ponto.Value, idBloco)
-                ms.AppendEntity(ref)
-                tr.AddNewlyCreatedDBObject(ref, True)
-                tr.Commit()
-            End Using
-        End Using
+        doc.SendStringToExecute(String.Format(Globalization.CultureInfo.InvariantCulture, "(command ""_.IMPORT"" ""{0}"" '({1} {2} {3})) ", caminho.Replace("\", "/"), ponto.Value.X, ponto.Value.Y, ponto.Value.Z), True, False, False)
     End Sub
 
 End Class

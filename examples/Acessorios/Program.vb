@@ -3,7 +3,8 @@
 ' the AutoCAD stand-in, else a new drawing), fills the Local, Cloud and SketchUp tabs and opens the
 ' dialog; further arguments answer the drawing's prompts (Inserir on a SketchUp model asks for the
 ' insertion point). Afterwards it prints the variables Inserir left (diracessorio, acessorio) and
-' saves the drawing (argument 1, else Acessorios.dwg). "down <link> <folder>" opens FrmDown instead,
+' what it queued for AutoCAD (a SketchUp model goes to AutoCAD's IMPORT, which nothing here runs),
+' and saves the drawing (argument 1, else Acessorios.dwg). "down <link> <folder>" opens FrmDown instead,
 ' which fetches the picture at link into folder\img.jpg.
 Module Program
     <System.STAThread()>
@@ -29,6 +30,9 @@ Module Program
         tela.ShowDialog()
         Console.WriteLine("diracessorio = " & Orcamento.AcadFunctions.LerVar("diracessorio"))
         Console.WriteLine("acessorio = " & Orcamento.AcadFunctions.LerVar("acessorio"))
+        For Each comando In doc.PendingCommands
+            Console.WriteLine("queued for AutoCAD, no handler here: " & comando)
+        Next
         doc.Database.SaveAs(If(args.Length > 0, args(0), "Acessorios.dwg"), Autodesk.AutoCAD.DatabaseServices.DwgVersion.Current)
     End Sub
 End Module
