@@ -78,7 +78,7 @@ Public Class MateriaisTests
         dados = Path.Combine(Path.GetTempPath(), "materiais-tests-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dados)
         Environment.SetEnvironmentVariable("ORCAMENTO_DATA", dados)
-        ' What the AJU command leaves in the program folder: module table, codes, slides, picture.
+        ' The program folder: the AJU command's module table, LTAB's table list, and over 019's own files its codes, slides and picture.
         pasta = New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath
         Arquivo("domuscadtemp.txt", "cozinha")
         Arquivo("listaaju.txt", "cozinha" & vbCrLf & "domus" & vbCrLf)

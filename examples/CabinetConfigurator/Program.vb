@@ -1,31 +1,18 @@
 Imports Autodesk.AutoCAD.ApplicationServices
 
-' What the AJU command of the plug-in does (the command is not in the repository): the drawing's
-' LISP variables hold the settings, the program folder holds domuscadtemp.txt (module table),
-' codigos.txt, corredicas3.txt, listaaju.txt and the reference pictures. Then "Ajustes de Medidas"
-' opens; after it closes the variables are printed as it left them.
-' Run: cd <bin> && MONO_IOMAP=all mono CabinetConfiguratorExample.exe
+' What the AJU command of the plug-in does (the command is not in the repository) before it opens
+' "Ajustes de Medidas": the drawing's LISP variables hold the settings, and domuscadtemp.txt in the
+' program folder names the module table the user works in. Then the dialog opens; after it closes
+' the variables are printed as it left them. The codes and reference pictures ship with 019; the
+' materials and tables are the user's (CMAT, LTAB).
+' Run: cd <bin> && MONO_IOMAP=all LANG=pt_BR.UTF-8 mono CabinetConfiguratorExample.exe
 ' (database: ORCAMENTO_DATA or C:/Orcamento under the current folder, see stubs/Data).
 Module Program
 
     <STAThread>
     Sub Main(args As String())
         Dim pasta As String = My.Application.Info.DirectoryPath
-        ' One placeholder picture stands for every reference picture the dialog loads.
-        For Each nome As String In File.ReadAllLines(Path.Combine(pasta, "imagens.txt"))
-            If Not File.Exists(Path.Combine(pasta, nome)) Then File.Copy(Path.Combine(pasta, "domuscad.jpg"), Path.Combine(pasta, nome))
-        Next
-
-        ' A database of one's own: some materials and the module table "cozinha" (a copy of domus),
-        ' added once, on a database that has no materials yet.
-        Using cn As New System.Data.SqlClient.SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")
-            cn.Open()
-            If CInt(New System.Data.SqlClient.SqlCommand("SELECT COUNT(*) FROM Materiais", cn).ExecuteScalar()) = 0 Then
-                For Each sql As String In File.ReadAllLines(Path.Combine(pasta, "exemplo.sql"))
-                    If sql.Trim <> "" Then Call New System.Data.SqlClient.SqlCommand(sql, cn).ExecuteNonQuery()
-                Next
-            End If
-        End Using
+        File.WriteAllText(Path.Combine(pasta, "domuscadtemp.txt"), "domus")
 
         Dim doc As Document = Application.DocumentManager.Add("")
         Dim chaves As New List(Of String)

@@ -1,9 +1,0 @@
-INSERT INTO [dbo].[Marcas] ([id],[descri],[img]) VALUES (1,N'Duratex',N'');
-INSERT INTO [dbo].[Marcas] ([id],[descri],[img]) VALUES (2,N'Hafele',N'');
-INSERT INTO [dbo].[Materiais] ([Codigo],[Descricao],[Marca],[Tipo],[Preco],[Espessura],[Img],[UseColor],[MatBrilho],[MatReflection],[MatTransp]) VALUES (N'MDFBR18',N'MDF Branco 18mm',N'1',0,180,18,N'mdfbr.jpg',0,0,0,0);
-INSERT INTO [dbo].[Materiais] ([Codigo],[Descricao],[Marca],[Tipo],[Preco],[Espessura],[Img],[UseColor],[MatBrilho],[MatReflection],[MatTransp]) VALUES (N'MDFCZ18',N'MDF Cinza 18mm',N'1',0,195,18,N'mdfcz.jpg',0,0,0,0);
-INSERT INTO [dbo].[Materiais] ([Codigo],[Descricao],[Marca],[Tipo],[Preco],[Espessura],[Img],[UseColor],[MatBrilho],[MatReflection],[MatTransp]) VALUES (N'MDF15',N'MDF Cru 15mm',N'1',0,120,15,N'',0,0,0,0);
-INSERT INTO [dbo].[Materiais] ([Codigo],[Descricao],[Marca],[Tipo],[Preco],[Espessura],[Img],[UseColor],[MatBrilho],[MatReflection],[MatTransp]) VALUES (N'LAMNOG',N'Laminado Nogueira',N'1',26,60,1,N'',0,0,0,0);
-INSERT INTO [dbo].[Materiais] ([Codigo],[Descricao],[Marca],[Tipo],[Preco],[Espessura],[Img],[UseColor],[MatBrilho],[MatReflection],[MatTransp]) VALUES (N'FITABR22',N'Fita de borda branca 22mm',N'1',3,1.5,1,N'',0,0,0,0);
-INSERT INTO [dbo].[Materiais] ([Codigo],[Descricao],[Marca],[Tipo],[Preco],[Espessura],[Img],[UseColor],[MatBrilho],[MatReflection],[MatTransp]) VALUES (N'DOBRA35',N'Dobradiça 35mm',N'2',18,4.5,0,N'',0,0,0,0);
-INSERT INTO [dbo].[Pecas] ([NomeTabela],[tipo],[Peça],[NomePeca],[Movel],[EnderecoEspessura],[Material],[Textura],[RevestimentoExt],[RevestimentoInt],[FitaEsq],[FitaAcima],[FitaDir],[FitaAbaixo],[Outros]) SELECT N'cozinha',[tipo],[Peça],[NomePeca],[Movel],[EnderecoEspessura],[Material],[Textura],[RevestimentoExt],[RevestimentoInt],[FitaEsq],[FitaAcima],[FitaDir],[FitaAbaixo],[Outros] FROM [dbo].[Pecas] WHERE [NomeTabela] = N'domus';
