@@ -78,7 +78,7 @@ Public Class MateriaisTests
         dados = Path.Combine(Path.GetTempPath(), "materiais-tests-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(dados)
         Environment.SetEnvironmentVariable("ORCAMENTO_DATA", dados)
-        ' What the AJU command leaves in the program folder: module table, codes, slides, picture.
+        ' The program folder: the AJU command's module table, LTAB's table list, and over 019's own files its codes, slides and picture.
         pasta = New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath
         Arquivo("domuscadtemp.txt", "cozinha")
         Arquivo("listaaju.txt", "cozinha" & vbCrLf & "domus" & vbCrLf)
@@ -155,6 +155,53 @@ Public Class MateriaisTests
         Assert.That(outro(0).ToString.Trim, [Is].EqualTo("DOBRA35"))
         Assert.That(CDbl(outro(1)), [Is].EqualTo(4))
         Assert.That(outro(2).ToString.Trim & "/" & outro(3).ToString.Trim, [Is].EqualTo("ptabrir/INF"))
+    End Sub
+
+    <Test>
+    Public Sub EditaMaterialGravaDepoisDeSairDaPesquisa()
+        ' Sair of the search closes it, so EditaMaterial, its owner, takes clicks again.
+        Dim frm As New CabinetConfigurator.DataEntryForm
+        frm.Show()
+        Dim clique = GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        Dim d As New Dialogos
+        d.Acoes("EditaMaterial") = Sub(f)
+                                       clique.Invoke(Ctl(Of PictureBox)(f, "btnPlaca"), {EventArgs.Empty})
+                                       clique.Invoke(Ctl(Of PictureBox)(f, "btnRevExt"), {EventArgs.Empty})
+                                       Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                       f.Close()
+                                   End Sub
+        d.Acoes("FrmPesquisa") = Sub(f)
+                                     Dim b = Ctl(Of TableLayoutPanel)(f, "TableLayoutPanel1").Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Visible AndAlso x.Text = "MDF Cinza 18mm")
+                                     If b IsNot Nothing Then b.PerformClick() Else Ctl(Of Button)(f, "BtnCancel").PerformClick()
+                                 End Sub
+        Ctl(Of Button)(frm, "Button18").PerformClick()   ' panel 01
+        d.Parar()
+        frm.Close()
+        Assert.That(d.Erros, [Is].Empty)
+        Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'SUP' AND [Peça] = 'topo'")(0).ToString.Trim, [Is].EqualTo("MDFCZ18"))
+    End Sub
+
+    <Test>
+    Public Sub CaixaMolduraGravaAPrateleira()
+        ' The frame chooser's pick ends its dialog: the shelf is edited and saved, and the caller takes clicks again.
+        Dim frm As New CabinetConfigurator.DataEntryForm
+        frm.Show()
+        doc.SetLispSymbol("ntela", Ler(cs, "SELECT TabelaAjuste FROM TabelasAjusteTipoPeca WHERE Peca = 'cxmoldura'")(0).ToString)
+        doc.SetLispSymbol("espessura", "1.8")
+        Dim d As New Dialogos
+        d.Acoes("FrmCXM") = Sub(f) Ctl(Of Button)(f, "btnPrat").PerformClick()
+        d.Acoes("EditaMaterial") = Sub(f)
+                                       GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of PictureBox)(f, "btnPlaca"), {EventArgs.Empty})
+                                       Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                       f.Close()
+                                   End Sub
+        d.Acoes("FrmPesquisa") = Sub(f) Ctl(Of TableLayoutPanel)(f, "TableLayoutPanel1").Controls.OfType(Of Button).First(Function(b) b.Text = "MDF Cinza 18mm").PerformClick()
+        Call New Orcamento.EditaMaterial().Prepara_EditaMaterial()   ' as 019's panel buttons do
+        d.Parar()
+        Assert.That(Ctl(Of Button)(frm, "Button1").CanSelect)
+        frm.Close()
+        Assert.That(d.Erros, [Is].Empty)
+        Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'CXM' AND [Peça] = 'prateleira'")(0).ToString.Trim, [Is].EqualTo("MDFCZ18"))
     End Sub
 
     <Test>
