@@ -174,11 +174,12 @@ Public Class MateriaisTests
                                      Dim b = Ctl(Of TableLayoutPanel)(f, "TableLayoutPanel1").Controls.OfType(Of Button).FirstOrDefault(Function(x) x.Visible AndAlso x.Text = "MDF Cinza 18mm")
                                      If b IsNot Nothing Then b.PerformClick() Else Ctl(Of Button)(f, "BtnCancel").PerformClick()
                                  End Sub
+        d.Acoes("FrmTipoPorta") = Sub(f) Ctl(Of Button)(f, "btnAbrir").PerformClick()
         Ctl(Of Button)(frm, "Button18").PerformClick()   ' panel 01
         d.Parar()
         frm.Close()
         Assert.That(d.Erros, [Is].Empty)
-        Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'SUP' AND [Peça] = 'topo'")(0).ToString.Trim, [Is].EqualTo("MDFCZ18"))
+        Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'INF' AND [Peça] = 'ptabrir'")(0).ToString.Trim, [Is].EqualTo("MDFCZ18"))
     End Sub
 
     <Test>
