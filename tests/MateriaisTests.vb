@@ -224,4 +224,15 @@ Public Class MateriaisTests
         Assert.That(doc.GetLispSymbol("espessura"), [Is].EqualTo("9"))
         Assert.That(peca, [Is].EqualTo("INF/topo"))   ' panel 06 is the lower cabinet's Topo: the editor opens on it
     End Sub
+
+    <Test>
+    Public Sub TopoBSoAvisaQueVemDoTopoA()
+        ' Panels 52-55 (Topo B-E) tell the user that their materials come from top A, and stop there.
+        doc.SetLispSymbol("ntela", "52")
+        doc.SetLispSymbol("espessura", "1.8")
+        Dim d As New Dialogos
+        Call New Orcamento.EditaMaterial().Prepara_EditaMaterial()
+        d.Parar()
+        Assert.That(d.Vistos, [Is].EqualTo({"MessageBoxForm"}))
+    End Sub
 End Class
