@@ -168,8 +168,13 @@ Public Class ClientesTests
     Public Sub ApagaClienteDasTresTabelas()
         Dim grade = Ctl(Of DataGridView)(lista, "DtvClientes")
         grade.CurrentCell = grade(0, 2)
-        Dim r As New Roteiro(Sub(f) f.DialogResult = DialogResult.Yes, Sub(f) f.Close())
+        Dim texto As String = Nothing
+        Dim r As New Roteiro(Sub(f)
+                                 texto = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                 f.DialogResult = DialogResult.Yes
+                             End Sub, Sub(f) f.Close())
         Botao(lista, "btnDel").PerformClick()
+        Assert.That(texto, Does.Contain("Descrição: Móveis Norte"))   ' the client's name, not the user who registered it
         Assert.AreEqual(0, Ler("SELECT * FROM ClientesN WHERE Codigo='3'").Rows.Count)
         Assert.AreEqual(0, Ler("SELECT * FROM Clientes_enderecos WHERE Codigo='3'").Rows.Count)
         Assert.AreEqual(2, Ler("SELECT * FROM ClientesN").Rows.Count)

@@ -294,8 +294,8 @@ Public Class FrmListaClientes
             Dim chave As String = Trim(DtvClientes(0, LINHA).Value)
 
 
-            ' The confirmation shows the code and the second grid column.
-            If MsgBox("Tem certeza que deseja excluir o Cliente " & chave & "?  " & vbCrLf & "Descrição: " & DtvClientes(1, LINHA).Value, vbYesNo) = vbYes Then
+            ' The confirmation shows the code and the name column.
+            If MsgBox("Tem certeza que deseja excluir o Cliente " & chave & "?  " & vbCrLf & "Descrição: " & DtvClientes(2, LINHA).Value, vbYesNo) = vbYes Then
                 Dim SqlDelete As String = "DELETE FROM ClientesN WHERE Codigo = @Codigo"
                 Dim cmadesp1 As SqlCommand = New SqlCommand(SqlDelete, conexão)
                 cmadesp1.Parameters.AddWithValue("@Codigo", chave)
