@@ -169,18 +169,24 @@ Public Class EditaListaTests
 
     <Test>
     Public Sub LtabAdicionaAPecaEmCadaTabela()
+        Exec("INSERT INTO Outros (Codigo,Descricao,Preco) VALUES ('SUP1','Suporte',1.5)")
         Dim frm = Lista()
         acoes("EditaMaterial_old") = Sub(f)
                                          Ctl(Of TextBox)(f, "txtCodigoPeca").Text = "divisoria"
                                          Ctl(Of TextBox)(f, "txtPeca").Text = "Divisoria"
                                          Ctl(Of ComboBox)(f, "CbTipos").SelectedIndex = 1
                                          Ctl(Of DataGridView)(f, "DtvChapas").CurrentCell = Ctl(Of DataGridView)(f, "DtvChapas").Item(1, 0)
+                                         Ctl(Of CheckBox)(f, "chkOutros").Checked = True
+                                         Ctl(Of TextBox)(f, "TextBox1").Text = "4"
+                                         Clicar(Ctl(Of Button)(f, "Button1"))
                                          Ctl(Of Button)(f, "btnAltera").PerformClick()
                                      End Sub
         Ctl(Of Button)(frm, "btnAdd").PerformClick()
-        ' Every table of the list gets it, the chosen one too, and no table without a name.
+        ' Every table of the list gets it, the chosen one too, and no table without a name; its hardware too.
         Assert.That(Linhas("SELECT NomeTabela, tipo, NomePeca, Material FROM Pecas WHERE [Peça] = 'divisoria' OR NomeTabela = ''"),
                     [Is].EquivalentTo({"domus;SUP;Divisoria;MDF18", "cozinha;SUP;Divisoria;MDF18", "banheiro;SUP;Divisoria;MDF18"}))
+        Assert.That(Linhas("SELECT NomeTabela, Codigo, Peca, TipoMovel FROM OutrosEscolhidosTabelas WHERE Peca = 'divisoria' OR NomeTabela = ''"),
+                    [Is].EquivalentTo({"domus;SUP1;divisoria;SUP", "cozinha;SUP1;divisoria;SUP", "banheiro;SUP1;divisoria;SUP"}))
         Assert.That(Grade(Ctl(Of DataGridView)(frm, "DtvPecas")), Has.Member("cozinha;SUP;divisoria"))
     End Sub
 

@@ -216,20 +216,22 @@ Public Class EditaMaterial_old
                 valorFix2 = DtvOutros.Rows(i).Cells(6).Value
                 ' Rows with a blank code are not inserted.
                 If LTrim(RTrim(LCase(iItensOutros))) <> "" Then
+                    ' When adding, one row for each table the piece goes into, under the new code.
+                    For PCT = 0 To If(Add, listaTabelas.GetUpperBound(0) - 1, 0)
                     Try
                         conexão.Close()
                         conexão.Open()
                         Dim cmdStrring As String = "Insert Into dbo.OutrosEscolhidosTabelas (NomeTabela,Codigo,TipoMovel,Descricao,Peca,NomePeca,Valor,Quantidade, ValorTotal, TipoFix, Dist1, Dist2 ) VALUES (@NomeTabela, @Codigo, @TipoMovel, @Descricao, @Peca, @NomePeca, @Valor, @Quantidade, @ValorTotal, @TipoFix, @Dist1, @Dist2)"
                         Dim cmdInsere As New Data.SqlClient.SqlCommand(cmdStrring, conexão)
-                        cmdInsere.Parameters.AddWithValue("@NomeTabela", txtTabela.Text)
+                        cmdInsere.Parameters.AddWithValue("@NomeTabela", If(Add, listaTabelas(PCT), txtTabela.Text))
                         ' The stored code gets a leading space. Trim at the cell read strips it on
                         ' the next save, so the space does not pile up across saves.
                         cmdInsere.Parameters.AddWithValue("@Codigo", " " & iItensOutros)
                         cmdInsere.Parameters.AddWithValue("@TipoMovel", Tipo)
                         cmdInsere.Parameters.AddWithValue("@Descricao", tipoFixineo)
-                        cmdInsere.Parameters.AddWithValue("@Peca", RTrim(LTrim(PecaAtual)))
+                        cmdInsere.Parameters.AddWithValue("@Peca", RTrim(LTrim(If(Add, txtCodigoPeca.Text, PecaAtual))))
                         ' NomePeca receives the piece code, the same value as @Peca but untrimmed.
-                        cmdInsere.Parameters.AddWithValue("@NomePeca", If(PecaAtual, ""))
+                        cmdInsere.Parameters.AddWithValue("@NomePeca", If(If(Add, txtCodigoPeca.Text, PecaAtual), ""))
                         ' CStr formats with the current culture, so the stored decimal separator
                         ' follows the machine's locale.
                         cmdInsere.Parameters.AddWithValue("@Valor", CStr(valorItensOutros))
@@ -246,6 +248,7 @@ Public Class EditaMaterial_old
                     Catch ex As Autodesk.AutoCAD.Runtime.Exception
                         MsgBox("Erro ao inserir acessórios na tabela: " + ex.Message)
                     End Try
+                    Next
                 End If
                 i += +1
 
