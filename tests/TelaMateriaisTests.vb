@@ -340,6 +340,8 @@ Public Class TelaMateriaisTests
         Dim m = Ler(cs, "SELECT Descricao, Marca, Tipo, Img, mat1 FROM Materiais WHERE Codigo='DuMACARNA15'")
         Assert.That(m.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"MDF 15MM MADEIRAS - CARVALHO NATURAL", "1", "0", "/Madeiras/Carvalho Natural.png", "DuMACARNAP22"}))
         Assert.That(Ler(cs, "SELECT Codigo FROM Materiais WHERE Codigo='DuMANOGEB18'"), [Is].Not.Null)
+        ' The tape's price per metre (70 / 100) is stored as a number, not as the text "0,7".
+        Assert.That(Convert.ToDouble(Ler(cs, "SELECT Valorfinal FROM Materiais WHERE Codigo='DuMACARNAP22'")(0), Globalization.CultureInfo.InvariantCulture), [Is].EqualTo(0.7))
     End Sub
 
     <Test>

@@ -908,7 +908,7 @@ Public Class FrmImportTextura
         AddParam(Cmd, "@Preco", Valor)
         AddParam(Cmd, "@Desp", Desp)
         AddParam(Cmd, "@Markup", Markup)
-        AddParam(Cmd, "@Valorfinal", ValorFinal)
+        AddParam(Cmd, "@Valorfinal", Replace(ValorFinal, ",", "."))
         AddParam(Cmd, "@ModCalc", ModCalc)
         AddParam(Cmd, "@Base", Base)
         AddParam(Cmd, "@Altura", Altura)
