@@ -11,6 +11,7 @@ Public Class CorteTests
 
     Private Shared conn As SqlConnection
     Private Shared opt As Corte.OtimizadorCtrl
+    Private Shared sobras As Corte.OtimizadorCtrl
     Private Shared host As Form
     Private Shared avisos As Respostas
 
@@ -77,8 +78,20 @@ Public Class CorteTests
         opt.ListaPartes.Add(Peca(6, "MDP18T", 1, 1800, 900))
         host = New Form With {.Width = 420, .Height = 120}
         host.Show()
-        host.Controls.Add(opt)
+        ' SobrasDoPlanoSaoUsadas: MDF pieces and MDP pieces with grain (not turned).
+        Exec("DELETE FROM Materiais WHERE Codigo IN (@p0, @p1)", "MDF18T", "MDP15T")
+        Exec("INSERT INTO Materiais (Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura) VALUES (@p0, @p1, 0, 250, 2750, 1830, 18)", "MDF18T", "MDF 18")
+        Exec("INSERT INTO Materiais (Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura) VALUES (@p0, @p1, 0, 200, 2750, 1850, 15)", "MDP15T", "MDP 15")
+        sobras = New Corte.OtimizadorCtrl
+        For Each t In {({2, 600, 2200}), ({2, 964, 600}), ({4, 964, 550}), ({2, 550, 850}), ({1, 764, 550}), ({1, 764, 500}), ({2, 764, 100}), ({2, 300, 1800}), ({6, 770, 300})}
+            sobras.ListaPartes.Add(Peca(sobras.ListaPartes.Count + 1, If(sobras.ListaPartes.Count < 7, "MDF18T", "MDP15T"), t(0), t(1), t(2)))
+            sobras.ListaPartes.Last.Rotaciona = If(sobras.ListaPartes.Count > 7, 0, 1)
+        Next
         avisos = New Respostas()
+        host.Controls.Add(sobras)
+        sobras.Processar(conn, False, False)
+        host.Controls.Remove(sobras)
+        host.Controls.Add(opt)
         opt.Processar(conn, False, False)
         avisos.Parar()
         host.Controls.Remove(opt)
@@ -94,35 +107,56 @@ Public Class CorteTests
     Public Sub OtimizaPecasDeDoisMateriais()
         Assert.That(avisos.Vistos, [Is].Empty)
         For Each mat In {"MDF15T", "MDP18T"}
-            Dim m As String = mat
-            Dim planos = opt.ListaChapas.FindAll(Function(c) c.Codigo = m)
-            Assert.That(planos, [Is].Not.Empty, m)
-            ' Every piece is placed: placed pieces times identical sheets give the quantities.
-            Dim pedidas As Integer = opt.ListaPartes.Where(Function(p) p.Codigo = m).Sum(Function(p) p.Quantidade)
-            Dim pecas = opt.ListaPedacos.FindAll(Function(p) p.Codigo = m And IsNumeric(p.Id) AndAlso CInt(p.Id) > 0)
-            Assert.That(pecas.Sum(Function(p) Math.Max(p.Duplicatas, 1)), [Is].EqualTo(pedidas), m)
-            For Each ch In planos
-                Dim areas = opt.ListaPedacos.FindAll(Function(p) p.Codigo = m And p.Plano = ch.Plano And p.Base > 0 And p.Altura > 0 And (IsNumeric(p.Id) AndAlso CInt(p.Id) > 0 Or p.Id = "s"))
-                For Each a In areas
-                    Assert.That(a.X >= 0 And a.Y >= 0 And a.X + a.Base <= ch.Base + 0.01 And a.Y + a.Altura <= ch.Altura + 0.01, "fora da chapa: " & a.Id & " em " & a.X & "," & a.Y)
-                    For Each b In areas
-                        If b Is a Then Continue For
-                        Dim sobrepoe As Boolean = a.X < b.X + b.Base - 0.01 And b.X < a.X + a.Base - 0.01 And a.Y < b.Y + b.Altura - 0.01 And b.Y < a.Y + a.Altura - 0.01
-                        Assert.That(sobrepoe, [Is].False, "sobreposição no plano " & ch.Plano & ": " & a.Id & " e " & b.Id)
-                    Next
-                Next
-            Next
-            ' The cuts each piece lists are cuts of the plan (what 020 reads as Numero).
-            For Each p In pecas.Where(Function(x) Not String.IsNullOrEmpty(x.Cortes))
-                For Each n In p.Cortes.Split(";"c)
-                    Dim c = opt.ListaCortes.Find(Function(x) x.Numero = CInt(n))
-                    Assert.That(c IsNot Nothing AndAlso c.Plano = p.Plano AndAlso c.Codigo = m, "corte " & n)
-                Next
-            Next
+            Validar(opt, mat)
         Next
         ' Band use: both sides along the base of every banded piece.
         Dim fita = opt.ListaFitas.Find(Function(f) f.Codigo = "FITA22T")
         Assert.That(fita.Quantidade, [Is].EqualTo(2 * (4 * 800 + 6 * 400 + 5 * 700)).Within(1))
+    End Sub
+
+    ''' <summary>The plans of material m: every piece placed once at its size (turned only where it
+    ''' may be), inside its sheet, no overlaps, and the cuts each piece lists are of its plan.</summary>
+    Private Shared Sub Validar(opt As Corte.OtimizadorCtrl, m As String)
+        Dim planos = opt.ListaChapas.FindAll(Function(c) c.Codigo = m)
+        Assert.That(planos, [Is].Not.Empty, m)
+        ' Every piece is placed: placed pieces times identical sheets give the quantities.
+        Dim pedidas As Integer = opt.ListaPartes.Where(Function(p) p.Codigo = m).Sum(Function(p) p.Quantidade)
+        Dim pecas = opt.ListaPedacos.FindAll(Function(p) p.Codigo = m And IsNumeric(p.Id) AndAlso CInt(p.Id) > 0)
+        Assert.That(pecas.Sum(Function(p) Math.Max(p.Duplicatas, 1)), [Is].EqualTo(pedidas), m)
+        For Each p In pecas
+            Dim pt = opt.ListaPartes.Find(Function(x) x.Codigo = m And CStr(x.Id) = p.Id)
+            Assert.That(p.Base = pt.Base And p.Altura = pt.Altura Or pt.Rotaciona = 1 And p.Base = pt.Altura And p.Altura = pt.Base, "tamanho da peça " & p.Id)
+        Next
+        For Each ch In planos
+            Dim areas = opt.ListaPedacos.FindAll(Function(p) p.Codigo = m And p.Plano = ch.Plano And p.Base > 0 And p.Altura > 0 And (IsNumeric(p.Id) AndAlso CInt(p.Id) > 0 Or p.Id = "s"))
+            For Each a In areas
+                Assert.That(a.X >= 0 And a.Y >= 0 And a.X + a.Base <= ch.Base + 0.01 And a.Y + a.Altura <= ch.Altura + 0.01, "fora da chapa: " & a.Id & " em " & a.X & "," & a.Y)
+                For Each b In areas
+                    If b Is a Then Continue For
+                    Dim sobrepoe As Boolean = a.X < b.X + b.Base - 0.01 And b.X < a.X + a.Base - 0.01 And a.Y < b.Y + b.Altura - 0.01 And b.Y < a.Y + a.Altura - 0.01
+                    Assert.That(sobrepoe, [Is].False, "sobreposição no plano " & ch.Plano & ": " & a.Id & " e " & b.Id)
+                Next
+            Next
+        Next
+        ' The cuts each piece lists are cuts of the plan (what 020 reads as Numero).
+        For Each p In pecas.Where(Function(x) Not String.IsNullOrEmpty(x.Cortes))
+            For Each n In p.Cortes.Split(";"c)
+                Dim c = opt.ListaCortes.Find(Function(x) x.Numero = CInt(n))
+                Assert.That(c IsNot Nothing AndAlso c.Plano = p.Plano AndAlso c.Codigo = m, "corte " & n)
+            Next
+        Next
+    End Sub
+
+    ''' <summary>The free areas a plan leaves are searched before a new sheet: these pieces fill 2
+    ''' MDF sheets (not 6) and 1 MDP sheet with grain (not 2).</summary>
+    <Test>
+    Public Sub SobrasDoPlanoSaoUsadas()
+        Dim o = sobras
+        For Each m In {"MDF18T", "MDP15T"}
+            Validar(o, m)
+        Next
+        Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDF18T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(2))
+        Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDP15T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(1))
     End Sub
 
     <Test>

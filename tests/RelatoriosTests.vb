@@ -366,10 +366,10 @@ Public Class RelatoriosTests
     End Sub
 
     ''' <summary>RELM with cutting charged (2,00 a cut, trims free): the optimiser plans the 7 pieces
-    ''' (each of quantity 1 but the two alike sides) on 5 sheets, the base at its own size in the
-    ''' sides' strip, and each piece is charged the cuts of its part's first placed piece: 2 each =
-    ''' 14 cuts, 28,00; 2,54 m for a side, 1,27 for the base, ... = 15,26 m. The plans open from the
-    ''' toolbar.</summary>
+    ''' (each of quantity 1 but the two alike sides) on 1 sheet, the base at its own size in the
+    ''' sides' strip, and each piece is charged the cuts of its part's first placed piece: 2 each but
+    ''' the piece that ends its strip (1) = 13 cuts, 26,00; 2,54 m for a side, 1,27 for the base, ...
+    ''' = 11,98 m. The plans open from the toolbar.</summary>
     <Test>
     Public Sub RelmComCorteAbreOsPlanos()
         ' The balcao's two sides made alike, so their parts merge into one entry of quantity 2.
@@ -385,7 +385,7 @@ Public Class RelatoriosTests
         dlg.Acoes("FrmPreview") = Fechando(Sub(f) plano = Ctl(Of Label)(f, "lbNroPlano").Text)
         dlg.Acoes("FrmRelatorios") = Fechando(
             Sub(f)
-                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvServicos"))(0), [Is].EqualTo("SCOR|Serviço de Corte das chapas, perfis e tubos|14,000|2,00|28,00|0|15,260"))
+                Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvServicos"))(0), [Is].EqualTo("SCOR|Serviço de Corte das chapas, perfis e tubos|13,000|2,00|26,00|0|11,980"))
                 Clicar(Ctl(Of ToolStrip)(f, "ToolStrip1"), "ToolBtnPlanos")
             End Sub)
         Try
@@ -393,7 +393,7 @@ Public Class RelatoriosTests
         Finally
             Exec("UPDATE Parametros SET Valor='0' WHERE Codigo IN ('cobrarscorte', 'valorscorte')")
         End Try
-        StringAssert.StartsWith("1 de 5", plano)
+        StringAssert.StartsWith("1 de 1", plano)
     End Sub
 
     ''' <summary>Gluing charged by the metre (0,50/m): the service costs 5,56 m x 0,50 = 2,78 and each

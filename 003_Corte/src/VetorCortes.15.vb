@@ -219,26 +219,27 @@ Partial Public Class VetorCortes
 
             ' General filter. Candidates are tested lying rotated: Base against the area
             ' height, Altura against its width, each leaving lsobramin. Example: 1000 × 500
-            ' with lsobramin 10 admits Base <= 490 and Altura <= 990. On the whole sheet a piece
-            ' that fits only as it lies (1800 × 900 on 2740 × 1840) is taken too, or it is never placed.
+            ' with lsobramin 10 admits Base <= 490 and Altura <= 990. On every area a piece that
+            ' fits only as it lies (1800 × 900 on 2740 × 1840) is taken too, or it is never placed.
             If wpedaco = wChapa And hpedaco = hChapa Then 'no padrão horizontal
                 ListaEncaixe = ListaPecas.FindAll(Function(pe) pe.Base <= hpedaco - lsobramin And pe.Altura <= wpedaco - lsobramin Or pe.Base <= wpedaco And pe.Altura <= hpedaco)
             ElseIf wpedaco = wChapa Then 'no padrão horizontal sem N.
                 ListaEncaixe = ListaPecas.FindAll(Function(pe) pe.Base <= hpedaco - lsobramin _
                                                         And pe.Altura <= wpedaco - lsobramin _
-                                                        And pe.Base <= 30 And pe.Altura <= 30)
+                                                        Or pe.Base <= wpedaco And pe.Altura <= hpedaco)
             ElseIf hpedaco = hChapa Then 'no padrão vertical
                 ListaEncaixe = ListaPecas.FindAll(Function(pe) pe.Altura <= wpedaco - lsobramin _
-                                                        And pe.Base <= hpedaco - lsobramin)
+                                                        And pe.Base <= hpedaco - lsobramin Or pe.Base <= wpedaco And pe.Altura <= hpedaco)
             Else 'no padrão vertical sem N.
                 ListaEncaixe = ListaPecas.FindAll(Function(pe) pe.Altura <= wpedaco - lsobramin _
                                                         And pe.Base <= hpedaco - lsobramin _
-                                                        And pe.Base <= 30 And pe.Altura <= 30)
+                                                        Or pe.Base <= wpedaco And pe.Altura <= hpedaco)
             End If
             If Not IsNothing(ListaEncaixe) Then
-                ' Sorted by total remaining area, Quantidade × Base × Altura. Example: 3
+                ' Pieces with none left to cut are dropped, since placing one places nothing. The
+                ' rest are sorted by total remaining area, Quantidade × Base × Altura. Example: 3
                 ' copies of 100 × 200 (60000) come after 1 copy of 300 × 300 (90000).
-                ListaEncaixe = ListaEncaixe.OrderByDescending(Function(pe) pe.Quantidade * pe.Base * pe.Altura).ToList()
+                ListaEncaixe = ListaEncaixe.FindAll(Function(pe) pe.Quantidade > 0).OrderByDescending(Function(pe) pe.Quantidade * pe.Base * pe.Altura).ToList()
             End If
 ' Reached by GoTo with an unsorted phase list, or by fall-through with the sorted list. Rules that
 ' use ListaEncaixe order behave differently in the two cases.
@@ -304,7 +305,7 @@ BuscaLista:
                         End If
 
                         ' The fallback searches all of ListaPecas, so it can pick a piece the
-                        ' general filter left out (lsobramin margin or 30 cap). sbr is 0, so
+                        ' general filter left out (lsobramin margin). sbr is 0, so
                         ' the test is Altura <= wpedaco with no margin.
                         If itmm = -1 Then
                             Dim sbr As Integer = 0

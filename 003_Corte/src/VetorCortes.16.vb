@@ -41,33 +41,33 @@ Partial Public Class VetorCortes
       End If
 
 
-      sob = pp.Min(Function(p1) hpedaco - p1.Altura - lsobramin >= 0) 'sobra horizontal não altera o X para sobra
-      do_h = pp.Min(Function(p1) hpedaco - p1.Base - lsobramin >= 0) 'sobra horizontal não altera o X para sobra
+      sob = pp.Min(Function(p1) If(hpedaco - p1.Altura - lsobramin >= 0, hpedaco - p1.Altura, hpedaco)) 'sobra horizontal não altera o X para sobra
+      do_h = pp.Min(Function(p1) If(hpedaco - p1.Base - lsobramin >= 0, hpedaco - p1.Base, hpedaco)) 'sobra horizontal não altera o X para sobra
 
       ' If both sides are equal, neither branch runs and idx stays -1.
       If do_h >= 0 And do_h < sob Then
 
         'deixar borda na hp sem recortar X - fica somente uma sobra
-        melhor = pp.FindIndex(Function(p) hpedaco - p.Base >= 0) 'cabe a peça horizontal?
+        melhor = pp.FindIndex(Function(p) hpedaco - p.Base = do_h) 'cabe a peça horizontal?
         If melhor >= 0 Then
           If pp.Item(melhor).Rotaciona = 1 Then
             menor = do_h
-            ' Accepts a leftover in the window menor-1 <= hpedaco-Base < menor. For example, with
-            ' menor = 12 a leftover of 11.5 matches and 12 does not.
-            idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And hpedaco - p.Base < menor And hpedaco - p.Base >= menor - 1)
+            ' Accepts a leftover in the window menor-1 <= hpedaco-Base <= menor. For example, with
+            ' menor = 12 leftovers of 11.5 and 12 match and 12.5 does not.
+            idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And hpedaco - p.Base <= menor And hpedaco - p.Base >= menor - 1)
           Else
-            melhor = pp.FindIndex(Function(p) wpedaco - p.Base - lsobramin > 0 And hpedaco - p.Altura < menor) 'cabe a peça horizontal?
+            melhor = pp.FindIndex(Function(p) wpedaco - p.Base - lsobramin > 0 And hpedaco - p.Altura = sob) 'cabe a peça horizontal?
             If melhor >= 0 Then
               menor = sob
-              idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And hpedaco - p.Altura < menor And hpedaco - p.Altura >= menor - 1)
+              idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And hpedaco - p.Altura <= menor And hpedaco - p.Altura >= menor - 1)
             End If
           End If
         End If
       ElseIf sob >= 0 And sob < do_h Then
-        melhor = pp.FindIndex(Function(p) hpedaco - p.Altura >= 0) 'cabe a peça horizontal?
+        melhor = pp.FindIndex(Function(p) hpedaco - p.Altura = sob) 'cabe a peça horizontal?
         If melhor >= 0 Then
           menor = sob
-          idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And hpedaco - p.Altura < menor And hpedaco - p.Altura >= menor - 1)
+          idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And hpedaco - p.Altura <= menor And hpedaco - p.Altura >= menor - 1)
         End If
 
       End If
@@ -90,32 +90,32 @@ Partial Public Class VetorCortes
       End If
 
 
-      sob = pp.Min(Function(p1) wpedaco - p1.Base - lsobramin >= 0) 'sobra horizontal não altera o X para sobra
-      do_v = pp.Min(Function(p1) wpedaco - p1.Altura - lsobramin >= 0) 'sobra vertical se alargou X
+      sob = pp.Min(Function(p1) If(wpedaco - p1.Base - lsobramin >= 0, wpedaco - p1.Base, wpedaco)) 'sobra horizontal não altera o X para sobra
+      do_v = pp.Min(Function(p1) If(wpedaco - p1.Altura - lsobramin >= 0, wpedaco - p1.Altura, wpedaco)) 'sobra vertical se alargou X
 
 
       If do_v >= 0 And do_v < sob Then
 
         'deixar borda na wp sem recortar X - fica somente uma sobra
-        melhor = pp.FindIndex(Function(p) wpedaco - p.Altura >= 0) 'cabe a peça vertical?
+        melhor = pp.FindIndex(Function(p) wpedaco - p.Altura = do_v) 'cabe a peça vertical?
         If melhor >= 0 Then
           'procura pedacos menores com o mesmo size
           If pp.Item(melhor).Rotaciona = 1 Then
             menor = do_v
-            idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And wpedaco - p.Altura < menor And wpedaco - p.Altura >= menor - 1)
+            idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And wpedaco - p.Altura <= menor And wpedaco - p.Altura >= menor - 1)
           Else
-            melhor = pp.FindIndex(Function(p) wpedaco - p.Base - lsobramin > 0 And wpedaco - p.Altura < menor) 'cabe a peça horizontal?
+            melhor = pp.FindIndex(Function(p) wpedaco - p.Base - lsobramin > 0 And wpedaco - p.Base = sob) 'cabe a peça horizontal?
             If melhor >= 0 Then
               menor = sob
-              idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And wpedaco - p.Base < menor And wpedaco - p.Base >= menor - 1)
+              idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And wpedaco - p.Base <= menor And wpedaco - p.Base >= menor - 1)
             End If
           End If
         End If
       ElseIf sob >= 0 And sob < do_v Then
-        melhor = pp.FindIndex(Function(p) wpedaco - p.Base >= 0) 'cabe a peça horizontal?
+        melhor = pp.FindIndex(Function(p) wpedaco - p.Base = sob) 'cabe a peça horizontal?
         If melhor >= 0 Then
           menor = sob
-          idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And wpedaco - p.Base < menor And wpedaco - p.Base >= menor - 1)
+          idx = ListaPecas.FindIndex(Function(p) p.Id = pp.Item(melhor).Id And wpedaco - p.Base <= menor And wpedaco - p.Base >= menor - 1)
         End If
       End If
     Else

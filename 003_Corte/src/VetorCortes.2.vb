@@ -408,6 +408,7 @@ L0:
                 If flagMsg Then MsgBox(" THREAD = " & Index & " INICIANDO TENTATIVA DE ENCAIXAR A PEÇA:" & vbCrLf & vbCrLf & "INDICE DO PEDAÇO PARA ENCAIXAR: " & indicepedaco & vbCrLf & "PASSO: " & p & vbCrLf & "MATERIAL: " & ccur & vbCrLf & "BASE DO PEDAÇO: " & wpedaco & vbCrLf & "ALTURA DO PEDAÇO: " & hpedaco & vbCrLf & "Pos X: " & psX & vbCrLf & "Pos Y: " & psY & vbCrLf & "TIPO DE TIRA: " & TipoTira & vbCrLf & "ID DA PLACA: " & ir & vbCrLf & vbCrLf & "___________________________________" & vbCrLf & "ID DA PEÇA: " & id & vbCrLf & "QTD FALTANTE: " & QtdePeca & vbCrLf & "DETALHE DA PEÇA: " & descpeca & vbCrLf & "BASE DA PEÇA: " & wpeca & vbCrLf & "ALTURA DA PEÇA: " & hpeca, MsgBoxStyle.Exclamation)
 
                 ' TipoCorte 1 cuts horizontally, 2 vertically and 0 combines both directions.
+                Dim restantes As Integer = ListaPecas.Sum(Function(pe) pe.Quantidade)
                 If TipoCorte = 1 Then
                     CortesHorizontais(p, mmm, indicepedaco, qp, encx)
                 End If 'Fim se corte Horizontal ou Combinado
@@ -421,6 +422,9 @@ L0:
                 If TipoCorte = 0 Then
                     CortesCombinados(p, mmm, indicepedaco, qp, encx)
                 End If
+
+                ' A pass that placed no piece would only repeat itself on this area: the sheet ends.
+                If ListaPecas.Sum(Function(pe) pe.Quantidade) = restantes Then Exit Do
 
                 ' Continue While leaves the Do loop and goes back to the While test, so placement
                 ' goes on only while pieces of this material remain. qp is reset and the next Do
@@ -437,7 +441,8 @@ L0:
             End If
 
             ' This line is reached only through an Exit Do, when no free area or no fitting piece
-            ' is found. That ends the While loop, so one call plans at most one sheet or offcut.
+            ' is found, or a pass places nothing. That ends the While loop, so one call plans at
+            ' most one sheet or offcut.
             Exit While
 
         End While

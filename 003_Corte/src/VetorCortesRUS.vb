@@ -16,8 +16,8 @@ Partial Public Class VetorCortes
         Dim ProxAtual As Integer = -1
 
 
-        ' Only leftover pieces of the current material are candidates.
-        ListaFiltradaTemp = ListaPedacos.FindAll(Function(ped2) ped2.Id = ccur)
+        ' Only free areas (Id "0") of the current material are candidates.
+        ListaFiltradaTemp = ListaPedacos.FindAll(Function(ped2) ped2.Id = "0" And ped2.Codigo = ccur)
 
         Dim ListaFiltradaTempOrder = ListaFiltradaTemp.OrderBy(Function(ped2) ((ped2.Base And ped2.Altura) And ped2.Tira)).OrderByDescending(Function(ped2) ped2.Tira)
 
