@@ -100,8 +100,10 @@ Public Class QuaroviaTests
         Clicar(Ctl(Of Panel)(frm, "btnPlaca"))
         Dim est = Ctl(Of DataGridView)(frm, "DtvEstrutura")
         Assert.That({est.Item(2, 0).Value, est.Item(5, 0).Value}, [Is].EqualTo({"MDF25", "FITA2"}))
+        Ctl(Of CheckBox)(frm, "ChkBordas").Checked = True
         Ctl(Of Button)(frm, "btnAplicarMat").PerformClick()
-        Assert.That(Salvo("solid #1A1"), Does.Contain("1000=BASE;balcao;MDF25;;;FITA2;"))
+        ' "Aplicar o revestimento nas bordas" reaches the piece (RevBordas, field 13).
+        Assert.That(Salvo("solid #1A1"), Does.Contain("1000=BASE;balcao;MDF25;;;FITA2;").And.Contain(";domus;0;0;1;Base;"))
         Assert.That(Salvo("insert lateral$CAIXA$1.8 #1B0"), Does.Contain("1000=lateral;MDF25;;;FITA2;"))
         Assert.That(Salvo("layer CAIXA$1.8 "), Does.Contain("material=MDF25"))
         Assert.That(Salvo("solid #1B6"), Does.Contain(";MDF15;"))

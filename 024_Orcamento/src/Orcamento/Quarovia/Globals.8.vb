@@ -31,6 +31,7 @@ Partial Module Globals
                     Ch = elemento.Ch
                     Fex = elemento.Rex
                     Fin = elemento.Rin
+                    RevBordas = elemento.RevBordas
                     Borda = elemento.Borda
                     pux = elemento.Puxador
                     travessa = elemento.Travessa
@@ -48,6 +49,7 @@ Partial Module Globals
                     Ch = elemento.Ch
                     Fex = elemento.Rex
                     Fin = elemento.Rin
+                    RevBordas = elemento.RevBordas
                     ' With two band materials, the second one (elemento.F2) goes to F3 for an L
                     ' piece and to F2 for a straight piece. A U piece uses F1 on every edge. For
                     ' any other tipopeca no edge changes, but Borda2 is still set to 1.
@@ -120,6 +122,7 @@ Partial Module Globals
                 Ch = elemento.Ch
                 Fex = elemento.Rex
                 Fin = elemento.Rin
+                RevBordas = elemento.RevBordas
                 Borda = elemento.Borda
                 pux = elemento.Puxador
                 travessa = elemento.Travessa
@@ -136,6 +139,7 @@ Partial Module Globals
                 Ch = elemento.Ch
                 Fex = elemento.Rex
                 Fin = elemento.Rin
+                RevBordas = elemento.RevBordas
                 ' Unlike the flagTab = 2 path, the two-material rule here also needs a non-empty
                 ' F2. Otherwise the piece falls to the single-material branch, which clears
                 ' elemento.F2.
