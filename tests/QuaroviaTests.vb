@@ -94,6 +94,23 @@ Public Class QuaroviaTests
     End Sub
 
     <Test>
+    Public Sub ApmComAsTexturasNumaPastaAbsoluta()
+        ' dirtex an absolute folder, as under Mono: the window draws the board's texture.
+        Using b As New Bitmap(8, 8)
+            b.Save(Path.Combine(dados, "mdf18.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        Exec("UPDATE Parametros SET Valor=@p0 WHERE Codigo='dirtex'", dados)
+        Try
+            frm.Dispose()
+            frm = New FrmAplicaMat(doc, conexao)
+            frm.meload()
+            Assert.That(frm.Visible)
+        Finally
+            Exec("UPDATE Parametros SET Valor='C:\DomusCADTexturas' WHERE Codigo='dirtex'")
+        End Try
+    End Sub
+
+    <Test>
     Public Sub JanelaEscolheAChapaDaCamadaEAplica()
         frm.meload()
         AcadStandIn.ScreenUser.Answers.Enqueue("window: FrmPesquisa: MatSelect=MDF25; close=OK")

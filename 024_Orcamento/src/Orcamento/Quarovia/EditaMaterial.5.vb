@@ -26,7 +26,7 @@ Partial Public Class EditaMaterial
                     ' 40 px panel it is 30x30 at (5,5), and the text starts at x = 50.
                     Dim rec_image As New Rectangle(5, 5, btn.Height - 10, btn.Height - 10)
                     Dim bmp As Bitmap = My.Resources.especial
-                    If System.IO.File.Exists(texturaPlaca) Then bmp = Image.FromFile(texturaPlaca)
+                    If System.IO.File.Exists(texturaPlaca) Then bmp = Image.FromFile(Replace(texturaPlaca, "\", "/"))
                     ' This draws through CreateGraphics, so the drawing is not kept and is lost on
                     ' the panel's next repaint.
                     btn.CreateGraphics.DrawImage(bmp, rec_image)
@@ -238,7 +238,7 @@ Partial Public Class EditaMaterial
             Dim _pen As New Pen(c)
             g1.DrawRectangle(_pena, _rectC)
             If System.IO.File.Exists(Path) Then
-                Dim i As Image = Image.FromFile(Path)
+                Dim i As Image = Image.FromFile(Replace(Path, "\", "/"))
                 ' For the listed horizontal pieces the texture is turned when Rota is 0, and for
                 ' all other pieces when Rota is 1.
                 Select Case PecaAtual.Codigo

@@ -61,7 +61,7 @@ Partial Public Class FrmAplicaMat
                         End If
 
                         ' Image.FromFile keeps the file open for as long as the image lives.
-                        Panel2.Image = Image.FromFile(LTrim(RTrim(rowCadastro.Item(4).ToString)))
+                        Panel2.Image = Image.FromFile(Replace(LTrim(RTrim(rowCadastro.Item(4).ToString)), "\", "/"))
 
                         Exit For
                     End If
@@ -249,7 +249,7 @@ Partial Public Class FrmAplicaMat
                     ' The resource image is used whenever the texture path does not exist.
                     Dim img As Bitmap = My.Resources.especial
                     If File.Exists(textura) Then
-                        img = Image.FromFile(textura)
+                        img = Image.FromFile(Replace(textura, "\", "/"))
                     End If
                     btn.CreateGraphics().DrawImage(img, rectImagem)
 

@@ -36,7 +36,7 @@ Partial Public Class FrmAplicaMat
         ' is False for that, so the preview is plain white.
         If IO.File.Exists(texFile) Then
             Dim textureImg As Image  'new image
-            textureImg = Image.FromFile(texFile)
+            textureImg = Image.FromFile(Replace(texFile, "\", "/"))
             ' The meaning of Rota is reversed between the horizontal parts listed here and every
             ' other part: horizontal parts turn when it is 0, the rest when it is 1.
             Select Case PecaAtual.Codigo
