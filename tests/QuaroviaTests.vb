@@ -136,15 +136,17 @@ Public Class QuaroviaTests
         Assert.That(est.Item(6, 0).Value, [Is].EqualTo(""))
     End Sub
 
-    <Test>
-    Public Sub JanelaEditaUmaPecaDaGrade()
+    ''' <summary>MDF25 is in no piece of the drawing yet: its material is made by the edit.</summary>
+    <TestCase("MDF15"), TestCase("MDF25")>
+    Public Sub JanelaEditaUmaPecaDaGrade(chapa As String)
         frm.meload()
         Ctl(Of DataGridView)(frm, "DtvModulos").CurrentCell = Ctl(Of DataGridView)(frm, "DtvModulos").Item(0, 0)
-        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: Chapa=MDF15; click=btnAltera")
+        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: Chapa=" & chapa & "; click=btnAltera")
         Dim pecas = Ctl(Of DataGridView)(frm, "DtvPecas")
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pecas, {New DataGridViewCellEventArgs(20, 0)})
-        Assert.That(pecas.Item(7, 0).Value, [Is].EqualTo("MDF15"))
-        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$MDF15").And.Contain("1000=lateral;balcao;MDF15;"))
+        Assert.That(pecas.Item(7, 0).Value, [Is].EqualTo(chapa))
+        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$" & chapa).And.Contain("1000=lateral;balcao;" & chapa & ";"))
+        Assert.That(Salvo("layer CAIXA$" & chapa & " "), Does.Contain("material=" & chapa))
     End Sub
 
     <Test>

@@ -80,6 +80,7 @@ Partial Public Class FrmAplicaMat
                             ' GetSelection and SetMatHandle run.
                             MAIN_TRANS = trans
                             GRDICTIONARY = MAIN_TRANS.GetObject(db.GroupDictionaryId, OpenMode.ForWrite, False)
+                            MATDICTIONARY = MAIN_TRANS.GetObject(db.MaterialDictionaryId, OpenMode.ForWrite, False)
                             MODEL_SPACE = MAIN_TRANS.GetObject(db.CurrentSpaceId, OpenMode.ForWrite, False)
                             MAIN_BT = MAIN_TRANS.GetObject(db.BlockTableId, OpenMode.ForWrite, False)
 
@@ -118,6 +119,7 @@ Partial Public Class FrmAplicaMat
                     Using trans As Transaction = db.TransactionManager.StartTransaction
                         MAIN_TRANS = trans
                         GRDICTIONARY = MAIN_TRANS.GetObject(db.GroupDictionaryId, OpenMode.ForWrite, False)
+                        MATDICTIONARY = MAIN_TRANS.GetObject(db.MaterialDictionaryId, OpenMode.ForWrite, False)
                         MODEL_SPACE = MAIN_TRANS.GetObject(db.CurrentSpaceId, OpenMode.ForWrite, False)
                         MAIN_BT = MAIN_TRANS.GetObject(db.BlockTableId, OpenMode.ForWrite, False)
 
