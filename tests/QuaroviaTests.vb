@@ -168,6 +168,38 @@ Public Class QuaroviaTests
     End Sub
 
     <Test>
+    Public Sub RtrReinsereOBlocoComAsFerragensRestauradas()
+        ' On layer "0" the block no longer fits its name: it is inserted again from dwgs-mat.
+        Directory.CreateDirectory(Path.Combine(pasta, "dwgs-mat"))
+        File.WriteAllText(Path.Combine(pasta, "dwgs-mat", "lateral.dwg"), "AcadStandIn drawing 1" & vbLf & "face p0=0,0,0 p1=0,1,0 p2=0,1,1 p3=0,0,1")
+        Exec("INSERT INTO OutrosEscolhidosTabelas VALUES ('domus',@p0,'SUP','Suporte','lateral','','',1,4,4,'NENHUM',3,0,0,0,0.5,1)", "SUP1")
+        Try
+            Using tr = doc.Database.TransactionManager.StartTransaction()
+                CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1B0), 0), OpenMode.ForWrite), Entity).Layer = "0"
+                tr.Commit()
+            End Using
+            AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+            frm.restaurar()
+            Assert.That(Salvo("insert lateral$0$"), Does.Contain("xdata FERRAGENS 1000=SUP1;Suporte;"))
+        Finally
+            Exec("DELETE FROM OutrosEscolhidosTabelas WHERE Codigo=@p0", "SUP1")
+            Directory.Delete(Path.Combine(pasta, "dwgs-mat"), True)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub JanelaRestauraEReabreComAsListasNovas()
+        frm.meload()
+        AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+        Clicar(Ctl(Of Control)(frm, "btnUpdate2"))
+        Dim nova = System.Windows.Forms.Application.OpenForms.OfType(Of FrmAplicaMat).Last()
+        ' Aplicar on the reopened window keeps what was restored.
+        Ctl(Of Button)(nova, "btnAplicarMat").PerformClick()
+        nova.Dispose()
+        Assert.That(Salvo("solid #1A0"), Does.Contain("1000=lateral;balcao;MDF25;"))
+    End Sub
+
+    <Test>
     Public Sub LtsGravaEAbreAListaDePecas()
         frm.listar()
         Dim lista = File.ReadAllLines(Path.Combine(pasta, "listapecas.txt"))

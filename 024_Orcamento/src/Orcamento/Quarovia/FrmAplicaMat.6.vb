@@ -264,6 +264,11 @@ Partial Public Class FrmAplicaMat
 
         Dim Addson As MsgBoxResult = MsgBox("Os materiais dos móveis serão restaurados conforme a tabela de justes. " & vbCr & "Deseja continuar?", MsgBoxStyle.MsgBoxHelp + MsgBoxStyle.YesNo)
         If Addson = vbYes Then
+            ListaModulos = New List(Of Modulos)
+            ListaEstrutura = New List(Of Estruturas)
+            ListaFrentes = New List(Of Frentes)
+            ListaMateriais = New List(Of Materiais)
+            ListaFitas = New List(Of Fitas)
             Dim FrmLoading As New FrmLoading
             FrmLoading.LbCarregando.Text = "Atualizando informações..."
             FrmLoading.mo = 1

@@ -112,6 +112,7 @@ Partial Module Globals
 
             StrFerragens = nvalxdata
             XdataFerr = StrFerragens
+            flagFerr = True
             ' ENTIDADE (the block or solid being read) must be open for write before its XData is assigned.
             rb3 = New ResultBuffer(New TypedValue(DxfCode.ExtendedDataRegAppName, "FERRAGENS"), New TypedValue(DxfCode.ExtendedDataAsciiString, nvalxdata))    'XDATA
             ENTIDADE.XData = rb3
