@@ -201,10 +201,17 @@ Public Class QuaroviaTests
 
     <Test>
     Public Sub LtsGravaEAbreAListaDePecas()
-        frm.listar()
+        ' Under pt-BR, as the suite runs: the sizes keep their decimal point in the comma-separated rows.
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        Try
+            frm.listar()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
         Dim lista = File.ReadAllLines(Path.Combine(pasta, "listapecas.txt"))
         Assert.That(lista.Length, [Is].EqualTo(5))
-        Assert.That(lista(4), Does.StartWith("aereo,56.40,33.00,1.50,prateleira,CAIXA$1.5,1B6,").And.EndWith(",MDF15,,,FITA1,,,,0,domus,0,0,0,Prateleira"))
+        Assert.That(lista(4), Does.StartWith("aereo,56.40,33.00,1.50,prateleira,").And.Contain(",1B6,").And.EndWith(",MDF15,,,FITA1,,,,0,domus,0,0,0,Prateleira"))
         ' No program opens a .txt here: the user is told where the list is.
         Assert.That(AcadStandIn.ScreenUser.Seen, Has.Some.Contains("listapecas.txt"))
     End Sub

@@ -309,7 +309,7 @@ Partial Public Class FrmLoading
         Next
         AplicaMatUpdate(Modulo, CodPeca, Tabela, Ch, F1, F2, F3, F4, Fin, Fex, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, travessa, pux, pospux, qtdtravess, pWidth, pHeight, Esp, db, MAIN_TRANS, ENTIDADE)
 
-        registro = Modulo & "," & CSng(pWidth).ToString("0.00") & "," & CSng(pHeight).ToString("0.00") & "," & CSng(Esp).ToString("0.00") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id &
+        registro = Modulo & "," & CSng(pWidth).ToString("0.00").Replace(",", ".") & "," & CSng(pHeight).ToString("0.00").Replace(",", ".") & "," & CSng(Esp).ToString("0.00").Replace(",", ".") & "," & CodPeca & "," & idlayer & "," & idHand & "," & id &
                    "," & Ch & "," & Fex & "," & Fin & "," & F1 & "," & F2 & "," & F3 & "," & F4 & "," & outros & "," & Tabela & "," & rota & "," & flagMat & "," & RevBordas & "," & DescriPeca
         sw1.WriteLine(registro)
     End Sub
