@@ -220,7 +220,7 @@ Public Class QuaroviaTests
     Public Sub VeioRotacionaOVeioDasPecas()
         doc.Editor.Answers.Enqueue("1A0 1A2")
         frm.RotacionarVeio()
-        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$MDF18H").And.Contain(";1;1;0;Lateral;"))
+        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$MDF18H").And.Contain(";domus;1;1;0;Lateral;"))
         Assert.That(Salvo("layer CAIXA$MDF18H "), Does.Contain("material=MDF18H"))
         ' A door takes the rotated ("H") material of its outer covering.
         Assert.That(Salvo("layer FRENTE$MDF18H "), Does.Contain("material=LACAH"))

@@ -112,10 +112,10 @@ Partial Public Class FrmAplicaMat
                                             Dim Xscop As String = rb.ToString.Substring(rb.ToString.IndexOf("(1001,DOMUS)(1000,") + "(1001,DOMUS)(1000,".Length)
                                             Dim Xclean As String = Xscop.Substring(0, Xscop.IndexOf(")"))
                                             ' Solid record layout by index: 0 part type, 1 module,
-                                            ' 2 Ch, 3 Fex, 4 Fin, 5 to 8 F1 to F4, 9 outros, 11
-                                            ' rota, 12 flagMat, 13 RevBordas, 14 DescriPeca, 15
-                                            ' Borda2, 16 Largura, 17 Profundidade, 18 Espessura.
-                                            ' Index 10 is not read here.
+                                            ' 2 Ch, 3 Fex, 4 Fin, 5 to 8 F1 to F4, 9 outros, 10
+                                            ' Tabela, 11 rota, 12 flagMat, 13 RevBordas, 14
+                                            ' DescriPeca, 15 Borda2, 16 Largura, 17 Profundidade,
+                                            ' 18 Espessura.
                                             PecaOriginal = Split(Xclean, ";")
                                             Parte = PecaOriginal(0)
                                             Dim Lista As Integer = PecaOriginal.Count
@@ -154,8 +154,9 @@ Partial Public Class FrmAplicaMat
                                                     Else
                                                         outros = PecaOriginal(9)
                                                     End If
-                                                    ' Index 10 is skipped, so rota needs at least twelve
-                                                    ' entries.
+                                                    If Lista > 10 Then
+                                                        Tabela = Trim(PecaOriginal(10))
+                                                    End If
                                                     If Lista > 11 Then
                                                         If IsNumeric(PecaOriginal(11)) = False Then
                                                             rota = 0
@@ -702,7 +703,7 @@ Partial Public Class FrmAplicaMat
                                                 ' The block record sits one place left of the solid
                                                 ' layout because the module comes from the NOME
                                                 ' attribute: 0 part type, 1 Ch, 2 Fex, 3 Fin, 4 to 7
-                                                ' F1 to F4, 8 outros, 10 rota, 11 flagMat, 12
+                                                ' F1 to F4, 8 outros, 9 Tabela, 10 rota, 11 flagMat, 12
                                                 ' RevBordas, 13 DescriPeca, 14 Borda2, 15 travessa,
                                                 ' 16 pux, 17 pospux, 18 qtdtravess.
                                                 contlista = Split(Xclean, ";")
@@ -734,6 +735,9 @@ Partial Public Class FrmAplicaMat
                                                         outros = 0
                                                     Else
                                                         outros = contlista(8)
+                                                    End If
+                                                    If lista_xdata > 9 Then
+                                                        Tabela = Trim(contlista(9))
                                                     End If
                                                     If lista_xdata > 10 Then
                                                         If Not IsNumeric(contlista(10)) Then
