@@ -235,4 +235,15 @@ Public Class QuaroviaTests
         Assert.That(Salvo("insert np01 #1A2"), Does.Contain("layer=FRENTE$npA1$MDF25").And.Contain("1000=ptabrir;MDF25;LACA;;FITA1;"))
     End Sub
 
+    <Test>
+    Public Sub RedxTrocaORevestimentoDaPorta()
+        doc.Editor.Answers.Enqueue("1A2")
+        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: RevestimentoExt=MDF15; click=btnAltera")
+        frm.Props()
+        ' The layer and the outer face take the new covering, as the data does.
+        Assert.That(Salvo("insert np01 #1A2"), Does.Contain("1000=ptabrir;MDF18;MDF15;"))
+        Assert.That(Salvo("layer FRENTE$npA1$MDF18 "), Does.Contain("material=MDF15"))
+        Assert.That(Salvo("block np01 "), Does.Contain("material=MDF15"))
+    End Sub
+
 End Class

@@ -86,6 +86,9 @@ Partial Public Class FrmAplicaMat
                 Dim handsl As String = CType(ent, BlockReference).Handle.ToString()
                 ' These three blocks get no materials or XData.
                 If brkname <> "rede" And brkname <> "trilhoinf" And brkname <> "trilhosup" Then
+                    ' Fex takes the piece's outer covering as edited, for the layer below and the
+                    ' faces SetXdataPeca paints.
+                    Fex = Ptemp.Rex
                     ' A block name shorter than two characters throws here and ends in the message
                     ' box below.
                     If LCase(brkname.Substring(0, 2)) = "np" Then
