@@ -400,7 +400,14 @@ Public Class TelaMateriaisTests
                                        End If
                                        Ctl(Of Button)(f, "btnOkm").PerformClick()
                                    End Sub
+        Dim vistas As Integer = 0
         d.Acoes("FrmBusca") = Sub(f)
+                                  ' The filter keeps MDFBR15 only.
+                                  Try
+                                      Ctl(Of TextBox)(f, "TxtFiltro").Text = "branco 15"
+                                      vistas = Ctl(Of DataGridView)(f, "DtvMateriais").Rows.GetRowCount(DataGridViewElementStates.Visible)
+                                  Catch ex As InvalidOperationException
+                                  End Try
                                   Linha(Ctl(Of DataGridView)(f, "DtvMateriais"), 0, "MDFBR15")
                                   Ctl(Of Button)(f, "btnNext").PerformClick()
                               End Sub
@@ -408,5 +415,6 @@ Public Class TelaMateriaisTests
         d.Parar()
         Dim r = Ler(cs, "SELECT id, Material, Relacao, Qt FROM MateriaisRelacoes")
         Assert.That({r(0).ToString, Trim(r(1)), Trim(r(2)), CDbl(r(3))}, [Is].EqualTo({"1", "MDFBR15", "MDFCV18", 2.5}))
+        Assert.That(vistas, [Is].EqualTo(1))
     End Sub
 End Class

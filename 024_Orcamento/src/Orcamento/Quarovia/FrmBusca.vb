@@ -10,41 +10,21 @@ Public Class FrmBusca
     Public modo As Integer = 0
 
     Private Sub TxtFiltro_TextChanged(sender As Object, e As EventArgs) Handles TxtFiltro.TextChanged
-        ' A bound DataGridView throws InvalidOperationException when the row holding the current
-        ' cell is hidden. The current cell is cleared first for that reason.
-        DtvMateriais.CurrentCell = Nothing
-        Dim conteudo As String
-        Dim conteudo2 As String
         Dim filtro As String = TxtFiltro.Text
 
         filtro = filtro.ToLower
 
+        ' The rows are filtered through the table's view: a bound row cannot be hidden (the one at
+        ' the current position raises InvalidOperationException).
+        Dim vista As DataView = CType(DtvMateriais.DataSource, DataTable).DefaultView
         If TxtFiltro.Text <> "" Then
-
-            'Esconde todas as linhas.
-            For Each row As DataGridViewRow In DtvMateriais.Rows
-                row.Visible = False
-            Next
-
-            For Each row As DataGridViewRow In DtvMateriais.Rows
-                For Each column As DataGridViewColumn In DtvMateriais.Columns
-                    ' LCase on DBNull throws InvalidCastException, so null cells never match.
-                    If Not IsDBNull(row.Cells(column.Index).Value) Then
-                        ' The filter and the cell text are both lowercased. For example, "carv"
-                        ' matches "Carvalho", and "18" matches 18 in a numeric column.
-                        conteudo = LCase(row.Cells(column.Index).Value)
-                        conteudo2 = LCase(row.Cells(column.Index).Value)
-
-                        If (conteudo.Contains(filtro) Or conteudo2.Contains(filtro)) Then
-                            row.Visible = True
-                        End If
-                    End If
-                Next
-            Next
+            ' A row stays when any of its cells, as text, contains the filter, ignoring case: "carv"
+            ' keeps "Carvalho", and "18" keeps 18 in a numeric column. Null cells never match.
+            ' [, ], *, % and ' are escaped for the expression.
+            filtro = System.Text.RegularExpressions.Regex.Replace(filtro, "[\[\]*%]", "[$0]").Replace("'", "''")
+            vista.RowFilter = String.Join(" OR ", DtvMateriais.Columns.Cast(Of DataGridViewColumn).Select(Function(c) "CONVERT([" & c.DataPropertyName & "], 'System.String') LIKE '%" & filtro & "%'"))
         Else
-            For Each row As DataGridViewRow In DtvMateriais.Rows
-                row.Visible = True
-            Next
+            vista.RowFilter = ""
         End If
     End Sub
 
