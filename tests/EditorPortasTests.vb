@@ -201,7 +201,15 @@ Public Class EditorPortasTests
         NoEditor(Sub(f)
                      ScreenUser.Answers.Enqueue("window: FrmAdd: txtCodigo=npD1; txtDescr=Porta D; RdEspecial=True; txtValor=12,5; txtDwg=npD1.dwg; click=btnOk")
                      Ctl(Of Button)(f, "btnAdd").PerformClick()
-                     ScreenUser.Answers.Enqueue("window: FrmPesquisa: MatSelect=MDF25; close=OK")
+                     ' The board picker offers every board (the editor sets no thickness): MDF18, MDF25.
+                     Dim tp As New Timer With {.Interval = 100}
+                     AddHandler tp.Tick, Sub()
+                                            Dim p = System.Windows.Forms.Application.OpenForms.Cast(Of Form).FirstOrDefault(Function(x) x.Name = "FrmPesquisa")
+                                            If p Is Nothing OrElse Not Ctl(Of Control)(p, "TableLayoutPanel1").Visible OrElse Not Ctl(Of Button)(p, "btn2").Visible Then Return
+                                            tp.Stop()
+                                            Ctl(Of Button)(p, "btn2").PerformClick()
+                                        End Sub
+                     tp.Start()
                      Clicar(Ctl(Of Panel)(f, "btnPlacaPta"))
                      ScreenUser.Answers.Enqueue("window: FrmPesquisa: MatSelect=PUX1; close=OK")
                      Ctl(Of RadioButton)(f, "rdDir").Checked = True

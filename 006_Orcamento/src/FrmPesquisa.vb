@@ -72,13 +72,14 @@ Public Class FrmPesquisa
                 If row(4).ToString = TipoMat(xx) Then
                     TemTipoMat = True
                     ' Types 0 and 1 also require a thickness match, and the next line accepts the
-                    ' row only when row(12) equals EspMat. Other types ignore thickness.
+                    ' row only when row(12) equals EspMat, or EspMat is unset (0, as 007's door
+                    ' editor leaves it). Other types ignore thickness.
                     If TipoMat(xx) = 0 Or TipoMat(xx) = 1 Then TemEspessura = False
                     Exit For
                 End If
             Next
 
-            If TemEspessura = False AndAlso EspMat = row(12) Then TemEspessura = True
+            If TemEspessura = False AndAlso (EspMat = 0 OrElse EspMat = row(12)) Then TemEspessura = True
 
             If auxF <> "SEM FILTRO" And auxF <> "" Then
                 TemMarca = False
