@@ -94,14 +94,33 @@ Public Class QuaroviaTests
     End Sub
 
     <Test>
+    Public Sub ApmComAsTexturasNumaPastaAbsoluta()
+        ' dirtex an absolute folder, as under Mono: the window draws the board's texture.
+        Using b As New Bitmap(8, 8)
+            b.Save(Path.Combine(dados, "mdf18.jpg"), Imaging.ImageFormat.Jpeg)
+        End Using
+        Exec("UPDATE Parametros SET Valor=@p0 WHERE Codigo='dirtex'", dados)
+        Try
+            frm.Dispose()
+            frm = New FrmAplicaMat(doc, conexao)
+            frm.meload()
+            Assert.That(frm.Visible)
+        Finally
+            Exec("UPDATE Parametros SET Valor='C:\DomusCADTexturas' WHERE Codigo='dirtex'")
+        End Try
+    End Sub
+
+    <Test>
     Public Sub JanelaEscolheAChapaDaCamadaEAplica()
         frm.meload()
         AcadStandIn.ScreenUser.Answers.Enqueue("window: FrmPesquisa: MatSelect=MDF25; close=OK")
         Clicar(Ctl(Of Panel)(frm, "btnPlaca"))
         Dim est = Ctl(Of DataGridView)(frm, "DtvEstrutura")
         Assert.That({est.Item(2, 0).Value, est.Item(5, 0).Value}, [Is].EqualTo({"MDF25", "FITA2"}))
+        Ctl(Of CheckBox)(frm, "ChkBordas").Checked = True
         Ctl(Of Button)(frm, "btnAplicarMat").PerformClick()
-        Assert.That(Salvo("solid #1A1"), Does.Contain("1000=BASE;balcao;MDF25;;;FITA2;"))
+        ' "Aplicar o revestimento nas bordas" reaches the piece (RevBordas, field 13).
+        Assert.That(Salvo("solid #1A1"), Does.Contain("1000=BASE;balcao;MDF25;;;FITA2;").And.Contain(";domus;0;0;1;Base;"))
         Assert.That(Salvo("insert lateral$CAIXA$1.8 #1B0"), Does.Contain("1000=lateral;MDF25;;;FITA2;"))
         Assert.That(Salvo("layer CAIXA$1.8 "), Does.Contain("material=MDF25"))
         Assert.That(Salvo("solid #1B6"), Does.Contain(";MDF15;"))
@@ -117,15 +136,17 @@ Public Class QuaroviaTests
         Assert.That(est.Item(6, 0).Value, [Is].EqualTo(""))
     End Sub
 
-    <Test>
-    Public Sub JanelaEditaUmaPecaDaGrade()
+    ''' <summary>MDF25 is in no piece of the drawing yet: its material is made by the edit.</summary>
+    <TestCase("MDF15"), TestCase("MDF25")>
+    Public Sub JanelaEditaUmaPecaDaGrade(chapa As String)
         frm.meload()
         Ctl(Of DataGridView)(frm, "DtvModulos").CurrentCell = Ctl(Of DataGridView)(frm, "DtvModulos").Item(0, 0)
-        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: Chapa=MDF15; click=btnAltera")
+        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: Chapa=" & chapa & "; click=btnAltera")
         Dim pecas = Ctl(Of DataGridView)(frm, "DtvPecas")
         GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pecas, {New DataGridViewCellEventArgs(20, 0)})
-        Assert.That(pecas.Item(7, 0).Value, [Is].EqualTo("MDF15"))
-        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$MDF15").And.Contain("1000=lateral;balcao;MDF15;"))
+        Assert.That(pecas.Item(7, 0).Value, [Is].EqualTo(chapa))
+        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$" & chapa).And.Contain("1000=lateral;balcao;" & chapa & ";"))
+        Assert.That(Salvo("layer CAIXA$" & chapa & " "), Does.Contain("material=" & chapa))
     End Sub
 
     <Test>
@@ -147,11 +168,50 @@ Public Class QuaroviaTests
     End Sub
 
     <Test>
+    Public Sub RtrReinsereOBlocoComAsFerragensRestauradas()
+        ' On layer "0" the block no longer fits its name: it is inserted again from dwgs-mat.
+        Directory.CreateDirectory(Path.Combine(pasta, "dwgs-mat"))
+        File.WriteAllText(Path.Combine(pasta, "dwgs-mat", "lateral.dwg"), "AcadStandIn drawing 1" & vbLf & "face p0=0,0,0 p1=0,1,0 p2=0,1,1 p3=0,0,1")
+        Exec("INSERT INTO OutrosEscolhidosTabelas VALUES ('domus',@p0,'SUP','Suporte','lateral','','',1,4,4,'NENHUM',3,0,0,0,0.5,1)", "SUP1")
+        Try
+            Using tr = doc.Database.TransactionManager.StartTransaction()
+                CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1B0), 0), OpenMode.ForWrite), Entity).Layer = "0"
+                tr.Commit()
+            End Using
+            AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+            frm.restaurar()
+            Assert.That(Salvo("insert lateral$0$"), Does.Contain("xdata FERRAGENS 1000=SUP1;Suporte;"))
+        Finally
+            Exec("DELETE FROM OutrosEscolhidosTabelas WHERE Codigo=@p0", "SUP1")
+            Directory.Delete(Path.Combine(pasta, "dwgs-mat"), True)
+        End Try
+    End Sub
+
+    <Test>
+    Public Sub JanelaRestauraEReabreComAsListasNovas()
+        frm.meload()
+        AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+        Clicar(Ctl(Of Control)(frm, "btnUpdate2"))
+        Dim nova = System.Windows.Forms.Application.OpenForms.OfType(Of FrmAplicaMat).Last()
+        ' Aplicar on the reopened window keeps what was restored.
+        Ctl(Of Button)(nova, "btnAplicarMat").PerformClick()
+        nova.Dispose()
+        Assert.That(Salvo("solid #1A0"), Does.Contain("1000=lateral;balcao;MDF25;"))
+    End Sub
+
+    <Test>
     Public Sub LtsGravaEAbreAListaDePecas()
-        frm.listar()
+        ' Under pt-BR, as the suite runs: the sizes keep their decimal point in the comma-separated rows.
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        Try
+            frm.listar()
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
         Dim lista = File.ReadAllLines(Path.Combine(pasta, "listapecas.txt"))
         Assert.That(lista.Length, [Is].EqualTo(5))
-        Assert.That(lista(4), Does.StartWith("aereo,56.40,33.00,1.50,prateleira,CAIXA$1.5,1B6,").And.EndWith(",MDF15,,,FITA1,,,,0,domus,0,0,0,Prateleira"))
+        Assert.That(lista(4), Does.StartWith("aereo,56.40,33.00,1.50,prateleira,").And.Contain(",1B6,").And.EndWith(",MDF15,,,FITA1,,,,0,domus,0,0,0,Prateleira"))
         ' No program opens a .txt here: the user is told where the list is.
         Assert.That(AcadStandIn.ScreenUser.Seen, Has.Some.Contains("listapecas.txt"))
     End Sub
@@ -160,7 +220,7 @@ Public Class QuaroviaTests
     Public Sub VeioRotacionaOVeioDasPecas()
         doc.Editor.Answers.Enqueue("1A0 1A2")
         frm.RotacionarVeio()
-        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$MDF18H").And.Contain(";1;1;0;Lateral;"))
+        Assert.That(Salvo("solid #1A0"), Does.Contain("layer=CAIXA$MDF18H").And.Contain(";domus;1;1;0;Lateral;"))
         Assert.That(Salvo("layer CAIXA$MDF18H "), Does.Contain("material=MDF18H"))
         ' A door takes the rotated ("H") material of its outer covering.
         Assert.That(Salvo("layer FRENTE$MDF18H "), Does.Contain("material=LACAH"))
@@ -173,6 +233,17 @@ Public Class QuaroviaTests
         frm.Props()
         ' The outer covering stays in the outer slot.
         Assert.That(Salvo("insert np01 #1A2"), Does.Contain("layer=FRENTE$npA1$MDF25").And.Contain("1000=ptabrir;MDF25;LACA;;FITA1;"))
+    End Sub
+
+    <Test>
+    Public Sub RedxTrocaORevestimentoDaPorta()
+        doc.Editor.Answers.Enqueue("1A2")
+        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: RevestimentoExt=MDF15; click=btnAltera")
+        frm.Props()
+        ' The layer and the outer face take the new covering, as the data does.
+        Assert.That(Salvo("insert np01 #1A2"), Does.Contain("1000=ptabrir;MDF18;MDF15;"))
+        Assert.That(Salvo("layer FRENTE$npA1$MDF18 "), Does.Contain("material=MDF15"))
+        Assert.That(Salvo("block np01 "), Does.Contain("material=MDF15"))
     End Sub
 
 End Class

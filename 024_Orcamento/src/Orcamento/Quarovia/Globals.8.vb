@@ -31,6 +31,7 @@ Partial Module Globals
                     Ch = elemento.Ch
                     Fex = elemento.Rex
                     Fin = elemento.Rin
+                    RevBordas = elemento.RevBordas
                     Borda = elemento.Borda
                     pux = elemento.Puxador
                     travessa = elemento.Travessa
@@ -48,6 +49,7 @@ Partial Module Globals
                     Ch = elemento.Ch
                     Fex = elemento.Rex
                     Fin = elemento.Rin
+                    RevBordas = elemento.RevBordas
                     ' With two band materials, the second one (elemento.F2) goes to F3 for an L
                     ' piece and to F2 for a straight piece. A U piece uses F1 on every edge. For
                     ' any other tipopeca no edge changes, but Borda2 is still set to 1.
@@ -110,6 +112,7 @@ Partial Module Globals
 
             StrFerragens = nvalxdata
             XdataFerr = StrFerragens
+            flagFerr = True
             ' ENTIDADE (the block or solid being read) must be open for write before its XData is assigned.
             rb3 = New ResultBuffer(New TypedValue(DxfCode.ExtendedDataRegAppName, "FERRAGENS"), New TypedValue(DxfCode.ExtendedDataAsciiString, nvalxdata))    'XDATA
             ENTIDADE.XData = rb3
@@ -120,6 +123,7 @@ Partial Module Globals
                 Ch = elemento.Ch
                 Fex = elemento.Rex
                 Fin = elemento.Rin
+                RevBordas = elemento.RevBordas
                 Borda = elemento.Borda
                 pux = elemento.Puxador
                 travessa = elemento.Travessa
@@ -136,6 +140,7 @@ Partial Module Globals
                 Ch = elemento.Ch
                 Fex = elemento.Rex
                 Fin = elemento.Rin
+                RevBordas = elemento.RevBordas
                 ' Unlike the flagTab = 2 path, the two-material rule here also needs a non-empty
                 ' F2. Otherwise the piece falls to the single-material branch, which clears
                 ' elemento.F2.
