@@ -238,12 +238,12 @@ Public Class QuaroviaTests
     <Test>
     Public Sub RedxTrocaORevestimentoDaPorta()
         doc.Editor.Answers.Enqueue("1A2")
-        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: RevestimentoExt=MDF15; click=btnAltera")
+        AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: RevestimentoExt=MDF15; RevestimentoInt=LACA; FitaSup=FITA2; click=btnAltera")
         frm.Props()
-        ' The layer and the outer face take the new covering, as the data does.
-        Assert.That(Salvo("insert np01 #1A2"), Does.Contain("1000=ptabrir;MDF18;MDF15;"))
+        ' The layer and every face take the new coverings and edge, as the data does.
+        Assert.That(Salvo("insert np01 #1A2"), Does.Contain("1000=ptabrir;MDF18;MDF15;LACA;FITA2;"))
         Assert.That(Salvo("layer FRENTE$npA1$MDF18 "), Does.Contain("material=MDF15"))
-        Assert.That(Salvo("block np01 "), Does.Contain("material=MDF15"))
+        Assert.That(Salvo("block np01 "), Does.Contain("material=MDF15").And.Contain("material=LACA").And.Contain("material=FITA2"))
     End Sub
 
 End Class

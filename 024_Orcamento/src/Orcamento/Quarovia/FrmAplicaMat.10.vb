@@ -86,9 +86,14 @@ Partial Public Class FrmAplicaMat
                 Dim handsl As String = CType(ent, BlockReference).Handle.ToString()
                 ' These three blocks get no materials or XData.
                 If brkname <> "rede" And brkname <> "trilhoinf" And brkname <> "trilhosup" Then
-                    ' Fex takes the piece's outer covering as edited, for the layer below and the
-                    ' faces SetXdataPeca paints.
+                    ' Fex, Fin and F1 to F4 take the piece's coverings and edges as edited, for the
+                    ' layer below and the faces SetXdataPeca paints.
                     Fex = Ptemp.Rex
+                    Fin = Ptemp.Rin
+                    F1 = Ptemp.F1
+                    F2 = Ptemp.F2
+                    F3 = Ptemp.F3
+                    F4 = Ptemp.F4
                     ' A block name shorter than two characters throws here and ends in the message
                     ' box below.
                     If LCase(brkname.Substring(0, 2)) = "np" Then
