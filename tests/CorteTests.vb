@@ -83,7 +83,7 @@ Public Class CorteTests
         Exec("INSERT INTO Materiais (Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura) VALUES (@p0, @p1, 0, 250, 2750, 1830, 18)", "MDF18T", "MDF 18")
         Exec("INSERT INTO Materiais (Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura) VALUES (@p0, @p1, 0, 200, 2750, 1850, 15)", "MDP15T", "MDP 15")
         sobras = New Corte.OtimizadorCtrl
-        For Each t In {({2, 600, 2200}), ({2, 964, 600}), ({4, 964, 550}), ({2, 550, 850}), ({1, 764, 550}), ({1, 764, 500}), ({2, 764, 100}), ({2, 300, 1800}), ({6, 770, 300})}
+        For Each t In {({2, 2199, 600}), ({2, 964, 599}), ({4, 964, 549}), ({2, 849, 550}), ({1, 764, 549}), ({1, 764, 499}), ({2, 764, 99}), ({2, 1798, 300}), ({1, 770, 298}), ({5, 770, 298})}
             sobras.ListaPartes.Add(Peca(sobras.ListaPartes.Count + 1, If(sobras.ListaPartes.Count < 7, "MDF18T", "MDP15T"), t(0), t(1), t(2)))
             sobras.ListaPartes.Last.Rotaciona = If(sobras.ListaPartes.Count > 7, 0, 1)
         Next
@@ -147,8 +147,9 @@ Public Class CorteTests
         Next
     End Sub
 
-    ''' <summary>The free areas a plan leaves are searched before a new sheet: these pieces fill 2
-    ''' MDF sheets (not 6) and 1 MDP sheet with grain (not 2).</summary>
+    ''' <summary>The free areas a plan leaves are searched before a new sheet, also for pieces that leave
+    ''' less than the minimum offcut there: these pieces fill 2 MDF sheets (not 6 or 3) and 1 MDP sheet
+    ''' with grain (not 2).</summary>
     <Test>
     Public Sub SobrasDoPlanoSaoUsadas()
         Dim o = sobras

@@ -363,7 +363,7 @@ BuscaLista:
                                 ' When the widest Base among candidates exceeds the tallest
                                 ' Altura, maxv is reused to hold that Base. On the full sheet
                                 ' this picks the first piece with that Base that leaves
-                                ' lsobramin of width.
+                                ' lsobramin of width; otherwise the first with the tallest Altura.
                                 If maxb > maxa Then
                                     maxv = maxb
                                     If wpedaco = wChapa And hpedaco = hChapa Then
@@ -379,7 +379,7 @@ BuscaLista:
                                     maxv = maxa
                                     If wpedaco = wChapa And hpedaco = hChapa Then
                                         itmm = ListaPecas _
-                                                .FindIndex(Function(pe) pe.Base * pe.Altura = maxv)
+                                                .FindIndex(Function(pe) pe.Altura = maxv)
                                     Else
                                         itmm = ObterMenorEspaco(ListaEncaixe)
                                     End If

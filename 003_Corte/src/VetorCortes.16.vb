@@ -41,7 +41,9 @@ Partial Public Class VetorCortes
       End If
 
 
-      sob = pp.Min(Function(p1) If(hpedaco - p1.Altura - lsobramin >= 0, hpedaco - p1.Altura, hpedaco)) 'sobra horizontal não altera o X para sobra
+      ' A piece that fits as it lies leaves hpedaco - Altura, also when that is less than lsobramin
+      ' (the general filter takes it so); only the turned fit keeps lsobramin.
+      sob = pp.Min(Function(p1) If(hpedaco - p1.Altura >= 0, hpedaco - p1.Altura, hpedaco)) 'sobra horizontal não altera o X para sobra
       do_h = pp.Min(Function(p1) If(hpedaco - p1.Base - lsobramin >= 0, hpedaco - p1.Base, hpedaco)) 'sobra horizontal não altera o X para sobra
 
       ' If both sides are equal, neither branch runs and idx stays -1.

@@ -71,7 +71,8 @@ comeco:
 
     ''' <summary>
     ''' Returns the ListaPecas index of the first part of material ccur no larger than w1 by h1, or
-    ''' -1. Parts are not rotated: a 600x400 piece takes 500x400 but not 400x500.
+    ''' -1. Parts are not rotated: a 600x400 piece takes 500x400 but not 400x500. On the whole sheet
+    ''' a part that may turn is taken turned too, or one that fits the sheet only turned never opens it.
     ''' </summary>
     Private Function VerificaEncaixes(ccur As String, w1 As Single, h1 As Single, fase As Integer, TipoTira As Integer) As Integer
 
@@ -99,7 +100,7 @@ comeco:
                     Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
                 Case Else
                     If wpeco = wChapa And hpeco = hChapa Then
-                        Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
+                        Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And (peca.Base <= wpeco And peca.Altura <= hpeco Or peca.Rotaciona = 1 And peca.Altura <= wpeco And peca.Base <= hpeco))
                     ElseIf wpeco = wChapa Then
                         Prox = ListaPecas.FindIndex(Function(peca) peca.Codigo = ccur And peca.Base <= wpeco And peca.Altura <= hpeco)
                     ElseIf hpeco = hChapa Then
