@@ -12,6 +12,7 @@ Public Class CorteTests
     Private Shared conn As SqlConnection
     Private Shared opt As Corte.OtimizadorCtrl
     Private Shared sobras As Corte.OtimizadorCtrl
+    Private Shared deitadas As Corte.OtimizadorCtrl
     Private Shared host As Form
     Private Shared avisos As Respostas
 
@@ -83,14 +84,20 @@ Public Class CorteTests
         Exec("INSERT INTO Materiais (Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura) VALUES (@p0, @p1, 0, 250, 2750, 1830, 18)", "MDF18T", "MDF 18")
         Exec("INSERT INTO Materiais (Codigo, Descricao, Tipo, Preco, Base, Altura, Espessura) VALUES (@p0, @p1, 0, 200, 2750, 1850, 15)", "MDP15T", "MDP 15")
         sobras = New Corte.OtimizadorCtrl
+        deitadas = New Corte.OtimizadorCtrl
         For Each t In {({2, 2199, 600}), ({2, 964, 599}), ({4, 964, 549}), ({2, 849, 550}), ({1, 764, 549}), ({1, 764, 499}), ({2, 764, 99}), ({2, 1798, 300}), ({1, 770, 298}), ({5, 770, 298})}
             sobras.ListaPartes.Add(Peca(sobras.ListaPartes.Count + 1, If(sobras.ListaPartes.Count < 7, "MDF18T", "MDP15T"), t(0), t(1), t(2)))
             sobras.ListaPartes.Last.Rotaciona = If(sobras.ListaPartes.Count > 7, 0, 1)
+            ' The same MDF pieces turned (600x2199, ...), in the same order.
+            If sobras.ListaPartes.Count <= 7 Then deitadas.ListaPartes.Add(Peca(sobras.ListaPartes.Count, "MDF18T", t(0), t(2), t(1)))
         Next
         avisos = New Respostas()
         host.Controls.Add(sobras)
         sobras.Processar(conn, False, False)
         host.Controls.Remove(sobras)
+        host.Controls.Add(deitadas)
+        deitadas.Processar(conn, False, False)
+        host.Controls.Remove(deitadas)
         host.Controls.Add(opt)
         opt.Processar(conn, False, False)
         avisos.Parar()
@@ -158,6 +165,13 @@ Public Class CorteTests
         Next
         Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDF18T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(2))
         Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDP15T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(1))
+    End Sub
+
+    ''' <summary>Pieces that fit the sheet only turned (600x2199 on 2750x1830) still open one, and the
+    ''' run ends with valid plans.</summary>
+    <Test>
+    Public Sub PecasQueSoCabemVoltadasAbremChapa()
+        Validar(deitadas, "MDF18T")
     End Sub
 
     <Test>
