@@ -325,19 +325,9 @@ Public Class Form1
         If CountColunas("Portas") = False Then
             conexão.Close()
             conexão.Open()
-            Dim comando0 As String
-            comando0 = "DROP TABLE [dbo].[Portas]"
-
-            Dim objCmd0 As New SqlCommand(comando0, conexão)
-
-            Dim numLinhas0 As Integer
-
             Try
-                numLinhas0 = objCmd0.ExecuteNonQuery()
-                conexão.Close()
-
+                Call New SqlCommand("DROP TABLE [dbo].[Portas]", conexão).ExecuteNonQuery()
             Catch ex As Exception
-
             End Try
 
             conexão.Close()
