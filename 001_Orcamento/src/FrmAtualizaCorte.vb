@@ -63,6 +63,7 @@ Public Class FrmAtualizaCorte
         ' cn stays open for every insert and update in both loops and is closed only after them.
         cn = New OleDbConnection(Arquivo)
         cn.Open()
+        Try
         Dim sqlchapa As String
         Dim daChapas As SqlDataAdapter
         Dim scChapas As SqlCommand
@@ -98,7 +99,6 @@ Public Class FrmAtualizaCorte
         Dim x As Integer
         ' A row that cannot be converted, such as a DBNull in Base or Preco, lands in this Catch
         ' and ends both loops. Rows already written stay written.
-        Try
             i = 1
             Prog = 0
             For y = 0 To dsChapas.Tables("Chapas").Rows.Count - 1
