@@ -240,7 +240,7 @@ Public Class ProgramasTests
             "1|VIDRO4|Vidro 4mm|0|50|||||",
             "2|MDP15|MDP Carvalho 15mm|0|149.5|27500|18500|150|S|3000",
             "3|MDF18|MDF Branco 18mm|0|189.9|27500|18400|180|N|3000",
-            "4|FB22|Fita branca 22|1|1.2|0|0|0||0",
+            "4|FB22|Fita branca 22|1|1.2|0|0|4.5||0",
             "5|FC22||1|2.5|0|0|10||0"}))
     End Sub
 

@@ -75,9 +75,9 @@ Public Class FrmAtualizaLepton
                 ' The source sizes are scaled by 10. For example, a base of 275 is stored as 2750.
                 Me.Base = CDbl(Me.drCurrent("Base")) * 10
                 Me.Altura = CDbl(Me.drCurrent("Altura")) * 10
-                ' Thickness goes through CInt before scaling, so fractions are rounded to even.
-                ' For example, 2.5 becomes 2 and then 20.
-                Me.Espessura = CInt(Me.drCurrent("Espessura")) * 10
+                ' Thickness is scaled like the sizes, keeping fractions.
+                ' For example, 2.5 becomes 25.
+                Me.Espessura = CDbl(Me.drCurrent("Espessura")) * 10
                 Me.Preco = CDbl(Me.drCurrent("Preco"))
                 Me.Valor = CDbl(Me.drCurrent("Preco"))
                 ' Veio is a bit, and True converts to -1, hence Abs. Any other value keeps veio
@@ -124,7 +124,7 @@ Public Class FrmAtualizaLepton
                 Me.Altura = 0
                 Me.Preco = CDbl(Me.drCurrent("Preco"))
                 Me.Valor = CDbl(Me.drCurrent("Preco"))
-                Me.Espessura = CInt(Me.drCurrent("Espessura")) * 10
+                Me.Espessura = CDbl(Me.drCurrent("Espessura")) * 10
                 Me.veio = ""
                 Me.BaseMin = 0
                 Me.AlturaMin = 0
@@ -244,10 +244,11 @@ Public Class FrmAtualizaLepton
         Catch ex As System.Data.OleDb.OleDbException
             Application.DoEvents()
 
-            ' On an OleDbException with this error code, the next internal code is tried by
-            ' calling this method again, and the UPDATE runs again first. Each consecutive failure
-            ' adds one level of recursion. Any other error code is only shown to the user.
-            If ex.ErrorCode = -2147467259 Then
+            ' On an OleDbException with this error code while the internal code is already in use,
+            ' the next internal code is tried by calling this method again, and the UPDATE runs
+            ' again first. Each consecutive failure adds one level of recursion. Any other error
+            ' is only shown to the user.
+            If ex.ErrorCode = -2147467259 AndAlso ExisteCodigoCorte(CodigoInterno) Then
                 i = i + 1
                 CodigoInterno = CStr(i)
                 InsereLinhaMaterial()
@@ -258,6 +259,17 @@ Public Class FrmAtualizaLepton
 
 
     End Sub
+
+    Private Function ExisteCodigoCorte(ByVal Codigo As String) As Boolean
+        Try
+            Dim CMD As System.Data.OleDb.OleDbCommand = cn.CreateCommand
+            CMD.CommandText = "SELECT COUNT(*) FROM VIDRIOS WHERE CODIGO=?"
+            CMD.Parameters.AddWithValue("@codigo", If(Codigo, ""))
+            Return CInt(CMD.ExecuteScalar()) > 0
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
 
     Public Sub AtualizaLinhaMaterial()
         Try

@@ -126,9 +126,8 @@ Public Class Atualiza
                 m2 = 100 / ((Base * 0.0001) * (Altura * 0.0001))
                 vrETC = CDbl(drCurrent.Item("Preco"))
                 Preco = vrETC
-                ' Thickness is converted to Integer, so a fractional value is rounded before it is
-                ' stored.
-                If IsDBNull(drCurrent.Item("Espessura")) = False Then Espessura = CType(drCurrent.Item("Espessura"), Integer) Else Espessura = 0
+                ' Thickness keeps its fractions, as for the bands below.
+                If IsDBNull(drCurrent.Item("Espessura")) = False Then Espessura = CDbl(drCurrent.Item("Espessura")) Else Espessura = 0
                 Descricao = CType(drCurrent.Item("Descricao").ToString, String)
 
                 If i < numMat + numRev Then
