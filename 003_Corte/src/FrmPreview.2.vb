@@ -229,6 +229,11 @@ Partial Public Class FrmPreview
             tipoPrint = 0
         End If
 
+        Flagfptitulo = False
+        Flagfpinfos = False
+        Flagfpitens = False
+        Flagfprodape = False
+
         GPRINT = New Graficos
         GPRINT.ListaMateriais = xListaMateriais
 
@@ -277,9 +282,8 @@ Partial Public Class FrmPreview
                 End If
             End If
 
-            ' The flag is set even when the value is empty. An empty value therefore skips the
-            ' strTag default below, and GetFont receives whatever props still holds from the last
-            ' key parsed.
+            ' The flag is set even when the value is empty. An empty value therefore gets the
+            ' strTag default here.
             If Trim(dr(0).ToString) = "fptitulo" Then
                 Flagfptitulo = True
                 ' dr(2).ToString is a String, which is never DBNull, so only the empty-string test
@@ -289,6 +293,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft1 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft1 = GetFont(props)
                     End If
                 Else
@@ -302,6 +307,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft2 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft2 = GetFont(props)
                     End If
                 Else
@@ -315,6 +321,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft3 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft3 = GetFont(props)
                     End If
                 Else
@@ -328,6 +335,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft4 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft4 = GetFont(props)
                     End If
                 Else
@@ -413,6 +421,8 @@ Partial Public Class FrmPreview
         soma = False
         p = 0
         curview = 0
+        ppd.Dispose()
+        pd.Dispose()
     End Sub
 
     ' RELATÓRIO
@@ -486,6 +496,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft1 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft1 = GetFont(props)
                     End If
                 Else
@@ -499,6 +510,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft2 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft2 = GetFont(props)
                     End If
                 Else
@@ -512,6 +524,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft3 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft3 = GetFont(props)
                     End If
                 Else
@@ -525,6 +538,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft4 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft4 = GetFont(props)
                     End If
                 Else
@@ -538,6 +552,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft5 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft5 = GetFont(props)
                     End If
                 Else
@@ -551,6 +566,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft6 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft6 = GetFont(props)
                     End If
                 Else
@@ -564,6 +580,7 @@ Partial Public Class FrmPreview
                         props = (dr(2).ToString).Split(";")
                         ft7 = GetFont(props)
                     Else
+                        props = (strTag).Split(";")
                         ft7 = GetFont(props)
                     End If
                 Else
@@ -678,5 +695,7 @@ Partial Public Class FrmPreview
         p = 0
         curview = 0
         vtotal = 0
+        ppd.Dispose()
+        pd.Dispose()
     End Sub
 End Class
