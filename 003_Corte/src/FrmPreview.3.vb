@@ -32,7 +32,7 @@ Partial Public Class FrmPreview
         Dim xEtiq As Object = 0
         Dim yEtiq As Object = 0
         Dim execCont As Boolean = True
-        Dim bcoffset As Integer = 0
+        Static bcoffset As Integer = 0
         Try
             If tipoPrint = 1 Then
                 ' On later pages the grid loops set xEtiq and yEtiq from the margins anyway,
@@ -41,6 +41,7 @@ Partial Public Class FrmPreview
                 Else
                     xEtiq = (txtMargInf)
                     yEtiq = (txtMargSup)
+                    bcoffset = 0
                 End If
                 ' The loop variable is the field itself, so each page restarts at the board where
                 ' the previous page stopped, not at 0.
@@ -98,6 +99,7 @@ Partial Public Class FrmPreview
                                     ' IndiceAtual is the next piece to consider. Scanning from it
                                     ' makes each piece of the board take exactly one cell per
                                     ' copy.
+                                    execCont = False
                                     For i = IndiceAtual To Globals.xListaPedacos.Count - 1
                                         execCont = False
                                         ' Pieces with Id "s" or "su" are labelled only when
@@ -116,6 +118,7 @@ Partial Public Class FrmPreview
                                                 Dim caneta2 As New Pen(Brushes.Black, 1)
                                                 caneta2.DashStyle = Drawing2D.DashStyle.Dot
                                                 e.Graphics.DrawRectangle(caneta2, retImg)
+                                                caneta2.Dispose()
                                             End If
 
 
@@ -192,6 +195,8 @@ Partial Public Class FrmPreview
                                                                         Graf.DrawString(refCode, fonteBar, Brushes.Black, New Rectangle(New Point(0, 0), New Size(F, x)))
                                                                         e.Graphics.DrawImage(imagemBarra, ImageRectangle)
                                                                     End If
+                                                                    Graf.Dispose()
+                                                                    imagemBarra.Dispose()
                                                                 End If
 
                                                             Else
@@ -208,6 +213,7 @@ Partial Public Class FrmPreview
                                                                         ' as 100x50.
                                                                         ImageRectangle = New Rectangle(New Point(xEtiq + RetX, yEtiq + RetY), New Size(CInt(Imagem.Width * ScaleSetImg(Imagem.Width, Imagem.Height, RetW, RetH)), CInt(Imagem.Height * ScaleSetImg(Imagem.Width, Imagem.Height, RetW, RetH))))
                                                                         e.Graphics.DrawImage(Imagem, ImageRectangle)
+                                                                        Imagem.Dispose()
                                                                     End If
                                                                 End If
                                                             End If
@@ -361,6 +367,7 @@ nextIds:
                                             xEtiq = CInt(txtMargInf)
                                         End If
                                     End If
+                                    execCont = False
                                     For i = IndiceAtual To Globals.xListaPedacos.Count - 1
                                         execCont = False
                                         If (Not Globals.printsobras And (Globals.xListaPedacos(i).Id = "s" Or Globals.xListaPedacos(i).Id = "su")) Then Continue For
@@ -377,6 +384,7 @@ nextIds:
                                                 Dim caneta2 As New Pen(Brushes.Black, 1)
                                                 caneta2.DashStyle = Drawing2D.DashStyle.Dot
                                                 e.Graphics.DrawRectangle(caneta2, retImg)
+                                                caneta2.Dispose()
                                             End If
 
 
@@ -429,6 +437,8 @@ nextIds:
                                                                         Graf.DrawString(refCode, fonteBar, Brushes.Black, New Rectangle(New Point(0, 0), New Size(F, x)))
                                                                         e.Graphics.DrawImage(imagemBarra, ImageRectangle)
                                                                     End If
+                                                                    Graf.Dispose()
+                                                                    imagemBarra.Dispose()
                                                                 End If
 
                                                             Else
@@ -439,6 +449,7 @@ nextIds:
                                                                         Dim Imagem As Bitmap = CType(Bitmap.FromFile(imge), Bitmap)
                                                                         ImageRectangle = New Rectangle(New Point(xEtiq + RetX, yEtiq + RetY), New Size(CInt(Imagem.Width * ScaleSetImg(Imagem.Width, Imagem.Height, RetW, RetH)), CInt(Imagem.Height * ScaleSetImg(Imagem.Width, Imagem.Height, RetW, RetH))))
                                                                         e.Graphics.DrawImage(Imagem, ImageRectangle)
+                                                                        Imagem.Dispose()
                                                                     End If
                                                                 End If
                                                             End If
