@@ -41,6 +41,7 @@ Partial Public Class FrmPreview
                             pa = pa + 30
                             npci = 0
                             npc = 0
+                            paginaatual -= 1
                             ' Jumping to L0 skips the header and the new bitmap, so this plan is
                             ' drawn on the same bitmap as the previous one, 30 units below it. VB
                             ' block locals such as img, gr and vl keep their last values when
@@ -79,6 +80,7 @@ Partial Public Class FrmPreview
                         Dim p As Bitmap = Bitmap.FromFile(logo)
                         rectangleo = New Rectangle(pl, pa, p.Width * ScaleSetLogo(p.Width, p.Height), p.Height * ScaleSetLogo(p.Width, p.Height))
                         gr.DrawImage(p, rectangleo)
+                        p.Dispose()
 
                     End If
                     ' x = 495 - 395 = 100 and the width is 790, so the title band is centred with
@@ -173,6 +175,7 @@ L0:
                         Dim f2 As New Font(ft2.Name, ft2.Size, FontStyle.Bold)
                         gr.DrawString("RETALHO: ", f2, Brushes.Black, pl + 330, pa, New StringFormat)
                         gr.DrawString(xy, f2, Brushes.Black, pl + 440, pa, New StringFormat)
+                        f2.Dispose()
                     End If
                     gr.DrawString("Cortes por chapa: ", ft2, Brushes.Black, pl + 530, pa, New StringFormat)
                     gr.DrawString(npc, ft2, Brushes.Black, pl + 700, pa, New StringFormat)
@@ -292,6 +295,8 @@ L1:                 Next
                             Dim grs As Graphics = Graphics.FromImage(imgs)
                             CreatePrev(grs, 0, Nothing, 0, rectangle.Width, rectangle.Height, 0, 0, Brushes.White, listaPecasCortadas(v).BordaS, listaPecasCortadas(v).BordaI, listaPecasCortadas(v).BordaE, listaPecasCortadas(v).BordaD)
                             gr.DrawImage(imgs, rectangle)
+                            grs.Dispose()
+                            imgs.Dispose()
 
                             rectangle = New Rectangle(pl + 100, pa, 48, ft3.Height)
                             gr.DrawString(bas, ft3, Brushes.Black, rectangle, New StringFormat)
@@ -340,6 +345,11 @@ L1:                 Next
                     ' number drawn.
                     paginaatual += 1
                     printpages = paginaatual
+                    pen.Dispose()
+                    If pi = xListaChapas.Count - 1 OrElse pa > doc.PageSize.Height - (doc.PageSize.Height / 3) Then
+                        gr.Dispose()
+                        img.Dispose()
+                    End If
                 Next
             Else
                 ' In this branch the material and size come from the form labels, not from a sheet
@@ -351,6 +361,7 @@ L1:                 Next
                             pa = pa + 30
                             npci = 0
                             npc = 0
+                            paginaatual -= 1
                             ' Same continuation as in the first branch: reaching L3 skips the
                             ' header and keeps the previous plan's bitmap, graphics and footer
                             ' position.
@@ -382,6 +393,7 @@ L1:                 Next
                         Dim p As Bitmap = Bitmap.FromFile(logo)
                         rectangleo = New Rectangle(pl, pa, p.Width * ScaleSetLogo(p.Width, p.Height), p.Height * ScaleSetLogo(p.Width, p.Height))
                         gr.DrawImage(p, rectangleo)
+                        p.Dispose()
 
                     End If
                     Dim rectangle As Rectangle = New Rectangle((img.Width / 2) - ((img.Width - 200) / 2), 10, img.Width - 200, 40)
@@ -452,6 +464,7 @@ L3:
                         Dim f2 As New Font(ft2.Name, ft2.Size, FontStyle.Bold)
                         gr.DrawString("RETALHO: ", f2, Brushes.Black, pl + 330, pa, New StringFormat)
                         gr.DrawString(xy, f2, Brushes.Black, pl + 440, pa, New StringFormat)
+                        f2.Dispose()
                     End If
                     gr.DrawString("Cortes por chapa: ", ft2, Brushes.Black, pl + 530, pa, New StringFormat)
                     gr.DrawString(npc, ft2, Brushes.Black, pl + 700, pa, New StringFormat)
@@ -501,7 +514,7 @@ L3:
                     Dim listaPecasCortadas As List(Of Lista) = New List(Of Lista)()
                     For v = 0 To xListaPedacos.Count - 1
                         If IsNumeric(xListaPedacos(v).Id) = True Then
-                            If xListaPedacos(v).Plano = xIDsViewers(pi).Plano And xListaPedacos(v).Id <> "0" And xListaPedacos(v).Id <> "s" Then
+                            If xListaPedacos(v).Codigo = ToolCbxChapas.SelectedItem And xListaPedacos(v).Plano = xIDsViewers(pi).Plano And xListaPedacos(v).Id <> "0" And xListaPedacos(v).Id <> "s" Then
                                 ide = xListaPedacos(v).Id
                                 bas = xListaPedacos(v).Base
                                 alt = xListaPedacos(v).Altura
@@ -514,7 +527,7 @@ L3:
                                 Next
                                 npit = 0
                                 For kp = 0 To xListaPedacos.Count - 1
-                                    If xListaPedacos(kp).Plano = xIDsViewers(pi).Plano And xListaPedacos(kp).Id = ide Then
+                                    If xListaPedacos(kp).Codigo = ToolCbxChapas.SelectedItem And xListaPedacos(kp).Plano = xIDsViewers(pi).Plano And xListaPedacos(kp).Id = ide Then
                                         npit = npit + 1
                                     End If
                                 Next
@@ -558,6 +571,8 @@ L2:                 Next
                             CreatePrev(grs, 0, Nothing, 0, rectangle.Width, rectangle.Height, 0, 0, Brushes.White, listaPecasCortadas(v).BordaS, listaPecasCortadas(v).BordaI, listaPecasCortadas(v).BordaE, listaPecasCortadas(v).BordaD)
 
                             gr.DrawImage(imgs, rectangle)
+                            grs.Dispose()
+                            imgs.Dispose()
 
                             rectangle = New Rectangle(pl + 100, pa, 48, ft3.Height)
                             gr.DrawString(bas, ft3, Brushes.Black, rectangle, New StringFormat)
@@ -593,6 +608,11 @@ L2:                 Next
                     End Using
                     paginaatual += 1
                     printpages = paginaatual
+                    pen.Dispose()
+                    If pi = xIDsViewers.Count - 1 OrElse pa > doc.PageSize.Height - (doc.PageSize.Height / 3) Then
+                        gr.Dispose()
+                        img.Dispose()
+                    End If
 
 
                 Next

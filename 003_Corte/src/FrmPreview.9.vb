@@ -150,6 +150,7 @@ Partial Public Class FrmPreview
         If IO.File.Exists(logo) Then
             Dim lg As Bitmap = Bitmap.FromFile(logo)
             gr.DrawImage(lg, New Rectangle(pl, pa, lg.Width * ScaleSetLogo(lg.Width, lg.Height), lg.Height * ScaleSetLogo(lg.Width, lg.Height)))
+            lg.Dispose()
         End If
         gr.DrawString("GRÁFICOS DO PLANO DE CORTE", ft1, Brushes.Black, New Rectangle(100, 10, 790, 40), sf)
         gr.DrawString(Local & ", " & DateTime.Now.Day.ToString & " de " & MonthName(DateTime.Now.Month) & " de  " & DateTime.Now.Year.ToString, ft2, Brushes.Black, pl + 600, 50)
@@ -199,6 +200,7 @@ Partial Public Class FrmPreview
         gr.DrawString(telemp & " - " & emailemp, ft4, Brushes.Black, New Rectangle(New Point(270, vl + 34), sIne), sf)
         gr.DrawString("Pagina : " & paginaatual, ft4, Brushes.Black, pl + 900, vl + 34)
         gr.Dispose()
+        pen.Dispose()
         Return img
     End Function
 
