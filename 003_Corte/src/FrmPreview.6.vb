@@ -23,7 +23,7 @@ Partial Public Class FrmPreview
 
         Dim brushIAP As Brush = Nothing
         Dim IsIAP As Boolean = False
-        Dim g As Graphics
+        Dim g As Graphics = Nothing
         Dim PrevFlag As Boolean = False
         ' A PictureBox gets a 5 px offset and a 10 px total shrink; other controls get 20 px and
         ' 70 px. For example, a 400 px wide PictureBox gives MaxWidth 390.
@@ -41,10 +41,9 @@ Partial Public Class FrmPreview
 
         GMAIN.Mypt = New Point(0, 0)
 
-        ' This lookup runs before the Try, so an exception here reaches the caller instead of the
-        ' message box.
+        ' This lookup runs before the Try. A code with no material gets no refile.
         Dim indexMat As Integer = xListaMateriais.FindIndex(Function(x) x.Codigo = codigo)
-        If xListaMateriais(indexMat).Refilar Then
+        If indexMat >= 0 AndAlso xListaMateriais(indexMat).Refilar Then
             GMAIN.RefiloX = RX
             GMAIN.RefiloY = RY
             ' The print path reads the refile back from these labels. A screen draw of a refiled
@@ -160,7 +159,7 @@ Partial Public Class FrmPreview
                         End If
 
                         If xListaCortes(c).Fase > f Then
-                            f = f + 1
+                            f = xListaCortes(c).Fase
                         End If
 
                     End If
@@ -276,6 +275,8 @@ Partial Public Class FrmPreview
 
         Catch ex As Exception
             MsgBox("DrawViewer: " & ex.Message & vbCr & ex.StackTrace)
+        Finally
+            If g IsNot Nothing Then g.Dispose()
         End Try
 
     End Sub
@@ -314,7 +315,7 @@ Partial Public Class FrmPreview
         GPRINT.Mypt = pt
 
         Dim indexMat As Integer = xListaMateriais.FindIndex(Function(x) x.Codigo = codigo)
-        If xListaMateriais(indexMat).Refilar Then
+        If indexMat >= 0 AndAlso xListaMateriais(indexMat).Refilar Then
             ' The label text is converted implicitly to Single. Non-numeric text throws here,
             ' outside the Try.
             GPRINT.RefiloX = LbRx.Text
@@ -426,7 +427,7 @@ Partial Public Class FrmPreview
                         End If
 
                         If xListaCortes(c).Fase > f Then
-                            f = f + 1
+                            f = xListaCortes(c).Fase
                         End If
 
                     End If
@@ -531,6 +532,9 @@ Partial Public Class FrmPreview
 
         Catch ex As Exception
             MsgBox("DrawViewer: " & ex.Message & vbCrLf & ex.StackTrace)
+        Finally
+            g.Dispose()
+            If nImage Is Nothing Then PrintImage.Dispose()
         End Try
         Return nImage
     End Function
