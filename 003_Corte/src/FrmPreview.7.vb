@@ -116,7 +116,7 @@ Partial Public Class FrmPreview
                         ' A cut with phase 0 is written back as phase 1 in the shared list, so it
                         ' gets a sequence number and passes the Fase <> 0 test when drawn.
                         If xListaCortes(i).Fase = 0 Then xListaCortes(i).Fase = 1
-                        If xListaCortes(i).Fase > q Then q = q + 1
+                        If xListaCortes(i).Fase > q Then q = xListaCortes(i).Fase
                     End If
                 Next
 
@@ -313,6 +313,9 @@ Partial Public Class FrmPreview
             img = bmp
         Catch ex As Exception
 
+        Finally
+            gr.Dispose()
+            If IsNothing(img) Then bmp.Dispose()
         End Try
 
         img = img
@@ -368,9 +371,9 @@ Partial Public Class FrmPreview
                     End If
 
                     ' Runs at most once per cell because of Exit For. Once ixchMult reaches
-                    ' xListaChapas.Count nothing more is placed, so the last row may be partly
+                    ' xIDsViewers.Count nothing more is placed, so the last row may be partly
                     ' filled.
-                    For k As Integer = ixchMult To xListaChapas.Count - 1
+                    For k As Integer = ixchMult To xIDsViewers.Count - 1
                         pt1 = New Point(posX, posY)
                         r1 = New Rectangle(pt1, sz1)
                         Dim p As New PictureBox
@@ -458,7 +461,7 @@ Partial Public Class FrmPreview
 
         Dim mat As Material
 
-        Dim currentObj = Function(f As Material) f.Codigo = cod
+        Dim currentObj = Function(f As Material) f.Codigo = codemat
 
         Try
             xx = xx * ScaleSet(basemat, alturamat)
