@@ -31,6 +31,7 @@ Partial Public Class FrmPreview
         Dim pena As Pen = New Pen(Brushes.Red, 1)
         pena.DashStyle = Drawing2D.DashStyle.Dash
         If Not (fit1 = Nothing) Then
+            Dim penaAnterior As Pen = pena
             Dim M As Material = Nothing
             ' With no material list or no matching code, the edge falls through to the colour
             ' chosen by count.
@@ -79,6 +80,7 @@ Partial Public Class FrmPreview
                         pena = New Pen(Brushes.Maroon, 1)
                 End Select
             End If
+            If Not pena Is penaAnterior Then penaAnterior.Dispose()
             ' Each New Pen starts solid, so the dash must be set again after the choice above.
             pena.DashStyle = Drawing2D.DashStyle.Dash
             ' Top edge. Point takes integers, so the Single sums are rounded; with px = 10 and
@@ -88,6 +90,7 @@ Partial Public Class FrmPreview
             g.DrawLine(pena, px1, px2)
         End If
         If Not (fit2 = Nothing) Then
+            Dim penaAnterior As Pen = pena
             Dim M As Material = Nothing
             If Not IsNothing(xListaMateriais) Then
                 M = xListaMateriais.Find(Function(F As Material) F.Codigo = fit2)
@@ -131,6 +134,7 @@ Partial Public Class FrmPreview
                         pena = New Pen(Brushes.Maroon, 1)
                 End Select
             End If
+            If Not pena Is penaAnterior Then penaAnterior.Dispose()
             pena.DashStyle = Drawing2D.DashStyle.Dash
             ' Bottom edge, 2 pixels above the lower border.
             px1 = New Point(px + 2, py - 2 + height)
@@ -138,6 +142,7 @@ Partial Public Class FrmPreview
             g.DrawLine(pena, px1, px2)
         End If
         If Not (fit3 = Nothing) Then
+            Dim penaAnterior As Pen = pena
             Dim M As Material = Nothing
             If Not IsNothing(xListaMateriais) Then
                 M = xListaMateriais.Find(Function(F As Material) F.Codigo = fit3)
@@ -181,6 +186,7 @@ Partial Public Class FrmPreview
                         pena = New Pen(Brushes.Maroon, 1)
                 End Select
             End If
+            If Not pena Is penaAnterior Then penaAnterior.Dispose()
             pena.DashStyle = Drawing2D.DashStyle.Dash
             ' Left edge, 2 pixels right of the left border, running top to bottom.
             px1 = New Point(px + 2, py + 2)
@@ -188,6 +194,7 @@ Partial Public Class FrmPreview
             g.DrawLine(pena, px1, px2)
         End If
         If Not (fit4 = Nothing) Then
+            Dim penaAnterior As Pen = pena
             Dim M As Material = Nothing
             If Not IsNothing(xListaMateriais) Then
                 M = xListaMateriais.Find(Function(F As Material) F.Codigo = fit4)
@@ -231,12 +238,14 @@ Partial Public Class FrmPreview
                         pena = New Pen(Brushes.Maroon, 1)
                 End Select
             End If
+            If Not pena Is penaAnterior Then penaAnterior.Dispose()
             pena.DashStyle = Drawing2D.DashStyle.Dash
             ' Right edge, 2 pixels left of the right border.
             px1 = New Point(px - 2 + width, py + 2)
             px2 = New Point(px - 2 + width, py - 2 + height)
             g.DrawLine(pena, px1, px2)
         End If
+        pena.Dispose()
     End Sub
 
     ''' <summary>

@@ -678,6 +678,7 @@ Public Class Graficos
         pp.DashStyle = Drawing2D.DashStyle.Dash
         ' primeira borda *vai e vem
         If fitaSup <> Nothing Then
+            Dim ppAnterior As Pen = pp
             If Not IsNothing(ListaMateriais) Then
                 ' An edge whose code names a material of type 5 to 8 in ListaMateriais gets a
                 ' solid 4-pixel gray line and skips both the palette and estiloborda.
@@ -738,6 +739,7 @@ Public Class Graficos
                     pp.DashStyle = Drawing2D.DashStyle.Dot
             End Select
 segue1:
+            If Not pp Is ppAnterior Then ppAnterior.Dispose()
             Dim str As New Point(CInt(px + 2), CInt(py + 2))
             ' The line ends 3 pixels short of the right edge, meeting the right-hand edge line at
             ' px + width - 3.
@@ -746,6 +748,7 @@ segue1:
         End If
         ' segunda borda *vai e vem
         If fitaInf <> Nothing Then
+            Dim ppAnterior As Pen = pp
             If Not IsNothing(ListaMateriais) Then
                 Dim Mate As Material = ListaMateriais.Find(Function(F) F.Codigo = fitaInf)
                 If Not IsNothing(Mate) Then
@@ -799,12 +802,14 @@ segue1:
                     pp.DashStyle = Drawing2D.DashStyle.Dot
             End Select
 segue2:
+            If Not pp Is ppAnterior Then ppAnterior.Dispose()
             Dim str As New Point(CInt(px + 2), CInt(py - 2 + height))
             Dim end1 As New Point(CInt(px - 3 + width), CInt(py - 2 + height))
             g.DrawLine(pp, str, end1)
         End If
         ' terceira borda *vai e vem
         If fitaEsq <> Nothing Then
+            Dim ppAnterior As Pen = pp
             If Not IsNothing(ListaMateriais) Then
                 Dim Mate As Material = ListaMateriais.Find(Function(F) F.Codigo = fitaEsq)
                 If Not IsNothing(Mate) Then
@@ -858,12 +863,14 @@ segue2:
                     pp.DashStyle = Drawing2D.DashStyle.Dot
             End Select
 segue3:
+            If Not pp Is ppAnterior Then ppAnterior.Dispose()
             Dim str As New Point(CInt(px + 2), CInt(py + 2))
             Dim end1 As New Point(CInt(px + 2), CInt(py - 2 + height))
             g.DrawLine(pp, str, end1)
         End If
         'quarta borda *vai e vem
         If fitaDir <> Nothing Then
+            Dim ppAnterior As Pen = pp
             If Not IsNothing(ListaMateriais) Then
                 Dim Mate As Material = ListaMateriais.Find(Function(F) F.Codigo = fitaDir)
                 If Not IsNothing(Mate) Then
@@ -917,10 +924,12 @@ segue3:
                     pp.DashStyle = Drawing2D.DashStyle.Dot
             End Select
 segue4:
+            If Not pp Is ppAnterior Then ppAnterior.Dispose()
             Dim str As New Point(CInt(px - 3 + width), CInt(py + 2))
             Dim end1 As New Point(CInt(px - 3 + width), CInt(py - 2 + height))
             g.DrawLine(pp, str, end1)
         End If
+        pp.Dispose()
     End Sub
 
     ''' <summary>
