@@ -11,6 +11,10 @@ Public Class FrmVetores
     ''' </summary>
     Private flagSelect As Boolean = False
 
+    Private isDrawing As Boolean = False
+    Private redrawPending As Boolean = False
+    Private lastDrawError As String = Nothing
+
     Public Sub New()
         MyBase.New()
         'Porém a inicialização sempre deverá estar aqui
@@ -59,8 +63,14 @@ Public Class FrmVetores
         Dim sbr As Brush = Nothing
         Dim isSobra As Boolean = False
 
-        Dim g As Drawing.Graphics
+        Dim g As Drawing.Graphics = Nothing
         Dim DrawEachIndex As Boolean = False
+
+        If isDrawing Then
+            redrawPending = True
+            Exit Sub
+        End If
+        isDrawing = True
 
         GPRINT.cX = 40
         GPRINT.cY = 40
@@ -182,15 +192,26 @@ Public Class FrmVetores
                 End If
 
                 ' Lets queued events, including another Paint or selection change, run between
-                ' pieces, so DrawViewer can be entered again before this call ends.
+                ' pieces; a nested DrawViewer call is deferred and redrawn after this call ends.
                 Application.DoEvents()
             Next
 
             x = 0
+            lastDrawError = Nothing
         Catch ex As Exception
-            ' Errors such as an out-of-range plan index are shown, not thrown; since Paint calls
-            ' this, the box can reappear on every repaint.
-            MsgBox("DrawViewer: " & ex.Message & vbCrLf & ex.StackTrace)
+            ' Errors such as an out-of-range plan index are shown, not thrown; the same error is
+            ' shown once until a drawing succeeds.
+            If ex.Message <> lastDrawError Then
+                lastDrawError = ex.Message
+                MsgBox("DrawViewer: " & ex.Message & vbCrLf & ex.StackTrace)
+            End If
+        Finally
+            If g IsNot Nothing Then g.Dispose()
+            isDrawing = False
+            If redrawPending Then
+                redrawPending = False
+                ctrl.Invalidate()
+            End If
         End Try
     End Sub
 
