@@ -45,6 +45,7 @@ Public Class Graficos
     Private _MaxHeightPrev As Single
 
     Private _Mypt As Point
+    Private Shared _rnd As New Random()
 
     Public Property Mat() As Material
         Get
@@ -466,8 +467,9 @@ Public Class Graficos
             Else
                 If sombrearplano = 1 Then
                     If (IO.File.Exists(xres & "transparent-gray-fade.png")) Then
-                        Dim hachura As Image = Image.FromFile(xres & "transparent-gray-fade.png")
-                        _g.DrawImage(hachura, _rectC)
+                        Using hachura As Image = Image.FromFile(xres & "transparent-gray-fade.png")
+                            _g.DrawImage(hachura, _rectC)
+                        End Using
                     End If
                 End If
             End If
@@ -1737,9 +1739,10 @@ segue4:
         gr.DrawRectangle(Me._pena, _rectC)
         ' File.Exists returns False for Nothing, so a missing texture falls back to the brush c.
         If IO.File.Exists(uri) = True Then
-            Dim hachura As Image = Image.FromFile(uri)
-            hachura.RotateFlip(RotateFlipType.Rotate270FlipX)
-            gr.DrawImage(hachura, _rectC)
+            Using hachura As Image = Image.FromFile(uri)
+                hachura.RotateFlip(RotateFlipType.Rotate270FlipX)
+                gr.DrawImage(hachura, _rectC)
+            End Using
         Else
             gr.FillRectangle(c, _rectC)
         End If
@@ -1749,6 +1752,7 @@ segue4:
         ' which must match the _pt used here.
         CotasPreview(10, 10, wf, hf, gr, CStr(width), CStr(height), desc)
         FitasPreview(wf, hf, b1, b2, b3, b4, gr)
+        gr.Dispose()
 
         Return imgprev
 
@@ -2169,6 +2173,7 @@ segue4:
                 End If
             Next
         End If
+        gr.Dispose()
         Return imgprev
     End Function
 
@@ -2569,9 +2574,8 @@ segue4:
 
     ''' <summary>
     ''' Returns a random pastel brush with each channel from 128 to 249, since Random.Next excludes
-    ''' the upper bound. Alpha is 1 of 255, so a fill with this brush is nearly transparent. A new
-    ''' Random per call is seeded from the clock, so calls made close together can return the same
-    ''' colour.
+    ''' the upper bound. Alpha is 255, so a fill with this brush is opaque. One shared Random serves
+    ''' every call, so calls made close together draw successive values from one sequence.
     ''' </summary>
     Public Function Cores() As Brush
 
@@ -2579,13 +2583,13 @@ segue4:
         Dim min As Integer = 128
         Dim max As Integer = 250
 
-        Dim col = New Random()
+        Dim col = _rnd
 
         Dim r = col.Next(min, max)
         Dim g = col.Next(min, max)
         Dim b = col.Next(min, max)
 
-        Return New SolidBrush(Color.FromArgb(1, r, g, b))
+        Return New SolidBrush(Color.FromArgb(255, r, g, b))
 
     End Function
 

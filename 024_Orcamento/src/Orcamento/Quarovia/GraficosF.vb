@@ -19,6 +19,7 @@ Public Class GraficosF
     Private _pt As Point
     Private _sz As Size
     Private _pena As Pen = New Pen(Brushes.Black, 1)
+    Private Shared _rnd As New Random()
     Private mt As Single = 1
 
     Public Sub New()
@@ -1041,16 +1042,16 @@ FFace4:     Dim p1 As New Point(CInt(px + width - 3), py + 3)
 
     ''' <summary>
     ''' Gives a random pastel: each channel runs from 128 to 249, since the upper bound of Next is
-    ''' exclusive. Alpha is 1 of 255, so a fill with this brush is almost invisible. Each new Random
-    ''' is seeded from the clock, so calls in quick succession can return the same colour.
+    ''' exclusive. Alpha is 255, so a fill with this brush is opaque. One shared Random serves every
+    ''' call, so calls in quick succession draw successive values from one sequence.
     ''' </summary>
     Public Function Cores() As Brush
-        Dim rnd As Random = New Random()
+        Dim rnd As Random = _rnd
         Dim b As Brush = Brushes.SkyBlue
         Dim v1 As Integer = rnd.Next(128, 250)
         Dim v2 As Integer = rnd.Next(128, 250)
         Dim v3 As Integer = rnd.Next(128, 250)
-        Return New SolidBrush(Color.FromArgb(1, v1, v2, v3))
+        Return New SolidBrush(Color.FromArgb(255, v1, v2, v3))
     End Function
 
     ''' <summary>
