@@ -13,7 +13,7 @@ Partial Public Class VetorCortes
 
         Try
 
-            TipoTira = ListaPedacos(b).Tira
+            If b > -1 Then TipoTira = ListaPedacos(b).Tira
 
             Dim Id1 As Integer = -1
             Dim Id2 As Integer = -1
@@ -97,7 +97,7 @@ Partial Public Class VetorCortes
                         End Select
                         TipoSobra = "X"
 
-                        Id2 = SetPedaco(p, ccur, QtdChapa, 0, QtdSobra, pw, ph + py - (RefilaTemp + h + py + Globals.saw), px, RefilaTemp + hpeca + py + Globals.saw, nCortes, nfaz, ir) 'id sobra parte de baixo
+                        Id2 = SetPedaco(p, ccur, QtdChapa, 0, QtdSobra, pw, ph + py - (RefilaTemp + h + py + Globals.saw), px, RefilaTemp + h + py + Globals.saw, nCortes, nfaz, ir) 'id sobra parte de baixo
                         ' And binds tighter than Or, so this reads (t2 And r) Or (Not t2 And Not
                         ' r). The leftover becomes the current strip only when the two flags
                         ' agree.
@@ -173,7 +173,7 @@ Partial Public Class VetorCortes
 
         Try
 
-            TipoTira = ListaPedacos(b).Tira
+            If b > -1 Then TipoTira = ListaPedacos(b).Tira
 
             Dim Id1 As Integer = -1
             Dim Id2 As Integer = -1
