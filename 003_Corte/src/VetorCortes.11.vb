@@ -229,7 +229,7 @@ Partial Public Class VetorCortes
                     TipoSobra = "X"
                     sobraY = SetPedaco(p, ccur, QtdChapa, 0, QtdSobra, w, ListaPedacos(b).Altura, ListaPedacos(b).X, ListaPedacos(b).Y, d, 2, ir)
 
-                    If pw - (w + saw) > 0 Then
+                    If ListaPedacos(b).Base - (w + saw) > 0 Then
                         TipoSobra = "Y"
                         sobraX = SetPedaco(p, ccur, QtdChapa, 0, QtdSobra, ListaPedacos(b).Base - (w + saw), ListaPedacos(b).Altura, ListaPedacos(b).X + w + saw, ListaPedacos(b).Y, d, tt, ir)
                     End If
