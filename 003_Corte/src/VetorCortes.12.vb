@@ -34,7 +34,7 @@ Partial Public Class VetorCortes
             Me.wpecaOrig = Me.ListaPecas(Me.vlcur).Base
             Me.hpecaOrig = Me.ListaPecas(Me.vlcur).Altura
             Me.descpeca = Me.ListaPecas(Me.vlcur).Descricao
-            Me.area = Me.wpeca * Me.hpeca
+            Me.area = Me.wpecaOrig * Me.hpecaOrig
             Me.rota = Me.ListaPecas(Me.vlcur).Rotaciona
             Me.QtdePeca = Me.ListaPecas(Me.vlcur).Quantidade
             Me.borda1 = Me.ListaPecas(Me.vlcur).BordaS
@@ -96,7 +96,7 @@ Partial Public Class VetorCortes
                         Me.wpecaOrig = Me.ListaPecas(Me.vlcur).Base
                         Me.hpecaOrig = Me.ListaPecas(Me.vlcur).Altura
                         Me.descpeca = Me.ListaPecas(Me.vlcur).Descricao
-                        Me.area = Me.wpeca * Me.hpeca
+                        Me.area = Me.wpecaOrig * Me.hpecaOrig
                         Me.rota = Me.ListaPecas(Me.vlcur).Rotaciona
                         Me.QtdePeca = Me.ListaPecas(Me.vlcur).Quantidade
                         Me.borda1 = Me.ListaPecas(Me.vlcur).BordaS
@@ -158,7 +158,7 @@ Partial Public Class VetorCortes
                         Me.wpecaOrig = Me.ListaPecas(Me.vlcur).Base
                         Me.hpecaOrig = Me.ListaPecas(Me.vlcur).Altura
                         Me.descpeca = Me.ListaPecas(Me.vlcur).Descricao
-                        Me.area = Me.wpeca * Me.hpeca
+                        Me.area = Me.wpecaOrig * Me.hpecaOrig
                         Me.rota = Me.ListaPecas(Me.vlcur).Rotaciona
                         Me.QtdePeca = Me.ListaPecas(Me.vlcur).Quantidade
                         Me.borda1 = Me.ListaPecas(Me.vlcur).BordaS
@@ -435,9 +435,9 @@ Partial Public Class VetorCortes
         End If
 
         If sentido = "Horizontal" Then
-            MaxSobraHoriz = sobra
+            MaxSobraHoriz = If(flagRota AndAlso werp = peprincipal, sobra2, sobra)
         ElseIf sentido = "Vertical" Then
-            MaxSobraVert = sobra
+            MaxSobraVert = If(flagRota AndAlso werp = peprincipal, sobra2, sobra)
         End If
 
         'esse valor de werp e herp são sempre de uma peça para as duas a serem cortadas
@@ -451,7 +451,7 @@ Partial Public Class VetorCortes
     ''' Works out a grid of pieces for the offcut. First it finds the count in a row, as in
     ''' MaxEncaixe. Then it finds how many such rows to stack in the other direction. The counts are
     ''' written to the ByRef QtdW and QtdH, which hide the fields of the same names inside this
-    ''' method. The return value is ptComp * ptComp3, and each factor includes one trailing saw
+    ''' method. The return value is the chosen row length times ptComp3, and each factor includes one trailing saw
     ''' kerf.
     ''' </summary>
     Private Function MaxEncaixeXY(ByVal indicepeca As Integer, ByVal indiceped As Integer, ByRef QtdW As Integer, ByRef QtdH As Integer, ByVal tipoCorte As String) As Single
@@ -500,7 +500,7 @@ Partial Public Class VetorCortes
                     ListaPed = ListaPecas.FindAll(Function(pe) pe.Id <> identpe)
                 End If
 
-                If ListaPed.Count > 0 Then
+                If ListaPed IsNot Nothing AndAlso ListaPed.Count > 0 Then
 
                     sumTrecho = ListaPed.Sum(Function(pe) pe.Quantidade)
                     mxcorte = qtpeca + sumTrecho
@@ -601,6 +601,7 @@ Partial Public Class VetorCortes
                     Next
                 Else
                     qt3 = 1
+                    ptComp3 = herp + saw
                 End If
 
                 QtdW = mxcorte
@@ -620,7 +621,7 @@ Partial Public Class VetorCortes
                     MsgBox("QtdW = " & QtdW & " QtdH = " & QtdH & " QtdMultH = " & (QtdW * QtdH))
                 End If
 
-                MaxEncaixeXY = ptComp * ptComp3
+                MaxEncaixeXY = If(werp = pedprincipal, ptComp, ptComp2) * ptComp3
             End If
 
             ' Mirror of the "h" branch. The row runs along hpedaco and the rows stack along
@@ -646,7 +647,7 @@ Partial Public Class VetorCortes
                     ListaPed = ListaPecas.FindAll(Function(pe) pe.Id <> identpe)
                 End If
 
-                If ListaPed.Count > 0 Then
+                If ListaPed IsNot Nothing AndAlso ListaPed.Count > 0 Then
 
                     sumTrecho = ListaPed.Sum(Function(pe) pe.Quantidade)
                     mxcorte = qtpeca + sumTrecho
@@ -735,6 +736,7 @@ Partial Public Class VetorCortes
                     Next
                 Else
                     qt3 = 1
+                    ptComp3 = werp + saw
                 End If
 
                 QtdW = If(qt3 = 0, 1, qt3)
@@ -748,7 +750,7 @@ Partial Public Class VetorCortes
                     MsgBox("QtdW = " & QtdW & " QtdH = " & QtdH & " QtdMultH = " & (QtdW * QtdH))
                 End If
 
-                MaxEncaixeXY = ptComp * ptComp3
+                MaxEncaixeXY = If(werp = pedprincipal, ptComp, ptComp2) * ptComp3
             End If
 
             'esse valor de werp e herp são sempre de uma peça para as duas a serem cortadas
