@@ -33,7 +33,7 @@ Partial Public Class VetorCortes
         Dim maxRota0 As Integer = 0
         Dim maxRota1 As Integer = 0
 
-        Dim ListaCorte As List(Of Lista)
+        Dim ListaCorte As New List(Of Lista)
 
         For i = 0 To ppp.Count - 1
             'pega os itens da tabela
@@ -466,6 +466,8 @@ Partial Public Class VetorCortes
                 Dim sobraAtualTemp As Single = sobraAtual
                 Dim maxEnBuscaTemp As Single = maxEnc
                 Dim proxPecaTemp As Integer = -1
+                Dim wUtil As Single = wpedaco - lsobramin - If(Tira <> 0, RefiloInterno, 0)
+                Dim hUtil As Single = hpedaco - lsobramin - If(Tira <> 0, RefiloInterno, 0)
 
 
                 ' In the last phase (Fase + 1 = FasesCorte, at most 5) any piece that fits the
@@ -519,21 +521,22 @@ Partial Public Class VetorCortes
 
                                 ' This is the combined length of maxEnc current pieces and t
                                 ' candidates, with a blade between each. It is checked against the
-                                ' full wpedaco, without lsobramin or RefiloInterno. Example: 1000,
+                                ' wpedaco less lsobramin and any RefiloInterno. Example: 1000,
+                                ' lsobramin 0, no Tira,
                                 ' saw 4, wpecas 246, maxEnc 3, candidate Base 240, t 1 gives 750 +
                                 ' 244 - 4 = 990, leftover 10.
                                 wpecastemp = ((wpecas + saw) * maxEnc)
                                 wptemp = ((listaTemp.Item(z).Base + saw) * t)
-                                If wpedaco - (wpecastemp + wptemp - saw) >= 0 Then
-                                    sobraMenor = wpedaco - (wpecastemp + wptemp - saw)
+                                If wUtil - (wpecastemp + wptemp - saw) >= 0 Then
+                                    sobraMenor = wUtil - (wpecastemp + wptemp - saw)
                                 End If
                                 ' This tries the candidate turned, with its Altura along the cut.
                                 If (listaTemp.Item(z).Rotaciona = 1 And listaTemp.Item(z).Base <= hpedaco) Then
                                     hpecastemp = ((wpecas + saw) * maxEnc)
                                     hptemp = ((listaTemp.Item(z).Altura + saw) * t)
 
-                                    If wpedaco - (hpecastemp + hptemp - saw) >= 0 Then
-                                        sobraMenorReal = wpedaco - (hpecastemp + hptemp - saw)
+                                    If wUtil - (hpecastemp + hptemp - saw) >= 0 Then
+                                        sobraMenorReal = wUtil - (hpecastemp + hptemp - saw)
                                         ' The turned leftover replaces the upright one only when
                                         ' the candidate's Base is between 90% and 100% of hpedaco,
                                         ' so it nearly fills the strip across.
@@ -550,15 +553,15 @@ Partial Public Class VetorCortes
 
                                 wpecastemp = ((hpecas + saw) * maxEnc)
                                 wptemp = ((listaTemp.Item(z).Altura + saw) * t)
-                                If hpedaco - (wpecastemp + wptemp - saw) >= 0 Then
-                                    sobraMenor = hpedaco - (wpecastemp + wptemp - saw)
+                                If hUtil - (wpecastemp + wptemp - saw) >= 0 Then
+                                    sobraMenor = hUtil - (wpecastemp + wptemp - saw)
                                 End If
                                 If (listaTemp.Item(z).Rotaciona = 1 And listaTemp.Item(z).Altura <= wpedaco) Then
                                     hpecastemp = ((hpecas + saw) * maxEnc)
                                     hptemp = ((listaTemp.Item(z).Base + saw) * t)
 
-                                    If hpedaco - (hpecastemp + hptemp - saw) >= 0 Then
-                                        sobraMenorReal = hpedaco - (hpecastemp + hptemp - saw)
+                                    If hUtil - (hpecastemp + hptemp - saw) >= 0 Then
+                                        sobraMenorReal = hUtil - (hpecastemp + hptemp - saw)
                                         If (listaTemp.Item(z).Altura <= wpedaco) And (listaTemp.Item(z).Altura >= wpedaco - (wpedaco * 0.1)) Then
                                             sobraMenor = sobraMenorReal
                                         End If
