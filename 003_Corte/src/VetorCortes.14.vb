@@ -214,7 +214,7 @@ Partial Public Class VetorCortes
                             areahtotal = resto_found
                             wpeca = wpeca_temp
                             hpeca = hpeca_temp
-                        ElseIf resto_found_rota < resto_found And resto_found_rota >= 0 Then
+                        ElseIf resto_found_rota < resto_found And resto_found_rota >= 0 And qths_rota > 0 Then
                             maxAreaH = maxAreaH_temp_rota
                             qtpeca = qths_rota
                             areahtotal = resto_found_rota
@@ -410,7 +410,7 @@ Partial Public Class VetorCortes
                             areavtotal = resto_found
                             wpeca = wpeca_temp
                             hpeca = hpeca_temp
-                        ElseIf resto_found_rota < resto_found And resto_found_rota >= 0 Then
+                        ElseIf resto_found_rota < resto_found And resto_found_rota >= 0 And qtvs_rota > 0 Then
                             maxAreaV = maxAreaV_temp_rota
                             qtpeca = qtvs_rota
                             areavtotal = resto_found_rota
@@ -464,8 +464,8 @@ Partial Public Class VetorCortes
                     End If
                 End If
 
-                mxBaseH = aumento + maxAreaH
-                mxAltuH = maxAreaV
+                mxBaseV = aumento + maxAreaH
+                mxAltuV = maxAreaV
                 maxEncaixe_Busca = (areavtotal * maxAreaH) / 1000
                 sobraEncaixe = areavtotal
 
@@ -555,7 +555,7 @@ Partial Public Class VetorCortes
                             maiornossoarea = sobraEncaixe
                             sobraApoio = sobraEncaixe
 
-                            If tipoCorte = "h" Then
+                            If tipoCorte = "h" And QtdW > 1 Then
                                 ' The strip holds qtpecaApoio main pieces plus b candidates, with
                                 ' one saw cut fewer than pieces. With 300 wide, saw 4, 3 main
                                 ' pieces and one candidate 500 wide, that is 912+504-4=1412,
@@ -589,7 +589,7 @@ Partial Public Class VetorCortes
                                 End If
                             End If
 
-                            If tipoCorte = "v" Then
+                            If tipoCorte = "v" Or (tipoCorte = "h" And QtdW <= 1) Then
                                 xMod_sob = ((hpecas + saw) * qtpecaApoio)
                                 yMod_sob = ((ppp_teste_sobra(i).Altura + saw) * b)
 
@@ -657,7 +657,7 @@ Partial Public Class VetorCortes
                             Else
 
                                 If b > 1 Then
-                                    Continue For
+                                    Exit While
                                 End If
                                 qtpecaApoio -= 1
                             End If
@@ -699,7 +699,7 @@ Partial Public Class VetorCortes
                             End If
                             proxPeca = proxPecaTeste
                             QtdH = CInt(qtAntMdf_teste)
-                            maxEncaixe_Busca = sobraAtual
+                            maxEncaixe_Busca = (sobraAtual * wpedaco) / 1000
 
 
                         End If
@@ -714,7 +714,7 @@ Partial Public Class VetorCortes
                             End If
                             proxPeca = proxPecaTeste
                             QtdW = CInt(qtAntMdf_teste)
-                            maxEncaixe_Busca = sobraAtual
+                            maxEncaixe_Busca = (sobraAtual * hpedaco) / 1000
 
 
                         End If
@@ -756,6 +756,7 @@ Partial Public Class VetorCortes
                         End If
                     End If
                 End If
+                Me.QtdMultH = (QtdW * QtdH)
             End If
 
         Catch ex As Exception
