@@ -304,14 +304,14 @@ Partial Public Class VetorCortes
                 CortarQtdeUmaV(p, mmm, indicepedaco, qp, encx, True)
             End If
 
-            If Index >= 60 Then
+            If Index >= 60 And Index <= 59 Then
                 wpeca = wpeca2
                 hpeca = hpeca2
                 CortarQtdeUmaV(p, mmm, indicepedaco, qp, encx, True)
             End If
 
 
-            If Index >= 50 And Index <= 54 Then
+            If Index >= 50 And Index <= 54 And Index < 50 Then
                 If (Index Mod 2 <> 0) Then
                     wpeca = wpeca2
                     hpeca = hpeca2
@@ -324,7 +324,7 @@ Partial Public Class VetorCortes
                 End If
             End If
 
-            If Index >= 55 And Index <= 59 Then
+            If Index >= 55 And Index <= 59 And Index < 55 Then
                 If (Index Mod 2 <> 0) Then
                     wpeca = wpeca2
                     hpeca = hpeca2
