@@ -44,8 +44,7 @@ Partial Public Class VetorCortes
                         Else
                             CortarEmLinhaH(p, mmm, indicepedaco, qp, encx, False)
                         End If
-                    End If
-                    If Index >= 80 And Index < 90 Then
+                    ElseIf Index >= 80 And Index < 90 Then
                         ' The last argument follows parity. Index 81 passes True and Index 80
                         ' passes False.
                         If Index Mod 2 <> 0 Then CortarQtdeUmaHeV(p, mmm, indicepedaco, qp, encx, True) Else CortarQtdeUmaHeV(p, mmm, indicepedaco, qp, encx, False)
