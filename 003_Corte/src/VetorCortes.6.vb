@@ -48,15 +48,15 @@ Partial Public Class VetorCortes
                             End If
                         End If
                         ' Index 80 to 89 splits by parity, odd passing True and even False as the
-                        ' last argument. Any Index outside 80 to 89, including 100 and above,
-                        ' reaches the Else below.
+                        ' last argument. Any other Index of 40 or more, including 100 and above,
+                        ' reaches the ElseIf below.
                         If Index >= 80 And Index < 90 Then
                             If Index Mod 2 <> 0 Then
                                 CortarQtdeUmaHeV(p, mmm, indicepedaco, qp, encx, True)
                             Else
                                 CortarQtdeUmaHeV(p, mmm, indicepedaco, qp, encx, False)
                             End If
-                        Else
+                        ElseIf Index >= 40 Then
                             If Unificar = 1 Then
                                 CortarMultiplosEmV(p, mmm, indicepedaco, qp, True)
                             Else
