@@ -291,7 +291,7 @@ Partial Public Class VetorCortes
                         Exit Sub
                     End If
                 Else 'esta peça não pode virar
-                    If wpecaOrig > wpedaco Or hpecaOrig > hpedaco Then wpeca = hpecaOrig : hpeca = wpecaOrig Else wpeca = wpecaOrig : hpeca = hpecaOrig
+                    wpeca = wpecaOrig : hpeca = hpecaOrig
                     If flagMsg = True Then MsgBox("5 wpecaOrig > hpecaOrig: wpeca=" & wpeca & " and hpeca=" & hpeca)
                     If TipoTira = 1 Or hpedaco = hChapa Then
                         CortarQtdeUmaV(p, mmm, indicepedaco, qp, encx, rotate)
@@ -328,7 +328,7 @@ Partial Public Class VetorCortes
                         Exit Sub
                     End If
                 Else 'esta peça não pode virar
-                    If wpecaOrig > wpedaco Or hpecaOrig > hpedaco Then wpeca = hpecaOrig : hpeca = wpecaOrig Else wpeca = wpecaOrig : hpeca = hpecaOrig
+                    wpeca = wpecaOrig : hpeca = hpecaOrig
                     If flagMsg = True Then MsgBox("8 wpecaOrig < hpecaOrig: wpeca=" & wpeca & " and hpeca=" & hpeca)
                     If TipoTira = 2 Or wpedaco = wChapa Then
                         CortarQtdeUmaH(p, mmm, indicepedaco, qp, encx, rotate)
@@ -377,6 +377,8 @@ Partial Public Class VetorCortes
                 If flagMsg = True Then MsgBox("CortarQtdeUmaH >> Virou a peça" & vbCr & "(wpeca > wpedaco Or hpeca > hpedaco) And (hpeca <= wpedaco And wpeca <= hpedaco)" & vbCr & "hpeca: " & hpeca & " | hpedaco: " & hpedaco & vbCr & "wpeca: " & wpeca & " | wpedaco: " & wpedaco)
                 Dim t As Single = hpeca : hpeca = wpeca : wpeca = t 'troca
             End If
+        Else
+            wpeca = wpecaOrig : hpeca = hpecaOrig
         End If
 
         ' For TipoTira 1 the phase goes up before the split, so DivideY receives the new Fase.
@@ -396,6 +398,8 @@ Partial Public Class VetorCortes
                 If flagMsg = True Then MsgBox("CortarQtdeUmaV >> Virou a peça" & vbCr & "(hpeca > hpedaco Or wpeca > wpedaco) And (hpeca <= wpedaco And wpeca <= hpedaco)" & vbCr & "hpeca: " & hpeca & " | hpedaco: " & hpedaco & vbCr & "wpeca: " & wpeca & " | wpedaco: " & wpedaco)
                 Dim t As Single = hpeca : hpeca = wpeca : wpeca = t 'troca
             End If
+        Else
+            wpeca = wpecaOrig : hpeca = hpecaOrig
         End If
 
         ' For TipoTira 2 the phase goes up before the split, so DivideX receives the new Fase.
