@@ -53,8 +53,6 @@ Partial Public Class FrmPreview
 
         Dim My_FontSize As Single = mFontSize
 
-        Dim br = New SolidBrush(Color.Black)
-
         ' Styles are never combined. Bold with or without underline gives Bold; underline alone
         ' gives Underline; italic alone gives Italic. Every other mix of flags gives Regular.
         If mFontBold And mFontItalic And mFontUnder Then
@@ -222,11 +220,12 @@ Partial Public Class FrmPreview
         End If
 
         ' $barcodepeca is a prefix of $barcodepeca2, so the longer tag must be tested first or the
-        ' replacement would leave a stray "2" behind. Because of the ElseIf, a template holding
-        ' both tags gets only $barcodepeca2 filled in a single call.
+        ' replacement would leave a stray "2" behind. A template holding both tags gets both
+        ' filled in a single call.
         If valor.Contains("$barcodepeca2") Then
             valor = valor.Replace("$barcodepeca2", xListaPedacos(i).CodigoBarra2)
-        ElseIf valor.Contains("$barcodepeca") Then
+        End If
+        If valor.Contains("$barcodepeca") Then
             valor = valor.Replace("$barcodepeca", xListaPedacos(i).CodigoBarra)
         End If
 
@@ -644,7 +643,7 @@ Partial Public Class FrmPreview
                         '*** *****************************************
 
                         If xListaCortes(i).Fase > ec Then
-                            ec += 1
+                            ec = xListaCortes(i).Fase
                         End If
                     End If
 
