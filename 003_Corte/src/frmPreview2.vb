@@ -35,6 +35,7 @@ Partial Public Class FrmPreview
         Dim pdEtiquetas As New Printing.PrintDocument()
         AddHandler pdEtiquetas.PrintPage, AddressOf pdEtiquetas_PrintPageCorte
         Try
+            Curr = Nothing
             ' Close first, because Open throws if the shared connection was left open.
             conexão.Close()
             conexão.Open()
