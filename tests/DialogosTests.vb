@@ -363,6 +363,7 @@ Public Class DialogosTests
         Dim origem = Path.Combine(dados, "foto.png")
         File.WriteAllBytes(origem, {1, 2, 3})
         Dim d As New Dialogos()
+        d.Acoes("FrmDown") = Sub(f) f.Refresh()   ' the download runs while the window shows; it closes itself when done
         Using tela As New FennoVan.FrmDown() With {.link = New Uri(origem).AbsoluteUri, .whereToSave = dados}
             tela.ShowDialog()
         End Using

@@ -18,8 +18,7 @@ Public Class FrmDown
 
         If link <> "" Then
             Try
-                My.Computer.Network.DownloadFile(link, whereToSave & "\img.jpg") ' Foi baixado sem problema
-                Me.Close()
+                BackgroundWorker1.RunWorkerAsync()
             Catch ex As Exception   ' Erro no download por algum motivo
                 MsgBox(ex.Message)
                 Me.Close()
@@ -47,7 +46,7 @@ Public Class FrmDown
         Label1.Text = Math.Round((position / 1024), 2) & " KB of " & Math.Round((length / 1024), 2) & "KB (" & ProgressBar1.Value & " %)"
         Label2.Text = ProgressBar1.Value & " %"
 
-        If (speed = 0) Then
+        If (speed <= 0) Then
             Label3.Text = "Calculando..."
         Else
             Label3.Text = Math.Round((speed / 1024), 2) & " KB/s"
@@ -60,12 +59,12 @@ Public Class FrmDown
 
     Private Sub BackgroundWorker1_DoWork(sender As Object, e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
 
-        Dim request As HttpWebRequest
-        Dim response As HttpWebResponse
+        Dim request As WebRequest
+        Dim response As WebResponse
 
         Try
-            request = DirectCast(WebRequest.Create(link), HttpWebRequest)
-            response = DirectCast(request.GetResponse(), HttpWebResponse)
+            request = WebRequest.Create(link)
+            response = request.GetResponse()
         Catch exception As Exception
             MessageBox.Show("Um erro ocorreu durante o download do arquivo. Possíveis causas :" & vbNewLine & "1) Arquivo não existe" & vbNewLine & "2) Erro no sevidor remoto ", "Error", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
@@ -85,7 +84,7 @@ Public Class FrmDown
 
         Dim fs As FileStream
         ' FileMode.Create overwrites any existing file.
-        fs = New FileStream(whereToSave, System.IO.FileMode.Create)
+        fs = New FileStream(whereToSave & "\img.jpg", System.IO.FileMode.Create)
 
         Dim nRead As Integer
         Dim bytesDownload As Integer = 0
@@ -94,6 +93,7 @@ Public Class FrmDown
         ' Stays -1 until the first five chunks are timed.
         Dim speed As Double = -1
 
+        Try
         Do
             If BackgroundWorker1.CancellationPending Then
                 Exit Do
@@ -105,7 +105,7 @@ Public Class FrmDown
             bytesDownload += nRead
 
             ' Ratio is a Double, rounded on assignment to Short: 2048 of 8192 bytes gives 25.
-            Dim progress As Short = ((bytesDownload / length) * 100)
+            Dim progress As Short = If(length > 0, ((bytesDownload / length) * 100), 0)
             ' Sent before the nRead = 0 check, so the final 100 % is shown.
             Me.Invoke(at, New Object() {length, bytesDownload, progress, speed})
 
@@ -125,13 +125,14 @@ Public Class FrmDown
                 End If
             End If
         Loop
-
-        response.GetResponseStream().Close()
-        fs.Close()
+        Finally
+            response.GetResponseStream().Close()
+            fs.Close()
+        End Try
 
         If BackgroundWorker1.CancellationPending Then
             ' A cancelled download leaves no partial file.
-            IO.File.Delete(whereToSave)
+            IO.File.Delete(whereToSave & "\img.jpg")
             Dim d As DownloadCompletoSafe
             d = New DownloadCompletoSafe(AddressOf DownloadComplete)
             Me.Invoke(d, New Object() {True})
@@ -139,7 +140,7 @@ Public Class FrmDown
             Dim d As DownloadCompletoSafe
             d = New DownloadCompletoSafe(AddressOf DownloadComplete)
             Me.Invoke(d, New Object() {False})
-            Me.Close()
+            Me.Invoke(New MethodInvoker(AddressOf Me.Close))
         End If
 
     End Sub
