@@ -55,7 +55,7 @@ Public Class EditaMaterial
 
         cmd = conexão.CreateCommand
 
-        sql = "SELECT * FROM Pecas"
+        sql = "SELECT * FROM " & nome
 
         cmd.CommandText = sql
 
@@ -65,13 +65,13 @@ Public Class EditaMaterial
             dr.Read()
             testaTabela = True
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MessageBox.Show(ex.Message)
             testaTabela = False
             MsgBox("Tabela não existe")
         End Try
 
-        dr.Close()
+        If dr IsNot Nothing Then dr.Close()
 
     End Function
 
@@ -219,6 +219,10 @@ Public Class EditaMaterial
 
         End If
 
+
+        If Add = True Then
+            PecaAtual = Trim(txtCodigoPeca.Text)
+        End If
 
         Dim nufitas As Integer
 
@@ -536,7 +540,7 @@ Public Class EditaMaterial
             i = 0
             Me.chkExterno.Checked = True
             ' Each item is selected in turn so its SelectedValue can be read and compared.
-            While i < Me.ListBox1.Items.Count - 1
+            While i < Me.ListBox1.Items.Count
                 Me.ListBox1.SetSelected(i, True)
                 nome = Me.ListBox1.SelectedValue
                 If String.Compare(LTrim(RTrim(nome)), LTrim(RTrim(Me.RevestimentoExt))) = 0 Then
@@ -553,7 +557,7 @@ Public Class EditaMaterial
         Else
             i = 0
             Me.chkInterno.Checked = True
-            While i < Me.ListBox2.Items.Count - 1
+            While i < Me.ListBox2.Items.Count
                 Me.ListBox2.SetSelected(i, True)
                 nome = Me.ListBox2.SelectedValue
                 If String.Compare(LTrim(RTrim(nome)), LTrim(RTrim(Me.RevestimentoInt))) = 0 Then
@@ -570,7 +574,7 @@ Public Class EditaMaterial
         Else
             i = 0
             Me.chkEsquerda.Checked = True
-            While i < Me.Cbf3.Items.Count - 1
+            While i < Me.Cbf3.Items.Count
                 Me.Cbf3.SelectedIndex = i
                 nome = Me.Cbf3.SelectedValue
                 If String.Compare(LTrim(RTrim(nome)), LTrim(RTrim(Me.FitaEsq))) = 0 Then
@@ -587,7 +591,7 @@ Public Class EditaMaterial
         Else
             i = 0
             Me.chkAcima.Checked = True
-            While i < Me.Cbf1.Items.Count - 1
+            While i < Me.Cbf1.Items.Count
                 Me.Cbf1.SelectedIndex = i
                 nome = Me.Cbf1.SelectedValue
                 If String.Compare(LTrim(RTrim(nome)), LTrim(RTrim(Me.FitaSup))) = 0 Then
@@ -605,7 +609,7 @@ Public Class EditaMaterial
         Else
             i = 0
             Me.chkDireita.Checked = True
-            While i < Me.Cbf4.Items.Count - 1
+            While i < Me.Cbf4.Items.Count
                 Me.Cbf4.SelectedIndex = i
                 nome = Me.Cbf4.SelectedValue
                 If String.Compare(LTrim(RTrim(nome)), LTrim(RTrim(Me.FitaDir))) = 0 Then
@@ -622,7 +626,7 @@ Public Class EditaMaterial
         Else
             i = 0
             Me.chkAbaixo.Checked = True
-            While i < Me.Cbf2.Items.Count - 1
+            While i < Me.Cbf2.Items.Count
                 Me.Cbf2.SelectedIndex = i
                 nome = Me.Cbf2.SelectedValue
                 If String.Compare(LTrim(RTrim(nome)), LTrim(RTrim(Me.FitaInf))) = 0 Then
@@ -657,6 +661,10 @@ Public Class EditaMaterial
                 If (String.Compare(LTrim(RTrim(drow.Item(1).ToString)), "")) <> 0 Then
                     chkOutros.Checked = True
                     DtvOutros.Enabled = True
+
+                    ExternoCod = Nothing
+                    hfd = 0
+                    qwe = 0
 
                     ' In VB, a string compared with Nothing is compared with "", so each of these
                     ' is a non-empty check.
@@ -799,6 +807,7 @@ Public Class EditaMaterial
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim KL As Integer
+        If DtvOutros.CurrentRow Is Nothing Then Exit Sub
         KL = DtvOutros.CurrentRow.Index
 
         DtvOutros.Rows.RemoveAt(KL)
@@ -968,9 +977,15 @@ Public Class EditaMaterial
             Dim img As Bitmap = My.Resources.image
 
             If (System.IO.File.Exists(dw.Cells(12).Value)) Then
-                img = CType(Image.FromFile(dw.Cells(12).Value), Bitmap)
+                img.Dispose()
+                Using src As Image = Image.FromFile(dw.Cells(12).Value)
+                    img = New Bitmap(src)
+                End Using
             End If
 
+            If TypeOf dw.Cells(0).Value Is Image Then
+                CType(dw.Cells(0).Value, Image).Dispose()
+            End If
             dw.Cells(0).Value = img
 
         Next

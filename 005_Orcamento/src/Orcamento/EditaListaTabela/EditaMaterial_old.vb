@@ -48,26 +48,27 @@ Public Class EditaMaterial_old
     Public listaTabelas() As String
 
     ''' <summary>
-    ''' This returns True when the query on Pecas runs, whether or not it returns rows.
+    ''' This returns True when the query on the table named by nome runs, whether or not it
+    ''' returns rows.
     ''' </summary>
     Public Function testaTabela(ByVal nome As String) As Boolean
 
         Dim Registro As DbDataReader = Nothing
 
         Dim comando As DbCommand = conexão.CreateCommand
-        Dim sSql As String = "SELECT * FROM Pecas"
+        Dim sSql As String = "SELECT * FROM " & nome
         comando.CommandText = sSql
 
         Try
             Registro = comando.ExecuteReader()
             Registro.Read()
             testaTabela = True
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MessageBox.Show(ex.Message)
             testaTabela = False
             MsgBox("Tabela não existe")
         End Try
-        Registro.Close()
+        If Registro IsNot Nothing Then Registro.Close()
         Return testaTabela
     End Function
 
@@ -487,9 +488,9 @@ Public Class EditaMaterial_old
         Else
             I = 0
             chkExterno.Checked = True
-            Do While I < (ListBox1.Items.Count - 1)
-                ' SetSelected moves the selection on each pass. The last item is never visited, so
-                ' with no match the selection is left on the item at Count-2.
+            Do While I < ListBox1.Items.Count
+                ' SetSelected moves the selection on each pass, so with no match the selection is
+                ' left on the last item.
                 ListBox1.SetSelected(I, True)
                 If String.Compare(LTrim(RTrim(ListBox1.SelectedValue)), LTrim(RTrim(RevestimentoExt))) = 0 Then
                     ListBox1.SelectedIndex = I
@@ -507,7 +508,7 @@ Public Class EditaMaterial_old
         Else
             I = 0
             chkInterno.Checked = True
-            Do While I < (ListBox2.Items.Count - 1)
+            Do While I < ListBox2.Items.Count
                 ListBox2.SetSelected(I, True)
                 If String.Compare(LTrim(RTrim(ListBox2.SelectedValue)), LTrim(RTrim(RevestimentoInt))) = 0 Then
                     ListBox2.SelectedIndex = I
@@ -525,9 +526,9 @@ Public Class EditaMaterial_old
         Else
             I = 0
             chkEsquerda.Checked = True
-            Do While I < (Cbf3.Items.Count - 1)
-                ' This is the same search as for the list boxes. The last item is never tested,
-                ' and with no match the combo stays on the item at Count-2.
+            Do While I < Cbf3.Items.Count
+                ' This is the same search as for the list boxes. With no match the combo stays on
+                ' the last item.
                 Cbf3.SelectedIndex = I
                 If String.Compare(LTrim(RTrim(Cbf3.SelectedValue)), LTrim(RTrim(FitaEsq))) = 0 Then
                     Cbf3.SelectedIndex = I
@@ -545,7 +546,7 @@ Public Class EditaMaterial_old
         Else
             I = 0
             chkAcima.Checked = True
-            Do While I < (Cbf1.Items.Count - 1)
+            Do While I < Cbf1.Items.Count
                 Cbf1.SelectedIndex = I
                 If String.Compare(LTrim(RTrim(Cbf1.SelectedValue)), LTrim(RTrim(FitaSup))) = 0 Then
                     Cbf1.SelectedIndex = I
@@ -562,7 +563,7 @@ Public Class EditaMaterial_old
         Else
             I = 0
             chkDireita.Checked = True
-            Do While I < (Cbf4.Items.Count - 1)
+            Do While I < Cbf4.Items.Count
                 Cbf4.SelectedIndex = I
                 If String.Compare(LTrim(RTrim(Cbf4.SelectedValue)), LTrim(RTrim(FitaDir))) = 0 Then
                     Cbf4.SelectedIndex = I
@@ -579,7 +580,7 @@ Public Class EditaMaterial_old
         Else
             I = 0
             chkAbaixo.Checked = True
-            Do While I < (Cbf2.Items.Count - 1)
+            Do While I < Cbf2.Items.Count
                 Cbf2.SelectedIndex = I
                 If String.Compare(LTrim(RTrim(Cbf2.SelectedValue)), LTrim(RTrim(FitaInf))) = 0 Then
                     Cbf2.SelectedIndex = I
@@ -613,6 +614,10 @@ Public Class EditaMaterial_old
                 If String.Compare(LTrim(RTrim(oItem(1).ToString)), "") <> 0 Then
                     chkOutros.Checked = True
                     DtvOutros.Enabled = True
+
+                    oItem1 = Nothing
+                    oItem2 = 0
+                    oItem3 = 0
 
                     ' In VB, comparing with Nothing is an empty-string test. DBNull.ToString gives
                     ' "", so null columns are skipped.
@@ -910,10 +915,16 @@ Public Class EditaMaterial_old
 
         For Each row As DataGridViewRow In DtvChapas.Rows
             Dim image As System.Drawing.Bitmap = My.Resources.image
-            ' Cell 12 holds the image path. A missing file keeps the bundled default image, and
-            ' Bitmap.FromFile keeps the file open while the image is in use.
+            ' Cell 12 holds the image path. A missing file keeps the bundled default image; a
+            ' found one is copied, so the file is not kept open.
             If System.IO.File.Exists(row.Cells(12).Value) = True Then
-                image = System.Drawing.Bitmap.FromFile(Replace(row.Cells(12).Value, "\", "/"))
+                image.Dispose()
+                Using src As System.Drawing.Image = System.Drawing.Bitmap.FromFile(Replace(row.Cells(12).Value, "\", "/"))
+                    image = New System.Drawing.Bitmap(src)
+                End Using
+            End If
+            If TypeOf row.Cells(0).Value Is System.Drawing.Image Then
+                CType(row.Cells(0).Value, System.Drawing.Image).Dispose()
             End If
             row.Cells(0).Value = image
         Next
