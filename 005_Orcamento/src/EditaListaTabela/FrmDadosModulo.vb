@@ -43,7 +43,9 @@ Public Class FrmDadosModulo
 
 
         If File.Exists(caminho) Then
+            Dim imagemAnterior = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(caminho)
+            If imagemAnterior IsNot Nothing Then imagemAnterior.Dispose()
         End If
     End Sub
     Sub PreencherTipos()
@@ -88,7 +90,11 @@ Public Class FrmDadosModulo
                 comando.Parameters.AddWithValue("@Codigo", Trim(txtCodigoPeca.Text))
                 Dim linhas As Integer = comando.ExecuteNonQuery()
                 conexão.Close()
-                MsgBox("Dados alterados!", MsgBoxStyle.Information)
+                If linhas > 0 Then
+                    MsgBox("Dados alterados!", MsgBoxStyle.Information)
+                Else
+                    MsgBox("Nenhum registro encontrado com o código indicado. Nada foi alterado.", MsgBoxStyle.Exclamation)
+                End If
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical)
             End Try
@@ -101,11 +107,13 @@ Public Class FrmDadosModulo
         Dim caminho = My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg"
 
 
+        Dim imagemAnterior = PictureBox1.Image
         If System.IO.File.Exists(caminho) Then
             PictureBox1.Image = Image.FromFile(caminho)
         Else
             PictureBox1.Image = Nothing
         End If
+        If imagemAnterior IsNot Nothing Then imagemAnterior.Dispose()
 
     End Sub
 End Class

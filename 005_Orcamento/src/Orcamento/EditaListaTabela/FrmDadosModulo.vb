@@ -45,7 +45,9 @@ Public Class FrmDadosModulo
         End Select
 
         If File.Exists(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg") Then
+            Dim imagemAnterior As Image = PictureBox1.Image
             PictureBox1.Image = Image.FromFile(Replace(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg", "\", "/"))
+            If imagemAnterior IsNot Nothing Then imagemAnterior.Dispose()
         End If
 
     End Sub
