@@ -138,9 +138,6 @@ Public Class FrmDuplicar
                 MsgBox("A fonte desta tabela não existe!")
             End If
 
-            Dim objwritter2 As IO.StreamWriter
-            objwritter2 = File.CreateText(txtNomeTabelaNova.Text)
-
             ' Overwrites any existing file of the new name. A missing source file throws here,
             ' after the database rows were already inserted.
             File.Copy(My.Application.Info.DirectoryPath & "\" & RTrim(LTrim(tabela)) & ".txt", My.Application.Info.DirectoryPath & "\" & RTrim(LTrim(txtNomeTabelaNova.Text)) & ".txt", True)
