@@ -84,7 +84,7 @@ Public Class FrmDadosModulo
                 conexão.Close()
                 conexão.Open()
                 Dim utx As String = "UPDATE dbo.CodigoTipo SET Tipo=@Tipo, NomeMovel= @NomeMovel WHERE Codigo=@Codigo"
-                Dim comando As New SqlClient.SqlCommand(utx, conexão)
+                Using comando As New SqlClient.SqlCommand(utx, conexão)
                 comando.Parameters.AddWithValue("@Tipo", Trim(Tipo))
                 comando.Parameters.AddWithValue("@NomeMovel", Trim(txtPeca.Text))
                 comando.Parameters.AddWithValue("@Codigo", Trim(txtCodigoPeca.Text))
@@ -95,8 +95,11 @@ Public Class FrmDadosModulo
                 Else
                     MsgBox("Nenhum registro encontrado com o código indicado. Nada foi alterado.", MsgBoxStyle.Exclamation)
                 End If
+                End Using
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Finally
+                conexão.Close()
             End Try
 
         End If

@@ -88,18 +88,21 @@ Public Class FrmDadosModulo
                 conexão.Close()
                 conexão.Open()
                 Dim sql1 = "UPDATE dbo.CodigoTipo SET Tipo=@Tipo, NomeMovel= @NomeMovel WHERE Codigo=@Codigo"
-                Dim command As SqlCommand = New SqlCommand(sql1, conexão)
+                Using command As SqlCommand = New SqlCommand(sql1, conexão)
                 command.Parameters.AddWithValue("@Tipo", Trim(Tipo))
                 command.Parameters.AddWithValue("@NomeMovel", Trim(txtPeca.Text))
                 command.Parameters.AddWithValue("@Codigo", Trim(txtCodigoPeca.Text))
                 ' A code with no matching row updates nothing, and the message below still
                 ' appears.
                 Dim i = command.ExecuteNonQuery
+                End Using
                 conexão.Close()
                 MsgBox("Dados alterados!", MsgBoxStyle.Information)
 
             Catch ex As Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical)
+            Finally
+                conexão.Close()
             End Try
 
         End If
@@ -110,10 +113,14 @@ Public Class FrmDadosModulo
     Private Sub txtCodigoPeca_TextChanged(sender As Object, e As EventArgs) Handles txtCodigoPeca.TextChanged
         ' Clearing the image stops the previous module's picture from staying when the new code
         ' has no file.
+        Dim imagemAnterior As Image = PictureBox1.Image
         If File.Exists(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg") Then
             PictureBox1.Image = Image.FromFile(Replace(My.Application.Info.DirectoryPath & "\" & Trim(txtCodigoPeca.Text) & ".jpg", "\", "/"))
         Else
             PictureBox1.Image = Nothing
+        End If
+        If imagemAnterior IsNot Nothing AndAlso imagemAnterior IsNot PictureBox1.Image Then
+            imagemAnterior.Dispose()
         End If
     End Sub
 
