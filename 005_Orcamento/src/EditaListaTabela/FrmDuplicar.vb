@@ -26,6 +26,10 @@ Public Class FrmDuplicar
             Dim outrosOK As Integer = 0
 
             tabela = lbTabela.Text
+            If Not File.Exists(My.Application.Info.DirectoryPath & "\" & RTrim(LTrim(tabela)) & ".txt") Then
+                MsgBox("O arquivo desta tabela não existe!", MsgBoxStyle.Exclamation)
+                Exit Sub
+            End If
             Dim linha() As String
             Dim lista As New List(Of String())
 
@@ -138,8 +142,8 @@ Public Class FrmDuplicar
                 MsgBox("A fonte desta tabela não existe!")
             End If
 
-            ' Overwrites any existing file of the new name. A missing source file throws here,
-            ' after the database rows were already inserted.
+            ' Overwrites any existing file of the new name; the source file was checked before
+            ' anything was written.
             File.Copy(My.Application.Info.DirectoryPath & "\" & RTrim(LTrim(tabela)) & ".txt", My.Application.Info.DirectoryPath & "\" & RTrim(LTrim(txtNomeTabelaNova.Text)) & ".txt", True)
 
             MsgBox("Tabela copiada com sucesso", MsgBoxStyle.Information)

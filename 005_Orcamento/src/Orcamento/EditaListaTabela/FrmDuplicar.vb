@@ -26,12 +26,16 @@ Public Class FrmDuplicar
             End If
             Dim tabela As String = Nothing
             Dim Matriz(,) As String = New String(0, 0) {}
-            ' Rows 0 to 200 give room for at most 201 parts from the source table.
+            ' Rows 0 to 200 to start; doubled while reading when the source table has more parts.
             ReDim Matriz(200, 35)
             Dim indiceMatriz As Integer = 0
             ' Stays -1 when the source table has no parts, so the insert loop runs zero times.
             Dim i As Integer = -1
             tabela = lbTabela.Text
+            If Not File.Exists(diretorio & "\" & RTrim(LTrim(tabela)) & ".txt") Then
+                MsgBox("O arquivo desta tabela não existe!", vbExclamation)
+                Exit Sub
+            End If
             conexão.Close()
             conexão.Open()
 
@@ -50,6 +54,11 @@ Public Class FrmDuplicar
             If Reader.HasRows Then
                 Dim vazio As String = ""
                 Do While Reader.Read
+                    If indiceMatriz > Matriz.GetUpperBound(0) Then
+                        Dim novaMatriz(Matriz.GetUpperBound(0) * 2 + 1, 35) As String
+                        Array.Copy(Matriz, novaMatriz, Matriz.Length)
+                        Matriz = novaMatriz
+                    End If
                     ' Column 0 holds the new name, untrimmed, so every copied row belongs to the
                     ' new table.
                     Matriz(indiceMatriz, 0) = txtNomeTabelaNova.Text
@@ -129,8 +138,8 @@ Public Class FrmDuplicar
                 MsgBox("A fonte desta tabela não existe!")
             End If
 
-            ' Overwrites any existing file of the new name. By this point the database rows and
-            ' the list entry are already written.
+            ' Overwrites any existing file of the new name; the source file was checked before
+            ' anything was written.
             File.Copy(diretorio & "\" & RTrim(LTrim(tabela)) & ".txt", diretorio & "\" & RTrim(LTrim(txtNomeTabelaNova.Text)) & ".txt", True)
 
             MsgBox("Tabela copiada com sucesso", vbInformation)
