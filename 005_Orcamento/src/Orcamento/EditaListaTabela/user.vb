@@ -131,10 +131,11 @@ Module Globals
                 ' If several rows match, the last one read wins.
                 value = Trim(leitor.Item(2))
             End While
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As SqlException
             value = 1
+        Finally
+            conexão.Close()
         End Try
-        conexão.Close()
 
         ' If no row matches, value is still the number 0, and Trim turns it into the string "0".
         value = Trim(value)
@@ -168,6 +169,9 @@ Module Globals
         If f3 <> Nothing Then g.DrawLine(pen, New Point(3, 3), New Point(3, 27))
 
         If f4 <> Nothing Then g.DrawLine(pen, New Point(26, 3), New Point(26, 27))
+
+        pen.Dispose()
+        g.Dispose()
 
         Return img
 
@@ -204,10 +208,13 @@ Module Globals
             End If
 
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As SqlException
             value = Nothing
+        Catch ex As System.IndexOutOfRangeException
+            value = Nothing
+        Finally
+            conexão.Close()
         End Try
-        conexão.Close()
 
         value = value
 
@@ -275,7 +282,7 @@ Module Globals
 
             conexão.Close()
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
 
             descri = "..."
             texmat = mdfcru
