@@ -80,7 +80,7 @@ Partial Public Class EditaMaterial
     End Sub
 
     ''' <summary>
-    ''' Returns True when a query on Pecas runs without an exception. The result of Read is not
+    ''' Returns True when a query on the table named by nome runs without an exception. The result of Read is not
     ''' checked, so an empty table also gives True. conexão must already be open (see AbreConexao).
     ''' If conexão is Nothing, the NullReferenceException from CreateCommand is raised outside the
     ''' Try and reaches the caller.
@@ -89,7 +89,7 @@ Partial Public Class EditaMaterial
         Dim R1 As DbDataReader = Nothing
         Dim cmd As DbCommand
         cmd = conexão.CreateCommand
-        cmd.CommandText = "SELECT * FROM Pecas"
+        cmd.CommandText = "SELECT * FROM " & nome
         Try
             R1 = cmd.ExecuteReader()
             R1.Read()
