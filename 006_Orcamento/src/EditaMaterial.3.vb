@@ -149,9 +149,7 @@ Partial Public Class EditaMaterial
                     Exit Sub
                 End If
 
-                ' This changes the visible type box to INT, and it sends the flow into the INT
-                ' block below, whose fundo branch writes the same INT fundo row again.
-                txtTipo.Text = "INT"
+                ' The second update targets the INT fundo row; the type box keeps showing INF.
 
                 comand4 = "UPDATE dbo.Pecas SET Material= @Material, RevestimentoExt = @RevestimentoExt" &
                     ",RevestimentoInt =@RevestimentoInt" &
@@ -161,6 +159,7 @@ Partial Public Class EditaMaterial
                     " WHERE ((LTRIM(RTRIM(Peça)) = @Peca) and (RTRIM(LTRIM(NomeTabela)) = @NomeTabela ) and (Ltrim(Rtrim(tipo)) = @Tipo))"
                 comm17 = New SqlCommand(comand4, conexão)
                 ParametrosPeca(comm17, PecaAtual, R)
+                comm17.Parameters("@Tipo").Value = "INT"
 
                 If comm17.ExecuteNonQuery() <= 0 Then
 
@@ -209,9 +208,8 @@ Partial Public Class EditaMaterial
 
                         Exit Sub
                     End If
-                    ' PecaAtual is a form field, so after a prateleira save it ends as "topo", and
-                    ' a second click on Alterar targets topo, not the shelf.
-                    PecaAtual = "basei"
+                    ' basei and topo are passed by name, so PecaAtual stays on the shelf for the
+                    ' next click on Alterar.
                     comand4 = "UPDATE dbo.Pecas SET Material= @Material, RevestimentoExt = @RevestimentoExt" &
                         ",RevestimentoInt =@RevestimentoInt" &
                         ",FitaEsq = @FitaEsq,FitaDir=@FitaDir" &
@@ -219,7 +217,7 @@ Partial Public Class EditaMaterial
                         ", Outros = @Outros" &
                         " WHERE ((LTRIM(RTRIM(Peça)) = @Peca) and (RTRIM(LTRIM(NomeTabela)) = @NomeTabela ) and (Ltrim(Rtrim(tipo)) = @Tipo))"
                     comm17 = New SqlCommand(comand4, conexão)
-                    ParametrosPeca(comm17, PecaAtual, R)
+                    ParametrosPeca(comm17, "basei", R)
 
                     If comm17.ExecuteNonQuery() <= 0 Then
 
@@ -227,7 +225,6 @@ Partial Public Class EditaMaterial
 
                         Exit Sub
                     End If
-                    PecaAtual = "topo"
                     comand4 = "UPDATE dbo.Pecas SET Material= @Material, RevestimentoExt = @RevestimentoExt" &
                         ",RevestimentoInt =@RevestimentoInt" &
                         ",FitaEsq = @FitaEsq,FitaDir=@FitaDir" &
@@ -235,7 +232,7 @@ Partial Public Class EditaMaterial
                         ", Outros = @Outros" &
                         " WHERE ((LTRIM(RTRIM(Peça)) = @Peca) and (RTRIM(LTRIM(NomeTabela)) = @NomeTabela ) and (Ltrim(Rtrim(tipo)) = @Tipo))"
                     comm17 = New SqlCommand(comand4, conexão)
-                    ParametrosPeca(comm17, PecaAtual, R)
+                    ParametrosPeca(comm17, "topo", R)
 
                     If comm17.ExecuteNonQuery() <= 0 Then
 
@@ -360,6 +357,7 @@ Partial Public Class EditaMaterial
                         img = Bitmap.FromFile(fullpath)
                     End If
                     e.Graphics.DrawImage(img, rect)
+                    img.Dispose()
                     rect = New Rectangle(btnPlaca.Height + 10, 5, btnPlaca.Width - (btnPlaca.Height + 10), btnPlaca.Height - 10)
                     Dim sf As New StringFormat()
                     sf.LineAlignment = StringAlignment.Center
