@@ -362,6 +362,7 @@ Partial Public Class EditaMaterial
                     End If
 
                     btn.CreateGraphics().DrawImage(Bt, ImgRec)
+                    Bt.Dispose()
 
                     Dim tamtex As Integer = btn.Width - (btn.Height + 10)
                     Dim TexRec As Rectangle
@@ -455,6 +456,7 @@ Partial Public Class EditaMaterial
                         RevestimentoInt = matcod
                 End Select
             End If
+            frm.Dispose()
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             MsgBox(ex.Message)
         End Try
@@ -533,13 +535,15 @@ Partial Public Class EditaMaterial
             End Select
 
             Dim rect As Rectangle = New Rectangle(e.Bounds.X + 1, e.Bounds.Y + 1, 15, 15)
-            If e.Index <= 14 And e.Index > 0 Then
-                e.Graphics.FillRectangle(brush, rect)
-                e.Graphics.DrawString(CbFitas.Items.Item(e.Index).ToString, New Font("Tahoma", 10), Brushes.Black, e.Bounds.X + 22, e.Bounds.Y + 1)
-            ElseIf e.Index > -1 Then
-                e.Graphics.FillRectangle(brush, rect)
-                e.Graphics.DrawString(CbFitas.Items.Item(e.Index).ToString, New Font("Tahoma", 10), Brushes.Black, e.Bounds.X + 22, e.Bounds.Y + 1)
-            End If
+            Using fnt As New Font("Tahoma", 10)
+                If e.Index <= 14 And e.Index > 0 Then
+                    e.Graphics.FillRectangle(brush, rect)
+                    e.Graphics.DrawString(CbFitas.Items.Item(e.Index).ToString, fnt, Brushes.Black, e.Bounds.X + 22, e.Bounds.Y + 1)
+                ElseIf e.Index > -1 Then
+                    e.Graphics.FillRectangle(brush, rect)
+                    e.Graphics.DrawString(CbFitas.Items.Item(e.Index).ToString, fnt, Brushes.Black, e.Bounds.X + 22, e.Bounds.Y + 1)
+                End If
+            End Using
             e.DrawFocusRectangle()
         End If
     End Sub
@@ -571,6 +575,8 @@ Partial Public Class EditaMaterial
             Call HitStatus(cc, width, height)
 
             Call FitasPeca(5, 5, TLX, TLY, b1, b2, b3, b4, gx)
+            myPen.Dispose()
+            gx.Dispose()
 
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             MsgBox("Graficos: " & ex.Message & vbCrLf & ex.StackTrace)

@@ -30,6 +30,7 @@ Partial Public Class EditaMaterial
                     ' This draws through CreateGraphics, so the drawing is not kept and is lost on
                     ' the panel's next repaint.
                     btn.CreateGraphics.DrawImage(bmp, rec_image)
+                    bmp.Dispose()
                     rec_image = New Rectangle(btn.Height + 10, 5, btn.Width - (btn.Height + 10), btn.Height - 10)
                     Dim drawFormat As New StringFormat
                     drawFormat.LineAlignment = StringAlignment.Center
@@ -142,6 +143,7 @@ Partial Public Class EditaMaterial
                     End If
                 End If
             End If
+            Pesquisa.Dispose()
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             MsgBox(ex.Message)
         End Try
@@ -200,17 +202,19 @@ Partial Public Class EditaMaterial
                 Case 15 : b = Brushes.Maroon
             End Select
             Dim rect As New Rectangle(e.Bounds.X + 1, e.Bounds.Y + 1, 15, 15)
-            If e.Index <= 14 And e.Index > 0 Then
-                e.Graphics.FillRectangle(b, rect)
-                e.Graphics.DrawString(CbFitas.Items(e.Index).ToString,
-                                      New Font("Tahoma", 10), Brushes.Black,
-                                      e.Bounds.X + 22, e.Bounds.Y + 1)
-            ElseIf e.Index > -1 Then
-                e.Graphics.FillRectangle(b, rect)
-                e.Graphics.DrawString(CbFitas.Items(e.Index).ToString,
-                                      New Font("Tahoma", 10), Brushes.Black,
-                                      e.Bounds.X + 22, e.Bounds.Y + 1)
-            End If
+            Using fnt As New Font("Tahoma", 10)
+                If e.Index <= 14 And e.Index > 0 Then
+                    e.Graphics.FillRectangle(b, rect)
+                    e.Graphics.DrawString(CbFitas.Items(e.Index).ToString,
+                                          fnt, Brushes.Black,
+                                          e.Bounds.X + 22, e.Bounds.Y + 1)
+                ElseIf e.Index > -1 Then
+                    e.Graphics.FillRectangle(b, rect)
+                    e.Graphics.DrawString(CbFitas.Items(e.Index).ToString,
+                                          fnt, Brushes.Black,
+                                          e.Bounds.X + 22, e.Bounds.Y + 1)
+                End If
+            End Using
             e.DrawFocusRectangle()
         End If
     End Sub
@@ -254,6 +258,8 @@ Partial Public Class EditaMaterial
             End If
             HitStatus(cc, width, height)
             FitasPeca(5, 5, w, h, b1, b2, b3, b4, g1)
+            _pen.Dispose()
+            g1.Dispose()
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             MsgBox("Graficos: " + ex.Message + vbCrLf + ex.StackTrace)
         End Try
