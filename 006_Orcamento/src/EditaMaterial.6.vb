@@ -51,6 +51,7 @@ Partial Public Class EditaMaterial
         ' Only positions 0 to 15 have a colour. A higher position matches no case and keeps the
         ' pen from the previous side, or the initial red.
         If b1 <> Nothing Then
+            Dim pAnt = p
             Select Case GetFitaCount(b1)
                 Case 0
                     p = New Pen(Brushes.Red, 2)
@@ -85,6 +86,7 @@ Partial Public Class EditaMaterial
                 Case 15
                     p = New Pen(Brushes.Maroon, 2)
             End Select
+            If pAnt IsNot p Then pAnt.Dispose()
 
             ' Each line is inset 2 px so the 2-px pen stays inside the part outline. With px = 10
             ' and width = 280 the top line runs from x = 12 to x = 288.
@@ -96,6 +98,7 @@ Partial Public Class EditaMaterial
         End If
 
         If b2 <> Nothing Then
+            Dim pAnt = p
             Select Case GetFitaCount(b2)
                 Case 0
                     p = New Pen(Brushes.Red, 2)
@@ -130,6 +133,7 @@ Partial Public Class EditaMaterial
                 Case 15
                     p = New Pen(Brushes.Maroon, 2)
             End Select
+            If pAnt IsNot p Then pAnt.Dispose()
 
             Dim p1 As New Point(px + 2, py - 2 + height)
             Dim p2 As New Point(px - 2 + width, py - 2 + height)
@@ -139,6 +143,7 @@ Partial Public Class EditaMaterial
         End If
 
         If b3 <> Nothing Then
+            Dim pAnt = p
             Select Case GetFitaCount(b3)
                 Case 0
                     p = New Pen(Brushes.Red, 2)
@@ -173,6 +178,7 @@ Partial Public Class EditaMaterial
                 Case 15
                     p = New Pen(Brushes.Maroon, 2)
             End Select
+            If pAnt IsNot p Then pAnt.Dispose()
 
             Dim p1 As New Point(px + 2, py + 2)
             Dim p2 As New Point(px + 2, py - 2 + height)
@@ -182,6 +188,7 @@ Partial Public Class EditaMaterial
         End If
 
         If b4 <> Nothing Then
+            Dim pAnt = p
             Select Case GetFitaCount(b4)
                 Case 0
                     p = New Pen(Brushes.Red, 2)
@@ -216,6 +223,7 @@ Partial Public Class EditaMaterial
                 Case 15
                     p = New Pen(Brushes.Maroon, 2)
             End Select
+            If pAnt IsNot p Then pAnt.Dispose()
 
             Dim p1 As New Point(px - 2 + width, py + 2)
             Dim p2 As New Point(px - 2 + width, py - 2 + height)
@@ -223,6 +231,8 @@ Partial Public Class EditaMaterial
             g.DrawLine(p, p1, p2)
 
         End If
+
+        p.Dispose()
 
     End Sub
 
@@ -308,6 +318,7 @@ Partial Public Class EditaMaterial
     End Sub
 
     Private Sub Button2_Click(sender As Object, e As EventArgs) Handles btnDelOutros.Click
+        If DtvOutros.CurrentRow Is Nothing Then Exit Sub
         Dim index = DtvOutros.CurrentRow.Index
         DtvOutros.Rows.RemoveAt(index)
     End Sub
@@ -353,7 +364,7 @@ Partial Public Class EditaMaterial
             End If
 
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox(ex.Message & " --> " & ex.ToString)
         End Try
 
@@ -405,6 +416,9 @@ Partial Public Class EditaMaterial
                         Dim s = "Procurar..."
                         e.Graphics.DrawString(s, f, Brushes.Black, txtSize)
                     End If
+
+                    Img.Dispose()
+                    f.Dispose()
 
                     e.Handled = True
 

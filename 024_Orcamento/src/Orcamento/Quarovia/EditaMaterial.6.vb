@@ -39,6 +39,7 @@ Partial Public Class EditaMaterial
             ' matches no branch, so the line keeps the pen of the previous side, or red if none
             ' was set.
             Dim a1 As Integer = GetFitaCount(b1)
+            Dim pAnt = p
 
             If a1 = 0 Then
                 p = New Pen(Brushes.Red, 2)
@@ -73,6 +74,7 @@ Partial Public Class EditaMaterial
             ElseIf a1 = 15 Then
                 p = New Pen(Brushes.Maroon, 2)
             End If
+            If pAnt IsNot p Then pAnt.Dispose()
 
             pt1 = New Point(px + 2, py + 2)
             pt2 = New Point(px - 2 + width, py + 2)
@@ -82,6 +84,7 @@ Partial Public Class EditaMaterial
         If Not b2 = Nothing Then
 
             Dim a2 As Integer = GetFitaCount(b2)
+            Dim pAnt = p
 
             If a2 = 0 Then
                 p = New Pen(Brushes.Red, 2)
@@ -118,6 +121,7 @@ Partial Public Class EditaMaterial
                 p = New Pen(Brushes.Maroon, 2)
 
             End If
+            If pAnt IsNot p Then pAnt.Dispose()
 
             pt1 = New Point(px + 2, py - 2 + height)
             pt2 = New Point(px - 2 + width, py - 2 + height)
@@ -126,6 +130,7 @@ Partial Public Class EditaMaterial
 
         If Not b3 = Nothing Then
             Dim a3 As Integer = GetFitaCount(b3)
+            Dim pAnt = p
 
             If a3 = 0 Then
                 p = New Pen(Brushes.Red, 2)
@@ -160,6 +165,7 @@ Partial Public Class EditaMaterial
             ElseIf a3 = 15 Then
                 p = New Pen(Brushes.Maroon, 2)
             End If
+            If pAnt IsNot p Then pAnt.Dispose()
 
             pt1 = New Point(px + 2, py + 2)
             pt2 = New Point(px + 2, py - 2 + height)
@@ -168,6 +174,7 @@ Partial Public Class EditaMaterial
 
         If Not b4 = Nothing Then
             Dim a4 As Integer = GetFitaCount(b4)
+            Dim pAnt = p
             If a4 = 0 Then
                 p = New Pen(Brushes.Red, 2)
             ElseIf a4 = 1 Then
@@ -201,11 +208,14 @@ Partial Public Class EditaMaterial
             ElseIf a4 = 15 Then
                 p = New Pen(Brushes.Maroon, 2)
             End If
+            If pAnt IsNot p Then pAnt.Dispose()
 
             pt1 = New Point(px - 2 + width, py + 2)
             pt2 = New Point(px - 2 + width, py - 2 + height)
             g.DrawLine(p, pt1, pt2)
         End If
+
+        p.Dispose()
     End Sub
 
     ''' <summary>
@@ -379,6 +389,9 @@ Partial Public Class EditaMaterial
                         Dim texto As String = "Procurar..."
                         e.Graphics.DrawString(texto, fonte, Brushes.Black, tr)
                     End If
+
+                    imagem.Dispose()
+                    fonte.Dispose()
 
                     ' Stops the grid from painting this cell again over the custom drawing.
                     e.Handled = True
