@@ -52,6 +52,7 @@ Partial Public Class EditaMaterial
                 DtvOutros.Item(1, Ln).Value = xMat
 
             End If
+            FrmEscolha.Dispose()
         End If
         If e.ColumnIndex = 8 And Ln >= 0 Then
             ' Any value other than 0 becomes 0, so after a click the flag holds only 0 or 1.

@@ -80,6 +80,7 @@ Partial Public Class EditaMaterial
                     DtvOutros.UpdateCellValue(0, row)
                 End If
             End If
+            frm.Dispose()
         End If
         If e.ColumnIndex = 8 And row >= 0 Then
             ' The flag column holds 0 or 1. Any nonzero value toggles to 0.
