@@ -12,6 +12,8 @@ Partial Public Class EditaMaterial
     ''' first and last exactly on the margins.
     ''' </summary>
     Private Sub PreviewFura(ByRef cc As Control, ByVal ww As Single, ByVal hh As Single, ByVal c As Brush)
+        Dim g As Graphics = Nothing
+        Dim pena As Pen = Nothing
         Try
             Dim pQ As Point
             ' Every marker position is relative to this origin, so moving it moves the whole
@@ -32,10 +34,10 @@ Partial Public Class EditaMaterial
             ' This Graphics draws straight onto the control and keeps nothing. Any repaint wipes
             ' the preview unless this method runs again, which is why the Paint handler below
             ' calls it.
-            Dim g As Graphics = cc.CreateGraphics
+            g = cc.CreateGraphics
             _sz = New Size(ww, hh)
             _rectC = New Rectangle(_pt, _sz)
-            Dim pena As Pen = New Pen(c)
+            pena = New Pen(c)
             g.DrawRectangle(_pena, _rectC)
             ' The fill paints the panel background. It must come before the marker loop, or it
             ' would cover the markers.
@@ -68,8 +70,8 @@ Partial Public Class EditaMaterial
                         Dim _x1 As Single = CSng(DtvOutros.Item(5, ic).Value)
                         Dim _y1 As Single = CSng(DtvOutros.Item(6, ic).Value)
                         Dim dc As Single = CSng(DtvOutros.Item(7, ic).Value)
-                        Dim d As Single = DtvOutros.Item(9, ic).Value
-                        Dim dc2 As Single = DtvOutros.Item(10, ic).Value
+                        Dim d As Single = If(IsNumeric(DtvOutros.Item(9, ic).Value), CSng(DtvOutros.Item(9, ic).Value), 0.0F)
+                        Dim dc2 As Single = If(IsNumeric(DtvOutros.Item(10, ic).Value), CSng(DtvOutros.Item(10, ic).Value), 0.0F)
                         ' This is the number of gaps between markers, one fewer than the count. It
                         ' is clamped to 1 so a count of 0 or 1 never divides by zero. Example: 5
                         ' holes give 4 gaps.
@@ -467,7 +469,7 @@ Partial Public Class EditaMaterial
                                     calcT = hh - _x1 - _y1
                                     Dim _esp As Single = calcT / qtTran
                                     Dim Y1 As Single = _pt.Y + _x1 - 1
-                                    Dim Y2 As Single = _pt.Y + w - _y1 - 1
+                                    Dim Y2 As Single = _pt.Y + h - _y1 - 1
                                     Dim X1 As Single = _pt.X + dc
                                     Dim X2 As Single = _pt.X + w
                                     sizeFE = New Size(d, d)
@@ -475,22 +477,22 @@ Partial Public Class EditaMaterial
                                         For ic1 = 0 To qtFA - 1
                                             If ic1 = 0 Then
 
-                                                pQ = New Point(Y1, X1)
+                                                pQ = New Point(X1, Y1)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                             ElseIf ic1 = qtFA - 1 Then
-                                                pQ = New Point(Y2, X1)
+                                                pQ = New Point(X1, Y2)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                             Else
-                                                pQ = New Point(Y1 + _esp * ic1, X1)
+                                                pQ = New Point(X1, Y1 + _esp * ic1)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                             End If
                                         Next
                                     Else
                                         If _x1 > 0 Then
-                                            pQ = New Point(_pt.X + _x1, X1)
+                                            pQ = New Point(X1, _pt.Y + _x1)
                                             g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                         Else
-                                            pQ = New Point(_pt.X + calcT / 2, X1)
+                                            pQ = New Point(X1, _pt.Y + calcT / 2)
                                             g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
 
                                         End If
@@ -502,7 +504,7 @@ Partial Public Class EditaMaterial
                                     calcT = hh - _x1 - _y1
                                     Dim _esp As Single = calcT / qtTran
                                     Dim Y1 As Single = _pt.Y + _x1 - 1
-                                    Dim Y2 As Single = _pt.Y + w - _y1 - 1
+                                    Dim Y2 As Single = _pt.Y + h - _y1 - 1
                                     Dim X1 As Single = _pt.X + dc
                                     Dim X2 As Single = _pt.X + w - dc
                                     sizeFE = New Size(d, d)
@@ -510,22 +512,22 @@ Partial Public Class EditaMaterial
                                         For ic1 = 0 To qtFA - 1
                                             If ic1 = 0 Then
 
-                                                pQ = New Point(Y1, X1)
+                                                pQ = New Point(X1, Y1)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                             ElseIf ic1 = qtFA - 1 Then
-                                                pQ = New Point(Y2, X1)
+                                                pQ = New Point(X1, Y2)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                             Else
-                                                pQ = New Point(Y1 + _esp * ic1, X1)
+                                                pQ = New Point(X1, Y1 + _esp * ic1)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                             End If
                                         Next
                                     Else
                                         If _x1 > 0 Then
-                                            pQ = New Point(_pt.X + _x1, X1)
+                                            pQ = New Point(X1, _pt.Y + _x1)
                                             g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                         Else
-                                            pQ = New Point(_pt.X + calcT / 2, X1)
+                                            pQ = New Point(X1, _pt.Y + calcT / 2)
                                             g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
 
                                         End If
@@ -533,22 +535,22 @@ Partial Public Class EditaMaterial
                                     If qtFA > 1 Then
                                         For ic1 = 0 To qtFA - 1
                                             If ic1 = 0 Then
-                                                pQ = New Point(Y1, X2)
+                                                pQ = New Point(X2, Y1)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                             ElseIf ic1 = qtFA - 1 Then
-                                                pQ = New Point(Y2, X2)
+                                                pQ = New Point(X2, Y2)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                             Else
-                                                pQ = New Point(Y1 + _esp * ic1, X2)
+                                                pQ = New Point(X2, Y1 + _esp * ic1)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                             End If
                                         Next
                                     Else
                                         If _x1 > 0 Then
-                                            pQ = New Point(_pt.X + _x1, X2)
+                                            pQ = New Point(X2, _pt.Y + _x1)
                                             g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
                                         Else
-                                            pQ = New Point(_pt.X + calcT / 2, X2)
+                                            pQ = New Point(X2, _pt.Y + calcT / 2)
                                             g.DrawEllipse(Pens.Black, New Rectangle(pQ, sizeFE))
 
                                         End If
@@ -564,6 +566,9 @@ Partial Public Class EditaMaterial
             ' Only AutoCAD runtime exceptions are caught and shown here, with their stack trace.
             ' Any other exception leaves this method.
             MsgBox("Graficos: " & ez.Message & vbCrLf & ez.StackTrace)
+        Finally
+            If pena IsNot Nothing Then pena.Dispose()
+            If g IsNot Nothing Then g.Dispose()
         End Try
     End Sub
     ''' <summary>

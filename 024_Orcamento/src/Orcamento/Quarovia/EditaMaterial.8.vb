@@ -8,7 +8,8 @@ Partial Public Class EditaMaterial
     ''' method cc, ww and hh are the parameters and hide the String fields of the same names.
     ''' </summary>
     Private Sub PreviewFura(ByRef cc As Control, ByVal ww As Single, ByVal hh As Single, ByVal c As Brush)
-
+        Dim g As Graphics = Nothing
+        Dim pena As Pen = Nothing
 
         Try
             ' Top-left corner of the panel in the control's pixels. Every hole position below is
@@ -27,11 +28,11 @@ Partial Public Class EditaMaterial
             Dim pth As Point
             Dim pti As Point
 
-            Dim g As Graphics = cc.CreateGraphics
+            g = cc.CreateGraphics
             _sz = New Size(ww, hh)
             _rectC = New Rectangle(_pt, _sz)
 
-            Dim pena As New Pen(c)
+            pena = New Pen(c)
             ' The outline is drawn first and the white fill second, so the fill covers the inside
             ' of the outline.
             g.DrawRectangle(_pena, _rectC)
@@ -58,10 +59,10 @@ Partial Public Class EditaMaterial
                         Dim qf As Single = DtvOutros.Item(5, rr).Value
                         Dim qt As Single = DtvOutros.Item(6, rr).Value
                         Dim ql As Single = DtvOutros.Item(7, rr).Value
-                        ' Columns 9 and 10 are not checked with IsNumeric above. Only the
+                        ' Columns 9 and 10 count as 0 when empty or not a number. Only the
                         ' round-hole cases use dfu, as the circle size.
-                        Dim dfu As Single = DtvOutros.Item(9, rr).Value 'DI
-                        Dim dfm As Single = DtvOutros.Item(10, rr).Value 'DM
+                        Dim dfu As Single = If(IsNumeric(DtvOutros.Item(9, rr).Value), CSng(DtvOutros.Item(9, rr).Value), 0.0F) 'DI
+                        Dim dfm As Single = If(IsNumeric(DtvOutros.Item(10, rr).Value), CSng(DtvOutros.Item(10, rr).Value), 0.0F) 'DM
                         ' qua holes have qua - 1 gaps between them. The clamp to 1 keeps the gap
                         ' division from dividing by zero when qua is 0 or 1.
                         Dim qdf As Integer = qua - 1
@@ -438,36 +439,36 @@ Partial Public Class EditaMaterial
                                     End If
                                 End If
 
-                            ' ql here is added to _pt.X and used as the Y of each circle. The
-                            ' spread values are built from _pt.Y and are used as X.
+                            ' A column of circles ql in from the left edge, spread down the
+                            ' panel's height.
                             Case "FACE Y"
                                 If qua > 0 Then
                                     Dim ha As Single = hh - qf - qt
                                     Dim dfa As Single = ha / qdf
                                     Dim dff As Single = _pt.Y + qf - 1
-                                    Dim dft As Single = _pt.Y + wwf - qt - 1
+                                    Dim dft As Single = _pt.Y + hhf - qt - 1
                                     Dim ft As Single = _pt.X + ql
                                     Dim fu As Single = _pt.X + wwf
                                     si = New Size(dfu, dfu)
                                     If qua > 1 Then
                                         For fus As Integer = 0 To qua - 1
                                             If fus = 0 Then
-                                                pti = New Point(dff, ft)
+                                                pti = New Point(ft, dff)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                             ElseIf fus = qua - 1 Then
-                                                pti = New Point(dft, ft)
+                                                pti = New Point(ft, dft)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                             Else
-                                                pti = New Point(dff + (dfa * fus), ft)
+                                                pti = New Point(ft, dff + (dfa * fus))
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                             End If
                                         Next
                                     Else
                                         If qf > 0 Then
-                                            pti = New Point(_pt.X + qf, ft)
+                                            pti = New Point(ft, _pt.Y + qf)
                                             g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                         Else
-                                            pti = New Point(_pt.X + (ha / 2), ft)
+                                            pti = New Point(ft, _pt.Y + (ha / 2))
                                             g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                         End If
                                     End If
@@ -479,29 +480,29 @@ Partial Public Class EditaMaterial
                                     Dim ha As Single = hh - qf - qt
                                     Dim dfa As Single = ha / qdf
                                     Dim dff As Single = _pt.Y + qf - 1
-                                    Dim dft As Single = _pt.Y + wwf - qt - 1
+                                    Dim dft As Single = _pt.Y + hhf - qt - 1
                                     Dim ft As Single = _pt.X + ql
                                     Dim fu As Single = (_pt.X + wwf) - ql
                                     si = New Size(dfu, dfu)
                                     If qua > 1 Then
                                         For fus As Integer = 0 To qua - 1
                                             If fus = 0 Then
-                                                pti = New Point(dff, ft)
+                                                pti = New Point(ft, dff)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                             ElseIf fus = qua - 1 Then
-                                                pti = New Point(dft, ft)
+                                                pti = New Point(ft, dft)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                             Else
-                                                pti = New Point(dff + (dfa * fus), ft)
+                                                pti = New Point(ft, dff + (dfa * fus))
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                             End If
                                         Next
                                     Else
                                         If qf > 0 Then
-                                            pti = New Point(_pt.X + qf, ft)
+                                            pti = New Point(ft, _pt.Y + qf)
                                             g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                         Else
-                                            pti = New Point(_pt.X + (ha / 2), ft)
+                                            pti = New Point(ft, _pt.Y + (ha / 2))
                                             g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                         End If
                                     End If
@@ -509,22 +510,22 @@ Partial Public Class EditaMaterial
                                     If qua > 1 Then
                                         For fus As Integer = 0 To qua - 1
                                             If fus = 0 Then
-                                                pti = New Point(dff, fu)
+                                                pti = New Point(fu, dff)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                             ElseIf fus = qua - 1 Then
-                                                pti = New Point(dft, fu)
+                                                pti = New Point(fu, dft)
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                             Else
-                                                pti = New Point(dff + (dfa * fus), fu)
+                                                pti = New Point(fu, dff + (dfa * fus))
                                                 g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                             End If
                                         Next
                                     Else
                                         If qf > 0 Then
-                                            pti = New Point(_pt.X + qf, fu)
+                                            pti = New Point(fu, _pt.Y + qf)
                                             g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                         Else
-                                            pti = New Point(_pt.X + (ha / 2), fu)
+                                            pti = New Point(fu, _pt.Y + (ha / 2))
                                             g.DrawEllipse(Pens.Black, New Rectangle(pti, si))
                                         End If
                                     End If
@@ -537,9 +538,12 @@ Partial Public Class EditaMaterial
             End If
 
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
-            ' Only AutoCAD runtime exceptions are caught here. Cast errors from the grid cells and
-            ' Windows Forms drawing errors leave the method uncaught.
+            ' Only AutoCAD runtime exceptions are caught here. Windows Forms drawing errors leave
+            ' the method uncaught.
             MsgBox("Graficos: " & ex.Message & vbCrLf & ex.StackTrace)
+        Finally
+            If pena IsNot Nothing Then pena.Dispose()
+            If g IsNot Nothing Then g.Dispose()
         End Try
 
     End Sub
