@@ -186,6 +186,8 @@ Module Globals
             Grf.DrawLine(caneta, New Point(26, 3), New Point(26, 27))
         End If
 
+        caneta.Dispose()
+        Grf.Dispose()
         Return btm
     End Function
 
