@@ -100,6 +100,7 @@ Partial Public Class FrmAplicar
             MainInstance.TipoAplic = -1
             Me.Hide()
             MainInstance.ShowDialog()
+            Me.Dispose()
         End If
     End Sub
 
@@ -154,6 +155,7 @@ Partial Public Class FrmAplicar
 
         Me.Hide()
 
+        Dim pickStyleAnterior As Object = Autodesk.AutoCAD.ApplicationServices.Core.Application.GetSystemVariable("PICKSTYLE")
         Autodesk.AutoCAD.ApplicationServices.Core.Application.SetSystemVariable("PICKSTYLE", 0)
         ed.UpdateScreen()
 
@@ -254,7 +256,7 @@ Partial Public Class FrmAplicar
             End If
         End If
 
-        Autodesk.AutoCAD.ApplicationServices.Core.Application.SetSystemVariable("PICKSTYLE", 1)
+        Autodesk.AutoCAD.ApplicationServices.Core.Application.SetSystemVariable("PICKSTYLE", pickStyleAnterior)
         ed.UpdateScreen()
         Me.Dispose()
     End Sub
