@@ -26,7 +26,7 @@ Partial Public Class FrmAplicar
             ' pposition starts at pos. It is changed per front only by the rules further down.
             Dim pposition As Integer = pos
             ' mark document locked
-            doc.LockDocument()
+            Using doc.LockDocument()
 
             PopCodigoTipo()
             ' Only line feeds are removed before the exact code lookups below; carriage returns
@@ -282,6 +282,7 @@ ProximoPux:
                                 If getatt.Tag = "PROFUNDIDADE" Or getatt.Tag = "profundidade" Then
                                     Pr = getatt.TextString
                                 End If
+                                ATTDEF.Dispose()
                                 Application.DoEvents()
                             Next
 
@@ -1130,7 +1131,7 @@ ProximoPux:
                                                     Else
                                                         Dim acLyrTblRec As New LayerTableRecord
 
-                                                        lt.UpgradeOpen()
+                                                        If Not lt.IsWriteEnabled Then lt.UpgradeOpen()
 
                                                         acLyrTblRec.Name = contlayer(0) & "$" & cPorta & "$" & obj & If(rota = 1, "H", "")
 
@@ -1153,7 +1154,7 @@ ProximoPux:
 
                                                         Dim acLyrTblRec As New LayerTableRecord
 
-                                                        lt.UpgradeOpen()
+                                                        If Not lt.IsWriteEnabled Then lt.UpgradeOpen()
 
                                                         acLyrTblRec.Name = contlayer(0) & "$" & cPorta
 
@@ -1360,6 +1361,7 @@ Proximo:
                 ' together here.
                 MAIN_TRANS.Commit()
 
+            End Using
             End Using
 
 

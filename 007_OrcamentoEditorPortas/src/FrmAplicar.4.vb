@@ -21,7 +21,7 @@ Partial Public Class FrmAplicar
         Try
             Dim pta As Integer = pos
             'Lock document for addressing
-            doc.LockDocument()
+            Using doc.LockDocument()
 
             'GET MATERIALCODE SELECTED DROPDOWN
             PopCodigoTipo()
@@ -227,6 +227,7 @@ Partial Public Class FrmAplicar
                                 If att.Tag = "PROFUNDIDADE" Or att.Tag = "profundidade" Then
                                     Pr = att.TextString
                                 End If
+                                attdef.Dispose()
                             Next
                             ''XDados do Modulo
                             If Not IsDBNull(Modulo) Then
@@ -790,7 +791,7 @@ Partial Public Class FrmAplicar
                                     blRef.Layer = contlayer(0) & "$" & cPorta & "$" & Ch & If(rota = 1, "H", "")
                                 Else
                                     Dim layerTableRec As New LayerTableRecord
-                                    layerTable.UpgradeOpen()
+                                    If Not layerTable.IsWriteEnabled Then layerTable.UpgradeOpen()
                                     layerTableRec.Name = contlayer(0) & "$" & cPorta & "$" & Ch & If(rota = 1, "H", "")
                                     layerTableRec.Color = acEnt.Color
                                     layerTable.Add(layerTableRec)
@@ -916,6 +917,7 @@ ProximaFrente:
                 ' this line.
                 trans.Commit()
 
+            End Using
             End Using
 
         Catch ex As System.Exception

@@ -40,7 +40,7 @@ Partial Public Class FrmAplicar
         Dim lyrTable As LayerTable = trans.GetObject(db.LayerTableId, OpenMode.ForWrite)
 
         If lyrTable.Has(entidade.Layer) Then
-            lyrTable.UpgradeOpen()
+            If Not lyrTable.IsWriteEnabled Then lyrTable.UpgradeOpen()
             Dim layerTableId As ObjectId = lyrTable.Item(entidade.Layer)
 
             Dim lyrTableRecord As LayerTableRecord = trans.GetObject(layerTableId, OpenMode.ForWrite)

@@ -36,7 +36,7 @@ Partial Public Class FrmAplicaMat
             Dim ModuloFrente As String = Nothing
 
             ' Changing the drawing from a form requires a document lock.
-            doc.LockDocument()
+            Using doc.LockDocument()
             'Inserção de material nas portas e gavetas
             Call SetMat(fe.Chapa, False)
             Call SetMat(fe.Borda, False)
@@ -523,7 +523,7 @@ Partial Public Class FrmAplicaMat
                                                 ' entity.
                                                 Dim ltr As New LayerTableRecord
 
-                                                lypsel.UpgradeOpen()
+                                                If Not lypsel.IsWriteEnabled Then lypsel.UpgradeOpen()
                                                 ' Give the layer a name
                                                 ltr.Name = lista2(0) + "$" + ModuloFrente
                                                 ltr.Color = entselecionada.Color
@@ -544,7 +544,7 @@ Partial Public Class FrmAplicaMat
                                         Else
                                             Dim lypsel_id As ObjectId = lypsel(entselecionada.Layer)
                                             Dim ltrExistente As LayerTableRecord = CType(trans.GetObject(lypsel_id, OpenMode.ForWrite), LayerTableRecord)
-                                            ltrExistente.UpgradeOpen()
+                                            If Not ltrExistente.IsWriteEnabled Then ltrExistente.UpgradeOpen()
                                             ltrExistente.Name = entselecionada.Layer + "$" + ModuloFrente
                                             blkref.Layer = ltrExistente.Name
                                         End If
@@ -853,6 +853,7 @@ Partial Public Class FrmAplicaMat
                 ' Reached only when no object ended the run early. All replaced fronts, layers and
                 ' materials are saved together here.
                 trans.Commit()
+            End Using
             End Using
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             ' Only AutoCAD exceptions are shown here. Others propagate to the caller. In both
