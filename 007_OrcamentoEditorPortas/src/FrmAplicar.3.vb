@@ -574,8 +574,7 @@ ProximoPux:
                                                 '_______________________________________________________________________________________
                                                 If rbref.ToString.Contains("DOMUS_ORCA_NOME") Then
 
-                                                    Dim xstring As String = rbref.ToString.Substring(rbref.ToString.IndexOf(XDOMUS_ORCA_NOME) + XDOMUS_ORCA_NOME.Length)
-                                                    Dim substr As String = xstring.Substring(0, xstring.IndexOf(")"))
+                                                    Dim substr As String = ValorXdata(rbref, "DOMUS_ORCA_NOME")
                                                     ' Field order of this list: 0 part name, 1 Ch, 2
                                                     ' Fex, 3 Fin, 4 to 7 F1 to F4, 8 outros, 10 rota, 11
                                                     ' flagMat, 12 RevBordas, 13 DescriPeca, 14 Borda2,

@@ -300,7 +300,7 @@ Partial Public Class FrmAplicar
                                 If Not IsNothing(xdata) Then
 
                                     If xdata.ToString.Contains("tipoaju") Then
-                                        ' Each xdata value is the text after its marker, up to the
+                                        ' The table name is the text after its marker, up to the
                                         ' first ")" in the buffer's text form. A value that
                                         ' contains ")" is cut short at that point.
                                         Dim xDax = xdata.ToString.Substring(xdata.ToString.IndexOf(XTIPOAJU) + XTIPOAJU.Length)
@@ -310,8 +310,7 @@ Partial Public Class FrmAplicar
                                     End If
 
                                     If xdata.ToString.Contains("DOMUS_ORCA_NOME") Then
-                                        Dim xDat = xdata.ToString.Substring(xdata.ToString.IndexOf(XDOMUS_ORCA_NOME) + XDOMUS_ORCA_NOME.Length)
-                                        Dim selected As String = xDat.Substring(0, xDat.IndexOf(")"))
+                                        Dim selected As String = ValorXdata(xdata, "DOMUS_ORCA_NOME")
                                         XdataString = selected
                                         contlista = Split(selected, ";")
 

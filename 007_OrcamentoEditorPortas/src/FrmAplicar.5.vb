@@ -15,8 +15,8 @@ Partial Public Class FrmAplicar
     Inherits System.Windows.Forms.Form
 
     ''' <summary>
-    ''' GetXdataItem finds this text in the string form of a block's XData and returns what
-    ''' follows it, up to the next ")".
+    ''' Marks the DOMUS_ORCA_NOME entry in the string form of a block's XData. Its value, the
+    ''' 1000 string that follows that application name, is read whole by ValorXdata.
     ''' </summary>
     Private Const XDOMUS_ORCA_NOME As String = "(1001,DOMUS_ORCA_NOME)(1000,"
 
@@ -109,7 +109,6 @@ Partial Public Class FrmAplicar
     ''' if none does.
     ''' </summary>
     Private Function GetXdataItem(ByRef acSSPrompt As Autodesk.AutoCAD.EditorInput.PromptSelectionResult, ByRef Tipo As Integer) As String
-        Dim tmpStr As String
         Dim module_ As String
 
         ' The transaction is never committed, so nothing opened here is changed.
@@ -129,21 +128,24 @@ Partial Public Class FrmAplicar
                         Dim attribCol As AttributeCollection = Blk.AttributeCollection
                         Dim attId As ObjectId
                         Dim obj As Autodesk.AutoCAD.DatabaseServices.AttributeReference
+                        Dim nomeBloco As String = ""
                         For Each attId In attribCol
 
                             obj = Trans.GetObject(attId, OpenMode.ForWrite)
-                            Dim attDef As New Autodesk.AutoCAD.DatabaseServices.AttributeDefinition
+                            Using attDef As New Autodesk.AutoCAD.DatabaseServices.AttributeDefinition
 
                             ' Only the exact tags "NOME" and "nome" match. Without a match,
                             ' Modulo keeps its previous value.
                             If obj.Tag = "NOME" Or obj.Tag = "nome" Then
                                 Modulo = obj.TextString
+                                nomeBloco = obj.TextString
                                 Exit For
                             End If
+                            End Using
                             Application.DoEvents()
                         Next
 
-                        Select Case LCase(Modulo)
+                        Select Case LCase(nomeBloco)
                             Case "npb", "npkk", "npjj", "npvd", "npvi", "npvv", "npf", "npe", "npee", "npd", "npdd", "npc", "npbb", "npa", "npaa"
                                 Tipo = 0
                             Case Else
@@ -151,8 +153,7 @@ Partial Public Class FrmAplicar
                         End Select
 
                         If rb IsNot Nothing AndAlso rb.ToString.Contains("DOMUS_ORCA_NOME") Then
-                            tmpStr = rb.ToString.Substring(rb.ToString.IndexOf(XDOMUS_ORCA_NOME) + XDOMUS_ORCA_NOME.Length)
-                            module_ = tmpStr.Substring(0, tmpStr.IndexOf(")"))
+                            module_ = ValorXdata(rb, "DOMUS_ORCA_NOME")
 
                             Return module_
                         End If
@@ -163,6 +164,20 @@ Partial Public Class FrmAplicar
 
         End Using
 
+        Return ""
+    End Function
+
+    ''' <summary>
+    ''' The 1000 string that follows the application name app in rb, whole (a ")" in it
+    ''' included), or "" when there is none.
+    ''' </summary>
+    Private Function ValorXdata(ByVal rb As ResultBuffer, ByVal app As String) As String
+        Dim valores As TypedValue() = rb.AsArray()
+        For i As Integer = 0 To valores.Length - 2
+            If valores(i).TypeCode = 1001 AndAlso CStr(valores(i).Value) = app AndAlso valores(i + 1).TypeCode = 1000 Then
+                Return CStr(valores(i + 1).Value)
+            End If
+        Next
         Return ""
     End Function
 
@@ -201,18 +216,18 @@ Partial Public Class FrmAplicar
         Else
 
             ' The fallback ignores base and altura. It takes the first "np" file that matches
-            ' codigo once characters 2 to 4 are dropped, and the comparison ignores case. The
+            ' codigo once characters 2 and 3 are dropped, and the comparison ignores case. The
             ' first match depends on the order GetFiles returns the files.
             For Each fich As FileInfo In pasta.GetFiles("*.dwg")
 
                 Dim palavra As String = fich.Name.Substring(0, fich.Name.LastIndexOf("."))
                 ' Only names of at least five characters are checked, so removing characters 2
-                ' to 4 stays in range.
+                ' and 3 stays in range.
                 If palavra.Substring(0, fich.Name.LastIndexOf(".")).Length > 4 Then
                     nome = palavra.Substring(0, fich.Name.LastIndexOf("."))
                     If nome.Substring(0, 2) = "np" Then
 
-                        ficheiro = nome.Substring(0, 2) & nome.Substring(5, nome.Length - 5)
+                        ficheiro = nome.Substring(0, 2) & nome.Substring(4)
 
                         base1 = nome.Substring(2, 1)
 

@@ -266,10 +266,16 @@ Partial Public Class FrmAplicaMat
                                         XdataAju = Trim(xs1)
                                     End If
                                     If rb0.ToString.Contains("DOMUS_ORCA_NOME") Then
-                                        ' The value ends at the first ")", so the ';' list cannot
-                                        ' contain ")".
-                                        Dim xs0 As String = rb0.ToString.Substring(rb0.ToString.IndexOf("(1001,DOMUS_ORCA_NOME)(1000,") + "(1001,DOMUS_ORCA_NOME)(1000,".Length)
-                                        Dim xs1 As String = xs0.Substring(0, xs0.IndexOf(")"))
+                                        ' The value is the 1000 string that follows the
+                                        ' application name, read whole (a ")" in it included).
+                                        Dim xs1 As String = ""
+                                        Dim tvs As TypedValue() = rb0.AsArray()
+                                        For k As Integer = 0 To tvs.Length - 2
+                                            If tvs(k).TypeCode = 1001 AndAlso CStr(tvs(k).Value) = "DOMUS_ORCA_NOME" AndAlso tvs(k + 1).TypeCode = 1000 Then
+                                                xs1 = CStr(tvs(k + 1).Value)
+                                                Exit For
+                                            End If
+                                        Next
                                         XdataString = xs1
                                         contlista = Split(xs1, ";")
                                         ' With confTampos = 1, worktop and splashback pieces

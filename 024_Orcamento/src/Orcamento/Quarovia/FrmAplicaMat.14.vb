@@ -28,14 +28,14 @@ Partial Public Class FrmAplicaMat
             ModeloPorta = Caminho + modelo + ".dwg"
         Else
             ' Fallback ignores size: the first "np" file, in GetFiles order, whose name minus
-            ' characters 2 to 4 equals codigo ignoring case wins.
+            ' characters 2 and 3 equals codigo ignoring case wins.
             Dim diar1 As IO.FileInfo() = di.GetFiles("*.dwg")
             Dim dra As IO.FileInfo
             For Each dra In diar1
                 If dra.Name.Substring(0, dra.Name.LastIndexOf(".")).Length > 4 Then
                     Dim NomeCode As String = dra.Name.Substring(0, dra.Name.LastIndexOf("."))
                     If NomeCode.Substring(0, 2) = "np" Then
-                        modelo = NomeCode.Substring(0, 2) + NomeCode.Substring(5)
+                        modelo = NomeCode.Substring(0, 2) + NomeCode.Substring(4)
                         Dim base1 As String = NomeCode.Substring(2, 1)
                         Dim altura1 As String = NomeCode.Substring(3, 1)
                         If LCase(modelo) = LCase(codigo) Then

@@ -316,13 +316,13 @@ Public Class FrmLoading
             Return modeloFull
         End If
         For Each fi As FileInfo In diWrk.GetFiles("*.dwg")
-            ' More than 4 chars guarantees that Substring(5) below is in range.
+            ' More than 4 chars guarantees that Substring(4) below is in range.
             If fi.Name.Substring(0, fi.Name.LastIndexOf(".")).Length > 4 Then
                 Dim modCodSoft = fi.Name.Substring(0, fi.Name.LastIndexOf("."))
                 If modCodSoft.Substring(0, 2) = "np" Then
-                    ' Drops the three chars at positions 2 to 4, e.g. "np621ab" becomes "npab",
+                    ' Drops the two chars at positions 2 and 3, e.g. "np621ab" becomes "np1ab",
                     ' and compares the rest case-insensitively with codigo.
-                    modCod = modCodSoft.Substring(0, 2) + modCodSoft.Substring(5)
+                    modCod = modCodSoft.Substring(0, 2) + modCodSoft.Substring(4)
                     modB = modCodSoft.Substring(2, 1)
                     modA = modCodSoft.Substring(3, 1)
                     If LCase(modCod) = LCase(codigo) Then
