@@ -104,6 +104,7 @@ Partial Public Class FrmAplicar
 			comandoSQL.Parameters.AddWithValue("@Peca", pecalimpa)
 			ContaHidden = 0
 			result = 0
+			retorno = ""
 			Try
 				Dim iReader As SqlClient.SqlDataReader = comandoSQL.ExecuteReader
 				Do While (iReader.Read())
@@ -144,7 +145,7 @@ Partial Public Class FrmAplicar
 			'  ObjectId from the RegAppTableId database class property
 			'  but it is also commonly retrieved via the SymbolUtilityServices.
 			Dim rat As RegAppTable
-			rat = trans.GetObject(db.RegAppTableId, OpenMode.ForWrite, False)
+			rat = trans.GetObject(db.RegAppTableId, OpenMode.ForRead, False)
 			'  If the regapp (named regAppName) isn't already
 			'  present, then add it to the registered
 			'  applications table

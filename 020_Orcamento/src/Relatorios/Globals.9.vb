@@ -108,7 +108,7 @@ Namespace Relatorios
             Dim rat As RegAppTable = tr.GetObject(db.RegAppTableId, OpenMode.ForWrite, False)
 
             If Not rat.Has(regAppName) Then
-                rat.UpgradeOpen()
+                If Not rat.IsWriteEnabled Then rat.UpgradeOpen()
                 Dim ratr As New RegAppTableRecord
                 ratr.Name = regAppName
                 rat.Add(ratr)

@@ -79,7 +79,7 @@ Partial Friend Module Globals
 
         If rat.Has(regAppName) = False Then
 
-            rat.UpgradeOpen()
+            If Not rat.IsWriteEnabled Then rat.UpgradeOpen()
 
             Dim ratr As RegAppTableRecord = New RegAppTableRecord
 
