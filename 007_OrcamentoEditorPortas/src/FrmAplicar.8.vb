@@ -34,11 +34,13 @@ Partial Public Class FrmAplicar
 				End If
 			End While
 			conexão.Close()
-		Catch ex As Autodesk.AutoCAD.Runtime.Exception
+		Catch ex As System.Exception
 			' After the user answers Yes once, OpCorr stays set and later failures return without
 			' asking.
 			If OpCorr = True Then Exit Sub
 			If MsgBox("A corrediça utilizada do tipo = '" & cod & "' não está cadastrada! Portanto não será contabilizada. ", MsgBoxStyle.YesNo, "Item não cadastrado!") = MsgBoxResult.Yes Then OpCorr = True
+		Finally
+			If conexão.State <> ConnectionState.Closed Then conexão.Close()
 		End Try
 	End Sub
 
