@@ -21,6 +21,19 @@ Partial Class FrmAplicar
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
+            If disposing Then
+                For Each b As System.Windows.Forms.Button In New System.Windows.Forms.Button() {btnTodo, btnInf, btnSup, btnTot, btnMovel, btnUma}
+                    If b IsNot Nothing AndAlso b.Image IsNot Nothing Then
+                        Dim img As Image = b.Image
+                        b.Image = Nothing
+                        img.Dispose()
+                    End If
+                Next
+                If docLock IsNot Nothing Then
+                    docLock.Dispose()
+                    docLock = Nothing
+                End If
+            End If
             If disposing AndAlso components IsNot Nothing Then
                 components.Dispose()
             End If
@@ -374,6 +387,7 @@ Partial Class FrmAplicar
     Dim RtAtual As Single = -9999
     Dim lado As Integer = 1
     Dim Ponto As BlockReference
+    Private docLock As DocumentLock
 
     Public Sub New(ByRef document As Document, ByRef conexao As SqlClient.SqlConnection)
         InitializeComponent()
@@ -396,7 +410,7 @@ Partial Class FrmAplicar
         ' UpdatePortas writes to the drawing from this form rather than from a command, and
         ' AutoCAD requires the document to be locked for that. The lock is taken here, before the
         ' form is shown.
-        doc.LockDocument()
+        docLock = doc.LockDocument()
     End Sub
 
     Private Sub FrmAplicar_Load(sender As Object, e As EventArgs) Handles MyBase.Load
