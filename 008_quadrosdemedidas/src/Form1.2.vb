@@ -148,26 +148,26 @@ Public Class MeasureForm2
     End Sub
 
     ''' <summary>
-    ''' Runs on GotFocus, not on text change; FromFile throws if the file is missing.
+    ''' Runs on GotFocus, not on text change; a missing file leaves the picture as it was.
     ''' </summary>
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        MostraImagem()
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        MostraImagem()
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        MostraImagem()
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        MostraImagem()
     End Sub
 
     ''' <summary>
@@ -175,19 +175,26 @@ Public Class MeasureForm2
     ''' </summary>
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        MostraImagem()
 
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        MostraImagem()
 
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        MostraImagem()
 
+    End Sub
+
+    Private Sub MostraImagem()
+        If Not IO.File.Exists(imagem) Then Return
+        Dim anterior As System.Drawing.Image = imagem1.Image
+        imagem1.Image = System.Drawing.Image.FromFile(imagem)
+        If anterior IsNot Nothing Then anterior.Dispose()
     End Sub
 End Class
