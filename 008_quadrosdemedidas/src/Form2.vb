@@ -134,24 +134,24 @@ Public Class Form2
     ''' </summary>
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus & imagem01
-        ' FromFile throws if the file is missing or is not an image, and keeps the file locked
-        ' while the bitmap lives.
-        imagem1.Image = Bitmap.FromFile(imagem)
+        ' A missing file is skipped; FromFile throws if the file is not an image, and keeps the
+        ' file locked while the bitmap lives.
+        TrocaImagem()
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus & imagem02
-        imagem1.Image = Bitmap.FromFile(imagem)
+        TrocaImagem()
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus & imagem03
-        imagem1.Image = Bitmap.FromFile(imagem)
+        TrocaImagem()
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus & imagem10
-        imagem1.Image = Bitmap.FromFile(imagem)
+        TrocaImagem()
     End Sub
 
     ''' <summary>
@@ -159,24 +159,31 @@ Public Class Form2
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus & imagem04
-        imagem1.Image = Bitmap.FromFile(imagem)
+        TrocaImagem()
     End Sub
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus & imagem05
-        imagem1.Image = Bitmap.FromFile(imagem)
+        TrocaImagem()
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus & imagem06
-        imagem1.Image = Bitmap.FromFile(imagem)
+        TrocaImagem()
     End Sub
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus & imagem07
-        imagem1.Image = Bitmap.FromFile(imagem)
+        TrocaImagem()
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus & imagem09
+        TrocaImagem()
+    End Sub
+
+    Private Sub TrocaImagem()
+        If Not IO.File.Exists(imagem) Then Return
+        Dim antiga As Image = imagem1.Image
         imagem1.Image = Bitmap.FromFile(imagem)
+        If antiga IsNot Nothing Then antiga.Dispose()
     End Sub
 End Class
