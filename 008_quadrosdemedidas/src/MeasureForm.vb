@@ -167,41 +167,41 @@ Public Class MeasureForm
 
     ''' <summary>
     ''' Despite the name, this runs on GotFocus, so the picture follows the field being edited.
-    ''' Image.FromFile throws if the file is missing.
+    ''' A missing file leaves the picture as it was.
     ''' </summary>
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
     End Sub
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
 
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
     End Sub
 
     Private Sub valor05_TextChanged(sender As Object, e As EventArgs) Handles valor05.GotFocus
         imagem = pastadomus + imagem11
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
     End Sub
 
     Private Sub valor06_TextChanged(sender As Object, e As EventArgs) Handles valor06.GotFocus
         imagem = pastadomus + imagem12
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
     End Sub
     ''' <summary>
@@ -209,27 +209,34 @@ Public Class MeasureForm
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus + imagem04
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
     End Sub
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
     End Sub
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
     End Sub
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus + imagem07
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
 
     End Sub
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        imagem1.Image = Image.FromFile(imagem)
+        MostraImagem(imagem)
+    End Sub
+
+    Private Sub MostraImagem(caminho As String)
+        If Not IO.File.Exists(caminho) Then Return
+        Dim anterior As Image = imagem1.Image
+        imagem1.Image = Image.FromFile(caminho)
+        If anterior IsNot Nothing Then anterior.Dispose()
     End Sub
 
     Private Sub check05_CheckedChanged(sender As Object, e As EventArgs) Handles check05.CheckedChanged
