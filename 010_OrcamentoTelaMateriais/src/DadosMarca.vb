@@ -35,7 +35,7 @@ Public Class DadosMarca
             Dim img2 As New Bitmap(xres & "redcross.png")
             btnRemoveImage.BackgroundImage = img2
         End If
-        If vl = 0 Then
+        If vl <> 1 Then
             PicTex.Image = My.Resources.especial
             LbDiret.Text = ""
             lbId.Text = GerarId()
