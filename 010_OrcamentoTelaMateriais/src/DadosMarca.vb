@@ -92,6 +92,7 @@ Public Class DadosMarca
         imgLoc = OpenFileDialog1.FileName
         ' The img column stores the path with every occurrence of dirTex removed.
         LbDiret.Text = imgLoc.Replace(dirTex, "")
+        If PicTex.Image IsNot Nothing Then PicTex.Image.Dispose()
         PicTex.Image = Image.FromFile(imgLoc)
         btnRemoveImage.Visible = True
     End Sub

@@ -381,6 +381,7 @@ Partial Public Class DadosMaterial
         ' Image.FromFile keeps the file open until the image is disposed.
         If tipoFile = 0 Then
             imgLoc = OpenFileDialog1.FileName
+            If PicTex.Image IsNot Nothing Then PicTex.Image.Dispose()
             PicTex.Image = Image.FromFile(imgLoc)
             ' Removes every occurrence of dirTex, not only a leading one, to show a shorter path.
             LbDiret.Text = imgLoc.Replace(dirTex, "")
