@@ -109,8 +109,8 @@ Public Class DadosMarca
     End Sub
 
     ''' <summary>
-    ''' Proposes MAX(ID) + 1 as text, e.g. a maximum of 7 gives "8". A negative maximum gives "1",
-    ''' and an error gives id + 1 from whatever id held.
+    ''' Proposes MAX(ID) + 1 as text, e.g. a maximum of 7 gives "8". An empty table or a negative
+    ''' maximum gives "1", and an error reaches the caller.
     ''' </summary>
     Public Function GerarId() As String
         Dim retorno As String = CStr(0)
@@ -125,7 +125,7 @@ Public Class DadosMarca
             cmd.CommandText = update_statement
             reader = cmd.ExecuteReader
             If reader.Read() Then
-                If reader.Item(0) >= 0 Then
+                If Not IsDBNull(reader.Item(0)) AndAlso reader.Item(0) >= 0 Then
                     id = CInt(reader.Item(0) + 1)
                     retorno = CStr(id)
                 Else
@@ -135,8 +135,8 @@ Public Class DadosMarca
             End If
             conexão.Close()
         Catch ex As Exception
-            retorno = CStr(id + 1)
             conexão.Close()
+            Throw
         End Try
         Return retorno
     End Function

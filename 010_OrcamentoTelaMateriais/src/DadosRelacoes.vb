@@ -116,6 +116,7 @@ Public Class DadosRelacoes
             ' The code is copied only when the search was confirmed with OK.
             txtMaterial.Text = searchCodMaterial.Material
         End If
+        searchCodMaterial.Dispose()
 
     End Sub
 
@@ -127,6 +128,7 @@ Public Class DadosRelacoes
         If searchCodMaterial.DialogResult = DialogResult.OK Then
             txtRelacao.Text = searchCodMaterial.Material
         End If
+        searchCodMaterial.Dispose()
 
     End Sub
 
@@ -150,7 +152,7 @@ Public Class DadosRelacoes
             leitor = cmd.ExecuteReader
             If leitor.Read Then
                 ' The next id is the current maximum plus one, so a maximum of 41 gives 42.
-                If leitor(0) >= 0 Then
+                If Not IsDBNull(leitor(0)) AndAlso leitor(0) >= 0 Then
                     seqEnumerator = leitor(0) + 1
                     Id = seqEnumerator
                 Else
@@ -163,9 +165,8 @@ Public Class DadosRelacoes
             conexão.Close()
 
         Catch ex As Exception
-            Id = seqEnumerator + 1
-
             conexão.Close()
+            Throw
         End Try
         Return Id
 
