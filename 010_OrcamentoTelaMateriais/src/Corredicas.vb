@@ -85,4 +85,9 @@ Public Class Corredicas
         End If
     End Sub
 
+    Private Sub Corredicas_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        For Each pb As PictureBox In New PictureBox() {PictureBox1, PictureBox2, pA, pB, pC, pD, pE, pF, pG, pH, pI, pJ, pK, pL, pM}
+            If pb.Image IsNot Nothing Then pb.Image.Dispose()
+        Next
+    End Sub
 End Class

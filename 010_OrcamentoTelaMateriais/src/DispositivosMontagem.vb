@@ -73,4 +73,13 @@ Public Class DispositivosMontagem
         End If
 
     End Sub
+
+    Private Sub DispositivosMontagem_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        ' Release the bitmaps opened in Load so their files are unlocked and their handles freed.
+        For Each pb As PictureBox In New PictureBox() {PictureBox1, PictureBox2, pA, pB, pC, pD, pE, pF, pG, pH, pI, pJ, pK, pL, pM}
+            If pb.Image IsNot Nothing Then
+                pb.Image.Dispose()
+            End If
+        Next
+    End Sub
 End Class

@@ -37,4 +37,10 @@ Public Class Dobradicas
         End If
 
     End Sub
+
+    Private Sub Dobradicas_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        For Each pb As PictureBox In New PictureBox() {PictureBox1, pA, pB, pC, pD, pE}
+            If pb.Image IsNot Nothing Then pb.Image.Dispose()
+        Next
+    End Sub
 End Class

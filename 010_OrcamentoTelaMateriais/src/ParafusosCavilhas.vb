@@ -45,4 +45,10 @@ Public Class ParafusosCavilhas
          pE.Image = bmp
       End If
    End Sub
+
+   Private Sub ParafusosCavilhas_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+      For Each pb As PictureBox In New PictureBox() {PictureBox1, PictureBox2, PictureBox3, pA, pB, pC, pD, pE}
+         If pb.Image IsNot Nothing Then pb.Image.Dispose()
+      Next
+   End Sub
 End Class

@@ -8,4 +8,7 @@ Public Class PuxadoresComuns
         End If
     End Sub
 
+    Private Sub PuxadoresComuns_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If PictureBox1.Image IsNot Nothing Then PictureBox1.Image.Dispose()
+    End Sub
 End Class
