@@ -100,7 +100,9 @@ Module Globals
                 conexão.Close()
                 Return True
             End If
-        Catch exp As Autodesk.AutoCAD.Runtime.Exception
+            objreader.Close()
+            conexão.Close()
+        Catch exp As SqlException
             conexão.Close()
             Return False
         End Try
@@ -135,7 +137,7 @@ Module Globals
             While reader.Read
                 GetConfig = Trim(CStr(reader.Item(2)))
             End While
-        Catch exp As Autodesk.AutoCAD.Runtime.Exception
+        Catch exp As System.Exception
             GetConfig = 1
         End Try
         conexão.Close()
@@ -149,9 +151,10 @@ Module Globals
         Try
             ' Apenas teste, este assunto abaixo é desprezado
             scServicecontroller.Status.ToString()
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox("Serviço de banco de dados não encontrado. Provavelmente este recurso não está instalado. [exception=" & ex.Message & "]", MsgBoxStyle.Critical)
             System.Windows.Forms.Application.Exit()
+            Exit Sub
         End Try
         If scServicecontroller.Status.Equals(ServiceProcess.ServiceControllerStatus.Stopped) Or scServicecontroller.Status.Equals(ServiceProcess.ServiceControllerStatus.StopPending) Then
             Try
@@ -160,7 +163,7 @@ Module Globals
                 oProc.StartInfo.FileName = My.Application.Info.DirectoryPath + "\StartService.exe"
                 oProc.Start()
                 oProc.WaitForExit()
-            Catch e As Autodesk.AutoCAD.Runtime.Exception
+            Catch e As System.Exception
                 MsgBox(e.Message, MsgBoxStyle.Critical)
                 System.Windows.Forms.Application.Exit()
             End Try

@@ -283,7 +283,7 @@ Module mGlobal
             ' The value is in the third column. With no row, Read returns False and reading the
             ' column throws.
             retorner = Trim(dr(2))
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As Exception
             retorner = 1
         End Try
         conexão.Close()

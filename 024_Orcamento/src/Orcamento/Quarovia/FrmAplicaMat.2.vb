@@ -296,9 +296,10 @@ Partial Public Class FrmAplicaMat
         Try
             Dim status = sc.Status.ToString()
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox("Serviço de banco de dados não encontrado. Provavelmente este recurso não está instalado. [exception=" & ex.Message & "]", MsgBoxStyle.Critical)
             System.Windows.Forms.Application.Exit()
+            Exit Sub
         End Try
         ' Only Stopped and StopPending prompt the user. Running, StartPending and Paused pass
         ' through silently.
@@ -317,7 +318,7 @@ Partial Public Class FrmAplicaMat
                 Else
                     System.Windows.Forms.Application.Exit()
                 End If
-            Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            Catch ex As System.Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical)
                 System.Windows.Forms.Application.Exit()
             End Try
