@@ -136,7 +136,7 @@ Public Class NomearPecas
                                         Dim AbaInf As String = CStr(0)
                                         Dim NivelInf As String = CStr(0)
                                         If Not IsNothing(rb) Then
-                                            If rb.ToString.Contains("DOMUS") = True Then
+                                            If rb.ToString.Contains(XDOMUS) = True Then
                                                 ' DOMUS fields are ";"-separated. Index 0 is kept,
                                                 ' index 1 becomes the module code, and index 10
                                                 ' becomes the chosen table. For "a;b" only dados and
@@ -267,8 +267,8 @@ Public Class NomearPecas
                                                    acBlkRef.Name.Substring(0, 2) <> "gv" And
                                                                             acBlkRef.Name.Substring(0, 3) <> "fre" Then
                                                     acAttRef.TextString = registro
-                                                ElseIf LCase(domeNomePeca.Substring(0, 2)) <> "np" And
-                                                   LCase(domeNomePeca.Substring(0, 2)) <> "gv" And
+                                                ElseIf LCase(Left(domeNomePeca, 2)) <> "np" And
+                                                   LCase(Left(domeNomePeca, 2)) <> "gv" And
                                                                              acBlkRef.Name.Substring(0, 3) <> "fre" Then
                                                     acAttRef.TextString = "npb"
                                                 End If
@@ -542,7 +542,7 @@ Public Class NomearPecas
                         Dim rb As ResultBuffer = peca3d.XData
 
                         If Not IsNothing(rb) Then
-                            If rb.ToString.Contains("DOMUS") = True Then
+                            If rb.ToString.Contains(XDOMUS) = True Then
                                 Dim strdomus As String = rb.ToString.Substring(rb.ToString.IndexOf(XDOMUS) + XDOMUS.Length)
                                 Dim domus() As String = Split(strdomus.Substring(0, strdomus.IndexOf(")")), ";")
 
@@ -570,7 +570,8 @@ Public Class NomearPecas
 
                                     ' Must run before the description check, because GetTipoMovel
                                     ' sets modDescri. When no type matches, modDescri keeps the
-                                    ' value from an earlier call.
+                                    ' empty value set just before the call.
+                                    modDescri = ""
                                     stipo = GetTipoMovel(smod)
 
                                     If Not IsDBNull(acGroup) Then
@@ -621,8 +622,8 @@ Public Class NomearPecas
                                    acBlkRef.Name.Substring(0, 2) <> "gv" And
                                                                                 acBlkRef.Name.Substring(0, 3) <> "fre" Then
                                     smod = acAttRef.TextString
-                                ElseIf LCase(acAttRef.TextString.Substring(0, 2)) <> "np" And
-                                       LCase(acAttRef.TextString.Substring(0, 2)) <> "gv" And
+                                ElseIf LCase(Left(acAttRef.TextString, 2)) <> "np" And
+                                       LCase(Left(acAttRef.TextString, 2)) <> "gv" And
                                                                                 acBlkRef.Name.Substring(0, 3) <> "fre" Then
                                     ExisteTexto = True
                                     acAttRef.TextString = "npb"
@@ -659,6 +660,7 @@ Public Class NomearPecas
                                 Dim acGroup As Group =
                                         trans.GetObject(CType(acGroupDict.Item(smod), ObjectId), OpenMode.ForWrite)
 
+                                modDescri = ""
                                 stipo = GetTipoMovel(smod)
 
                                 If Not IsDBNull(acGroup) Then

@@ -186,7 +186,7 @@ Partial Public Class Carregando
                         If IsNothing(rb) = True Then
                         Else
 
-                            If rb.ToString.Contains("DOMUS") = True Then
+                            If rb.ToString.Contains("(1001,DOMUS)(1000,") = True Then
 
                                 ' Parsing works on the text form of the ResultBuffer, where each
                                 ' entry is printed as (code,value). The value is taken from just

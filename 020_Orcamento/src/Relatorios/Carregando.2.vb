@@ -209,7 +209,7 @@ Partial Public Class Carregando
                                 MsgBox("Sólido: Buffer = " & rb.ToString())
                             End If
                             'Vericicar se contem XDATA Móvel
-                            If rb.ToString().Contains("DOMUS") Then
+                            If rb.ToString().Contains("(1001,DOMUS)(1000,") Then
                                 llin = rb.ToString().Substring(rb.ToString().IndexOf("(1001,DOMUS)(1000,") + "(1001,DOMUS)(1000,".Length)
                                 conduta = llin.Substring(0, llin.IndexOf(")"))
 

@@ -83,7 +83,7 @@ Partial Public Class frmLM
 
                                 If TypeOf haltt5 Is Solid3d Then
                                     If Not IsNothing(rbuffer) Then
-                                        If rbuffer.ToString.Contains("DOMUS") Then
+                                        If rbuffer.ToString.Contains(XDOMUS) Then
                                             ' The value taken is the first string group after the
                                             ' DOMUS application name, up to the first ")", so a
                                             ' ")" inside the data would cut it short.

@@ -100,11 +100,10 @@ Partial Public Class frmLM
 
                                     If Not IsNothing(noDomus) = True Then
 
-                                        If noDomus.ToString.Contains("DOMUS") Then
+                                        If noDomus.ToString.Contains(XDOMUS) Then
 
-                                            ' Contains("DOMUS") is only a loose test, because it
-                                            ' also matches DOMUS_ORCA_NOME. The parse needs the
-                                            ' exact "(1001,DOMUS)(1000," prefix. For example,
+                                            ' The test and the parse need the exact
+                                            ' "(1001,DOMUS)(1000," prefix. For example,
                                             ' "(1001,DOMUS)(1000,A;B;C)" gives sDomus "A;B;C".
                                             Dim gDomus As String = noDomus.ToString.Substring(noDomus.ToString.IndexOf(XDOMUS) + XDOMUS.Length)
                                             Dim sDomus As String = gDomus.Substring(0, gDomus.IndexOf(")"))

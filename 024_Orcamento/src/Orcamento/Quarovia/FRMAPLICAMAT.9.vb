@@ -102,7 +102,7 @@ Partial Public Class FrmAplicaMat
                                     rb = Solido.XData
 
                                     If Not IsNothing(rb) Then
-                                        If rb.ToString.Contains("DOMUS") Then
+                                        If rb.ToString.Contains("(1001,DOMUS)(1000,") Then
                                             ' The parse reads the ResultBuffer text form, where
                                             ' the app name and its first string appear as
                                             ' (1001,DOMUS)(1000,text). Everything after that

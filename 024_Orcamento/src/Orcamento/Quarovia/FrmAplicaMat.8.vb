@@ -141,7 +141,7 @@ Namespace Orcamento.Quarovia
 
                                             If Not IsNothing(rb) Then
                                                 'se o objeto tem a informação p será alterada o material
-                                                If rb.ToString.Contains("DOMUS") Then
+                                                If rb.ToString.Contains("(1001,DOMUS)(1000,") Then
 
                                                     ' The XData is read from the text form of the
                                                     ' ResultBuffer, where each entry prints as
