@@ -66,7 +66,7 @@ Public Class Orca
             SW.WriteLine("echo ..........Checando Atualizacoes..........")
             ' The batch moves to its own folder, so the relative exe names below resolve next to
             ' the .bat and not in the working folder inherited from AutoCAD.
-            SW.WriteLine("cd %~dp0")
+            SW.WriteLine("cd /d ""%~dp0""")
             ' The copy is what runs, so CheckUpdate.exe itself is not held open while the update
             ' runs.
             SW.WriteLine("copy CheckUpdate.exe CheckUpdateTmp.exe /Y")
@@ -97,7 +97,7 @@ Public Class Orca
             SW.WriteLine("color 0a")
             SW.WriteLine("cls")
             SW.WriteLine("echo ..........Checando Atualizacoes..........")
-            SW.WriteLine("cd %~dp0")
+            SW.WriteLine("cd /d ""%~dp0""")
             SW.WriteLine("copy CheckUpdate.exe CheckUpdateTmp.exe /Y")
             SW.WriteLine("call CheckUpdateTmp.exe")
             SW.WriteLine("del /f /a CheckUpdateTmp.exe")
