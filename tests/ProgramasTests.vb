@@ -162,7 +162,7 @@ Public Class ProgramasTests
 
     <Test>
     Public Sub ExportarListasCP021SemPecaCompletaNaoExporta()
-        ' A line of fewer than ten fields is no part; with none, the file keeps only its header.
+        ' A line of fewer than ten fields is no part; with none, no file is written.
         Entradas("1|Lateral|560" & vbCrLf)
         Dim f = Tela("Orcamento.DadosGeraisCP, ExportarListasCP")
         f.Show()
@@ -170,7 +170,7 @@ Public Class ProgramasTests
         Clicar(f, "btnGravar")
         r.Parar()
         Assert.That(r.Textos.Single, Does.Contain("Não há peças para exportar!"))
-        Assert.That(File.ReadAllLines("C:/CutPlanningFiles/Cozinha.txt"), [Is].EqualTo({"Maria Souza;Cozinha.dwg"}))
+        Assert.That(File.Exists("C:/CutPlanningFiles/Cozinha.txt"), [Is].False)
         f.Close()
     End Sub
 

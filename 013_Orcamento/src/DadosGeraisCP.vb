@@ -98,11 +98,12 @@ Public Class DadosGeraisCP
 
         Dim infoLinha As String = txtCliente.Text & ";" & txtDescricao.Text
 
-        ' The file is overwritten before the check, so an empty file is left when there are no
-        ' parts.
-        Dim writer As StreamWriter = New StreamWriter(CPDir & NomeArquivo)
+        ' The file is overwritten only after the check, so an earlier file is kept when there are
+        ' no parts.
+        Dim writer As StreamWriter = Nothing
 
         If vlista.GetUpperBound(0) > 0 Then
+            writer = New StreamWriter(CPDir & NomeArquivo)
             Dim k As Integer = 0
             Dim numLinhas As Integer = vlista.GetUpperBound(0) - 1
             For k = 0 To numLinhas
@@ -139,7 +140,6 @@ Public Class DadosGeraisCP
             Next
 
         Else
-            writer.Close()
             MsgBox("Não há peças para exportar!", MsgBoxStyle.Exclamation)
             Exit Sub
         End If

@@ -81,11 +81,14 @@ Public Class DadosGeraisCP
         Dim cabeca As String
         cabeca = Nothing
         cabeca = (txtCliente.Text & ";" & txtDescricao.Text)
-        ' The file is created or overwritten here, before any checks. On the empty-list path it is
-        ' left holding only the header line.
-        Dim arquivo As New System.IO.StreamWriter(CPDir & NomeArquivo)
+        ' The file is created or overwritten only when there are parts, so an earlier file is kept
+        ' on the empty-list path.
+        Dim arquivo As System.IO.StreamWriter = Nothing
         If Not cabeca = Nothing Then
-            arquivo.WriteLine(cabeca)
+            If vlista.GetUpperBound(0) > 0 Then
+                arquivo = New System.IO.StreamWriter(CPDir & NomeArquivo)
+                arquivo.WriteLine(cabeca)
+            End If
         Else
             MsgBox("Arquivo não existe")
             Exit Sub
@@ -124,7 +127,6 @@ Public Class DadosGeraisCP
                 End If
             Next
         Else
-            arquivo.Close()
             MsgBox("Não há peças para exportar!", MsgBoxStyle.Exclamation)
             Exit Sub
         End If
