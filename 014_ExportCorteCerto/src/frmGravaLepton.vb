@@ -43,10 +43,10 @@ Public Class frmGravaLepton
         'Testar se o diretório do Lepton foi criado
 
         If Directory.Exists(diretorioLepton.Replace("\", "/")) = True Then
-            ' This replaces any existing file of the same name.
-            Dim fluxo As New StreamWriter(arquivoListaPecas)
             'Verificar se há peças a serem exportadas
             If vlista.GetUpperBound(0) > 0 Then
+            ' This replaces any existing file of the same name.
+            Using fluxo As New StreamWriter(arquivoListaPecas)
                 Dim r, s, i, j As Integer
                 Dim comp, larg, boxpl, ext, fura, codigo, grao, scan As String
                 For r = 0 To vlista.GetUpperBound(0) - 1
@@ -112,14 +112,13 @@ Public Class frmGravaLepton
                         fluxo.WriteLine(listadadospeca)
                     End If
                 Next
+            fluxo.Close()
+            End Using
             Else
-                ' The writer is closed before leaving so the file is not held open.
-                fluxo.Close()
                 MsgBox("Não há peças para exportar!", MsgBoxStyle.Exclamation)
                 Exit Sub
             End If
 
-            fluxo.Close()
         Else
             MsgBox("Diretório do Lepton não encontrado!" & vbCrLf & "C:\leptonfull", MsgBoxStyle.Exclamation)
             Exit Sub
