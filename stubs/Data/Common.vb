@@ -107,7 +107,8 @@ Namespace DataStandIn
         End Sub
 
         Protected Overrides Function BeginDbTransaction(isolationLevel As IsolationLevel) As DbTransaction
-            Throw New NotSupportedException("Transactions")
+            If _state <> ConnectionState.Open Then Throw New InvalidOperationException("BeginTransaction requires an open and available Connection.")
+            Return New StandInTransaction(Me, isolationLevel)
         End Function
 
         Protected Overrides Function CreateDbCommand() As DbCommand
@@ -115,6 +116,51 @@ Namespace DataStandIn
             c.Connection = Me
             Return c
         End Function
+    End Class
+
+    ''' <summary>A transaction: a SQLite transaction on the connection's file. The connection's
+    ''' commands run inside it until Commit or Rollback; closing the connection rolls it back.</summary>
+    Public Class StandInTransaction
+        Inherits DbTransaction
+
+        Private _conn As StandInConnection
+        Private ReadOnly _level As IsolationLevel
+        Private _tr As SqliteTransaction
+        Private ReadOnly _db As SqliteConnection
+
+        Friend Sub New(conn As StandInConnection, level As IsolationLevel)
+            _conn = conn
+            _level = level
+            _db = conn.Db
+            _tr = _db.BeginTransaction()
+        End Sub
+
+        Protected Overrides ReadOnly Property DbConnection As DbConnection
+            Get
+                Return _conn
+            End Get
+        End Property
+
+        Public Overrides ReadOnly Property IsolationLevel As IsolationLevel
+            Get
+                Return _level
+            End Get
+        End Property
+
+        Public Overrides Sub Commit()
+            If _tr Is Nothing Then Throw New InvalidOperationException("This transaction has completed; it is no longer usable.")
+            _tr.Commit()
+            _tr = Nothing
+            _conn = Nothing
+        End Sub
+
+        Public Overrides Sub Rollback()
+            If _tr Is Nothing Then Throw New InvalidOperationException("This transaction has completed; it is no longer usable.")
+            ' A connection closed meanwhile has already rolled it back.
+            If _conn.Db Is _db Then _tr.Rollback()
+            _tr = Nothing
+            _conn = Nothing
+        End Sub
     End Class
 
     ''' <summary>A command: its text is translated to SQLite and run on the connection's file.</summary>

@@ -89,6 +89,7 @@ Public Class FrmListaClientes
         klk.chkJuridica.Checked = True
         klk.ShowDialog()
 
+        Dim trans As SqlTransaction = Nothing
         Try
             If klk.DialogResult = DialogResult.OK Then
                 Dim NewCodigo = klk.lblChave.Text
@@ -106,11 +107,12 @@ Public Class FrmListaClientes
                 ' when it was left open elsewhere.
                 conexão.Close()
                 conexão.Open()
+                trans = conexão.BeginTransaction()
 
                 sql = "INSERT INTO ClientesN ([Codigo],[RespCad],[NomeEmpresa],[NomeFantasia],[Socio],[CNPJ],[IE],[Tipo],[Pais]) VALUES (" &
                                                     "@Codigo,@RespCad,@NomeEmpresa,@NomeFantasia,@Socio,@CNPJ,@IE,@Tipo,@Pais)"
 
-                Dim comando As New SqlCommand(sql, conexão)
+                Dim comando As New SqlCommand(sql, conexão, trans)
                 comando.Parameters.AddWithValue("@Codigo", NewCodigo)
                 comando.Parameters.AddWithValue("@RespCad", NewResp)
                 comando.Parameters.AddWithValue("@NomeEmpresa", newrazao)
@@ -133,7 +135,7 @@ Public Class FrmListaClientes
                         Dim Exixclidepends2 As String = "INSERT INTO Clientes_enderecos ([Codigo],[TipoEndereco],[Endereco],[Numero],[Bairro],[Cidade],[UF],[CEP],[Complemento]) VALUES (" &
                             "@Codigo,@TipoEndereco,@Endereco,@Numero,@Bairro,@Cidade,@UF,@CEP,@Complemento)"
 
-                        Dim Subexccomand4 As New SqlCommand(Exixclidepends2, conexão)
+                        Dim Subexccomand4 As New SqlCommand(Exixclidepends2, conexão, trans)
                         Subexccomand4.Parameters.AddWithValue("@Codigo", NewCodigo)
                         Subexccomand4.Parameters.AddWithValue("@TipoEndereco", Convert.ToString(row.Cells(0).Value))
                         Subexccomand4.Parameters.AddWithValue("@Endereco", Convert.ToString(row.Cells(1).Value))
@@ -153,7 +155,7 @@ Public Class FrmListaClientes
                         Dim Exixclidepends2 As String = "INSERT INTO Clientes_contatos ([Codigo],[NomeContato],[Cargo],[Tel1],[Tel2],[Email]) VALUES (" &
                             "@Codigo,@NomeContato,@Cargo,@Tel1,@Tel2,@Email)"
 
-                        Dim Subexccomand4 As New SqlCommand(Exixclidepends2, conexão)
+                        Dim Subexccomand4 As New SqlCommand(Exixclidepends2, conexão, trans)
                         Subexccomand4.Parameters.AddWithValue("@Codigo", NewCodigo)
                         Subexccomand4.Parameters.AddWithValue("@NomeContato", Convert.ToString(row.Cells(0).Value))
                         Subexccomand4.Parameters.AddWithValue("@Cargo", Convert.ToString(row.Cells(1).Value))
@@ -165,6 +167,9 @@ Public Class FrmListaClientes
                     Next
                 End If
 
+                trans.Commit()
+                trans = Nothing
+
                 ' The refreshed list is shown by a new instance while this one stays hidden; the
                 ' connection is closed first because ShowDialog blocks until that window closes.
                 Me.Hide()
@@ -173,7 +178,9 @@ Public Class FrmListaClientes
                 formmsgg.ShowDialog()
 
             End If
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
+            If trans IsNot Nothing AndAlso trans.Connection IsNot Nothing Then trans.Rollback()
+            conexão.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -195,7 +202,7 @@ Public Class FrmListaClientes
         Try
             idx = DtvClientes.CurrentRow.Index
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox(ex.Message & ": Não é possível editar um registro vazio!")
             Exit Sub
         End Try
@@ -211,7 +218,12 @@ Public Class FrmListaClientes
             Dim reader As SqlDataReader
             Dim field As DataRow
             reader = comando.ExecuteReader()
-            reader.Read()
+            If Not reader.Read() Then
+                reader.Close()
+                conexão.Close()
+                MsgBox("Registro não encontrado!")
+                Exit Sub
+            End If
             ' SELECT * is read by position, matching the insert order: 0 Codigo, 1 RespCad, 2
             ' NomeEmpresa, 3 NomeFantasia, 4 Socio, 5 CNPJ, 6 IE, 7 Tipo, 8 Pais.
             CodigoPrimary = Trim(reader(0))
@@ -344,7 +356,7 @@ Public Class FrmListaClientes
             Else
                 conexão.Close()
             End If
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
 
             MsgBox(ex.Message)
             Dim formmsgg As New FrmListaClientes

@@ -92,6 +92,7 @@ Public Class FrmListaClientes
         frmNovoCliente.chkFisica.Checked = True
         frmNovoCliente.ShowDialog()
 
+        Dim trans As DbTransaction = Nothing
         Try
             If frmNovoCliente.DialogResult = DialogResult.OK Then
                 Dim chave As String = frmNovoCliente.lblChave.Text
@@ -107,6 +108,7 @@ Public Class FrmListaClientes
                 ' open.
                 conexão.Close()
                 conexão.Open()
+                trans = conexão.BeginTransaction()
                 Dim sqlInsertest As String = "INSERT INTO ClientesN ([Codigo],[RespCad],[NomeEmpresa],[NomeFantasia],[Socio],[CNPJ],[IE],[Tipo],[Pais]) VALUES (" & Marcadores(9) & ")"
                 Dim cmd As DbCommand
                 If tcon = 1 Then
@@ -114,6 +116,7 @@ Public Class FrmListaClientes
                 Else
                     cmd = New SqlCommand(sqlInsertest, conexão)
                 End If
+                cmd.Transaction = trans
                 ' The value order must match the column list in sqlInsertest.
                 AddParametros(cmd, chave, Resp, nomeEmp, NomeFant, Socio, cnpj, Ie, Tip, pais)
                 cmd.ExecuteNonQuery()
@@ -127,6 +130,7 @@ Public Class FrmListaClientes
                         Else
                             cmd2 = New SqlCommand(sqlInsertest2, conexão)
                         End If
+                        cmd2.Transaction = trans
                         ' Grid cells 0 to 7 go to TipoEndereco through Complemento in that order.
                         ' EditCliente fills the same grid from table columns 1, 2, 3, 5, 6, 7, 8,
                         ' 4, so both mappings must change together.
@@ -144,11 +148,15 @@ Public Class FrmListaClientes
                         Else
                             cmdCO = New SqlCommand(sqlInsertestCO, conexão)
                         End If
+                        cmdCO.Transaction = trans
                         AddParametros(cmdCO, chave, linha.Cells(0).Value, linha.Cells(1).Value, linha.Cells(2).Value, linha.Cells(3).Value, linha.Cells(4).Value)
                         cmdCO.ExecuteNonQuery()
                     Next
 
                 End If
+
+                trans.Commit()
+                trans = Nothing
 
                 ' The list is reopened as a new modal form so it reloads and shows the new client.
                 Me.Hide()
@@ -158,7 +166,9 @@ Public Class FrmListaClientes
                 frmClassificacao.ShowDialog()
 
             End If
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
+            If trans IsNot Nothing AndAlso trans.Connection IsNot Nothing Then trans.Rollback()
+            conexão.Close()
             MsgBox(ex.Message)
         End Try
     End Sub
@@ -181,7 +191,7 @@ Public Class FrmListaClientes
 
         Try
             LINHA = DtvClientes.CurrentRow.Index
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox((ex.Message & ": Não é possível editar um registro vazio!"))
             Exit Sub
         End Try
@@ -194,7 +204,12 @@ Public Class FrmListaClientes
             cmd.CommandText = SqlBuscaCadastro
             cmd.Parameters.AddWithValue("@Codigo", Convert.ToString(DtvClientes(0, LINHA).Value))
             Dim reader As SqlDataReader = cmd.ExecuteReader()
-            reader.Read()
+            If Not reader.Read() Then
+                reader.Close()
+                conexão.Close()
+                MsgBox("Registro não encontrado!")
+                Exit Sub
+            End If
 
             chave = Trim(reader(0))
             FrmCliete.lblChave.Text = Trim(reader(0))
@@ -320,7 +335,7 @@ Public Class FrmListaClientes
             Else
                 conexão.Close()
             End If
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
 
             MsgBox(ex.Message)
             Dim frmClassificacao As New FrmListaClientes(doc, conexão, Usuario)
