@@ -147,6 +147,7 @@ Partial Public Class Carregando
                     ltaBase = 0
                     ltaEspessura = 0
                     StrExtents = Nothing
+                    DimensaoFerr = String.Empty
 
                     ' matNew is the group name, used as the default piece name for solids and the
                     ' default module name for blocks.
@@ -253,9 +254,8 @@ Partial Public Class Carregando
                             End If
                             boolOrca = False
 
-                            ' DimensaoFerr is not cleared between entities, so a value read here
-                            ' is passed to later SomaValores calls until another FERRAGENS entry
-                            ' replaces it.
+                            ' DimensaoFerr is cleared at the start of each entity, so a value read
+                            ' here is passed only to this entity's SomaValores call.
                             If rb.ToString.Contains("FERRAGENS") = True Then
 
                                 Dim dadosXdata As String = rb.ToString.Substring(rb.ToString.IndexOf("(1001,FERRAGENS)(1000,") + "(1001,FERRAGENS)(1000,".Length)
@@ -358,19 +358,19 @@ Partial Public Class Carregando
                                 Dim espessura As Single = EncEsp(qtdmodulos, descC1, descC2)
 
                                 Select Case espessura
-                                    Case qtdmodulos
+                                    Case CSng(qtdmodulos)
                                         ltaBase = Math.Abs(descC1 * If(tipoexp = "cm", 1, 10))
                                         ltaAltura = Math.Abs(descC2 * If(tipoexp = "cm", 1, 10))
-                                    Case descC1
+                                    Case CSng(descC1)
                                         ltaBase = Math.Abs(qtdmodulos * If(tipoexp = "cm", 1, 10))
                                         ltaAltura = Math.Abs(descC2 * If(tipoexp = "cm", 1, 10))
-                                    Case descC2
+                                    Case CSng(descC2)
                                         ltaBase = Math.Abs(qtdmodulos * If(tipoexp = "cm", 1, 10))
                                         ltaAltura = Math.Abs(descC1 * If(tipoexp = "cm", 1, 10))
                                 End Select
                                 ltaEspessura = espessura
 
-                                SomaValores(coluna1, AuxNomeModulo, complemento, ltaBase, ltaAltura, ltaEspessura,
+                                SomaValores(colunaPeca, AuxNomeModulo, complemento, ltaBase, ltaAltura, ltaEspessura,
                                     coluna2, pedMaterialPeca, pedEspessura, pedLargura, pedProfundidade, pedAltura, pedFerragem,
                                     DimensaoFerr, HandModulo, False, 0)
 
@@ -448,6 +448,7 @@ Partial Public Class Carregando
                                 DimensaoAlt = acAttRef.TextString
                             End If
 
+                            acAttDef.Dispose()
                         Next
 
                         If module_name = "rede" Then
@@ -648,13 +649,13 @@ Partial Public Class Carregando
                                 ' thickness of 1.8, give base 600 and height 450 when tipoexp is
                                 ' not "cm".
                                 Select Case espModulo
-                                    Case Math.Round(CSng(DimensaoLarg), 2)
+                                    Case CSng(Math.Round(CSng(DimensaoLarg), 2))
                                         ltaBase = Math.Abs(DimensaoProf * If(tipoexp = "cm", 1, 10))
                                         ltaAltura = Math.Abs(DimensaoAlt * If(tipoexp = "cm", 1, 10))
-                                    Case Math.Round(CSng(DimensaoProf), 2)
+                                    Case CSng(Math.Round(CSng(DimensaoProf), 2))
                                         ltaBase = Math.Abs(DimensaoLarg * If(tipoexp = "cm", 1, 10))
                                         ltaAltura = Math.Abs(DimensaoAlt * If(tipoexp = "cm", 1, 10))
-                                    Case Math.Round(CSng(DimensaoAlt), 2)
+                                    Case CSng(Math.Round(CSng(DimensaoAlt), 2))
                                         ltaBase = Math.Abs(DimensaoLarg * If(tipoexp = "cm", 1, 10))
                                         ltaAltura = Math.Abs(DimensaoProf * If(tipoexp = "cm", 1, 10))
                                 End Select
