@@ -304,7 +304,7 @@ Partial Public Class Carregando
 
                 If Not itens = Nothing Then
                     celulaarquivo = itens.Split(",")
-                    If celulaarquivo.Count > 1 Then
+                    If celulaarquivo.Count > 4 Then
                         If Trim(celulaarquivo(0).Replace(vbLf, "")) = Trim(movel) Then
                             ' The table name is the fifth comma-separated field, and the first
                             ' matching line wins.
@@ -350,9 +350,9 @@ Partial Public Class Carregando
 
             conexão.Close()
 
-        Catch erro As Autodesk.AutoCAD.Runtime.Exception
+        Catch erro As System.Exception
 
-            ' "IRR" is set only when an AutoCAD runtime exception is caught.
+            ' "IRR" is set when reading the codes fails.
             tipo = "IRR"
             conexão.Close()
 
@@ -374,7 +374,7 @@ Partial Public Class Carregando
         Dim sqlF As String
         Dim itens() As String
         Dim nome As String
-        Dim ex As Autodesk.AutoCAD.Runtime.Exception
+        Dim ex As System.Exception
 
         If conexão.State = System.Data.ConnectionState.Closed Then
             conexão.Open()

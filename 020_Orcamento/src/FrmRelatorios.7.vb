@@ -462,10 +462,10 @@ Partial Public Class FrmRelatorios
                     ' Fields are comma separated. The first field is matched case-insensitively
                     ' after trimming.
                     rowModulos = row.Split(Chr(44))
-                    If rowModulos.Count > 1 Then
+                    If rowModulos.Count > 4 Then
                         If LCase(Trim(rowModulos.First.Replace(vbLf, "").Replace(vbCrLf, ""))) = LCase(Trim(movel)) Then
-                            ' The table name is taken from the fifth field. A matching row needs
-                            ' at least five fields, or this index throws.
+                            ' The table name is taken from the fifth field. A row with fewer
+                            ' fields is skipped.
                             tabl = Trim(rowModulos(4).Replace(vbLf, "").Replace(vbCrLf, ""))
                             Exit For
                         End If

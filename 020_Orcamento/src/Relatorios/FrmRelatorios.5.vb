@@ -370,7 +370,7 @@ Partial Public Class FrmRelatorios
                     If modulo <> Nothing Then
                         'separar os campos
                         aCampo = modulo.Split(",")
-                        If aCampo.Count > 1 Then
+                        If aCampo.Count > 4 Then
                             'pega o modulo para inserir a tabela de porta
                             If LCase(Trim(aCampo(0).Replace(vbLf, "").Replace(vbCrLf, ""))) = LCase(Trim(movel)) Then
                                 ' The table name is the fifth comma-separated field of that line.
