@@ -540,7 +540,7 @@ Partial Public Class Carregando
                                         valdesb = 0
                                         quantrt = 0
                                         vltotrev = (Esp + Valor3B) * (baseFitas + Valor3B) * 2 / If(tipoexp = "cm", 10, 1000)
-                                        areatot2 = areamdf2 * areamelamex / 1000
+                                        areatot2 = areamdf2 * areamelamex * 1000
                                         quantrt = vltotrev * (1 / areatot2)
                                         valdesb = preco1re * quantrt
                                         ltpValorRevest += valdesb
@@ -557,7 +557,7 @@ Partial Public Class Carregando
                                         valdesb = 0
                                         quantrt = 0
                                         vltotrev = (alturaFitas + Valor3B) * (Esp + Valor3B) * 2 / If(tipoexp = "cm", 10, 1000)
-                                        areatot2 = areamdf2 * areamelamex / 1000
+                                        areatot2 = areamdf2 * areamelamex * 1000
                                         quantrt = vltotrev * (1 / areatot2)
                                         valdesb = preco1re * quantrt
                                         ltpValorRevest += valdesb
@@ -621,12 +621,12 @@ Partial Public Class Carregando
 
                         SetItem(frmRel.DtvResumo, quantrt2, 2, Trim(Rin))
                         SetItem(frmRel.DtvResumo, preco2re, 3, Trim(Rin))
-                        SetItem(frmRel.DtvResumo, ltpValorRevest, 4, Trim(Rin))
+                        SetItem(frmRel.DtvResumo, valdesb2, 4, Trim(Rin))
 
                         SetItem(frmRel.DtvResumo, quantrt2, 6, Trim(Rin))
                         SetItemModulo(frmRel.DtvModulos, descricao3re, 2, Trim(Rin), Modulo)
                         SetItemModulo(frmRel.DtvModulos, quantrt2, 3, Trim(Rin), Modulo)
-                        SetItemModulo(frmRel.DtvModulos, ltpValorRevest, 7, Trim(Rin), Modulo)
+                        SetItemModulo(frmRel.DtvModulos, valdesb2, 7, Trim(Rin), Modulo)
                         frmRel.DtvRevestimentos.Rows.Add(Trim(Rin), descricao3re, Modulo, Ppeca & " Face int", 1, baseFitas + Valor4B, alturaFitas + Valor4B, valdesb2)
 
                     End If

@@ -1276,7 +1276,7 @@ Namespace Relatorios
                                                 ValorRevest = 0
                                                 QtdRevest = 0
                                                 AreaRevest = (Peca.Esp + DespRex) * (Base + DespRex) * 2 / If(Globals.tipoexp = "cm", 10, 1000)
-                                                AreaMatRevest = BaseRex * AlturaRex / 1000
+                                                AreaMatRevest = BaseRex * AlturaRex * 1000
                                                 QtdRevest = AreaRevest * 1.0 / AreaMatRevest
                                                 ValorRevest = ValorRex * QtdRevest
 
@@ -1326,7 +1326,7 @@ Namespace Relatorios
                                                 ValorRevest = 0
                                                 QtdRevest = 0
                                                 AreaRevest = (Altura + DespRex) * (Peca.Esp + DespRex) * 2 / If(Globals.tipoexp = "cm", 10, 1000)
-                                                AreaMatRevest = BaseRex * AlturaRex / 1000
+                                                AreaMatRevest = BaseRex * AlturaRex * 1000
                                                 QtdRevest = AreaRevest * 1.0 / AreaMatRevest
                                                 ValorRevest = ValorRex * QtdRevest
 
