@@ -34,6 +34,7 @@ Partial Public Class Carregando
         ElseIf (C = B And A < C And A < B) Then
             EncEsp = A
         End If
+        If (EncEsp = 0) Then EncEsp = Math.Min(A, Math.Min(B, C))
 
     End Function
 
@@ -252,7 +253,7 @@ Partial Public Class Carregando
                         If (replace) Then
                             itens.Cells(col).Value = CSng(valor).ToString("0.00")
                         Else
-                            itens.Cells(col).Value += CSng(valor).ToString("0.00")
+                            itens.Cells(col).Value = (CSng(itens.Cells(col).Value) + CSng(valor)).ToString("0.00")
                         End If
 
                     Case Else
@@ -260,7 +261,7 @@ Partial Public Class Carregando
                         If (replace) Then
                             itens.Cells(col).Value = CSng(valor).ToString("0.000")
                         Else
-                            itens.Cells(col).Value += CSng(valor).ToString("0.000")
+                            itens.Cells(col).Value = (CSng(itens.Cells(col).Value) + CSng(valor)).ToString("0.000")
                         End If
 
                 End Select
