@@ -31,7 +31,7 @@ Partial Public Class Carregando
                     Exit For
                 End If
             Next
-        Catch p As Autodesk.AutoCAD.Runtime.Exception
+        Catch p As System.Exception
             MsgBox(p.Message & ": Não existeo parâmetro " & codigo)
         End Try
 
