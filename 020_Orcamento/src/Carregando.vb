@@ -315,12 +315,12 @@ Partial Public Class Carregando
             Else
                 frmOrc.ShowDialog()
             End If
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace)
 
         End Try
-        ' Runs once the quote or report dialog closes, or after an AutoCAD exception. Only
-        ' Autodesk.AutoCAD.Runtime.Exception is caught, so other exceptions skip this Close.
+        ' Runs once the quote or report dialog closes, or after any exception is caught and
+        ' reported above.
         Close()
 
     End Sub

@@ -255,6 +255,7 @@ Partial Public Class Carregando
   ''' </summary>
   Public Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
+    Try
     If conexão.State <> ConnectionState.Open Then
       conexão.Open()
     End If
@@ -359,9 +360,12 @@ Partial Public Class Carregando
     Else
       frmOrc.ShowDialog()
     End If
+    Catch ex As System.Exception
+      MsgBox(ex.Message & vbCrLf & ex.StackTrace)
+    End Try
 
-    ' ShowDialog blocks until the chosen screen closes; only then does this loading form dispose
-    ' itself.
+    ' ShowDialog blocks until the chosen screen closes, or an error is reported above; only then
+    ' does this loading form dispose itself.
     MyBase.Dispose()
 
   End Sub
