@@ -21,7 +21,7 @@ Module Commands
                     imgFormat = System.Drawing.Imaging.ImageFormat.Bmp
                 Case "gif"
                     imgFormat = System.Drawing.Imaging.ImageFormat.Gif
-                Case "jpg"
+                Case "jpg", "jpe"
                     imgFormat = System.Drawing.Imaging.ImageFormat.Jpeg
                 Case "tif"
                     imgFormat = System.Drawing.Imaging.ImageFormat.Tiff

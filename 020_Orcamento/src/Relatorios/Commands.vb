@@ -22,7 +22,7 @@ Module Commands
                     fileFormat = System.Drawing.Imaging.ImageFormat.Bmp
                 Case "gif"
                     fileFormat = System.Drawing.Imaging.ImageFormat.Gif
-                Case "jpg"
+                Case "jpg", "jpe"
                     fileFormat = System.Drawing.Imaging.ImageFormat.Jpeg
                 Case "tif"
                     fileFormat = System.Drawing.Imaging.ImageFormat.Tiff
