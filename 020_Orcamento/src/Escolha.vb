@@ -7,9 +7,9 @@ Partial Public Class Escolha
 #Region "Botões"
     Private Sub btnVoltar_Click(sender As Object, e As EventArgs) Handles btnVoltar.Click
         If RadioButton2.Checked Then
-            btnVoltar.DialogResult = DialogResult.Yes
+            Me.DialogResult = DialogResult.Yes
         ElseIf RadioButton1.Checked Then
-            btnVoltar.DialogResult = DialogResult.No
+            Me.DialogResult = DialogResult.No
         End If
         Me.Close()
     End Sub
@@ -49,10 +49,11 @@ Partial Public Class Escolha
             e.txtMovel.Text = Movel
             ' Only doors whose third column is 2 show a dialog, and it is the new instance e, not
             ' this form.
-            If CInt(LTrim(RTrim(CStr(tPai(2))))) = 2 Then e.ShowDialog()
+            If CInt(LTrim(RTrim(CStr(tPai(2))))) = 2 Then DialogResult = e.ShowDialog()
         Catch ex As Exception
             MsgBox(ex.Message & ": Porta não cadastrada")
         End Try
+        e.Dispose()
 
         conexão.Close()
     End Sub
