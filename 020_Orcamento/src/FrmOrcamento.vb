@@ -103,6 +103,7 @@ Public Class FrmOrcamento
         
         Dim img As Image = My.Resources.image
         For i As Integer = 0 To (ListaModulos.Count - 1)
+            img = My.Resources.image
             If System.IO.File.Exists(ListaModulos(i).Imagem) = True Then
                 img = Image.FromFile(ListaModulos(i).Imagem)
             End If
@@ -593,9 +594,8 @@ Public Class FrmOrcamento
             Dim dados As String = Nothing
             Dim info_emp() As String = Nothing
 
-            ' With a non-blank first line in the company file, only the header text is read from
-            ' config. The jump skips the logo, name, address, CEP, phone, e-mail and municipality
-            ' lookups, so those values stay as they were.
+            ' With a non-blank first line in the company file, its fields are split, and the logo,
+            ' name, address, CEP, phone, e-mail, municipality and header are still read from config.
             If System.IO.File.Exists(arqempresa) = True Then
                 Dim arquivo As System.IO.StreamReader = New System.IO.StreamReader(arqempresa)
                 dados = arquivo.ReadLine
@@ -605,7 +605,6 @@ Public Class FrmOrcamento
                     If info_emp.Count > 1 Then
                     End If
                     cabecalho = GetConfig("cabecalho")
-                    GoTo continuar2
                 End If
             End If
 
@@ -706,7 +705,9 @@ continuar2:
             If System.IO.File.Exists(logo) = True Then
                 DestRect = New Rectangle(posx, posy, 250, 60)
                 DestPoint = New System.Windows.Point(posx, posy)
-                e.Graphics.DrawImage(Image.FromFile(logo), DestRect)
+                Using logoImg As Image = Image.FromFile(logo)
+                    e.Graphics.DrawImage(logoImg, DestRect)
+                End Using
             End If
 
             'EMPRESA DATA ATUAL DD-NNNN DE MMMM DE  AAAA
@@ -1173,6 +1174,7 @@ continuar2:
                 Dim result As DialogResult = MsgBox("Deseja salvar as alterações deste pedido?", MsgBoxStyle.YesNo)
 
                 If result = DialogResult.Yes Then
+                    obbs = Me.TxtObs.Text
                     Try
                         For Each row As DataRow In PedidosDS.Tables("pedidos").Rows
                             If (row(1).ToString = Me.TxtPedido.Text) Then

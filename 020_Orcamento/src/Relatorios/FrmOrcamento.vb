@@ -93,8 +93,9 @@ Public Class FrmOrcamento
         Dim imagem As Image = My.Resources.image
 
         For rows As Integer = 0 To ListaModulos.Count - 1
-            ' imagem is not reset for each module, so a module whose image file is missing shows
-            ' the image of the last module that had one, or the resource image if none did yet.
+            ' imagem is reset for each module, so a module whose image file is missing shows the
+            ' resource image.
+            imagem = My.Resources.image
             If File.Exists(ListaModulos(rows).Imagem) = True Then
                 imagem = Image.FromFile(Replace(ListaModulos(rows).Imagem, "\", "/"))
             End If
@@ -402,7 +403,9 @@ Public Class FrmOrcamento
             If File.Exists(logo) = True Then
                 Dim rec1 As New Rectangle(n, y, 250, 60)
                 Dim w As New Windows.Point(n, y)
-                e.Graphics.DrawImage(Bitmap.FromFile(logo), rec1)
+                Using logoImg As Image = Bitmap.FromFile(logo)
+                    e.Graphics.DrawImage(logoImg, rec1)
+                End Using
                 rec1 = Nothing
             End If
 
