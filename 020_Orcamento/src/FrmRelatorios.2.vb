@@ -209,6 +209,8 @@ Partial Public Class FrmRelatorios
         If f4 <> Nothing Then
             g.DrawLine(p, New Point(26, 3), New Point(26, 27))
         End If
+        p.Dispose()
+        g.Dispose()
         Return bmp
     End Function
 

@@ -140,6 +140,8 @@ Partial Public Class FrmRelatorios
             Dim fimLinha As New Point(26, 27)
             g.DrawLine(pen, InicioLinha, fimLinha)
         End If
+        pen.Dispose()
+        g.Dispose()
 
         Return bmp
 
