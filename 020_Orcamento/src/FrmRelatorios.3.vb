@@ -35,6 +35,8 @@ Partial Public Class FrmRelatorios
                     End If
                 End If
 
+                prev.Dispose()
+                pd.Dispose()
                 ' Resetting again after printing leaves the counters ready for the next preview.
                 LinhaAtual = 0
                 paginaatual = 1
@@ -261,7 +263,9 @@ Partial Public Class FrmRelatorios
             If File.Exists(logo) Then
                 Dim rectangle As New Rectangle(margem, y, 250, 60)
                 Dim point As New Point(margem, y)
-                e.Graphics.DrawImage(Image.FromFile(logo), rectangle)
+                Using img As Image = Image.FromFile(logo)
+                    e.Graphics.DrawImage(img, rectangle)
+                End Using
             End If
 
             ' The city and date line sits at a fixed position near the top right of every page.
@@ -314,7 +318,7 @@ Partial Public Class FrmRelatorios
             cab1 = razao
             ' The width is estimated at 5 units per character to center the text. A 40-character
             ' line gives larg 200, so on an 850-wide page it starts at 325.
-            larg = cab1.Length * 5
+            larg = Len(cab1) * 5
             e.Graphics.DrawString(razao, fonteIt, Brushes.Black,
                            e.PageBounds.Width / 2 - larg / 2, canhotobaixo, New StringFormat())
             canhotobaixo += 17

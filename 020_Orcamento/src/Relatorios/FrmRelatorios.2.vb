@@ -301,7 +301,9 @@ Partial Public Class FrmRelatorios
                 ' Logo box of 250x60 at the top left. It is skipped when the file is missing.
                 rec = New Rectangle(MarginLeft, TextLeft, 250, 60)
                 pt = New Point(MarginLeft, TextLeft)
-                e.Graphics.DrawImage(Image.FromFile(Globals.logo), rec)
+                Using logoImg As Image = Image.FromFile(Globals.logo)
+                    e.Graphics.DrawImage(logoImg, rec)
+                End Using
             End If
 
             Dim Strf1 As StringFormat = New StringFormat()

@@ -42,7 +42,9 @@ Partial Public Class FrmRelatorios
                 RectPro = New Rectangle(Xs, Ys, 250, 60)
                 point_number = New Point(Xs, Ys)
 
-                e.Graphics.DrawImage(Bitmap.FromFile(logo), RectPro)
+                Using logoImg As Image = Bitmap.FromFile(logo)
+                    e.Graphics.DrawImage(logoImg, RectPro)
+                End Using
             End If
 
             Dim stformatData = New StringFormat
@@ -245,7 +247,9 @@ Partial Public Class FrmRelatorios
             If IO.File.Exists(logo) Then
                 RectPro = New Rectangle(Xs, Ys, 250, 60)
                 point_number = New Point(Xs, Ys)
-                e.Graphics.DrawImage(Bitmap.FromFile(logo), RectPro)
+                Using logoImg As Image = Bitmap.FromFile(logo)
+                    e.Graphics.DrawImage(logoImg, RectPro)
+                End Using
             End If
 
             Dim stformatData = New StringFormat

@@ -449,6 +449,8 @@ Partial Public Class FrmRelatorios
                 pd.Print()
             End If
         End If
+        FrmPrint.Dispose()
+        pd.Dispose()
 
         ' Reset again so the next report run starts on page 1 even when printing was cancelled.
         LinhaAtual = 0
@@ -487,6 +489,8 @@ Partial Public Class FrmRelatorios
                             pd.Print()
                         End If
                     End If
+                    FrmPrint.Dispose()
+                    pd.Dispose()
 
                     LinhaAtual = 0
                     paginaatual = 1
@@ -516,6 +520,8 @@ Partial Public Class FrmRelatorios
                             pd.Print()
                         End If
                     End If
+                    FrmPrint.Dispose()
+                    pd.Dispose()
 
                     LinhaAtual = 0
                     paginaatual = 1
@@ -558,6 +564,8 @@ Partial Public Class FrmRelatorios
                             pd.Print()
                         End If
                     End If
+                    FrmPrint.Dispose()
+                    pd.Dispose()
 
                     LinhaAtual = 0
                     paginaatual = 1
@@ -589,6 +597,8 @@ Partial Public Class FrmRelatorios
                             pd.Print()
                         End If
                     End If
+                    FrmPrint.Dispose()
+                    pd.Dispose()
 
                     LinhaAtual = 0
                     paginaatual = 1
@@ -618,6 +628,8 @@ Partial Public Class FrmRelatorios
                             pd.Print()
                         End If
                     End If
+                    FrmPrint.Dispose()
+                    pd.Dispose()
 
                     LinhaAtual = 0
                     paginaatual = 1
