@@ -123,7 +123,9 @@ pulocabecalho:
 
 
                 pa = New Point(x, y) 'container pra manter a localização da foto que esta mudando
-                e.Graphics.DrawImage(Image.FromFile(logo), rect)
+                objImagem = Image.FromFile(logo)
+                e.Graphics.DrawImage(objImagem, rect)
+                objImagem.Dispose()
             End If
             ' MonthName gives the month name in the current culture.
             e.Graphics.DrawString(municipio + ", " + System.DateTime.Now.Day.ToString() + " de " + MonthName(System.DateTime.Now.Month) + " de  " + System.DateTime.Now.Year.ToString(), f5, Brushes.Black,
@@ -174,7 +176,7 @@ pulocabecalho:
             auxiliar = nome
             ' Centres the text by assuming 5 units per character instead of measuring it. For
             ' example, a 30-character name gives 150, so on an 850-wide page it starts at 350.
-            total = auxiliar.Length * 5
+            total = Len(auxiliar) * 5
             e.Graphics.DrawString(nome, f2, Brushes.Black, e.PageBounds.Width / 2 - (total / 2), maxBottom, New StringFormat())
             maxBottom = maxBottom + 17
             auxiliar = endereco + " - " + cep
@@ -290,6 +292,12 @@ pulocabecalho:
                         ' Holds the number of the page about to be printed.
                         MdlOrcamento.printpages = paginaatual
                         e.HasMorePages = True
+                        objPen.Dispose()
+                        f1.Dispose()
+                        f2.Dispose()
+                        f3.Dispose()
+                        f4.Dispose()
+                        f5.Dispose()
                         Exit Sub
                     End If
 
@@ -322,6 +330,12 @@ pulocabecalho:
                 alturataba = alturataba + 30
 
             End If
+            objPen.Dispose()
+            f1.Dispose()
+            f2.Dispose()
+            f3.Dispose()
+            f4.Dispose()
+            f5.Dispose()
 
 
         Catch ex As Exception
@@ -444,7 +458,9 @@ pulocabecalho:
 
 
                 pa = New Point(x, y) 'container pra manter a localização da foto que esta mudando
-                e.Graphics.DrawImage(Image.FromFile(logo), rect)
+                objImagem = Image.FromFile(logo)
+                e.Graphics.DrawImage(objImagem, rect)
+                objImagem.Dispose()
             End If
             e.Graphics.DrawString(municipio + ", " + System.DateTime.Now.Day.ToString() + " de " + MonthName(System.DateTime.Now.Month) + " de  " + System.DateTime.Now.Year.ToString(), f5, Brushes.Black,
                     x + 630, 50, New StringFormat())
@@ -486,7 +502,7 @@ pulocabecalho:
             ' linha separando topo
             ' escrevendo nome da empresa
             auxiliar = nome
-            total = auxiliar.Length * 5
+            total = Len(auxiliar) * 5
             e.Graphics.DrawString(nome, f2, Brushes.Black, e.PageBounds.Width / 2 - (total / 2), maxBottom, New StringFormat())
             maxBottom = maxBottom + 17
             auxiliar = endereco + " - " + cep

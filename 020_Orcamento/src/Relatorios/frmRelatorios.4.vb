@@ -51,7 +51,9 @@ Partial Public Class FrmRelatorios
             If System.IO.File.Exists(Globals.logo) Then
                 Dim rec As New Rectangle(distX, distY, 250, 60)
                 Dim p As New Point(distX, distY)
-                e.Graphics.DrawImage(Image.FromFile(Globals.logo), rec)
+                Using logoImg As Image = Image.FromFile(Globals.logo)
+                    e.Graphics.DrawImage(logoImg, rec)
+                End Using
             End If
 
 
@@ -275,7 +277,9 @@ Partial Public Class FrmRelatorios
             If System.IO.File.Exists(Globals.logo) Then
                 Dim rec As New Rectangle(distX, distY, 250, 60)
                 Dim p As New Point(distX, distY)
-                e.Graphics.DrawImage(Image.FromFile(Globals.logo), rec)
+                Using logoImg As Image = Image.FromFile(Globals.logo)
+                    e.Graphics.DrawImage(logoImg, rec)
+                End Using
             End If
 
             Dim sf As New StringFormat
