@@ -69,12 +69,12 @@ proximo:
             Dim RectRight As Single = e.MarginBounds.Right - 80
             Dim RectBotton As Single = e.MarginBounds.Bottom
 
-            Dim p = New Pen(Color.Black, 1)
-            Dim cabfont = New Font("Arial Narrow", 8, FontStyle.Bold)
-            Dim titfont = New Font("Arial Narrow", 10, FontStyle.Bold)
-            Dim title2 = New Font("Arial Narrow", 9, FontStyle.Bold)
-            Dim tamfont = New Font("Calibri", 8)
-            Dim font = New Font("Arial Narrow", 8)
+            Using p = New Pen(Color.Black, 1), _
+                cabfont = New Font("Arial Narrow", 8, FontStyle.Bold), _
+                titfont = New Font("Arial Narrow", 10, FontStyle.Bold), _
+                title2 = New Font("Arial Narrow", 9, FontStyle.Bold), _
+                tamfont = New Font("Calibri", 8), _
+                font = New Font("Arial Narrow", 8)
             Dim TextoLinha As Integer = 0
 
             Dim PosX As Integer = 20
@@ -83,7 +83,9 @@ proximo:
             If System.IO.File.Exists(LogoEmpresa) Then
                 Dim r As Rectangle = New Rectangle(PosX, PosY, 250, 60)
                 Dim pp As Point = New Point(PosX, PosY)
-                e.Graphics.DrawImage(Image.FromFile(LogoEmpresa), r)
+                Using logo = Image.FromFile(LogoEmpresa)
+                    e.Graphics.DrawImage(logo, r)
+                End Using
             End If
 
             e.Graphics.DrawString(municipio & ", " & Date.Now.Day.ToString & " de " & MonthName(Date.Now.Month) & " de  " & Date.Now.Year.ToString, font, Brushes.Black, PosX + 630, 50, New System.Drawing.StringFormat)
@@ -172,8 +174,8 @@ proximo:
 
                 procLinhaMod = False
 
-                ' Resume mid-module only when a previous page stopped inside one. A break at piece
-                ' index 0 leaves LinhaVetor at 0, so that module restarts from its heading.
+                ' Resume mid-module only when a previous page stopped inside one. A break saves the
+                ' index after the last printed piece, so LinhaVetor is then above 0.
                 If LinhaVetor > 0 And LinhaAtual > 0 Then
                     ' On a resumed page procLinha starts as True, so the column header is not
                     ' redrawn.
@@ -258,7 +260,7 @@ proximo:
 
 
                             ydif += 17
-                        Else
+                        End If
                             ' b counts rows since the header. The first row goes 35 below PosY,
                             ' and each later row goes 35 below the previous one.
                             If b > 1 Then
@@ -305,6 +307,7 @@ proximo:
 
                             Dim Rec5 As Rectangle = New Rectangle(PosX + 650, ydif, 25, 25)
                             e.Graphics.DrawImage(ImgFita, Rec5)
+                            ImgFita.Dispose()
 
                             Dim Rec6 As Rectangle = New Rectangle(PosX + 700, ydif, 150, 25)
 
@@ -317,21 +320,19 @@ proximo:
 
                             LinhaAtual = LinhaAtual + 1
                             ' 120 units are kept free at the bottom of the page for the footer.
-                            ' The current index is saved so the next page continues this module
-                            ' from there.
+                            ' The next index is saved so the next page continues this module
+                            ' after this row.
                             If ydif + 120 > e.PageBounds.Height Then
                                 paginaatual = paginaatual + 1
                                 printpages = paginaatual
                                 e.HasMorePages = True
 
-                                LinhaVetor = CtPeca
+                                LinhaVetor = CtPeca + 1
                                 Exit Sub
 
                             Else
 
                             End If
-
-                        End If
 
                     End If
 
@@ -387,6 +388,7 @@ proximo:
                 End If
 
             Loop
+            End Using
 
         Catch ex As Exception
             ' An exception is shown to the user instead of being rethrown. If HasMorePages was not

@@ -260,13 +260,13 @@ Partial Public Class FrmRelatorios
             'starting Botton margin 'used to know if we are at the end of the page
             Dim bottom As Single = e.MarginBounds.Bottom
 
-            Dim _P1 As New Pen(Color.Black, 1)
+            Using _P1 As New Pen(Color.Black, 1),
+                  F11 As New Font("Arial Narrow", 9, FontStyle.Bold),
+                  F1 As New Font("Arial", 12, FontStyle.Bold),
+                  F2 As New Font("Arial Narrow", 10, FontStyle.Bold),
+                  F3 As New Font("Arial", 9),
+                  F4 As New Font("Arial Narrow", 8)
             Dim _Font As Font
-            Dim F11 As New Font("Arial Narrow", 9, FontStyle.Bold)
-            Dim F1 As New Font("Arial", 12, FontStyle.Bold)
-            Dim F2 As New Font("Arial Narrow", 10, FontStyle.Bold)
-            Dim F3 As New Font("Arial", 9)
-            Dim F4 As New Font("Arial Narrow", 8)
 
             Dim pagina As Integer = 0
             Dim lista As List(Of Modulos)
@@ -435,7 +435,7 @@ Partial Public Class FrmRelatorios
                             LineCount = LineCount + 20
                             e.Graphics.DrawLine(_P1, distX, LineCount, distX + 780, LineCount)
                             LineCount = LineCount + 17
-                        Else
+                        End If
 
                             If rec2 > 1 Then
                                 LineCount += 25
@@ -490,6 +490,7 @@ Partial Public Class FrmRelatorios
                             ' of the row rules.
                             recf = New Rectangle(distX + 760, LineCount, 20, 25)
                             e.Graphics.DrawImage(img, recf)
+                            img.Dispose()
                             e.Graphics.DrawLine(_P2, New Point(recf.X - 2, recf.Y), New Point(recf.X - 2, recf.Y + recf.Height))
                             ' The component price and the module total are drawn only when
                             ' ocultarpreco is 0.
@@ -512,12 +513,11 @@ Partial Public Class FrmRelatorios
                                 Globals.printpages = paginaatual
 
                                 e.HasMorePages = True
-                                ' LinhaVetor keeps the component index i; the next PrintPage call
-                                ' starts its For loop at this index.
-                                LinhaVetor = i
+                                ' LinhaVetor keeps the index after i; the next PrintPage call
+                                ' starts its For loop there.
+                                LinhaVetor = i + 1
                                 Exit Sub
                             End If
-                        End If
                     End If
 
 
@@ -561,6 +561,7 @@ Partial Public Class FrmRelatorios
                 End If
 
             End While
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
