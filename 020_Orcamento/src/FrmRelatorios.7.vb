@@ -84,15 +84,15 @@ Partial Public Class FrmRelatorios
 
 
             'Define o estilo da borda
-            Dim borda As New Pen(System.Drawing.Color.Black, 1.0F)
-            Dim borda3 As New Pen(Brushes.DarkGray, 1.0F)
+            Using borda As New Pen(System.Drawing.Color.Black, 1.0F),
+                  borda3 As New Pen(Brushes.DarkGray, 1.0F),
+                  font7 As New Font("Arial Narrow", 8, FontStyle.Bold),
+                  font10 As New Font("Arial Narrow", 10, FontStyle.Bold),
+                  font9 As New Font("Arial Narrow", 9, FontStyle.Bold),
+                  font6 As New Font("Calibri", 8),
+                  font6_6 As New Font("Arial Narrow", 8)
             borda3.DashStyle = Drawing2D.DashStyle.Dash
             Dim tamanho_rect As Rectangle
-            Dim font7 As New Font("Arial Narrow", 8, FontStyle.Bold)
-            Dim font10 As New Font("Arial Narrow", 10, FontStyle.Bold)
-            Dim font9 As New Font("Arial Narrow", 9, FontStyle.Bold)
-            Dim font6 As New Font("Calibri", 8)
-            Dim font6_6 As New Font("Arial Narrow", 8)
 
             Dim xposicao As Integer = 0
             Dim yposicao As Integer = 10 + 0
@@ -104,7 +104,9 @@ Partial Public Class FrmRelatorios
             If File.Exists(CampoLogomarca) Then
                 tamanho_rect = New Rectangle(xposicao2, yposicao, 250, 60)
                 pont = New Point(xposicao2, yposicao)
-                e.Graphics.DrawImage(Image.FromFile(CampoLogomarca), tamanho_rect)
+                Using logo As Image = Image.FromFile(CampoLogomarca)
+                    e.Graphics.DrawImage(logo, tamanho_rect)
+                End Using
 
             End If
 
@@ -378,6 +380,7 @@ Partial Public Class FrmRelatorios
 
                 ValorApp = ValorApp + 30
             End If
+            End Using
 
 
         Catch Ex As Exception

@@ -24,14 +24,14 @@ Partial Public Class FrmRelatorios
             Dim right As Single = e.MarginBounds.Right - 80
             Dim bottom As Single = e.MarginBounds.Bottom
 
-            Dim linePen As New Pen(Drawing.Color.Black, 1)
-            Dim gridPen As New Pen(Brushes.DarkGray, 1)
+            Using linePen As New Pen(Drawing.Color.Black, 1),
+                  gridPen As New Pen(Brushes.DarkGray, 1),
+                  font1 As New System.Drawing.Font("Arial Narrow", 9, FontStyle.Bold),
+                  font2 As New System.Drawing.Font("Arial", 12, FontStyle.Bold),
+                  font3 As New System.Drawing.Font("Arial Narrow", 10, FontStyle.Bold),
+                  font4 As New System.Drawing.Font("Arial", 9),
+                  font5 As New System.Drawing.Font("Arial Narrow", 9)
             gridPen.DashStyle = Drawing2D.DashStyle.Dash
-            Dim font1 As New System.Drawing.Font("Arial Narrow", 9, FontStyle.Bold)
-            Dim font2 As New System.Drawing.Font("Arial", 12, FontStyle.Bold)
-            Dim font3 As New System.Drawing.Font("Arial Narrow", 10, FontStyle.Bold)
-            Dim font4 As New System.Drawing.Font("Arial", 9)
-            Dim font5 As New System.Drawing.Font("Arial Narrow", 9)
             Dim page As Integer = 0
 
             Dim ImageRectangle As Rectangle
@@ -43,7 +43,9 @@ Partial Public Class FrmRelatorios
             If File.Exists(logo) Then
                 ImageRectangle = New Rectangle(posX, posY, 250, 60)
                 ImagePoint = New Point(posX, posY)
-                e.Graphics.DrawImage(Image.FromFile(logo), ImageRectangle)
+                Using logoImg As Image = Image.FromFile(logo)
+                    e.Graphics.DrawImage(logoImg, ImageRectangle)
+                End Using
             End If
 
             ' sFmt2 is reused below with new alignments, so the date must be drawn before those
@@ -300,6 +302,7 @@ Partial Public Class FrmRelatorios
                 e.Graphics.DrawLine(linePen, posX, height, posX + 780, height)
                 height = height + 30
             End If
+            End Using
 
         Catch ex As Exception
             MsgBox(ex.Message & vbCrLf & ex.StackTrace)
