@@ -50,7 +50,7 @@ Partial Public Class FrmRelatorios
                             ' report pair has one file, and exporting again overwrites it. If the
                             ' listasprojetos folder is missing, the writer throws and the Catch
                             ' shows the message.
-                            Dim Arquivo As New IO.StreamWriter(My.Application.Info.DirectoryPath & "\listasprojetos\" & lbProjeto.Text & "-" & lbRelatório.Text & ".csv")
+                            Using Arquivo As New IO.StreamWriter(My.Application.Info.DirectoryPath & "\listasprojetos\" & lbProjeto.Text & "-" & lbRelatório.Text & ".csv")
                             For Each linha As DataGridViewRow In DtvResumo.Rows
                                 ' Fields are separated by ";" because the numeric columns (here 2
                                 ' to 4) have their decimal point turned into a comma. For example,
@@ -61,6 +61,7 @@ Partial Public Class FrmRelatorios
                             ' The writer is closed before the file is opened below, so the other
                             ' program reads the finished file.
                             Arquivo.Close()
+                            End Using
 
                             MsgBox("Arquivo gerado com sucesso!" & vbNewLine & My.Application.Info.DirectoryPath & "\listasprojetos\" & lbProjeto.Text & "-" & lbRelatório.Text & ".csv", MsgBoxStyle.Information)
 
@@ -87,7 +88,7 @@ Partial Public Class FrmRelatorios
                         LinhaVetor = 0
                         Try
 
-                            Dim Arquivo As New IO.StreamWriter(My.Application.Info.DirectoryPath & "\listasprojetos\" & lbProjeto.Text & "-" & lbRelatório.Text & ".csv")
+                            Using Arquivo As New IO.StreamWriter(My.Application.Info.DirectoryPath & "\listasprojetos\" & lbProjeto.Text & "-" & lbRelatório.Text & ".csv")
                             For Each linha As DataGridViewRow In DtvMod.Rows
                                 ' The temporary part list is filled for this module's code before
                                 ' it is scanned.
@@ -106,6 +107,7 @@ Partial Public Class FrmRelatorios
                             Next
 
                             Arquivo.Close()
+                            End Using
 
                             MsgBox("Arquivo gerado com sucesso!" & vbNewLine & My.Application.Info.DirectoryPath & "\listasprojetos\" & lbProjeto.Text & "-" & lbRelatório.Text & ".csv", MsgBoxStyle.Information)
 

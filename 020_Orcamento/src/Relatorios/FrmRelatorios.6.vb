@@ -31,7 +31,7 @@ Partial Public Class FrmRelatorios
                     Case 0
                         If DtvResumo.Rows.Count > 0 Then
                             Try
-                                Dim csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
+                                Using csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
                                 For Each row As DataGridViewRow In DtvResumo.Rows
                                     ' Decimal points become commas so a comma-decimal spreadsheet
                                     ' reads the numbers, e.g. "12.50" becomes "12,50". The two
@@ -39,6 +39,7 @@ Partial Public Class FrmRelatorios
                                     csv.WriteLine(Trim(row.Cells(0).Value) + ";" + Trim(row.Cells(1).Value) + ";" + Trim(row.Cells(2).Value).Replace(".", ",") + ";" + Trim(row.Cells(3).Value).Replace(".", ",") + ";" + Trim(row.Cells(4).Value).Replace(".", ","))
                                 Next
                                 csv.Close()
+                                End Using
                                 MsgBox("Arquivo gerado com sucesso!" + vbCrLf + My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv", vbInformation)
                                 ' Process.Start hands the file to the shell, which opens it in the
                                 ' default program for .csv.
@@ -54,11 +55,12 @@ Partial Public Class FrmRelatorios
                     Case 1
                         If DtvServicos.Rows.Count > 0 Then
                             Try
-                                Dim csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
+                                Using csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
                                 For Each row As DataGridViewRow In DtvServicos.Rows
                                     csv.WriteLine(Trim(row.Cells(0).Value) + ";" + Trim(row.Cells(1).Value) + ";" + Trim(row.Cells(2).Value).Replace(".", ",") + ";" + Trim(row.Cells(3).Value).Replace(".", ",") + ";" + Trim(row.Cells(4).Value).Replace(".", ","))
                                 Next
                                 csv.Close()
+                                End Using
                                 MsgBox("Arquivo gerado com sucesso!" + vbCrLf + My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv", vbInformation)
                                 If File.Exists(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv") Then
                                     Process.Start(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
@@ -74,7 +76,7 @@ Partial Public Class FrmRelatorios
                             ' Each export scans ListaPecasTemp from this index.
                             LinhaVetor = 0
                             Try
-                                Dim csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
+                                Using csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
                                 For Each row As DataGridViewRow In DtvMod.Rows
                                     ' The list is refilled for every module row before its parts
                                     ' are written.
@@ -90,6 +92,7 @@ Partial Public Class FrmRelatorios
 
                                 Next
                                 csv.Close()
+                                End Using
                                 MsgBox("Arquivo gerado com sucesso!" + vbCrLf + My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv", vbInformation)
                                 If File.Exists(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv") Then
                                     Process.Start(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
@@ -103,13 +106,14 @@ Partial Public Class FrmRelatorios
                     Case 3
                         If DtvListaPecas.Rows.Count > 0 Then
                             Try
-                                Dim csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
+                                Using csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
                                 For Each row As DataGridViewRow In DtvListaPecas.Rows
                                     ' Column 6 is never exported, so the file has 13 fields for
                                     ' cells 0-5 and 7-13.
                                     csv.WriteLine(Trim(row.Cells(0).Value) + ";" + Trim(row.Cells(1).Value) + ";" + Trim(row.Cells(2).Value) + ";" + Trim(row.Cells(3).Value) + ";" + Trim(row.Cells(4).Value).Replace(".", ",") + ";" + Trim(row.Cells(5).Value).Replace(".", ",") + ";" + Trim(row.Cells(7).Value).Replace(".", ",") + ";" + Trim(row.Cells(8).Value).Replace(".", ",") + ";" + Trim(row.Cells(9).Value).Replace(".", ",") + ";" + Trim(row.Cells(10).Value).Replace(".", ",") + ";" + Trim(row.Cells(11).Value).Replace(".", ",") + ";" + Trim(row.Cells(12).Value).Replace(".", ",") + ";" + Trim(row.Cells(13).Value).Replace(".", ","))
                                 Next
                                 csv.Close()
+                                End Using
                                 MsgBox("Arquivo gerado com sucesso!" + vbCrLf + My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv", vbInformation)
                                 If File.Exists(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv") Then
                                     Process.Start(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
@@ -123,7 +127,7 @@ Partial Public Class FrmRelatorios
                     Case 4
                         If DtvCustos.Rows.Count > 0 Then
                             Try
-                                Dim csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
+                                Using csv = New StreamWriter(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
                                 For Each row As DataGridViewRow In DtvCustos.Rows
                                     ' Column 1 is skipped. The value is formatted with the current
                                     ' culture, so 1234.5 gives "R$ 1234,50" under a comma-decimal
@@ -132,6 +136,7 @@ Partial Public Class FrmRelatorios
                                     csv.WriteLine(Trim(row.Cells(0).Value) + ";" + Trim(row.Cells(2).Value) + ";" + Trim(row.Cells(3).Value) + ";R$ " + CDbl(row.Cells(4).Value).ToString("0.00"))
                                 Next
                                 csv.Close()
+                                End Using
                                 MsgBox("Arquivo gerado com sucesso!" + vbCrLf + My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv", vbInformation)
                                 If File.Exists(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv") Then
                                     Process.Start(My.Application.Info.DirectoryPath + "\listasprojetos\" + lbProjeto.Text + "-" + lbRelatório.Text + ".csv")
