@@ -7,17 +7,32 @@ Public Class FrmTipoExport
     Private Sub FrmTipoExport_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' xres must end with a path separator. A missing file just leaves that image unset.
         If File.Exists(xres + "fundo-geral.jpg") Then
-            Dim foto As New Bitmap(xres + "fundo-geral.jpg")
+            Dim foto As Bitmap = CarregarImagem(xres + "fundo-geral.jpg")
+            If Me.BackgroundImage IsNot Nothing Then Me.BackgroundImage.Dispose()
             Me.BackgroundImage = foto
         End If
         If File.Exists(xres + "list_m.png") Then
-            Dim foto As New Bitmap(xres + "list_m.png")
+            Dim foto As Bitmap = CarregarImagem(xres + "list_m.png")
+            If Me.btnPecas.Image IsNot Nothing Then Me.btnPecas.Image.Dispose()
             Me.btnPecas.Image = foto
         End If
         If File.Exists(xres + "report_card.png") Then
-            Dim foto As New Bitmap(xres + "report_card.png")
+            Dim foto As Bitmap = CarregarImagem(xres + "report_card.png")
+            If Me.btnRelatorio.Image IsNot Nothing Then Me.btnRelatorio.Image.Dispose()
             Me.btnRelatorio.Image = foto
         End If
+    End Sub
+
+    Private Shared Function CarregarImagem(caminho As String) As Bitmap
+        Using src As New Bitmap(caminho)
+            Return New Bitmap(src)
+        End Using
+    End Function
+
+    Private Sub FrmTipoExport_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If Me.BackgroundImage IsNot Nothing Then Me.BackgroundImage.Dispose()
+        If Me.btnPecas.Image IsNot Nothing Then Me.btnPecas.Image.Dispose()
+        If Me.btnRelatorio.Image IsNot Nothing Then Me.btnRelatorio.Image.Dispose()
     End Sub
 
     Private Sub btnPecas_Click(sender As Object, e As EventArgs) Handles btnPecas.Click

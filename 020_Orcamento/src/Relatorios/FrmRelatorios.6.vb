@@ -151,6 +151,7 @@ Partial Public Class FrmRelatorios
             End If
 
         End If
+        frmT.Dispose()
     End Sub
 
     Private Sub ToolBtnSair_Click(sender As Object, e As EventArgs) Handles ToolBtnSair.Click

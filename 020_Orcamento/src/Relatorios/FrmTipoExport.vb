@@ -18,6 +18,11 @@ Public Class FrmTipoExport
         End If
     End Sub
 
+    Private Sub FrmTipoExport_Disposed(sender As Object, e As EventArgs) Handles Me.Disposed
+        If btnPecas.Image IsNot Nothing Then btnPecas.Image.Dispose()
+        If btnRelatorio.Image IsNot Nothing Then btnRelatorio.Image.Dispose()
+    End Sub
+
     Private Sub btnPecas_Click(sender As Object, e As EventArgs) Handles btnPecas.Click
         tipo = 1
         Close()
