@@ -111,10 +111,9 @@ Partial Public Class Carregando
 
             Me.LbPercent.Text = Percent & " %"
             ' A form outside a command context must lock the document before changing it.
-            doc.LockDocument()
             ' Every change to the drawing in the run shares this one transaction. Leaving the
             ' Using block without Commit, by an exception or Exit Sub, rolls all of them back.
-            Using mainTr As Transaction = db.TransactionManager.StartTransaction()
+            Using docLock As Autodesk.AutoCAD.ApplicationServices.DocumentLock = doc.LockDocument(), mainTr As Transaction = db.TransactionManager.StartTransaction()
                 ' Kept in a shared field so helper methods work inside the same transaction.
                 MAIN_TRANS = mainTr
                 'Abertura das tabelas
@@ -465,8 +464,8 @@ Partial Public Class Carregando
 
                                     Try
                                         ' GRDICTIONARY(Modulo) throws when there is no group of
-                                        ' that name. The Catch only clears flagGroup, so grp keeps
-                                        ' the last group opened. An empty group description is
+                                        ' that name. The Catch clears flagGroup and grp, so no
+                                        ' earlier group is reused. An empty group description is
                                         ' filled with modDescri and written back.
                                         grp = MAIN_TRANS.GetObject(GRDICTIONARY(Modulo), OpenMode.ForWrite)
                                         tipomovel = GetTipoMovel(Modulo)
@@ -484,6 +483,7 @@ Partial Public Class Carregando
                                         End If
                                     Catch ex As Exception
                                         flagGroup = False
+                                        grp = Nothing
                                     End Try
                                     ' Transformed extents can put the max point below the min
                                     ' point on an axis, so the sizes are made positive and rounded
@@ -552,7 +552,7 @@ Partial Public Class Carregando
                                     "," & Ch & "," & Fex & "," & Fin & "," & F1 & "," & F2 & "," & F3 & "," & F4 & "," & outros & "," & Tabela & "," & rota & "," & flagMat & "," & RevBordas & "," & DescriPeca
                                     sw1.WriteLine(registro)
                                     '####################################################################
-                                    AplicaMatUpdate(Movel, Peca, Tabela, Ch, F1, F2, F3, F4, Fex, Fin, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, travessa, pux, _
+                                    AplicaMatUpdate(Movel, Peca, Tabela, Ch, F1, F2, F3, F4, Fin, Fex, outros, rota, flagMat, RevBordas, DescriPeca, Borda2, travessa, pux, _
                                                     pospux, qtdtravess, pWidth, pHeight, Esp, ENTIDADE)
                                 End If
                             End If
@@ -1069,6 +1069,9 @@ Partial Public Class Carregando
                                                 ' totals.
                                                 If InsertBlk() = False Then
                                                     MAIN_TRANS.Abort()
+                                                    sw1.Close()
+                                                    sw3.Close()
+                                                    sw4.Close()
                                                     Exit Sub
                                                 End If
                                             End If
@@ -1602,7 +1605,7 @@ fimBloco:
                                 ' The customer data is ";"-separated. Only the second field is
                                 ' written to clienteatual.txt, and a value with no ";" writes
                                 ' nothing.
-                                Dim partesCliente As String() = arqclient.Split(";"c)
+                                Dim partesCliente As String() = If(arqclient, "").Split(";"c)
                                 If partesCliente.Count > 1 Then
                                     nCliente = partesCliente(1)
                                     Dim arqAtual As String = My.Application.Info.DirectoryPath & "\" & "clienteatual.txt"
@@ -1751,6 +1754,7 @@ proxPeca:
                         ucsTab.Add(ucsRec)
                         MAIN_TRANS.AddNewlyCreatedDBObject(ucsRec, True)
                         ucsRec.Dispose()
+                        ucsRec = MAIN_TRANS.GetObject(ucsTab("domuscad"), OpenMode.ForWrite)
                     Else
                         ucsRec = MAIN_TRANS.GetObject(ucsTab("domuscad"), OpenMode.ForWrite)
                     End If
@@ -1787,12 +1791,18 @@ proxPeca:
             erroLocal = "Quantidade de materiais"
             Call VerificarQtdMats()
         Catch ex As Exception
-            sw1.Close()
-            sw1.Dispose()
-            sw3.Close()
-            sw3.Dispose()
-            sw4.Close()
-            sw4.Dispose()
+            If Not IsNothing(sw1) Then
+                sw1.Close()
+                sw1.Dispose()
+            End If
+            If Not IsNothing(sw3) Then
+                sw3.Close()
+                sw3.Dispose()
+            End If
+            If Not IsNothing(sw4) Then
+                sw4.Close()
+                sw4.Dispose()
+            End If
             conexão.Close()
 
             MsgBox("Atualizando: " & ex.Message & vbCr & ex.StackTrace & vbCr & vbCr & "Local: " & erroLocal, MsgBoxStyle.Exclamation)
