@@ -9,9 +9,9 @@ Public Class Escolha
     Private Sub btnVoltar_Click(sender As Object, e As EventArgs) Handles btnVoltar.Click
 
         If RadioButton2.Checked = True Then
-            btnVoltar.DialogResult = Windows.Forms.DialogResult.Yes
+            Me.DialogResult = Windows.Forms.DialogResult.Yes
         ElseIf RadioButton1.Checked = True Then
-            btnVoltar.DialogResult = Windows.Forms.DialogResult.No
+            Me.DialogResult = Windows.Forms.DialogResult.No
         End If
         Me.Close()
     End Sub
@@ -47,12 +47,13 @@ Public Class Escolha
             form.txtMovel.Text = Movel
             ' Column 2, once trimmed, must parse as a number; only the value 2 shows the dialog.
             If CInt(LTrim(RTrim(CStr(reader(2))))) = 2 Then
-                form.ShowDialog()
+                DialogResult = form.ShowDialog()
             End If
         Catch ex As Exception
             MsgBox(ex.Message + ": " + "Porta não cadastrada")
         End Try
         conexão.Close()
+        form.Dispose()
     End Sub
     Private Sub Escolha_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         RadioButton1.Checked = True
