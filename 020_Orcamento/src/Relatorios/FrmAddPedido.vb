@@ -50,7 +50,7 @@ Public Class FrmAddPedido
             Dim comm As New SqlCommand(sql, conexão)
             ' The order number is taken from the label text and sent as a string parameter.
             comm.Parameters.AddWithValue("@Codigo", LbPedido.Text)
-            ' If the open or the delete fails, the error is swallowed and the dialog still closes,
+            ' If the open or the delete fails, the error is shown and the dialog still closes,
             ' leaving the Temp rows in place.
             Dim i As Integer = comm.ExecuteNonQuery
             conexão.Close()
@@ -58,6 +58,7 @@ Public Class FrmAddPedido
             If IsNothing(ex) Then
 
             End If
+            MessageBox.Show(ex.Message)
         End Try
         Me.Close()
     End Sub
@@ -99,6 +100,8 @@ Public Class FrmAddPedido
     ''' changes.
     ''' </summary>
     Private Sub VerificaStatusImmg()
+        ' Images in place before this call; those replaced below are released at the end.
+        Dim anteriores() As Image = {RdProposta.Image, RdAprovado.Image, RdCancelado.Image, RdProducao.Image, RdEntrega.Image, RdFechado.Image}
 
         If RdProposta.Checked = True Then
 
@@ -306,6 +309,11 @@ Public Class FrmAddPedido
 
         End If
 
+        Dim atuais() As Image = {RdProposta.Image, RdAprovado.Image, RdCancelado.Image, RdProducao.Image, RdEntrega.Image, RdFechado.Image}
+        For n As Integer = 0 To anteriores.Length - 1
+            If anteriores(n) IsNot Nothing AndAlso anteriores(n) IsNot atuais(n) Then anteriores(n).Dispose()
+        Next
+
     End Sub
 
     ''' <summary>
@@ -324,6 +332,7 @@ Public Class FrmAddPedido
             If IsNothing(ex) Then
 
             End If
+            MessageBox.Show(ex.Message)
         End Try
         Me.Close()
     End Sub
