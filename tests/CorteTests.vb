@@ -13,6 +13,7 @@ Public Class CorteTests
     Private Shared opt As Corte.OtimizadorCtrl
     Private Shared sobras As Corte.OtimizadorCtrl
     Private Shared deitadas As Corte.OtimizadorCtrl
+    Private Shared veio As New List(Of Corte.OtimizadorCtrl)
     Private Shared host As Form
     Private Shared avisos As Respostas
 
@@ -91,6 +92,14 @@ Public Class CorteTests
             ' The same MDF pieces turned (600x2199, ...), in the same order.
             If sobras.ListaPartes.Count <= 7 Then deitadas.ListaPartes.Add(Peca(sobras.ListaPartes.Count, "MDF18T", t(0), t(2), t(1)))
         Next
+        ' PecasComVeioNaoSaoViradas: pieces with grain (Rotaciona 0) beside larger ones.
+        For Each pecas In {({({11, 1890, 1700, 0}), ({1, 200, 260, 1}), ({2, 940, 340, 0})}), ({({5, 500, 1710, 0}), ({12, 1360, 1180, 0}), ({2, 650, 240, 0})})}
+            veio.Add(New Corte.OtimizadorCtrl)
+            For Each t In pecas
+                veio.Last.ListaPartes.Add(Peca(veio.Last.ListaPartes.Count + 1, "MDF18T", t(0), t(1), t(2)))
+                veio.Last.ListaPartes.Last.Rotaciona = t(3)
+            Next
+        Next
         avisos = New Respostas()
         host.Controls.Add(sobras)
         sobras.Processar(conn, False, False)
@@ -98,6 +107,11 @@ Public Class CorteTests
         host.Controls.Add(deitadas)
         deitadas.Processar(conn, False, False)
         host.Controls.Remove(deitadas)
+        For Each o In veio
+            host.Controls.Add(o)
+            o.Processar(conn, False, False)
+            host.Controls.Remove(o)
+        Next
         host.Controls.Add(opt)
         opt.Processar(conn, False, False)
         avisos.Parar()
@@ -172,6 +186,15 @@ Public Class CorteTests
     <Test>
     Public Sub PecasQueSoCabemVoltadasAbremChapa()
         Validar(deitadas, "MDF18T")
+    End Sub
+
+    ''' <summary>Pieces with grain (Rotaciona 0) whose offcut beside the larger ones takes them only
+    ''' turned: they are not cut turned there.</summary>
+    <Test>
+    Public Sub PecasComVeioNaoSaoViradas()
+        For Each o In veio
+            Validar(o, "MDF18T")
+        Next
     End Sub
 
     <Test>
