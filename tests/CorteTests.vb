@@ -14,6 +14,7 @@ Public Class CorteTests
     Private Shared sobras As Corte.OtimizadorCtrl
     Private Shared deitadas As Corte.OtimizadorCtrl
     Private Shared veio As New List(Of Corte.OtimizadorCtrl)
+    Private Shared unificada As Corte.OtimizadorCtrl
     Private Shared host As Form
     Private Shared avisos As Respostas
 
@@ -100,6 +101,10 @@ Public Class CorteTests
                 veio.Last.ListaPartes.Last.Rotaciona = t(3)
             Next
         Next
+        ' LinhaUnificadaNaoDeixaSobraNegativa: rows of equal pieces with unified areas (uniareas 1).
+        unificada = New Corte.OtimizadorCtrl
+        unificada.ListaPartes.Add(Peca(1, "MDF18T", 11, 680, 1580))
+        unificada.ListaPartes.Last.Rotaciona = 0
         avisos = New Respostas()
         host.Controls.Add(sobras)
         sobras.Processar(conn, False, False)
@@ -112,6 +117,11 @@ Public Class CorteTests
             o.Processar(conn, False, False)
             host.Controls.Remove(o)
         Next
+        Exec("UPDATE Parametros SET Valor = @p0 WHERE Codigo = @p1", "1", "uniareas")
+        host.Controls.Add(unificada)
+        unificada.Processar(conn, False, False)
+        host.Controls.Remove(unificada)
+        Exec("UPDATE Parametros SET Valor = @p0 WHERE Codigo = @p1", "0", "uniareas")
         host.Controls.Add(opt)
         opt.Processar(conn, False, False)
         avisos.Parar()
@@ -179,6 +189,14 @@ Public Class CorteTests
         Next
         Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDF18T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(2))
         Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDP15T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(1))
+    End Sub
+
+    ''' <summary>With unified areas (uniareas 1) a row of equal pieces is cut as a block: the area
+    ''' beside the last piece of a full row is not recorded with a negative width.</summary>
+    <Test>
+    Public Sub LinhaUnificadaNaoDeixaSobraNegativa()
+        Validar(unificada, "MDF18T")
+        Assert.That(unificada.ListaPedacos.FindAll(Function(p) p.Base < 0 Or p.Altura < 0).Select(Function(p) p.Base & "x" & p.Altura), [Is].Empty)
     End Sub
 
     ''' <summary>Pieces that fit the sheet only turned (600x2199 on 2750x1830) still open one, and the
