@@ -147,6 +147,22 @@ Public Class ProgramasTests
     End Sub
 
     <Test>
+    Public Sub ExportarListas013SemPecasMantemArquivoAnterior()
+        ' An empty list exports nothing: the file of an earlier export stays as it was.
+        Directory.CreateDirectory("C:/CutPlanningFiles")
+        File.WriteAllText("C:/CutPlanningFiles/CutPlanFile.txt", "18;MDF-18;Lateral;560;1;MDF;;F2;F1;F1;CAVILHA;Maria Souza;Cozinha.dwg" & vbCrLf)
+        Entradas("")
+        Dim f = Tela("Orcamento.DadosGeraisCP, ExportarListas")
+        f.Show()
+        Dim r As New Respostas()
+        Clicar(f, "btnGravar")
+        r.Parar()
+        Assert.That(r.Textos.Single, Does.Contain("Não há peças para exportar!"))
+        Assert.That(File.ReadAllLines("C:/CutPlanningFiles/CutPlanFile.txt"), [Is].EqualTo({"18;MDF-18;Lateral;560;1;MDF;;F2;F1;F1;CAVILHA;Maria Souza;Cozinha.dwg"}))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub ExportarListasCP021LePecasEGravaArquivoDoProjeto()
         Entradas(Pecas)
         Dim f = Tela("Orcamento.DadosGeraisCP, ExportarListasCP")
