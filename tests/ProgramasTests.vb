@@ -211,6 +211,22 @@ Public Class ProgramasTests
     End Sub
 
     <Test>
+    Public Sub ExportCorteCerto014SemPecasMantemArquivoAnterior()
+        ' An empty list exports nothing: the project's file of an earlier export stays as it was.
+        Directory.CreateDirectory("C:/CorteCerto_Files")
+        File.WriteAllText("C:/CorteCerto_Files/Cozinha.dat", "P01" & vbTab & "5" & vbCrLf)
+        Entradas("")
+        Dim f = Tela("ExportCorteCerto.frmGravaLepton, ExportCorteCerto")
+        f.Show()
+        Dim r As New Respostas()
+        Clicar(f, "btnGravar")
+        r.Parar()
+        Assert.That(r.Textos.Single, Does.Contain("Não há peças para exportar!"))
+        Assert.That(File.ReadAllText("C:/CorteCerto_Files/Cozinha.dat"), [Is].EqualTo("P01" & vbTab & "5" & vbCrLf))
+        f.Close()
+    End Sub
+
+    <Test>
     Public Sub AtualizaCorte001CopiaChapasEFitasParaCadastro()
         Materiais()
         ' The catalogue (laid out by the stand-in) already holds MDF18: it is updated.
