@@ -162,6 +162,24 @@ Public Class AcadTests
     End Sub
 
     <Test>
+    Public Sub NmvDaBibliotecaDaNpbAEtiquetaDePecaSemNome()
+        ' A part label (block "npb") whose NOME is still empty is read and named like any other: NOME "npb".
+        Dim desenho = Path.Combine(trabalho, "modulo.dwg")
+        File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "data", "modulo.dwg"), desenho)
+        File.AppendAllText(desenho, "block npb base=0,0,0" & vbLf & "  attdef NOME """" at=0,0,0 height=30" & vbLf & "end" & vbLf &
+                                    "insert npb #1C0 at=100,300,0" & vbLf & "  attrib NOME """" #1C1 at=100,300,0 height=30" & vbLf)
+        doc = Core.Application.DocumentManager.Open(desenho)
+        doc.Editor.Answers.Enqueue("1A0 1A1 1B0 1C0")
+        doc.Editor.Answers.Enqueue("300,-200,0")
+        ScreenUser.Answers.Enqueue("window: FrmNomeMod: txtCodigo=M2; txtDescri=Balcao; click=BtnOk")
+        Call New Orcamento.NomeModulo.NomearPecas(doc, New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")).NomearMovel()
+        Using tr = doc.TransactionManager.StartTransaction()
+            Assert.That(Atributo(CType(Obj("1C0"), BlockReference), "NOME"), [Is].EqualTo("npb"))
+            Assert.That(Grupo("M2").Description, [Is].EqualTo("Balcao"))
+        End Using
+    End Sub
+
+    <Test>
     Public Sub NmvDaBibliotecaTomaODescritivoDoTipo()
         ' The module keeps its code; the group, which had no description, takes the one that the
         ' CodigoTipo row whose code the module code holds ("aereo") gives.
