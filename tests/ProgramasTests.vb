@@ -242,6 +242,19 @@ Public Class ProgramasTests
     End Sub
 
     <Test>
+    Public Sub AtualizaCorte001SemTabelaDeFitasAvisaEFecha()
+        ' A database without the Fitas table: the failed read is shown, and the program still closes.
+        Sql(Produto, "DROP TABLE Fitas")
+        Sql(Cadastro, "SELECT Codigo FROM materiais")   ' the stand-in lays out the catalogue
+        Dim r As New Respostas()
+        Dim f = Tela("Orcamento.FrmAtualizaCorte, AtualizaCorte")
+        f.Show()
+        EsperarFechar(f)
+        r.Parar()
+        Assert.That(r.Textos.Single, Does.Contain("Fitas"))
+    End Sub
+
+    <Test>
     Public Sub Atualiza017CopiaChapasRevestimentosEFitas()
         Materiais()
         Sql(Cadastro, "INSERT INTO materiais (Codigo,Descricao,Categoria,Preco) VALUES ('MDF18','antigo','Chapa',1)")
