@@ -256,6 +256,39 @@ Public Class CorteTests
         CType(barra.Items("btnMultiView"), ToolStripButton).PerformClick()
     End Sub
 
+    ''' <summary>The thumbnails are the plans of the chosen material: five plans of MDF beside one of
+    ''' MDP give five thumbnails, each drawn.</summary>
+    <Test>
+    Public Sub MultiViewMostraOsPlanosDoMaterial()
+        Dim o As New Corte.OtimizadorCtrl
+        For k As Integer = 0 To 4
+            o.ListaPartes.Add(Peca(k + 1, "MDF15T", 1, 2000 + 20 * k, 1000 + 20 * k))
+        Next
+        o.ListaPartes.Add(Peca(6, "MDP18T", 1, 900, 600))
+        ' opt's preview, if shown, would repaint from the lists of this run.
+        opt.FrmPrw.Close()
+        Try
+            host.Controls.Add(o)
+            o.Processar(conn, False, False)
+            host.Controls.Remove(o)
+            Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDF15T").Count, [Is].EqualTo(5))
+            Dim f = o.FrmPrw
+            f.Show()
+            Application.DoEvents()
+            f.ToolCbxChapas.SelectedIndex = f.ToolCbxChapas.Items.IndexOf("MDF15T")
+            CType(f.ToolStrip2.Items("btnMultiView"), ToolStripButton).PerformClick()
+            Dim painel = CType(f.Controls.Find("Panel1", True)(0), Panel)
+            Assert.That(painel.Controls.Count, [Is].EqualTo(5))
+            Assert.That(painel.Controls.Cast(Of Control).All(Function(c) c.BackgroundImage IsNot Nothing))
+        Finally
+            If o.FrmPrw IsNot Nothing Then o.FrmPrw.Close()
+            ' The global lists that the preview reads are opt's again for the other tests.
+            host.Controls.Add(opt)
+            opt.Processar(conn, False, False)
+            host.Controls.Remove(opt)
+        End Try
+    End Sub
+
     Private Function PastaPrograma() As String
         Return New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath
     End Function
