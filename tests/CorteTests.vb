@@ -345,4 +345,29 @@ Public Class CorteTests
         Assert.That(UltimoTrabalho(), [Is].GreaterThan(antes))
     End Sub
 
+    ''' <summary>A default label template that is unmarked after a print is missed on the next click:
+    ''' the labels stop with the "no default template" message instead of printing with the old one.</summary>
+    <Test>
+    Public Sub EtiquetasSemModeloPadraoDepoisDeUmaImpressao()
+        Assume.That(PrinterSettings.InstalledPrinters.Count, [Is].GreaterThan(0), "no printer installed")
+        opt.FrmPrw.Show()
+        Dim botao = CType(opt.FrmPrw.ToolStrip2.Items("btnEtiquetas"), ToolStripButton)
+        Dim r As New Respostas(DialogResult.Yes, DialogResult.Cancel)
+        botao.PerformClick()
+        r.Parar()
+        Assert.That(r.Vistos.Any(Function(v) v.StartsWith("FrmPrint")), String.Join("|", r.Vistos))
+        Exec("UPDATE etiquetas SET Padrao = 0 WHERE id = @p0", 1)
+        Try
+            r = New Respostas(DialogResult.Yes, DialogResult.OK)
+            botao.PerformClick()
+            r.Parar()
+            Assert.That(r.Vistos.Count, [Is].EqualTo(2), String.Join("|", r.Vistos))
+            Assert.That(r.Vistos.Any(Function(v) v.StartsWith("FrmPrint")), [Is].False, String.Join("|", r.Vistos))
+        Finally
+            ' The message leaves the shared connection open, as the labels button closes it before it opens it.
+            conn.Close()
+            Exec("UPDATE etiquetas SET Padrao = 1 WHERE id = @p0", 1)
+        End Try
+    End Sub
+
 End Class
