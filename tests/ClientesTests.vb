@@ -165,6 +165,22 @@ Public Class ClientesTests
     End Sub
 
     <Test>
+    Public Sub EditarComAListaVaziaAvisa()
+        Dim grade = Ctl(Of DataGridView)(lista, "DtvClientes")
+        CType(Ctl(Of ToolStrip)(lista, "ToolStrip1").Items("TxtFiltro"), ToolStripTextBox).Text = "nenhum cliente assim"
+        Esperar(600)
+        Assert.AreEqual(0, grade.Rows.Count)
+        Dim texto As String = Nothing
+        Dim r As New Roteiro(Sub(f)
+                                 texto = CStr(f.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
+                                 f.Close()
+                             End Sub)
+        Botao(lista, "btnEditar").PerformClick()
+        Assert.That(texto, Does.Contain("Não é possível editar um registro vazio!"))
+        Assert.That(lista.Visible, [Is].True)
+    End Sub
+
+    <Test>
     Public Sub ApagaClienteDasTresTabelas()
         Dim grade = Ctl(Of DataGridView)(lista, "DtvClientes")
         grade.CurrentCell = grade(0, 2)
