@@ -217,6 +217,21 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub LtabDuplicaUmaTabelaDeMaisDe201Pecas()
+        For k = 1 To 200
+            Exec("INSERT INTO Pecas (NomeTabela,tipo,[Peça],NomePeca,Material,RevestimentoExt,RevestimentoInt,FitaEsq,FitaAcima,FitaDir,FitaAbaixo,Outros) VALUES ('cozinha','INT',@p0,@p1,'MDF18','','','','','','',0)", "prat" & k, "Prateleira " & k)
+        Next
+        Dim frm = Lista()
+        acoes("FrmDuplicar") = Sub(f)
+                                   Ctl(Of TextBox)(f, "txtNomeTabelaNova").Text = "copia"
+                                   Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                   If f.Visible Then f.Close()
+                               End Sub
+        Ctl(Of Button)(frm, "btnDuplicar").PerformClick()
+        Assert.That(Linhas("SELECT COUNT(*) FROM Pecas WHERE NomeTabela = 'copia'"), [Is].EqualTo({"203"}))
+    End Sub
+
+    <Test>
     Public Sub LtabApagaATabelaMasNaoADomus()
         Dim frm = Lista()
         Dim tabs = Ctl(Of ComboBox)(frm, "CbTabelas")
