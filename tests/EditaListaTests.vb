@@ -232,6 +232,21 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub LtabNaoDuplicaATabelaSemSeuArquivo()
+        Dim frm = Lista()
+        Ctl(Of ComboBox)(frm, "CbTabelas").SelectedItem = "banheiro"
+        acoes("FrmDuplicar") = Sub(f)
+                                   Ctl(Of TextBox)(f, "txtNomeTabelaNova").Text = "copia"
+                                   Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                   If f.Visible Then f.Close()
+                               End Sub
+        Ctl(Of Button)(frm, "btnDuplicar").PerformClick()
+        ' banheiro.txt does not exist: nothing of the copy is written.
+        Assert.That(Linhas("SELECT COUNT(*) FROM Pecas WHERE NomeTabela = 'copia'"), [Is].EqualTo({"0"}))
+        Assert.That(File.ReadAllText(Path.Combine(acima, "listaaju.txt")), Does.Not.Contain("copia"))
+    End Sub
+
+    <Test>
     Public Sub LtabApagaATabelaMasNaoADomus()
         Dim frm = Lista()
         Dim tabs = Ctl(Of ComboBox)(frm, "CbTabelas")
