@@ -206,6 +206,40 @@ Public Class MateriaisTests
     End Sub
 
     <Test>
+    Public Sub PrateleiraInternaGravadaDuasVezes()
+        ' The second save of an inner shelf still goes to the shelf, and with it to basei and topo.
+        Exec("INSERT INTO Pecas (NomeTabela,tipo,[Peça],NomePeca,Outros) VALUES ('cozinha','INT','basei','Base',0), ('cozinha','INT','topo','Topo',0)")
+        doc.SetLispSymbol("ntela", "28")   ' TOT totinternos
+        doc.SetLispSymbol("espessura", "1.8")
+        Dim d = DuasGravacoes()
+        d.Acoes("FrmTipoInterno") = Sub(f) Ctl(Of Button)(f, "btnPrateleira").PerformClick()
+        Call New Orcamento.EditaMaterial().Prepara_EditaMaterial()
+        d.Parar()
+        Assert.That(d.Erros, [Is].Empty)
+        For Each p In {"prateleira", "basei", "topo"}
+            Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = 'INT' AND [Peça] = '" & p & "'")(0).ToString.Trim, [Is].EqualTo("MDFBR18"), p)
+        Next
+    End Sub
+
+    ''' <summary>The editor saves its piece with one sheet, then with another, and closes.</summary>
+    Private Function DuasGravacoes() As Dialogos
+        Dim escolhas As New Queue(Of String)({"MDF Cinza 18mm", "MDF Branco 18mm"})
+        Dim d As New Dialogos
+        d.Acoes("EditaMaterial") = Sub(f)
+                                       For k = 1 To 2
+                                           GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of PictureBox)(f, "btnPlaca"), {EventArgs.Empty})
+                                           Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                       Next
+                                       f.Close()
+                                   End Sub
+        d.Acoes("FrmPesquisa") = Sub(f)
+                                     Dim nome = escolhas.Dequeue()
+                                     Ctl(Of TableLayoutPanel)(f, "TableLayoutPanel1").Controls.OfType(Of Button).First(Function(b) b.Text = nome).PerformClick()
+                                 End Sub
+        Return d
+    End Function
+
+    <Test>
     Public Sub PainelGuardaAMenorMedidaPorValor()
         ' Panel 06 keeps the smaller of thickness and height as numbers ("9" < "18").
         Dim frm As New CabinetConfigurator.DataEntryForm
