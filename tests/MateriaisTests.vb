@@ -221,6 +221,20 @@ Public Class MateriaisTests
         Next
     End Sub
 
+    <Test>
+    Public Sub FundoInferiorGravadoDuasVezes()
+        ' An INF back is saved to its INF row and to the INT back; the type stays INF for the next save.
+        doc.SetLispSymbol("ntela", "2")   ' INF fundo
+        doc.SetLispSymbol("espessura", "1.8")
+        Dim d = DuasGravacoes()
+        Call New Orcamento.EditaMaterial().Prepara_EditaMaterial()
+        d.Parar()
+        Assert.That(d.Erros, [Is].Empty)
+        For Each t In {"INF", "INT"}
+            Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela = 'cozinha' AND tipo = '" & t & "' AND [Peça] = 'fundo'")(0).ToString.Trim, [Is].EqualTo("MDFBR18"), t)
+        Next
+    End Sub
+
     ''' <summary>The editor saves its piece with one sheet, then with another, and closes.</summary>
     Private Function DuasGravacoes() As Dialogos
         Dim escolhas As New Queue(Of String)({"MDF Cinza 18mm", "MDF Branco 18mm"})
