@@ -158,6 +158,26 @@ Public Class MateriaisTests
     End Sub
 
     <Test>
+    Public Sub FerragemSemDiametroMostraOPreview()
+        ' A hardware row whose diameter was cleared is still drawn when the user clicks it.
+        doc.SetLispSymbol("ntela", "2")
+        doc.SetLispSymbol("espessura", "1.8")
+        Dim d As New Dialogos
+        d.Acoes("EditaMaterial") = Sub(f)
+                                       Aberto(Ctl(Of Button)(f, "btnAddOutros")).PerformClick()
+                                       Dim g = Ctl(Of DataGridView)(f, "DtvOutros")
+                                       g.Rows(0).Cells(0).Value = "DOBRA35"
+                                       g.Rows(0).Cells(9).Value = ""
+                                       GetType(DataGridView).GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(g, {New DataGridViewCellEventArgs(1, 0)})
+                                       f.Close()
+                                   End Sub
+        Call New Orcamento.EditaMaterial().Prepara_EditaMaterial()
+        d.Parar()
+        Assert.That(d.Vistos, Has.Member("EditaMaterial"))
+        Assert.That(d.Erros, [Is].Empty)
+    End Sub
+
+    <Test>
     Public Sub EditaMaterialGravaDepoisDeSairDaPesquisa()
         ' Sair of the search closes it, so EditaMaterial, its owner, takes clicks again.
         Dim frm As New CabinetConfigurator.DataEntryForm
