@@ -169,6 +169,13 @@ Public Class EditorPortasTests
         Assert.That(d.Where(Function(o) o.StartsWith("insert puxador")).Select(Function(o) o.Split(" "c)(1)), [Is].EquivalentTo({"puxadorid", "puxadorsd"}))
     End Sub
 
+    ''' <summary>Leaving the window (Cancelar) leaves the drawing unlocked.</summary>
+    <Test>
+    Public Sub CancelarDestravaODesenho()
+        Clicar(Ctl(Of Button)(frm, "btnCancelar"))
+        Assert.That(doc.LockMode, [Is].EqualTo(DocumentLockMode.NotLocked))
+    End Sub
+
     <Test>
     Public Sub MovelTrocaSoAsPortasDoMovelEscolhido()
         doc.Editor.Answers.Enqueue("1B0")
