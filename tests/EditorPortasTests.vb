@@ -202,6 +202,21 @@ Public Class EditorPortasTests
         Assert.That(d.Any(Function(o) o.StartsWith("insert np01 #1A2")) And d.Any(Function(o) o.StartsWith("insert puxadorid #1A8")))
     End Sub
 
+    ''' <summary>A description with a ")" in the picked door's data stays whole, and so do the fields after it.</summary>
+    <Test>
+    Public Sub UmaGuardaADescricaoComParenteses()
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1B2), 0), OpenMode.ForWrite), Entity).XData =
+                New ResultBuffer(New TypedValue(1001, "DOMUS_ORCA_NOME"), New TypedValue(1000, "ptabrir_sd;MDF18;;;FITA1;FITA1;FITA1;FITA1;0;domus;0;0;0;Porta (vidro);0;;PUX0;2;0"))
+            tr.Commit()
+        End Using
+        doc.Editor.Answers.Enqueue("1B2")
+        Escolher("npC1")
+        Clicar(Ctl(Of Button)(frm, "btnUma"))
+        Dim porta = Salvo().Single(Function(o) o.StartsWith("insert frente$COZ$npC1$MDF18$60x72 "))
+        Assert.That(porta, Does.Contain("ptabrir_sd;MDF18;;;FITA1;FITA1;FITA1;FITA1;0;domus;0;0;0;Porta (vidro);0;;PUX0;2;0"))
+    End Sub
+
     <Test>
     Public Sub GerenciarAdicionaEditaSalvaEExcluiUmModelo()
         Dim lido As DataRow = Nothing
