@@ -255,6 +255,31 @@ Public Class DialogosTests
         Assert.AreEqual("720", Orcamento.AcadFunctions.LerVar("altura"))
     End Sub
 
+    ''' <summary>A field whose stored picture is missing still takes its value; OK writes it.</summary>
+    <Test>
+    Public Sub Medidas_FiguraQueFalta()
+        Dim imagem = Medidas()
+        Orcamento.AcadFunctions.EscreveVar("imagem01", "medida-que-falta.png")
+        Dim d As New Dialogos()
+        Dim erro As Exception = Nothing
+        d.Acoes("Form1") = Sub(f)
+                               Try
+                                   Ctl(Of TextBox)(f, "valor01").Focus()
+                               Catch ex As Exception
+                                   erro = ex
+                               End Try
+                               Ctl(Of TextBox)(f, "valor01").Text = "800"
+                               Ctl(Of Button)(f, "Button1").PerformClick()
+                           End Sub
+        Using tela As New quadros_de_medidas.Form1()
+            tela.ShowDialog()
+        End Using
+        d.Parar()
+        File.Delete(imagem)
+        Assert.IsNull(erro)
+        Assert.AreEqual("800", Orcamento.AcadFunctions.LerVar("largura"))
+    End Sub
+
     ''' <summary>An accessories library, a SketchUp folder and an ownCloud home of their own.</summary>
     Private Function Acessorios() As FennoVan.FrmAce
         Dim raiz = Path.Combine(dados, "app")
