@@ -324,6 +324,52 @@ Public Class RelatoriosTests
         Assert.That(File.ReadAllLines(Path.Combine(pasta, "listapecas.txt")), Has.Some.StartsWith("balcao,59.80,71.80,1.80,ptabrir_se,FRENTE$npA1,"))
     End Sub
 
+    ''' <summary>RELM, the modules report printed with all its components: page 1 shows a price
+    ''' line for every component the modules export lists, the first of each module included, and
+    ''' each module's total.</summary>
+    <Test>
+    Public Sub RelmImprimeTodosOsComponentesDosModulos()
+        Dim dlg As New Dialogos
+        Dim faixas As Integer
+        Dim csv As String() = Nothing
+        Dim pd As Printing.PrintDocument = Nothing
+        dlg.Acoes("FrmTipoExport") = Sub(f) Ctl(Of Button)(f, "btnRelatorio").PerformClick()
+        dlg.Acoes("FrmPrint") = Fechando(Sub(f) pd = Ctl(Of PrintPreviewControl)(f, "PrintPreviewControl1").Document)
+        dlg.Acoes("FrmRelatorios") = Fechando(
+            Sub(f)
+                Ctl(Of TabControl)(f, "TabControl1").SelectedIndex = 2
+                dlg.Respostas.Enqueue(DialogResult.Yes)
+                Clicar(Ctl(Of ToolStrip)(f, "ToolStrip1"), "ToolBtnImprimir")
+                ' Page 1 as the printer gets it, once the preview is closed and the screen has
+                ' set its counters back.
+                Using bmp As New Bitmap(850, 1100), g = Graphics.FromImage(bmp)
+                    g.Clear(Color.White)
+                    Dim args As New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+                    GetType(Printing.PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pd, {args})
+                    ' Text bands (3 pixel rows or more) in the price column, between the page's
+                    ' heading and its footer.
+                    Dim alto = 0
+                    For y = 100 To 1000
+                        Dim tinta = False
+                        For x = 722 To 750
+                            If bmp.GetPixel(x, y).ToArgb <> Color.White.ToArgb Then tinta = True
+                        Next
+                        If tinta Then
+                            alto += 1
+                        Else
+                            If alto >= 3 Then faixas += 1
+                            alto = 0
+                        End If
+                    Next
+                End Using
+                Clicar(Ctl(Of ToolStrip)(f, "ToolStrip1"), "ToolBtnExportar")
+                csv = File.ReadAllLines(Path.Combine(pasta, "listasprojetos", "relatorios.dwg-Detalhamento dos Módulos.csv"))
+            End Sub)
+        Rodar(1, dlg)
+        ' A line per exported component and a total per module (balcao, aereo).
+        Assert.That(faixas, [Is].EqualTo(csv.Length + 2), String.Join(" / ", dlg.Mensagens))
+    End Sub
+
     ''' <summary>USI: with machining charged, the door's two hinges are drilled into the door (cup and
     ''' screws) and into the left side (mounting plate); the screen steps through both pieces,
     ''' prints the drilling plans and exports the .dcc file.</summary>
