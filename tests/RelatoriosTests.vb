@@ -425,6 +425,24 @@ Public Class RelatoriosTests
         End Try
     End Sub
 
+    ''' <summary>RELM on a drawing that also holds a plain text "cliente" (no order data in it): the
+    ''' text is passed over and both modules are priced as without it.</summary>
+    <Test>
+    Public Sub RelmPassaPorTextoClienteSemDados()
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            Dim espaco = CType(tr.GetObject(doc.Database.CurrentSpaceId, OpenMode.ForWrite), BlockTableRecord)
+            Dim texto As New DBText With {.TextString = "cliente"}
+            espaco.AppendEntity(texto)
+            tr.AddNewlyCreatedDBObject(texto, True)
+            tr.Commit()
+        End Using
+        Dim dlg As New Dialogos
+        dlg.Acoes("FrmRelatorios") = Fechando(
+            Sub(f) Assert.That(Linhas(Ctl(Of DataGridView)(f, "DtvMod")), [Is].EqualTo({"balcao|Balcao|domus|236,72|", "aereo|Aereo|domus|85,16|"})))
+        Rodar(1, dlg)
+        Assert.That(dlg.Mensagens, Has.None.StartsWith("Atualizando"))
+    End Sub
+
     ''' <summary>RELM with cutting charged (2,00 a cut, trims free): the optimiser plans the 7 pieces
     ''' (each of quantity 1 but the two alike sides) on 1 sheet, the base at its own size in the
     ''' sides' strip, and each piece is charged the cuts of its part's first placed piece: 2 each but
