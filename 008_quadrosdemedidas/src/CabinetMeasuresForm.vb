@@ -193,19 +193,19 @@ Public Class CabinetMeasuresForm
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
 
         imagem = pastadomus & imagem01
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
 
         imagem = pastadomus & imagem02
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
 
         imagem = pastadomus & imagem03
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
@@ -213,13 +213,13 @@ Public Class CabinetMeasuresForm
 
         ' Base and drawer count use images 10 and 11; images 04 to 09 belong to the checks.
         imagem = pastadomus & imagem10
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
     Private Sub valor05_TextChanged(sender As Object, e As EventArgs) Handles valor05.GotFocus
 
         imagem = pastadomus & imagem11
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
@@ -229,35 +229,35 @@ Public Class CabinetMeasuresForm
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
 
         imagem = pastadomus & imagem04
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
 
         imagem = pastadomus & imagem05
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
 
         imagem = pastadomus & imagem06
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
 
         imagem = pastadomus & imagem07
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
 
         imagem = pastadomus & imagem09
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
     End Sub
 
     ''' <summary>
@@ -266,14 +266,8 @@ Public Class CabinetMeasuresForm
     Private Sub Check05_CheckedChanged(sender As Object, e As EventArgs) Handles check05.CheckedChanged
 
         imagem = pastadomus & imagem08
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
-    Private Sub MostraImagem(caminho As String)
-        If Not IO.File.Exists(caminho) Then Return
-        Dim anterior As Image = imagem1.Image
-        imagem1.Image = Image.FromFile(caminho)
-        If anterior IsNot Nothing Then anterior.Dispose()
-    End Sub
 End Class

@@ -51,6 +51,17 @@ Module Module1
         Next i
         LerMemoria = saida
     End Function
+
+    ''' <summary>
+    ''' Shows the picture file in figura and releases the one shown before; a missing file leaves
+    ''' the picture as it was.
+    ''' </summary>
+    Sub MostraImagem(figura As System.Windows.Forms.PictureBox, caminho As String)
+        If Not IO.File.Exists(caminho) Then Return
+        Dim anterior As System.Drawing.Image = figura.Image
+        figura.Image = System.Drawing.Image.FromFile(caminho)
+        If anterior IsNot Nothing Then anterior.Dispose()
+    End Sub
 End Module
 ''' <summary>
 ''' Measures dialog: loads the saved values on open and writes them back only through OK.
@@ -152,22 +163,22 @@ Public Class MeasureForm2
     ''' </summary>
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     ''' <summary>
@@ -175,26 +186,20 @@ Public Class MeasureForm2
     ''' </summary>
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
-    Private Sub MostraImagem()
-        If Not IO.File.Exists(imagem) Then Return
-        Dim anterior As System.Drawing.Image = imagem1.Image
-        imagem1.Image = System.Drawing.Image.FromFile(imagem)
-        If anterior IsNot Nothing Then anterior.Dispose()
-    End Sub
 End Class

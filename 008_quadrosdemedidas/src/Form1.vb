@@ -154,17 +154,17 @@ Public Class Form1
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
         ' A missing file leaves the picture as it was; a file that is no image makes FromFile throw.
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
     ''' <summary>
     ''' Base shows imagem10, not imagem04, because imagem04 to imagem09 belong to the six check
@@ -172,7 +172,7 @@ Public Class Form1
     ''' </summary>
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     ''' <summary>
@@ -181,40 +181,34 @@ Public Class Form1
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus + imagem04
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus + imagem07
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub Check05_CheckedChanged(sender As Object, e As EventArgs) Handles check05.CheckedChanged
         imagem = pastadomus + imagem08
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        MostraImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
-    Private Sub MostraImagem()
-        If Not IO.File.Exists(imagem) Then Return
-        Dim anterior As Image = imagem1.Image
-        imagem1.Image = Image.FromFile(imagem)
-        If anterior IsNot Nothing Then anterior.Dispose()
-    End Sub
 
     Private Sub valor01_TextChanged_1(sender As Object, e As EventArgs) Handles valor01.TextChanged
 

@@ -136,22 +136,22 @@ Public Class Form2
         imagem = pastadomus & imagem01
         ' A missing file is skipped; FromFile throws if the file is not an image, and keeps the
         ' file locked while the bitmap lives.
-        TrocaImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus & imagem02
-        TrocaImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus & imagem03
-        TrocaImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus & imagem10
-        TrocaImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     ''' <summary>
@@ -159,31 +159,25 @@ Public Class Form2
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus & imagem04
-        TrocaImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus & imagem05
-        TrocaImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus & imagem06
-        TrocaImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus & imagem07
-        TrocaImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus & imagem09
-        TrocaImagem()
+        MostraImagem(imagem1, imagem)
     End Sub
 
-    Private Sub TrocaImagem()
-        If Not IO.File.Exists(imagem) Then Return
-        Dim antiga As Image = imagem1.Image
-        imagem1.Image = Bitmap.FromFile(imagem)
-        If antiga IsNot Nothing Then antiga.Dispose()
-    End Sub
 End Class

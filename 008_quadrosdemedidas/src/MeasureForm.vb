@@ -171,37 +171,37 @@ Public Class MeasureForm
     ''' </summary>
     Private Sub valor01_TextChanged(sender As Object, e As EventArgs) Handles valor01.GotFocus
         imagem = pastadomus + imagem01
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
     Private Sub valor02_TextChanged(sender As Object, e As EventArgs) Handles valor02.GotFocus
         imagem = pastadomus + imagem02
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
 
     End Sub
 
     Private Sub valor03_TextChanged(sender As Object, e As EventArgs) Handles valor03.GotFocus
         imagem = pastadomus + imagem03
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
     Private Sub valor04_TextChanged(sender As Object, e As EventArgs) Handles valor04.GotFocus
         imagem = pastadomus + imagem10
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
     Private Sub valor05_TextChanged(sender As Object, e As EventArgs) Handles valor05.GotFocus
         imagem = pastadomus + imagem11
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
 
     Private Sub valor06_TextChanged(sender As Object, e As EventArgs) Handles valor06.GotFocus
         imagem = pastadomus + imagem12
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
     ''' <summary>
@@ -209,35 +209,29 @@ Public Class MeasureForm
     ''' </summary>
     Private Sub Check01_CheckedChanged(sender As Object, e As EventArgs) Handles check01.CheckedChanged
         imagem = pastadomus + imagem04
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
     Private Sub Check02_CheckedChanged(sender As Object, e As EventArgs) Handles check02.CheckedChanged
         imagem = pastadomus + imagem05
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
     Private Sub Check03_CheckedChanged(sender As Object, e As EventArgs) Handles check03.CheckedChanged
         imagem = pastadomus + imagem06
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
     Private Sub Check04_CheckedChanged(sender As Object, e As EventArgs) Handles check04.CheckedChanged
         imagem = pastadomus + imagem07
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
 
     End Sub
     Private Sub Check06_CheckedChanged(sender As Object, e As EventArgs) Handles check06.CheckedChanged
         imagem = pastadomus + imagem09
-        MostraImagem(imagem)
+        MostraImagem(imagem1, imagem)
     End Sub
 
-    Private Sub MostraImagem(caminho As String)
-        If Not IO.File.Exists(caminho) Then Return
-        Dim anterior As Image = imagem1.Image
-        imagem1.Image = Image.FromFile(caminho)
-        If anterior IsNot Nothing Then anterior.Dispose()
-    End Sub
 
     Private Sub check05_CheckedChanged(sender As Object, e As EventArgs) Handles check05.CheckedChanged
 
