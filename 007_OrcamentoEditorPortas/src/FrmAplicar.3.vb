@@ -574,7 +574,7 @@ ProximoPux:
                                                 '_______________________________________________________________________________________
                                                 If rbref.ToString.Contains("DOMUS_ORCA_NOME") Then
 
-                                                    Dim substr As String = ValorXdata(rbref, "DOMUS_ORCA_NOME")
+                                                    Dim substr As String = Quarovia.FrmAplicaMat.ValorXdata(rbref, "DOMUS_ORCA_NOME")
                                                     ' Field order of this list: 0 part name, 1 Ch, 2
                                                     ' Fex, 3 Fin, 4 to 7 F1 to F4, 8 outros, 10 rota, 11
                                                     ' flagMat, 12 RevBordas, 13 DescriPeca, 14 Borda2,

@@ -310,7 +310,7 @@ Partial Public Class FrmAplicar
                                     End If
 
                                     If xdata.ToString.Contains("DOMUS_ORCA_NOME") Then
-                                        Dim selected As String = ValorXdata(xdata, "DOMUS_ORCA_NOME")
+                                        Dim selected As String = Quarovia.FrmAplicaMat.ValorXdata(xdata, "DOMUS_ORCA_NOME")
                                         XdataString = selected
                                         contlista = Split(selected, ";")
 

@@ -16,7 +16,7 @@ Partial Public Class FrmAplicar
 
     ''' <summary>
     ''' Marks the DOMUS_ORCA_NOME entry in the string form of a block's XData. Its value, the
-    ''' 1000 string that follows that application name, is read whole by ValorXdata.
+    ''' 1000 string that follows that application name, is read whole by FrmAplicaMat.ValorXdata (024).
     ''' </summary>
     Private Const XDOMUS_ORCA_NOME As String = "(1001,DOMUS_ORCA_NOME)(1000,"
 
@@ -153,7 +153,7 @@ Partial Public Class FrmAplicar
                         End Select
 
                         If rb IsNot Nothing AndAlso rb.ToString.Contains("DOMUS_ORCA_NOME") Then
-                            module_ = ValorXdata(rb, "DOMUS_ORCA_NOME")
+                            module_ = Quarovia.FrmAplicaMat.ValorXdata(rb, "DOMUS_ORCA_NOME")
 
                             Return module_
                         End If
@@ -164,20 +164,6 @@ Partial Public Class FrmAplicar
 
         End Using
 
-        Return ""
-    End Function
-
-    ''' <summary>
-    ''' The 1000 string that follows the application name app in rb, whole (a ")" in it
-    ''' included), or "" when there is none.
-    ''' </summary>
-    Private Function ValorXdata(ByVal rb As ResultBuffer, ByVal app As String) As String
-        Dim valores As TypedValue() = rb.AsArray()
-        For i As Integer = 0 To valores.Length - 2
-            If valores(i).TypeCode = 1001 AndAlso CStr(valores(i).Value) = app AndAlso valores(i + 1).TypeCode = 1000 Then
-                Return CStr(valores(i + 1).Value)
-            End If
-        Next
         Return ""
     End Function
 

@@ -268,14 +268,7 @@ Partial Public Class FrmAplicaMat
                                     If rb0.ToString.Contains("DOMUS_ORCA_NOME") Then
                                         ' The value is the 1000 string that follows the
                                         ' application name, read whole (a ")" in it included).
-                                        Dim xs1 As String = ""
-                                        Dim tvs As TypedValue() = rb0.AsArray()
-                                        For k As Integer = 0 To tvs.Length - 2
-                                            If tvs(k).TypeCode = 1001 AndAlso CStr(tvs(k).Value) = "DOMUS_ORCA_NOME" AndAlso tvs(k + 1).TypeCode = 1000 Then
-                                                xs1 = CStr(tvs(k + 1).Value)
-                                                Exit For
-                                            End If
-                                        Next
+                                        Dim xs1 As String = ValorXdata(rb0, "DOMUS_ORCA_NOME")
                                         XdataString = xs1
                                         contlista = Split(xs1, ";")
                                         ' With confTampos = 1, worktop and splashback pieces
@@ -867,6 +860,20 @@ Partial Public Class FrmAplicaMat
             MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' The 1000 string that follows the application name app in rb, whole (a ")" in it
+    ''' included), or "" when there is none.
+    ''' </summary>
+    Public Shared Function ValorXdata(ByVal rb As ResultBuffer, ByVal app As String) As String
+        Dim valores As TypedValue() = rb.AsArray()
+        For i As Integer = 0 To valores.Length - 2
+            If valores(i).TypeCode = 1001 AndAlso CStr(valores(i).Value) = app AndAlso valores(i + 1).TypeCode = 1000 Then
+                Return CStr(valores(i + 1).Value)
+            End If
+        Next
+        Return ""
+    End Function
 
 End Class
 End Namespace
