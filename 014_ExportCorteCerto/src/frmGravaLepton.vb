@@ -112,7 +112,6 @@ Public Class frmGravaLepton
                         fluxo.WriteLine(listadadospeca)
                     End If
                 Next
-            fluxo.Close()
             End Using
             Else
                 MsgBox("Não há peças para exportar!", MsgBoxStyle.Exclamation)
