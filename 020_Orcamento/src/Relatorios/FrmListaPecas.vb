@@ -134,6 +134,7 @@ Public Class FrmListaPecas
 
       ' The texture is stretched to 30x30 whatever its aspect ratio.
       g.DrawImage(img, New Rectangle(0, 0, 30, 30))
+      img.Dispose()
     Else
       g.FillRectangle(Drawing.Brushes.White, New Rectangle(0, 0, 30, 30))
     End If
@@ -147,6 +148,7 @@ Public Class FrmListaPecas
     If f1 <> Nothing Then
       ' The colour is the tape's position in ListaFitas, from 0 (red) to 15. For a higher
       ' position, the pen keeps the colour of the previously drawn edge, or red if none was drawn.
+      Dim anterior As Drawing.Pen = pen
       Select Case GetFitaCount(f1)
         Case 0
           pen = New Drawing.Pen(Brushes.Red, 2.0)
@@ -181,6 +183,7 @@ Public Class FrmListaPecas
         Case 15
           pen = New Drawing.Pen(Brushes.Maroon, 2.0)
       End Select
+      If pen IsNot anterior Then anterior.Dispose()
       ' The edges map as f1 top, f2 bottom, f3 left and f4 right, matching the Fita Acima, Abaixo,
       ' Esquerda and Direita columns.
       p1 = New Drawing.Point(3, 3)
@@ -189,6 +192,7 @@ Public Class FrmListaPecas
     End If
 
     If f2 <> Nothing Then
+      Dim anterior As Drawing.Pen = pen
       Select Case GetFitaCount(f2)
         Case 0
           pen = New Drawing.Pen(Brushes.Red, 2.0)
@@ -223,12 +227,14 @@ Public Class FrmListaPecas
         Case 15
           pen = New Drawing.Pen(Brushes.Maroon, 2.0)
       End Select
+      If pen IsNot anterior Then anterior.Dispose()
       p1 = New Drawing.Point(3, 26)
       p2 = New Drawing.Point(27, 26)
       g.DrawLine(pen, p1, p2)
     End If
 
     If f3 <> Nothing Then
+      Dim anterior As Drawing.Pen = pen
       Select Case GetFitaCount(f3)
         Case 0
           pen = New Drawing.Pen(Brushes.Red, 2.0)
@@ -263,12 +269,14 @@ Public Class FrmListaPecas
         Case 15
           pen = New Drawing.Pen(Brushes.Maroon, 2.0)
       End Select
+      If pen IsNot anterior Then anterior.Dispose()
       p1 = New Drawing.Point(3, 3)
       p2 = New Drawing.Point(3, 27)
       g.DrawLine(pen, p1, p2)
     End If
 
     If f4 <> Nothing Then
+      Dim anterior As Drawing.Pen = pen
       Select Case GetFitaCount(f4)
         Case 0
           pen = New Drawing.Pen(Brushes.Red, 2.0)
@@ -303,11 +311,14 @@ Public Class FrmListaPecas
         Case 15
           pen = New Drawing.Pen(Brushes.Maroon, 2.0)
       End Select
+      If pen IsNot anterior Then anterior.Dispose()
       p1 = New Drawing.Point(26, 3)
       p2 = New Drawing.Point(26, 27)
       g.DrawLine(pen, p1, p2)
     End If
 
+    pen.Dispose()
+    g.Dispose()
     Return Preview
 
   End Function
