@@ -133,6 +133,8 @@ Public Class FrmUsinagens
                 My.Computer.FileSystem.CreateDirectory(mpath & "usinagem")
             End If
         Catch ex As Exception
+            MsgBox("Problema ao limpar a pasta de usinagens: " & vbCr & ex.Message, MsgBoxStyle.Critical)
+            Exit Sub
         End Try
         Try
             ' Neighbours are only searched within mod1.Pecas, so pieces of different modules never
@@ -679,6 +681,8 @@ Public Class FrmUsinagens
             If show Then ShowDialog()
 
         Catch ex As Exception
+            If sw2 IsNot Nothing Then sw2.Dispose()
+            If sw1 IsNot Nothing Then sw1.Dispose()
             MsgBox("Problema ao gerar furações: " & vbCr & ex.Message & vbCr & vbCr & ex.StackTrace, MsgBoxStyle.Critical)
         End Try
     End Sub
@@ -1245,7 +1249,7 @@ Public Class FrmUsinagens
                                             Case CInt(ferr.Quant)
                                                 dimBase = dist2 + altu1 - ferr.Dist2
                                             Case Else
-                                                dimBase = dist2 + ferr.Dist2 + dmed * (i2 - 1)
+                                                dimBase = dist2 + ferr.Dist1 + dmed * (i2 - 1)
                                         End Select
                                         If cara = 3 Then
                                             Dim vl As Single = dist2 + base2 - dimBase
@@ -1276,7 +1280,7 @@ Public Class FrmUsinagens
                                                 End If
                                             Case CInt(ferr.Quant)
                                                 If (posy2 + altu2) > (posy1 + base1 - ferr.Dist2) And posy2 < (posy1 + base1 - ferr.Dist2) Then
-                                                    courlFy = altu2 - ferr.Dist2 + ult
+                                                    courlFy = altu2 - ferr.Dist2 - ult
                                                 Else
                                                     Continue For
                                                 End If
@@ -1313,7 +1317,7 @@ Public Class FrmUsinagens
                                             Case CInt(ferr.Quant)
                                                 dimBase = dist2 + base1 - ferr.Dist2
                                             Case Else
-                                                dimBase = dist2 + ferr.Dist2 + dmed * (i2 - 1)
+                                                dimBase = dist2 + ferr.Dist1 + dmed * (i2 - 1)
                                         End Select
                                         If cara = 3 Then
                                             Dim vl As Single = dist2 + base2 - dimBase
@@ -1340,7 +1344,7 @@ Public Class FrmUsinagens
                                             Case CInt(ferr.Quant)
                                                 courlFy = dist1 + altu1 - ferr.Dist2
                                             Case Else
-                                                courlFy = dist1 + dmed * (i2 - 1)
+                                                courlFy = dist1 + ferr.Dist1 + dmed * (i2 - 1)
                                         End Select
                                         If cara = 4 Then
                                             Dim vl As Single = base2 - dimBase
@@ -1361,7 +1365,7 @@ Public Class FrmUsinagens
                                             Case CInt(ferr.Quant)
                                                 courlFy = dist2 + altu1 - ferr.Dist2
                                             Case Else
-                                                courlFy = dist2 + ferr.Dist2 + dmed * (i2 - 1)
+                                                courlFy = dist2 + ferr.Dist1 + dmed * (i2 - 1)
                                         End Select
                                         If cara = 4 Then
                                             Dim vl As Single = base2 - courlFy
@@ -2035,6 +2039,7 @@ Public Class FrmUsinagens
             GPRINT.MaxHeight = Panel1.Height - 70
 
             Me.GPRINT.CreatePeça(g, mypeca)
+            g.Dispose()
             'Preencher grid de usinagens
             DtvUsinagens.Rows.Clear()
             For s As Integer = 0 To MyListaPecas(ix).ListaUsinagens.Count - 1
@@ -2219,6 +2224,7 @@ Public Class FrmUsinagens
                 Dim img As Bitmap = Bitmap.FromFile(logo)
                 rect = New Rectangle(margini, m, img.Width * ScaleSetLogo(img.Width, img.Height), img.Height * ScaleSetLogo(img.Width, img.Height))
                 e.Graphics.DrawImage(img, rect)
+                img.Dispose()
             End If
             Dim sf3 As New StringFormat
             sf3.Alignment = StringAlignment.Far
@@ -2358,7 +2364,7 @@ Public Class FrmUsinagens
                         curview += 1
                         ' Room is checked after the plan is drawn and curview is advanced. So the
                         ' piece that opens the next page is the one after the last piece drawn.
-                        If m <= e.PageBounds.Height - (e.PageBounds.Height / 3) Then
+                        If m <= e.PageBounds.Height - (e.PageBounds.Height / 3) Or curview >= MyListaAllPecas.Count Then
                             e.Graphics.DrawLine(p, margini, m, margini + 780, m)
                             m += 30
                             nbFu = 0
@@ -2376,7 +2382,7 @@ Public Class FrmUsinagens
                 Else
                     If curview < MyListaPecas.Count Then
                         curview += 1
-                        If m <= e.PageBounds.Height - (e.PageBounds.Height / 3) Then
+                        If m <= e.PageBounds.Height - (e.PageBounds.Height / 3) Or curview >= MyListaPecas.Count Then
                             e.Graphics.DrawLine(p, margini, m, margini + 780, m)
                             m += 30
                             nbFu = 0
@@ -2395,7 +2401,7 @@ Public Class FrmUsinagens
             Loop
 
         Catch ex As Exception
-
+            MsgBox("Problema ao imprimir os planos: " & vbCr & ex.Message, MsgBoxStyle.Critical)
         End Try
 
 
