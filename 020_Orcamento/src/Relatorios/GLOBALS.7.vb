@@ -27,19 +27,22 @@ Partial Module Globals
                 If (tipoPta <> 0 And VPorta > 0) Then
                     '
                 Else
-                    ' Only the first non-empty edge among F1..F4 is passed to SetMat on this path.
-                    ' The flagPorta = False path registers every edge that is set.
+                    ' Every non-empty edge among F1..F4 is passed to SetMat on this path.
+                    ' The flagPorta = False path also registers every edge that is set.
                     Material = F1
                     If F1 <> Nothing Then
                         Material = F1
                         SetMat(Material, False)
-                    ElseIf F2 <> Nothing Then
+                    End If
+                    If F2 <> Nothing Then
                         Material = F2
                         SetMat(Material, False)
-                    ElseIf F3 <> Nothing Then
+                    End If
+                    If F3 <> Nothing Then
                         Material = F3
                         SetMat(Material, False)
-                    ElseIf F4 <> Nothing Then
+                    End If
+                    If F4 <> Nothing Then
                         Material = F4
                         SetMat(Material, False)
                     End If
