@@ -42,10 +42,10 @@ Partial Module Globals
         If Not ut.Has("domuscad") Then
             utr = New UcsTableRecord()
             utr.Name = "domuscad" ' give it a name
-            ut.UpgradeOpen()
             ut.Add(utr)
             MAIN_TRANS.AddNewlyCreatedDBObject(utr, True)
             utr.Dispose()
+            utr = MAIN_TRANS.GetObject(ut("domuscad"), OpenMode.ForWrite)
         Else
             utr = MAIN_TRANS.GetObject(ut("domuscad"), OpenMode.ForWrite)
         End If
@@ -91,7 +91,7 @@ Partial Module Globals
                         vp.SetUcs(utr.ObjectId)
                         ed.CurrentUserCoordinateSystem = blk.BlockTransform
 
-                        ed.CurrentUserCoordinateSystem.CoordinateSystem3d.Origin.Add(redeVector)
+                        ed.CurrentUserCoordinateSystem = Matrix3d.Displacement(redeVector) * ed.CurrentUserCoordinateSystem
 
                         Exit For
 
@@ -113,7 +113,7 @@ Partial Module Globals
                             vp.SetUcs(utr.ObjectId)
                             ed.CurrentUserCoordinateSystem = blk.BlockTransform
 
-                            ed.CurrentUserCoordinateSystem.CoordinateSystem3d.Origin.Add(blkVector)
+                            ed.CurrentUserCoordinateSystem = Matrix3d.Displacement(blkVector) * ed.CurrentUserCoordinateSystem
                             ocs = ed.CurrentUserCoordinateSystem.CoordinateSystem3d
 
                             ' This is the anchoring block's insertion point in the new UCS. Later
@@ -139,7 +139,7 @@ Partial Module Globals
                                         vp.SetUcs(utr.ObjectId)
                                         ed.CurrentUserCoordinateSystem = blk.BlockTransform
 
-                                        ed.CurrentUserCoordinateSystem.CoordinateSystem3d.Origin.Add(blkVector)
+                                        ed.CurrentUserCoordinateSystem = Matrix3d.Displacement(blkVector) * ed.CurrentUserCoordinateSystem
                                         ocs = ed.CurrentUserCoordinateSystem.CoordinateSystem3d
 
                                         maxp = blk.Position.TransformBy(ed.CurrentUserCoordinateSystem.Inverse())
