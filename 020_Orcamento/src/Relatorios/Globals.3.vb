@@ -36,6 +36,7 @@ Partial Module Globals
             If GetMaterial(Codigo, Descricao, textura, glossness, reflectivity, transparecy, CorId, Base, Altura, Espessura, Tipo, Valor, Link1, Link2, Link3, aa, bb, cc, dd, ee, ffc, gg, hh, ii, jj, kk, ll, mm, nn, oo, pp, qq, rr, ss, tt, uu, vv, ww, xx, yy, zz, Codigo2, TipoCalcMat, Desp, MarkupMat, BaseMin, AlturaMin, Aumento, Veio) Then
                 Ch2 = Codigo2
                 Dim Ml2 As New Materiais
+                ListaMateriais.Add(Ml2)
                 With Ml2
                     .Codigo = Codigo
                     .Codigo2 = Codigo2
@@ -67,7 +68,7 @@ Partial Module Globals
                             Dim preco = Math.Round((preco2 + CalcDesp(Valor, 0)) * If(MarkupMat > 0, 1, 1), 2)
                             ' A zero area makes the division give NaN or Infinity; such prices are
                             ' stored as 0.
-                            If preco.ToString = "NaN" Or preco.ToString = "Infinity" Then preco = 0
+                            If Double.IsNaN(preco) Or Double.IsInfinity(preco) Then preco = 0
                             .Preco = preco
                         Case 3, 4, 5, 6, 7, 8, 11
                             ' Price per metre from a length in millimetres. Example: Valor 12 with
@@ -80,10 +81,10 @@ Partial Module Globals
                         Case Else
                             .Preco = Valor
                             ' Related materials with a positive quantity are loaded recursively
-                            ' before this material is added to the list.
+                            ' after this material is added to the list.
                             Dim relacoesDespp As List(Of MateriaisRelacoes) = ListaRelacoes.FindAll(Function(comp) comp.Material = Codigo)
                             If relacoesDespp.Count > 0 Then
-                                For Count = 0 To relacoesDespp.Count - 1
+                                For Count As Integer = 0 To relacoesDespp.Count - 1
                                     If relacoesDespp(Count).Qt > 0 Then
                                         SetMat(relacoesDespp(Count).Relacao)
                                         .Relacoes.Add(New MateriaisRelacoes With {.Id = relacoesDespp(Count).Id, .Material = relacoesDespp(Count).Material, .Relacao = relacoesDespp(Count).Relacao, .Qt = relacoesDespp(Count).Qt})
@@ -121,7 +122,6 @@ Partial Module Globals
                     .yy = yy
                     .zz = zz
                 End With
-                ListaMateriais.Add(Ml2)
                 ' Type 3 materials are also registered once in ListaFitas.
                 If Tipo = 3 Then
                     Dim Fh = ListaFitas.Find(Function(bb1) bb1.Codigo = Codigo)
@@ -257,7 +257,7 @@ Proximo:
                 ' the result is "".
                 nome = Trim(ds.Tables("usuarios").Rows(0).Item(3))
             End If
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             nome = ""
         End Try
         nome = Trim(nome)
