@@ -279,12 +279,12 @@ Partial Module Globals
                 ' comparison stays consistent.
                 If contlayer(1).ToString <> CStr(Math.Round(Esp, 1)) And flagMat = 0 Then
                     Dim layerTable2 As LayerTable = MAIN_TRANS.GetObject(db.LayerTableId, OpenMode.ForWrite)
-                    If layerTable2.Has(contlayer(0) & "$" & Math.Round(Esp, 1)) Then
-                        ENTIDADE.Layer = contlayer(0) & "$" & Math.Round(Esp, 1)
+                    If layerTable2.Has(contlayer(0) & "$" & Math.Round(Esp, 1) & If(contlayer.Count > 2, "$" & contlayer(2), "")) Then
+                        ENTIDADE.Layer = contlayer(0) & "$" & Math.Round(Esp, 1) & If(contlayer.Count > 2, "$" & contlayer(2), "")
                     Else
                         Dim newLayerTableRecord As New LayerTableRecord()
                         layerTable2.UpgradeOpen()
-                        newLayerTableRecord.Name = contlayer(0) & "$" & Math.Round(Esp, 1)
+                        newLayerTableRecord.Name = contlayer(0) & "$" & Math.Round(Esp, 1) & If(contlayer.Count > 2, "$" & contlayer(2), "")
                         newLayerTableRecord.Color = ENTIDADE.Color
                         Dim RetID As ObjectId = layerTable2.Add(newLayerTableRecord)
                         MAIN_TRANS.AddNewlyCreatedDBObject(newLayerTableRecord, True)
