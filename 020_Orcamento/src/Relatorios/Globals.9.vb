@@ -105,7 +105,7 @@ Namespace Relatorios
         ''' can be assigned.
         ''' </summary>
         Sub AddRegAppTableRecord(ByRef tr As Transaction, ByVal regAppName As String)
-            Dim rat As RegAppTable = tr.GetObject(db.RegAppTableId, OpenMode.ForWrite, False)
+            Dim rat As RegAppTable = tr.GetObject(db.RegAppTableId, OpenMode.ForRead, False)
 
             If Not rat.Has(regAppName) Then
                 If Not rat.IsWriteEnabled Then rat.UpgradeOpen()
@@ -172,7 +172,7 @@ Namespace Relatorios
                 txt.TextString = tipo
                 txt.Position = New Point3d(0, 0, 0)
                 Dim time As Autodesk.AutoCAD.DatabaseServices.ObjectId
-                Dim lt As LayerTable = tr.GetObject(db.LayerTableId, OpenMode.ForWrite)
+                Dim lt As LayerTable = tr.GetObject(db.LayerTableId, OpenMode.ForRead)
 
                 If (lt.Has("INFO")) Then
                     txt.Layer = "INFO"
