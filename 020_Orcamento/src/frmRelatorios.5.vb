@@ -80,7 +80,9 @@ continuar:
             If IO.File.Exists(Logo) Then
                 Dim area As New Rectangle(X, Y, 250, 60)
                 Dim ponto As New System.Drawing.Point(X, Y)
-                e.Graphics.DrawImage(Image.FromFile(Logo), area)
+                Using imagem As Image = Image.FromFile(Logo)
+                    e.Graphics.DrawImage(imagem, area)
+                End Using
             End If
 
             ' Place and current date in words. MonthName follows the machine's culture, so the
@@ -123,7 +125,7 @@ continuar:
             tamanho1 = empresa
             ' Text width is estimated at 5 units per character instead of being measured. A
             ' 40-character name gives 200, so it starts 100 left of the page centre.
-            tamanho = tamanho1.Length * 5
+            tamanho = Len(tamanho1) * 5
             e.Graphics.DrawString(empresa, fontectps, Brushes.Black, e.PageBounds.Width / 2 - (tamanho / 2), margembaixo, New StringFormat)
             margembaixo = margembaixo + 17
 
@@ -212,12 +214,14 @@ continuar:
                         ' Records the number of the page that comes next.
                         printpages = paginaatual
                         e.HasMorePages = True
+                        caneta.Dispose() : fonte8.Dispose() : fonte10.Dispose() : fonte9.Dispose() : fontectps.Dispose() : fontearial.Dispose()
                         Exit Sub
                     End If
                 End If
             End While
             ' True only when every row has been printed.
             If LinhaAtual = linha1 Then
+                If soma = 0 Then soma = If(LinhaAtual > 1, 105, Y + 35)
                 soma = soma + 35
 
                 ' Only the total text is guarded; the closing rules below are drawn whenever this
@@ -232,6 +236,7 @@ continuar:
                 e.Graphics.DrawLine(caneta, X, soma, X + 780, soma)
                 soma = soma + 30
             End If
+            caneta.Dispose() : fonte8.Dispose() : fonte10.Dispose() : fonte9.Dispose() : fontectps.Dispose() : fontearial.Dispose()
         Catch ex As Exception
             ' Any failure is shown with its stack trace. HasMorePages is set only just before a
             ' page break, so the job ends after this page.
@@ -316,7 +321,9 @@ continuar:
             If IO.File.Exists(Logo) Then
                 Dim area As New Rectangle(X, Y, 250, 60)
                 Dim ponto As New System.Drawing.Point(X, Y)
-                e.Graphics.DrawImage(Image.FromFile(Logo), area)
+                Using imagem As Image = Image.FromFile(Logo)
+                    e.Graphics.DrawImage(imagem, area)
+                End Using
             End If
 
             e.Graphics.DrawString("" & municipio & ", " & Date.Now.Day.ToString & " de " & MonthName(Date.Now.Month()) & " de  " & Date.Now.Year.ToString & "", fontearial, Brushes.Black, X + 630, 50, New StringFormat)
@@ -349,7 +356,7 @@ continuar:
             e.Graphics.DrawLine(caneta, X, margembaixo, X + 780, margembaixo)
 
             tamanho1 = empresa
-            tamanho = tamanho1.Length * 5
+            tamanho = Len(tamanho1) * 5
             e.Graphics.DrawString(empresa, fontectps, Brushes.Black, e.PageBounds.Width / 2 - (tamanho / 2), margembaixo, New StringFormat)
             margembaixo = margembaixo + 17
 
@@ -426,12 +433,14 @@ continuar:
                         paginaatual += 1
                         printpages = paginaatual
                         e.HasMorePages = True
+                        caneta.Dispose() : fonte8.Dispose() : fonte10.Dispose() : fonte9.Dispose() : fontectps.Dispose() : fontearial.Dispose()
                         Exit Sub
                     End If
                 End If
             End While
             ' True only when every accessory row has been printed.
             If LinhaAtual = linha1 Then
+                If soma = 0 Then soma = If(LinhaAtual > 1, 105, Y + 35)
                 soma = soma + 35
 
                 If Me.soma = False Then
@@ -444,6 +453,7 @@ continuar:
                 e.Graphics.DrawLine(caneta, X, soma, X + 780, soma)
                 soma = soma + 30
             End If
+            caneta.Dispose() : fonte8.Dispose() : fonte10.Dispose() : fonte9.Dispose() : fontectps.Dispose() : fontearial.Dispose()
         Catch ex As Exception
             MsgBox(ex.Message & vbNewLine & ex.StackTrace)
         End Try
