@@ -15,7 +15,7 @@ Public Class DadosGeraisCP
         Dim Storedir1 As String = My.Application.Info.DirectoryPath & "\clienteatual.txt"
         Dim reader1 As StreamReader = New StreamReader(Storedir1)
         Dim linha1 As String = reader1.ReadLine
-        Dim vcliente() As String = linha1.Split(";")
+        Dim vcliente() As String = If(linha1, "").Split(";")
         Dim tcliente As String = vcliente(0)
         reader1.Close()
         Dim Storedir2 As String = My.Application.Info.DirectoryPath & "\projetoatual.txt"

@@ -27,21 +27,33 @@ Public Class DadosGeraisCP
         Dim lineo(), clienteatual, projetoatual As String
         Dim nomearq As String = My.Application.Info.DirectoryPath + "\" + "clienteatual.txt"
         Dim Sr As New IO.StreamReader(nomearq)
-        Dim Line = Sr.ReadLine()
+        Dim Line As String
+        Try
+            Line = Sr.ReadLine()
+        Finally
+            Sr.Close()
+        End Try
         ' Only the first semicolon-separated field of the client file is used.
-        lineo = Line.Split(";")
+        lineo = If(Line, "").Split(";")
         clienteatual = lineo(0)
-        Sr.Close()
         nomearq = My.Application.Info.DirectoryPath + "\" + "projetoatual.txt"
         Sr = New IO.StreamReader(nomearq)
-        Dim linha = Sr.ReadToEnd()
+        Dim linha As String
+        Try
+            linha = Sr.ReadToEnd()
+        Finally
+            Sr.Close()
+        End Try
         projetoatual = linha
-        Sr.Close()
         txtCliente.Text = clienteatual
         txtDescricao.Text = projetoatual.Replace(Chr(13), "").Replace(Chr(10), "")
-        ' "dwg" is replaced anywhere in the name, not only as the extension. For example,
+        ' Only a ".dwg" extension, in any letter case, is replaced. For example,
         ' "casa.dwg" becomes "casa.txt".
-        NomeArquivo = projetoatual.Replace(Chr(13), "").Replace(Chr(10), "").Replace("dwg", "txt")  ' mudamos o nome do projeto
+        Dim nomeproj As String = projetoatual.Replace(Chr(13), "").Replace(Chr(10), "")
+        If nomeproj.EndsWith(".dwg", StringComparison.OrdinalIgnoreCase) Then
+            nomeproj = nomeproj.Substring(0, nomeproj.Length - 4) & ".txt"
+        End If
+        NomeArquivo = nomeproj  ' mudamos o nome do projeto
         ' The parts list (exportar.txt, as 013 reads it): one part a line, ten TAB-separated fields.
         ' Shorter lines are skipped; with no part at all, vlista stays (0, 0), "no parts".
         nomearq = My.Application.Info.DirectoryPath + "\" + "exportar.txt"
