@@ -29,45 +29,46 @@ Partial Public Class EditaMaterial
         ' an icon file is missing, the button silently keeps whatever image it already had and no
         ' error is raised.
         If IO.File.Exists(xres & "add_file_mini.png") Then
-            ' A Bitmap built from a path keeps that file open for as long as the bitmap lives.
+            ' A Bitmap built from a path keeps that file open for as long as the bitmap lives, so
+            ' CarregaImagem returns an in-memory copy and disposes the one read from the file.
             ' Every button gets its own instance, even when the file is the same one, so disposing
             ' one image leaves the others intact.
-            Dim bmp As New Bitmap(xres & "add_file_mini.png")
+            Dim bmp As Bitmap = CarregaImagem(xres & "add_file_mini.png")
             btnAddFita.Image = bmp
 
         End If
         If IO.File.Exists(xres & "delete_mini.png") Then
-            Dim bmp As New Bitmap(xres & "delete_mini.png")
+            Dim bmp As Bitmap = CarregaImagem(xres & "delete_mini.png")
             btnDeleteFita.Image = bmp
         End If
         If IO.File.Exists(xres & "add_file_mini.png") Then
-            Dim bmp As New Bitmap(xres & "add_file_mini.png")
+            Dim bmp As Bitmap = CarregaImagem(xres & "add_file_mini.png")
             btnAddOutros.Image = bmp
         End If
         If IO.File.Exists(xres & "delete_mini.png") Then
-            Dim bmp As New Bitmap(xres & "delete_mini.png")
+            Dim bmp As Bitmap = CarregaImagem(xres & "delete_mini.png")
             btnDelOutros.Image = bmp
         End If
         If IO.File.Exists(xres & "redcross_mini.png") Then
-            Dim bmp As New Bitmap(xres & "redcross_mini.png")
+            Dim bmp As Bitmap = CarregaImagem(xres & "redcross_mini.png")
             btnDelChapa.Image = bmp
         End If
         If IO.File.Exists(xres & "redcross_mini.png") Then
-            Dim bmp As New Bitmap(xres & "redcross_mini.png")
+            Dim bmp As Bitmap = CarregaImagem(xres & "redcross_mini.png")
             btnDelRevex.Image = bmp
         End If
         If IO.File.Exists(xres & "redcross_mini.png") Then
-            Dim bmp As New Bitmap(xres & "redcross_mini.png")
+            Dim bmp As Bitmap = CarregaImagem(xres & "redcross_mini.png")
             btnDelRevin.Image = bmp
         End If
 
 
         If IO.File.Exists(xres & "accept_database.png") Then
-            Dim bmp As New Bitmap(xres & "accept_database.png")
+            Dim bmp As Bitmap = CarregaImagem(xres & "accept_database.png")
             btnAltera.Image = bmp
         End If
         If IO.File.Exists(xres & "exit.png") Then
-            Dim bmp As New Bitmap(xres & "exit.png")
+            Dim bmp As Bitmap = CarregaImagem(xres & "exit.png")
             btnSair.Image = bmp
         End If
         ' The vbCr splits the balloon text into two lines. The Panel controls accept tooltips too,
@@ -80,6 +81,13 @@ Partial Public Class EditaMaterial
 
 
     End Sub
+
+    Private Function CarregaImagem(caminho As String) As Bitmap
+        Using original As New Bitmap(caminho)
+            Return New Bitmap(original)
+        End Using
+    End Function
+
     ''' <summary>
     ''' Each call creates its own ToolTip because the balloon title belongs to the ToolTip instance
     ''' rather than to the control, so controls sharing one instance would also share one title.
