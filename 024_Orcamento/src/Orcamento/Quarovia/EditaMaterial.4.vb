@@ -92,8 +92,8 @@ Partial Public Class EditaMaterial
 
         Dim Sem_rev As String
 
-        ' Trim turns Nothing into an empty string. A blank code skips the block, so the Tag and
-        ' delete button keep their state from the previous call.
+        ' Trim turns Nothing into an empty string. A blank code clears the Tag and hides the
+        ' delete button.
         Sem_rev = Trim(Chapa)
 
         'chapa*************************************************
@@ -136,6 +136,14 @@ Partial Public Class EditaMaterial
 
             End If
 
+        Else
+
+            btnPlaca.Tag = Nothing
+
+            DrawMaterial(Me.btnPlaca)
+
+            btnDelChapa.Visible = False
+
         End If
 
 
@@ -170,6 +178,14 @@ Partial Public Class EditaMaterial
 
             End If
 
+        Else
+
+            btnRevExt.Tag = Nothing
+
+            DrawMaterial(Me.btnRevExt)
+
+            btnDelRevex.Visible = False
+
         End If
 
         'rev int*************************************************
@@ -202,6 +218,14 @@ Partial Public Class EditaMaterial
                 btnDelRevin.Visible = False
 
             End If
+
+        Else
+
+            btnRevInt.Tag = Nothing
+
+            DrawMaterial(Me.btnRevInt)
+
+            btnDelRevin.Visible = False
 
         End If
 
