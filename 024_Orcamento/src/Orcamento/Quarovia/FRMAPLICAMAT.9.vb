@@ -13,6 +13,7 @@ Partial Public Class FrmAplicaMat
     Inherits System.Windows.Forms.Form
 
     Private Sub RotacionarVeioPecas()
+        Dim pickOriginal As Object = Autodesk.AutoCAD.ApplicationServices.Core.Application.GetSystemVariable("PICKSTYLE")
         Try
             PopCodigoTipo()
             PopTiposPortas()
@@ -67,6 +68,7 @@ Partial Public Class FrmAplicaMat
                                 flagPorta = False
                                 flagCorr = False
                                 CodPeca = String.Empty
+                                Parte = String.Empty
                                 Ch = String.Empty
                                 F1 = String.Empty
                                 F2 = String.Empty
@@ -497,7 +499,7 @@ Partial Public Class FrmAplicaMat
 
                                                 Else
 
-                                                    If Not IsNothing(Trim(Modulo)) Then
+                                                    If Trim(Modulo) <> "" Then
                                                         Modulo = attref.TextString
                                                     Else
                                                         attref.TextString = "MODULO"
@@ -532,7 +534,8 @@ Partial Public Class FrmAplicaMat
                                     End If
                                     ' Modulo was reset to Nothing above, and VB string comparison
                                     ' treats Nothing as "". A block with no NOME attribute, or an
-                                    ' empty one, is therefore skipped before any material work.
+                                    ' empty one on a name of two characters or fewer, is therefore
+                                    ' skipped before any material work.
                                     If Modulo = "" Then
                                         Continue For
                                     Else
@@ -864,12 +867,13 @@ NextPeca:
 
             End Using
 
-            'Retorna o ACAD ao estado original            
-            Call Autodesk.AutoCAD.ApplicationServices.Core.Application.SetSystemVariable("PICKSTYLE", 1)
-            ed.UpdateScreen()
         Catch ex As System.Exception
             ' 16 shows the critical icon. The stack trace is shown along with the message.
             MsgBox(ex.Message & Chr(13) & ex.StackTrace, 16)
+        Finally
+            'Retorna o ACAD ao estado original
+            Call Autodesk.AutoCAD.ApplicationServices.Core.Application.SetSystemVariable("PICKSTYLE", pickOriginal)
+            ed.UpdateScreen()
         End Try
 
     End Sub
