@@ -129,10 +129,10 @@ Partial Public Class FrmAplicaMat
                         End Using
                         ' Both If branches give -1, so the nested panel is always mirrored in X
                         ' inside the definition, whatever the sign of atlarg. It sits at the
-                        ' definition origin and is also given the Rot rotation.
+                        ' definition origin unrotated; the outer reference carries Rot.
                         Dim blkrefportainf As New BlockReference(New Point3d(0, 0, 0), blkportainf)
                         blkrefportainf.ScaleFactors = New Scale3d(If(atlarg < 0, -1, -1), 1, 1)
-                        blkrefportainf.Rotation = Rot
+                        blkrefportainf.Rotation = 0
                         blkrefportainf.Layer = "0"
                         blkrefportainf.SetDatabaseDefaults()
                         blkrefporta.AppendEntity(blkrefportainf)
@@ -157,10 +157,10 @@ Partial Public Class FrmAplicaMat
                             End If
                         End Using
                         ' Both If branches give -1, so this panel is also always mirrored in X,
-                        ' placed at the definition origin and given the Rot rotation.
+                        ' placed at the definition origin unrotated; the outer reference carries Rot.
                         Dim blkrefporassup As New BlockReference(New Point3d(0, 0, 0), blkportasup)
                         blkrefporassup.ScaleFactors = New Scale3d(If(atlarg < 0, -1, -1), 1, 1)
-                        blkrefporassup.Rotation = Rot
+                        blkrefporassup.Rotation = 0
                         blkrefporassup.Layer = "0"
                         blkrefporassup.SetDatabaseDefaults()
 
@@ -649,7 +649,7 @@ Partial Public Class FrmAplicaMat
                                                         pointes.Add(ponto3)
                                                         pointes.Add(ponto4)
                                                         pline2 = New Polyline3d(Poly3dType.SimplePoly, pointes, False)
-                                                        blkante.ScaleFactors = New Scale3d(If(atlarg < 0, atlarg + ((BordaEspe - aa) * 2) + (PuxEspe - xaa), -atlarg + ((BordaEspe - aa) * 2)) + (PuxEspe - xaa), atprof, atalt - (BordaEspe - aa) - (PuxEspe - xaa))
+                                                        blkante.ScaleFactors = New Scale3d(If(atlarg < 0, atlarg + ((BordaEspe - aa) * 2) + (PuxEspe - xaa), -atlarg + ((BordaEspe - aa) * 2) + (PuxEspe - xaa)), atprof, atalt - (BordaEspe - aa) - (PuxEspe - xaa))
                                                         blkante.Position = New Point3d(If(atlarg < 0, blkante.Position.X + (BordaEspe - aa) + (PuxEspe - xaa), blkante.Position.X + (BordaEspe - aa) - (PuxEspe - xaa)), 0, blkante.Position.Z + (PuxEspe - xaa))
 
                                                     Else
@@ -674,7 +674,7 @@ Partial Public Class FrmAplicaMat
                                                         pointes.Add(ponto4)
                                                         pointes.Add(ponto5)
                                                         pline2 = New Polyline3d(Poly3dType.SimplePoly, pointes, False)
-                                                        blkante.ScaleFactors = New Scale3d(If(atlarg < 0, atlarg + ((BordaEspe - aa) * 2) + (PuxEspe - xaa), -atlarg + ((BordaEspe - aa) * 2)) + (PuxEspe - xaa), atprof, atalt - (BordaEspe - aa) - (PuxEspe - xaa))
+                                                        blkante.ScaleFactors = New Scale3d(If(atlarg < 0, atlarg + ((BordaEspe - aa) * 2) + (PuxEspe - xaa), -atlarg + ((BordaEspe - aa) * 2) + (PuxEspe - xaa)), atprof, atalt - (BordaEspe - aa) - (PuxEspe - xaa))
                                                         blkante.Position = New Point3d(If(atlarg < 0, blkante.Position.X + (BordaEspe - aa) + (PuxEspe - xaa), blkante.Position.X + (BordaEspe - aa) - (PuxEspe - xaa)), 0, blkante.Position.Z + (PuxEspe - xaa))
                                                     End If
 
