@@ -151,6 +151,7 @@ Partial Public Class FrmAplicaMat
                 End If
 
             End If
+            TFrm.Dispose()
 
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             ' Only AutoCAD runtime exceptions are caught. Any other exception leaves this method.
@@ -339,9 +340,11 @@ Partial Public Class FrmAplicaMat
             Dim CodigoMod As String
             ' The module is looked up by the code in the first column of the current row.
             ' ModuloAtual is updated before the parts are listed.
-            Dim Modulo As Modulos = ListaModulos.Find(Function(c) c.Codigo = DtvModulos.Item(0, DtvModulos.CurrentRow.Index).Value)
+            Dim Modulo As Modulos = Nothing
+            If DtvModulos.CurrentRow IsNot Nothing Then Modulo = ListaModulos.Find(Function(c) c.Codigo = DtvModulos.Item(0, DtvModulos.CurrentRow.Index).Value)
             ModuloAtual = Modulo
 
+            If Modulo IsNot Nothing Then
             For Each pc As Pecas In Modulo.Pecas
                 CodigoMod = Modulo.Codigo
                 Codigo = pc.Codigo
@@ -374,6 +377,7 @@ Partial Public Class FrmAplicaMat
                     DtvPecas.Rows.Add(Codigo, Desc, Largura, Altura, esp, Handle, prev, Ch, Rex, Rin, F1, F2, F3, F4, Out, Rota, tipo, x0, y0, z0, Nothing, Nothing)
                 End If
             Next
+            End If
         End If
         ' The loading indicators are hidden even when the flag skips loading.
         pctLoading3.Visible = False
