@@ -55,6 +55,7 @@ Partial Public Class FrmAplicaMat
             End Select
             ' The texture is stretched to the full 30x30 preview whatever its own size.
             G.DrawImage(textureImg, New Rectangle(0, 0, 30, 30))
+            textureImg.Dispose()
         Else
             G.FillRectangle(Brushes.White, New Rectangle(0, 0, 30, 30))
         End If
@@ -66,6 +67,7 @@ Partial Public Class FrmAplicaMat
         ' leave this edge without a line.
         If Not f1 = Nothing Then
             Dim idx1 As Integer = GetFitaCount(f1)
+            Dim penAnt As Pen = penFita
 
             ' The colour is the code's position in ListaFitas. Only positions 0 to 15 set a pen;
             ' from 16 on, the pen used for the previous side is kept (red if no side was drawn
@@ -104,6 +106,7 @@ Partial Public Class FrmAplicaMat
                 Case 15
                     penFita = New Pen(Brushes.Maroon, 2)
             End Select
+            If penAnt IsNot penFita Then penAnt.Dispose()
 
             ' f1 is the top edge, f2 the bottom, f3 the left and f4 the right. With a 2-pixel pen,
             ' the lines at 3 and 26 sit just inside the border drawn at 1 to 28.
@@ -116,6 +119,7 @@ Partial Public Class FrmAplicaMat
 
         If Not f2 = Nothing Then
             Dim idx2 As Integer = GetFitaCount(f2)
+            Dim penAnt As Pen = penFita
 
             Select Case idx2
                 Case 0
@@ -151,6 +155,7 @@ Partial Public Class FrmAplicaMat
                 Case 15
                     penFita = New Pen(Brushes.Maroon, 2)
             End Select
+            If penAnt IsNot penFita Then penAnt.Dispose()
 
             Dim p1 As New Point(3, 26)
             Dim p2 As New Point(27, 26)
@@ -159,6 +164,7 @@ Partial Public Class FrmAplicaMat
 
         If Not f3 = Nothing Then
             Dim idx3 As Integer = GetFitaCount(f3)
+            Dim penAnt As Pen = penFita
 
             Select Case idx3
                 Case 0
@@ -194,6 +200,7 @@ Partial Public Class FrmAplicaMat
                 Case 15
                     penFita = New Pen(Brushes.Maroon, 2)
             End Select
+            If penAnt IsNot penFita Then penAnt.Dispose()
 
             Dim p1 As New Point(3, 3)
             Dim p2 As New Point(3, 27)
@@ -203,6 +210,7 @@ Partial Public Class FrmAplicaMat
 
         If Not f4 = Nothing Then
             Dim idx4 As Integer = GetFitaCount(f4)
+            Dim penAnt As Pen = penFita
 
             Select Case idx4
                 Case 0
@@ -238,6 +246,7 @@ Partial Public Class FrmAplicaMat
                 Case 15
                     penFita = New Pen(Brushes.Maroon, 2)
             End Select
+            If penAnt IsNot penFita Then penAnt.Dispose()
 
             Dim p1 As New Point(26, 3)
             Dim p2 As New Point(26, 27)
@@ -246,6 +255,8 @@ Partial Public Class FrmAplicaMat
         End If
 
 
+        penFita.Dispose()
+        G.Dispose()
         Return PecaBMP
     End Function
 
