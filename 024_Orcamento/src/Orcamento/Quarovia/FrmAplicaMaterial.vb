@@ -51,7 +51,7 @@ Partial Public Class FrmAplicaMat
 
         If flagPorta = True Then
             Dim LayerTbl2 As LayerTable
-            LayerTbl2 = MAIN_TRANS.GetObject(db.LayerTableId, OpenMode.ForWrite)
+            LayerTbl2 = MAIN_TRANS.GetObject(db.LayerTableId, OpenMode.ForRead)
             Dim ConfirmaLayer As String = ""
             ' Door codes keep the first two "$" segments. For example, "MOD$FRENTE$X" with Ch
             ' "MDF18" and Rota 1 gives "MOD$FRENTE$MDF18H". With no second segment the result is
@@ -59,7 +59,7 @@ Partial Public Class FrmAplicaMat
             ConfirmaLayer = contlayer(0) & "$" & If(contlayer.Count > 1, contlayer(1), "") & "$" & Trim(Ptemp.Ch) & If(Ptemp.Rota = 1, "H", "")
             If LayerTbl2.Has(ConfirmaLayer) = False Then
                 Dim ltr As LayerTableRecord = New LayerTableRecord
-                LayerTbl2.UpgradeOpen()
+                If Not LayerTbl2.IsWriteEnabled Then LayerTbl2.UpgradeOpen()
                 ltr.Name = contlayer(0) & "$" & If(contlayer.Count > 1, contlayer(1), "") & "$" & Trim(Ptemp.Ch) & If(Ptemp.Rota = 1, "H", "")
                 ' The new layer takes the entity's current color.
                 ltr.Color = ENTIDADE.Color
@@ -74,14 +74,14 @@ Partial Public Class FrmAplicaMat
             End If
         Else
             Dim LayerTbl2 As LayerTable
-            LayerTbl2 = MAIN_TRANS.GetObject(db.LayerTableId, OpenMode.ForWrite)
+            LayerTbl2 = MAIN_TRANS.GetObject(db.LayerTableId, OpenMode.ForRead)
             Dim ConfirmaLayer As String = ""
             ' Non-door parts keep only the first segment. For example, "MOD$FRENTE$X" with Ch
             ' "MDF18" and Rota 0 gives "MOD$MDF18".
             ConfirmaLayer = contlayer(0) & "$" & Trim(Ptemp.Ch) & If(Ptemp.Rota = 1, "H", "")
             If LayerTbl2.Has(ConfirmaLayer) = False Then
                 Dim ltr As LayerTableRecord = New LayerTableRecord
-                LayerTbl2.UpgradeOpen()
+                If Not LayerTbl2.IsWriteEnabled Then LayerTbl2.UpgradeOpen()
                 ltr.Name = contlayer(0) & "$" & Trim(Ptemp.Ch) & If(Ptemp.Rota = 1, "H", "")
                 ltr.Color = ENTIDADE.Color
                 LayerTbl2.Add(ltr)
@@ -108,7 +108,7 @@ Partial Public Class FrmAplicaMat
             Next
             ' The existing list is found by searching the text form of the XData, not by reading
             ' its typed values.
-            If rb0.ToString.Contains("FERRAGENS") Then
+            If rb0 IsNot Nothing AndAlso rb0.ToString.Contains("FERRAGENS") Then
                 Dim SubStr As String = rb0.ToString.Substring(rb0.ToString.IndexOf("(1001,FERRAGENS)(1000,") + "(1001,FERRAGENS)(1000,".Length)
                 Dim varRemoved As String = SubStr.Substring(0, SubStr.IndexOf(")"))
 
