@@ -601,6 +601,7 @@ Public Class FrmEditor
     End Sub
 
     Private Sub btnDelete_Click(sender As Object, e As System.EventArgs)
+        If IsNothing(DtvFrentes.CurrentRow) Then Exit Sub
         Dim i = DtvFrentes.CurrentRow.Index
         Dim cod As String = DtvFrentes.Item(1, i).Value
 
@@ -650,10 +651,9 @@ Public Class FrmEditor
             Dim pux As String = DtvFrentes.Item(9, DtvFrentes.CurrentRow.Index).Value
 
             Dim tipopux As Integer = 0
-            ' qtrav and postrav are not edited on this form, so every save writes 0 and an empty
-            ' string.
-            Dim qtrav As Integer = 0
-            Dim postra As String = Nothing
+            ' qtrav and postrav are not edited on this form: the stored values are written back.
+            Dim qtrav As String = DtvFrentes.Item(11, DtvFrentes.CurrentRow.Index).Value
+            Dim postra As String = DtvFrentes.Item(12, DtvFrentes.CurrentRow.Index).Value
 
             If rdCen.Checked Then
                 tipopux = 0
@@ -677,7 +677,7 @@ Public Class FrmEditor
             objcmd.Parameters.AddWithValue("@trav", If(trav, ""))
             objcmd.Parameters.AddWithValue("@pux", If(pux, ""))
             objcmd.Parameters.AddWithValue("@pos", CStr(tipopux))
-            objcmd.Parameters.AddWithValue("@qtrav", CStr(qtrav))
+            objcmd.Parameters.AddWithValue("@qtrav", If(qtrav, ""))
             objcmd.Parameters.AddWithValue("@postrav", If(postra, ""))
             objcmd.Parameters.AddWithValue("@cod", If(cod, ""))
             objcmd.ExecuteNonQuery()
@@ -685,7 +685,8 @@ Public Class FrmEditor
             conexão.Close()
             MsgBox("Dados gravados!", MsgBoxStyle.Information)
         Catch ex As Exception
-            Exit Try
+            MsgBox(ex.Message)
+            conexão.Close()
         End Try
     End Sub
 #Region "Algumas validações"
@@ -730,9 +731,10 @@ Public Class FrmEditor
     Private Sub btnDelPlacaPta_Click(sender As Object, e As EventArgs)
         If MsgBox("Confirmar exclusão do material?", MsgBoxStyle.YesNo) = MsgBoxResult.Yes Then
             Dim i As Integer = DtvFrentes.CurrentRow.Index
-            ' Only the grid cell is cleared. The database keeps the old code until Salvar is
-            ' pressed.
+            ' Only the grid cell and Placa are cleared. The database keeps the old code until
+            ' Salvar is pressed.
             DtvFrentes.Item(6, i).Value = ""
+            Placa = ""
             btnPlacaPta.Tag = Nothing
             DrawMaterial(btnPlacaPta)
         Else

@@ -219,11 +219,18 @@ Public Class FrmEditor
                     If System.IO.File.Exists(texture) Then
                         Bit = Image.FromFile(CStr(texture))
                     End If
-                    btn.CreateGraphics.DrawImage(Bit, Rect)
+                    Using g As Graphics = btn.CreateGraphics
+                        g.DrawImage(Bit, Rect)
+                    End Using
+                    Bit.Dispose()
                     Rect = New Rectangle(btn.Height + 10, 5, btn.Width - (btn.Height + 10), btn.Height - 10)
                     Dim s As StringFormat = New StringFormat
                     s.LineAlignment = StringAlignment.Center
-                    btn.CreateGraphics.DrawString(Desc, mFont, Brushes.Black, Rect, s)
+                    Using g As Graphics = btn.CreateGraphics
+                        g.DrawString(Desc, mFont, Brushes.Black, Rect, s)
+                    End Using
+                    s.Dispose()
+                    mFont.Dispose()
                     Select Case btn.Name
                         Case "btnPlacaPta"
                             btnDelPlacaPta.Visible = True
@@ -246,11 +253,17 @@ Public Class FrmEditor
                 If System.IO.File.Exists(texture) Then
                     Bit = Image.FromFile(CStr(texture))
                 End If
-                btn.CreateGraphics.DrawImage(Bit, Rect)
+                Using g As Graphics = btn.CreateGraphics
+                    g.DrawImage(Bit, Rect)
+                End Using
                 Rect = New Rectangle(btn.Height + 10, 5, btn.Width - (btn.Height + 10), btn.Height - 10)
                 Dim s As StringFormat = New StringFormat
                 s.LineAlignment = StringAlignment.Center
-                btn.CreateGraphics.DrawString(Desc, mFont, Brushes.Black, Rect, s)
+                Using g As Graphics = btn.CreateGraphics
+                    g.DrawString(Desc, mFont, Brushes.Black, Rect, s)
+                End Using
+                s.Dispose()
+                mFont.Dispose()
                 Select Case btn.Name
                     Case "btnPlacaPta"
                         btnDelPlacaPta.Visible = False
@@ -300,7 +313,9 @@ Public Class FrmEditor
                     If desc = LTrim(RTrim(Porta)) Then
                         lbPorta.Text = LTrim(RTrim((Rw.Item(1).ToString)))
                         If IO.File.Exists(LTrim(RTrim(Rw.Item(4).ToString))) Then
+                            Dim oldImg As Image = PicImg.Image
                             PicImg.Image = Image.FromFile(LTrim(RTrim(Rw.Item(4).ToString)))
+                            If oldImg IsNot Nothing Then oldImg.Dispose()
                         End If
                         Exit For
                     End If
@@ -416,6 +431,7 @@ Public Class FrmEditor
     ''' open.
     ''' </summary>
     Private Sub btnDelete_Click(sender As Object, e As EventArgs)
+        If IsNothing(DtvFrentes.CurrentRow) Then Exit Sub
         Dim row As Integer = DtvFrentes.CurrentRow.Index
         Dim codigo As String = DtvFrentes(1, row).Value
         If MsgBox("Tem certeza que deseja excluir este registro = '" & codigo & "'?", MsgBoxStyle.YesNo) = vbYes Then
@@ -473,8 +489,8 @@ Public Class FrmEditor
             Dim trav As String = DtvFrentes(8, DtvFrentes.CurrentRow.Index).Value
             Dim pux As String = DtvFrentes(9, DtvFrentes.CurrentRow.Index).Value
             Dim pos As Integer = 0
-            Dim qtrav As Integer = 0
-            Dim postrav As String = Nothing
+            Dim qtrav As String = DtvFrentes(11, DtvFrentes.CurrentRow.Index).Value
+            Dim postrav As String = DtvFrentes(12, DtvFrentes.CurrentRow.Index).Value
             If rdCen.Checked Then
                 pos = 0
             ElseIf rdSup.Checked Then
@@ -496,13 +512,15 @@ Public Class FrmEditor
             alterar.Parameters.AddWithValue("@trav", If(trav, ""))
             alterar.Parameters.AddWithValue("@pux", If(pux, ""))
             alterar.Parameters.AddWithValue("@pos", CStr(pos))
-            alterar.Parameters.AddWithValue("@qtrav", CStr(qtrav))
+            alterar.Parameters.AddWithValue("@qtrav", If(qtrav, ""))
             alterar.Parameters.AddWithValue("@postrav", If(postrav, ""))
             alterar.Parameters.AddWithValue("@Codigo", If(Codigo, ""))
             alterar.ExecuteNonQuery()
             conexão.Close()
             MsgBox("Dados gravados!", vbInformation)
         Catch ex As Exception
+            MsgBox(ex.Message)
+            conexão.Close()
         End Try
     End Sub
     ''' <summary>
@@ -539,13 +557,13 @@ Public Class FrmEditor
     End Sub
 
     ''' <summary>
-    ''' Clears the plate code in the grid and on the panel; the public Placa field is refreshed only
-    ''' on the next DtvFrentesSelecionar.
+    ''' Clears the plate code in the grid, on the panel and in the public Placa field.
     ''' </summary>
     Private Sub btnDelPlacaPta_Click(sender As Object, e As EventArgs)
         If MsgBox("Confirmar exclusão do material?", vbYesNo) = vbYes Then
             Dim row As Integer = DtvFrentes.CurrentRow.Index
             DtvFrentes(6, row).Value = ""
+            Placa = ""
             btnPlacaPta.Tag = Nothing
             DrawMaterial(btnPlacaPta)
         End If
