@@ -132,6 +132,7 @@ Public Class FrmListaPecas
             End Select
             ' Stretched to 30x30 whatever the texture's aspect ratio.
             Gfx.DrawImage(image, New Rectangle(0, 0, 30, 30))
+            image.Dispose()
         Else
             Gfx.FillRectangle(Brushes.White, New Rectangle(0, 0, 30, 30))
         End If
@@ -146,6 +147,7 @@ Public Class FrmListaPecas
 
             ' The colour comes from the band's position in ListaFitas. For positions above 15 no
             ' Case matches, so p keeps the colour of the last edge drawn, or red if none.
+            Dim pAnt As Pen = p
             Select Case GetFitaCount(f1)
                 Case 0
                     p = New Pen(Brushes.Red, 2)
@@ -180,6 +182,7 @@ Public Class FrmListaPecas
                 Case 15
                     p = New Pen(Brushes.Maroon, 2)
             End Select
+            If p IsNot pAnt Then pAnt.Dispose()
             ' The edge lines sit at 3 and 26, inside the 1 to 28 border, so they do not cover it.
             pos = New Point(3, 3)
             pos2 = New Point(27, 3)
@@ -188,6 +191,7 @@ Public Class FrmListaPecas
         End If
         If f2 <> Nothing Then
 
+            Dim pAnt As Pen = p
             Select Case GetFitaCount(f2)
                 Case 0
                     p = New Pen(Brushes.Red, 2)
@@ -222,6 +226,7 @@ Public Class FrmListaPecas
                 Case 15
                     p = New Pen(Brushes.Maroon, 2)
             End Select
+            If p IsNot pAnt Then pAnt.Dispose()
 
             pos = New Point(3, 26)
             pos2 = New Point(27, 26)
@@ -230,6 +235,7 @@ Public Class FrmListaPecas
         End If
         If f3 <> Nothing Then
 
+            Dim pAnt As Pen = p
             Select Case GetFitaCount(f3)
                 Case 0
                     p = New Pen(Brushes.Red, 2)
@@ -264,6 +270,7 @@ Public Class FrmListaPecas
                 Case 15
                     p = New Pen(Brushes.Maroon, 2)
             End Select
+            If p IsNot pAnt Then pAnt.Dispose()
             pos = New Point(3, 3)
             pos2 = New Point(3, 27)
             Gfx.DrawLine(p, pos, pos2)
@@ -271,6 +278,7 @@ Public Class FrmListaPecas
         End If
         If f4 <> Nothing Then
 
+            Dim pAnt As Pen = p
             Select Case GetFitaCount(f4)
                 Case 0
                     p = New Pen(Brushes.Red, 2)
@@ -305,11 +313,14 @@ Public Class FrmListaPecas
                 Case 15
                     p = New Pen(Brushes.Maroon, 2)
             End Select
+            If p IsNot pAnt Then pAnt.Dispose()
             pos = New Point(26, 3)
             pos2 = New Point(26, 27)
             Gfx.DrawLine(p, pos, pos2)
 
         End If
+        p.Dispose()
+        Gfx.Dispose()
         Return Screen
     End Function
     ''' <summary>
