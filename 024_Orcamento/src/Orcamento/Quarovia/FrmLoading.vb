@@ -241,6 +241,7 @@ Public Class FrmLoading
             ' Set the current UCS based on the BlockRef's matrix
             doc.Editor.CurrentUserCoordinateSystem = br.BlockTransform
             tr.Commit()
+            statUcs = True
 
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             ' Only AutoCAD runtime exceptions are caught here; others propagate after Finally
