@@ -74,8 +74,8 @@ Public Class FrmUsinagens
         ' uses GPRINT.
         MyListaPecas = New List(Of Pecas)
         GPRINT = New GraficosF
-        PreencherListaModulos()
         GerarUsinagens()
+        PreencherListaModulos()
     End Sub
 
     ''' <summary>
@@ -105,7 +105,10 @@ Public Class FrmUsinagens
         ' StreamWriter throw, which ends the run in the Catch at the bottom.
         Try
             For Each myfile As String In Directory.GetFiles(mpath & "usinagem")
-                File.Delete(myfile)
+                Try
+                    File.Delete(myfile)
+                Catch
+                End Try
             Next
         Catch ex As Exception
         End Try
@@ -502,6 +505,8 @@ Public Class FrmUsinagens
         Catch ex As Exception
             ' One failure stops every remaining piece and module. Files written up to that point
             ' stay on disk.
+            If sw1 IsNot Nothing Then sw1.Close()
+            If sw2 IsNot Nothing Then sw2.Close()
             MsgBox("Problema ao gerar furações: " & vbCr & ex.Message & vbCr & _
                                vbCr & ex.StackTrace, MsgBoxStyle.Critical)
         End Try
@@ -994,7 +999,7 @@ Public Class FrmUsinagens
                                             Case ferr.Quant
                                                 x = distH1 + altu1 - ferr.Dist2
                                             Case Else
-                                                x = distH1 + ferr.Dist2 + sp * (iq - 1)
+                                                x = distH1 + ferr.Dist1 + sp * (iq - 1)
                                         End Select
                                         If cara = 3 Then x = distH1 + base2 - x
                                     End If
@@ -1036,7 +1041,7 @@ Public Class FrmUsinagens
                                             Case ferr.Quant
                                                 x = distH1 + base1 - ferr.Dist2
                                             Case Else
-                                                x = distH1 + ferr.Dist2 + sp * (iq - 1)
+                                                x = distH1 + ferr.Dist1 + sp * (iq - 1)
                                         End Select
                                         If cara = 3 Then x = distH1 + base2 - x
                                     End If
@@ -1055,7 +1060,7 @@ Public Class FrmUsinagens
                                             Case ferr.Quant
                                                 y = distI1 + altu1 - ferr.Dist2
                                             Case Else
-                                                y = distI1 + sp * (iq - 1)
+                                                y = distI1 + ferr.Dist1 + sp * (iq - 1)
                                         End Select
                                         If cara = 4 Then x = base2 - x
                                     End If
@@ -1073,7 +1078,7 @@ Public Class FrmUsinagens
                                             Case ferr.Quant
                                                 y = distH1 + altu1 - ferr.Dist2
                                             Case Else
-                                                y = distH1 + ferr.Dist2 + sp * (iq - 1)
+                                                y = distH1 + ferr.Dist1 + sp * (iq - 1)
                                         End Select
                                         If cara = 4 Then y = base2 - y
                                     End If
@@ -1363,6 +1368,7 @@ PULA:
             GPRINT.MaxWidth = Panel1.Width - 70
             GPRINT.MaxHeight = Panel1.Height - 70
             GPRINT.CreatePeça(g, pk)
+            g.Dispose()
             Dim face As Integer
             Dim x As Single
             Dim y As Single
