@@ -123,7 +123,7 @@ Partial Module Globals
                 If LTrim(RTrim(LCase(Rec(0).ToString))) = "ganhohora" Then ganhohora = If(IsNumeric(Rec(2)), Rec(2), 0)
 
             Next
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox(ex.Message & "  Erro ao ler dados em config")
         End Try
     End Sub

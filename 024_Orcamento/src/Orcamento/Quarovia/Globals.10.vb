@@ -126,7 +126,7 @@ Partial Module Globals
                 If LTrim(RTrim(LCase(linha(0).ToString))) = "ganhom2" Then ganhom2 = IIf(IsNumeric(linha(2)) = False, 0, linha(2))
                 If LTrim(RTrim(LCase(linha(0).ToString))) = "ganhohora" Then ganhohora = IIf(IsNumeric(linha(2)) = False, 0, linha(2))
             Next
-        Catch Ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch Ex As System.Exception
             ' The message shows the exception text followed by a fixed note, and afterwards the
             ' method returns normally. Any globals already assigned before the exception keep
             ' their new values, and the rest keep their earlier values.
