@@ -40,12 +40,14 @@ Partial Module Globals
 
             Dim sqlText As String = "SELECT * FROM Materiais " &
             "WHERE LOWER(LTRIM(RTRIM(Codigo))) = @codigo "
-            Dim cmd = New SqlCommand(sqlText, conexão)
-            ' Both sides are trimmed and lower-cased, so " MDF18 " matches a stored "mdf18".
-            cmd.Parameters.AddWithValue("@codigo", LCase(LTrim(RTrim(codigo))))
-            Dim dataAdapter = New SqlDataAdapter(cmd)
             Dim ds = New DataSet()
-            dataAdapter.Fill(ds, "Materiais")
+            Using cmd = New SqlCommand(sqlText, conexão)
+                ' Both sides are trimmed and lower-cased, so " MDF18 " matches a stored "mdf18".
+                cmd.Parameters.AddWithValue("@codigo", LCase(LTrim(RTrim(codigo))))
+                Using dataAdapter = New SqlDataAdapter(cmd)
+                    dataAdapter.Fill(ds, "Materiais")
+                End Using
+            End Using
             ' Columns are read by position from SELECT *, so reordering or inserting columns in
             ' Materiais shifts every field. If several rows match, the last one wins.
             For Each linha As DataRow In ds.Tables("Materiais").Rows
@@ -145,7 +147,7 @@ Partial Module Globals
 
                 retorno = True
             Next
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             descri = "..."
             texmat = mdfcru
             clr = 0
@@ -163,7 +165,7 @@ Partial Module Globals
         Try
             ' An existing material with this name is left unchanged, never replaced.
             For Each entry As DBDictionaryEntry In MATDICTIONARY
-                If entry.Key = nomat Then
+                If entry.Key = Trim(nomat) Then
                     Return
                 End If
             Next
@@ -175,8 +177,8 @@ Partial Module Globals
             Dim fx As Double = If(rota, 0, 0.01)
             Dim fy As Double = If(rota, 0.01, 0)
             Dim utr As Matrix3d = New Matrix3d(New Double() {fx, fy, 0, 0,
-                                          fy, fx, fy, 0,
-                                          0, fy, 10, 0,
+                                          fy, fx, 0, 0,
+                                          0, 0, 10, 0,
                                             0, 0, 0, 0.1})
             Dim mapp As New Mapper(Projection.Box, Tiling.Tile,
                                    Tiling.Tile, AutoTransform.None, utr)
