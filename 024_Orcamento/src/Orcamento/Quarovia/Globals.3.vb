@@ -121,7 +121,7 @@ Partial Module Globals
             If Fex <> vbNullString Then
                 Dim mat As Materiais = ListaMateriais.Find(Function(x) x.Codigo = Fex)
                 If Not IsNothing(mat) Then
-                    CriaMat(mat.Codigo & If(rota = -1, "H", ""), mat.Textura, mat.Cor, mat.Glossness, mat.Reflectivity, mat.Transparecy, If(rota = 1, 1, 0))
+                    CriaMat(mat.Codigo & If(rota = 1, "H", ""), mat.Textura, mat.Cor, mat.Glossness, mat.Reflectivity, mat.Transparecy, If(rota = 1, 1, 0))
                 End If
 
             End If
@@ -129,7 +129,7 @@ Partial Module Globals
                 Dim mat As Materiais = ListaMateriais.Find(Function(x) x.Codigo = Fin)
                 If Not IsNothing(mat) Then
 
-                    CriaMat(mat.Codigo & If(rota = -1, "H", ""), mat.Textura, mat.Cor, mat.Glossness, mat.Reflectivity, mat.Transparecy, If(rota = 1, 1, 0))
+                    CriaMat(mat.Codigo & If(rota = 1, "H", ""), mat.Textura, mat.Cor, mat.Glossness, mat.Reflectivity, mat.Transparecy, If(rota = 1, 1, 0))
                 End If
 
             End If
