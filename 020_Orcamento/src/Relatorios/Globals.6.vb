@@ -41,8 +41,8 @@ Partial Module Globals
             Dim p31 As Double = If(r = 1, 1, p12)
 
             Dim mtx As New Matrix3d({p11, p21, 0, 0,
-                                     p21, p12, p22, 0,
-                                     0, p22, p31, 0,
+                                     p22, p12, 0, 0,
+                                     0, 0, p31, 0,
                                      0, 0, 0, 1})
 
             Dim map As Mapper = New Mapper(Projection.Box, Tiling.Tile, Tiling.Tile, AutoTransform.None, mtx)

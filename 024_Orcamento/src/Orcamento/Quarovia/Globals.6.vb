@@ -56,8 +56,8 @@ Partial Module Globals
             Dim i05 As Double = If(rota1 = 1, fzVal, i01)
 
             ' With rota1 = 0 this is diag(fx, fy, fy, 1). With rota1 = 1 the rows are (0,fx,0,0),
-            ' (fx,0,fy,0), (0,fy,1,0), (0,0,0,1), which exchanges the X and Y scales.
-            Dim matx As New Matrix3d({i00, i02, 0, 0, i02, i01, i03, 0, 0, i03, i05, 0, 0, 0, 0, 1})
+            ' (fy,0,0,0), (0,0,1,0), (0,0,0,1), which exchanges the X and Y scales.
+            Dim matx As New Matrix3d({i00, i02, 0, 0, i03, i01, 0, 0, 0, 0, i05, 0, 0, 0, 0, 1})
 
             Dim mprop As New Mapper(Projection.Box, Tiling.Tile, Tiling.Tile, AutoTransform.None, matx)
 
@@ -421,16 +421,15 @@ Partial Module Globals
             Else
                 'cria novo layer
                 Dim ltblF As LayerTable = CType(MAIN_TRANS.GetObject(db.LayerTableId, OpenMode.ForWrite), LayerTable)
-                ' Here Esp is not rounded, so 18.04 gives "Base$18.04", while the branches above
-                ' give "Base$18".
-                If ltblF.Has(ENTIDADE.Layer & "$" & Esp) Then
+                ' Here Esp is rounded as in the branches above, so 18.04 gives "Base$18".
+                If ltblF.Has(ENTIDADE.Layer & "$" & Math.Round(Esp, 1)) Then
                     'existe layer criado
-                    ENTIDADE.Layer = (ENTIDADE.Layer & "$" & Esp)
+                    ENTIDADE.Layer = (ENTIDADE.Layer & "$" & Math.Round(Esp, 1))
                 Else
                     'cria novo layer
                     Dim ltr As New LayerTableRecord()
                     ltblF.UpgradeOpen()
-                    ltr.Name = contlayer(0) & "$" & Esp
+                    ltr.Name = contlayer(0) & "$" & Math.Round(Esp, 1)
                     ltr.Color = ENTIDADE.Color
                     ltblF.Add(ltr)
                     MAIN_TRANS.AddNewlyCreatedDBObject(ltr, True)
