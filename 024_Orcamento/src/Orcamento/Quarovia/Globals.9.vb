@@ -75,7 +75,7 @@ Partial Friend Module Globals
     Public Sub AddRegAppTableRecord(ByRef tr As Transaction, ByVal regAppName As String)
 
         Dim rat As RegAppTable
-        rat = tr.GetObject(db.RegAppTableId, OpenMode.ForWrite, False)
+        rat = tr.GetObject(db.RegAppTableId, OpenMode.ForRead, False)
 
         If rat.Has(regAppName) = False Then
 
@@ -144,7 +144,7 @@ Partial Friend Module Globals
         Dim remoteHandle As Handle = New Handle(remoteID)
         Dim remoteObjectId As ObjectId = db.GetObjectId(False, remoteHandle, 0)
 
-        Dim ids(1) As ObjectId
+        Dim ids(0) As ObjectId
         ids(0) = remoteObjectId
 
         ' Puts the object in the editor selection so the user sees it, then opens it for write
