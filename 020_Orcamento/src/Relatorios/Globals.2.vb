@@ -386,16 +386,16 @@ Partial Module Globals
                     ' To get the rotation, let's start first with a rotation
                     ' around the z-axis...
 
-                    Dim rZAngle As Double = Math.Atan(r1(0) / r0(0))
+                    Dim rZAngle As Double = Math.Atan2(r1(0), r0(0))
 
                     ' The scale factor for x needs to take rotation into
                     ' account in XY plane
 
-                    Dim scaleX As Double = r0(0) / Math.Cos(rZAngle)
+                    Dim scaleX As Double = r0(0) * Math.Cos(rZAngle) + r1(0) * Math.Sin(rZAngle)
 
                     ' Scale y similarly
 
-                    Dim scaleY As Double = r1(1) / Math.Cos(rZAngle)
+                    Dim scaleY As Double = r1(1) * Math.Cos(rZAngle) - r0(1) * Math.Sin(rZAngle)
                     ' This assumes the insert is rotated only about Z. Any tilt would mix into
                     ' these diagonal terms.
                     Dim scaleZ As Double = r2(2)
@@ -403,8 +403,6 @@ Partial Module Globals
                     ' Display all our derived transformation info
                     ed.WriteMessage(String.Format("Insertion: {0}" + vbLf, vTrans))
 
-                    ' Atan returns values between -90 and 90 degrees. An insert rotated 180
-                    ' degrees with scale 1 reports a rotation of 0 and scale X of -1.
                     ed.WriteMessage(String.Format("Rotation: {0}" + vbLf, rZAngle * 180.0 / Math.PI))
                     ed.WriteMessage(String.Format("Scale: ({0},{1},{2})" + vbLf, scaleX, scaleY, scaleZ))
 

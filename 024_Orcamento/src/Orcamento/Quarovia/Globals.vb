@@ -465,11 +465,11 @@ Partial Module Globals
                 ' Insertion point is taken from the translation column
                 Dim insPt As New Point3d(xData(3), yData(3), zData(3))
                 ' Rotation angle is derived from the x-axis
-                Dim rot As Double = Math.Atan(yData(0) / xData(0))
+                Dim rot As Double = Math.Atan2(yData(0), xData(0))
                 ' X- and Y- scale factors are derived from
                 ' the corresponding axes
-                Dim scaleX As Double = xData(0) / Math.Cos(rot)
-                Dim scaleY As Double = yData(1) / Math.Cos(rot)
+                Dim scaleX As Double = xData(0) * Math.Cos(rot) + yData(0) * Math.Sin(rot)
+                Dim scaleY As Double = yData(1) * Math.Cos(rot) - xData(1) * Math.Sin(rot)
                 ' Z scale is read straight from the diagonal, which holds only while the rotation
                 ' is about Z alone.
                 Dim scaleZ As Double = zData(2)
