@@ -75,9 +75,11 @@ Public Class FrmBusca
 
     Private Sub btnNext_Click(sender As Object, e As EventArgs) Handles btnNext.Click
         If DtvMateriais.CurrentRow IsNot Nothing Then
-            ' With no current row, Material keeps its previous value, yet the button still returns
-            ' OK.
+            ' With no current row, the dialog stays open and returns no material.
             Material = DtvMateriais.Item(0, DtvMateriais.CurrentRow.Index).Value
+        Else
+            Me.DialogResult = System.Windows.Forms.DialogResult.None
+            Exit Sub
         End If
         Me.Close()
     End Sub
