@@ -62,7 +62,7 @@ Namespace Quarovia
 
 
                     Dim layerId As ObjectId
-                    layerTbl = trans.GetObject(db.LayerTableId, OpenMode.ForWrite)
+                    layerTbl = trans.GetObject(db.LayerTableId, OpenMode.ForRead)
                     If layerTbl.Has(entidade.Layer) Then
                         layerTbl.UpgradeOpen()
                         layerId = layerTbl.Item(entidade.Layer)
@@ -78,6 +78,8 @@ Namespace Quarovia
             ' All materials are created before any layer or face refers to them by name.
             If Fex <> Nothing Then
                 CriaMat(Fex & If(rota = 1, "H", ""), GetTextura("Revestimento", Fex), False)
+                ' Edge faces that take the coating use its name without the suffix.
+                If rota = 1 Then CriaMat(Fex, GetTextura("Revestimento", Fex), False)
             End If
             If Fin <> Nothing Then
                 CriaMat(Fin & If(rota = 1, "H", ""), GetTextura("Revestimento", Fin), False)
@@ -158,12 +160,12 @@ Namespace Quarovia
                                 Dim layerTbl As LayerTable
                                 Dim layer0 As LayerTableRecord
                                 Dim layerId As ObjectId
-                                layerTbl = trans.GetObject(db.LayerTableId, OpenMode.ForWrite)
+                                layerTbl = trans.GetObject(db.LayerTableId, OpenMode.ForRead)
                                 If layerTbl.Has(entidade.Layer) Then
                                     layerTbl.UpgradeOpen()
                                     layerId = layerTbl.Item(entidade.Layer)
                                     layer0 = trans.GetObject(layerId, OpenMode.ForWrite)
-                                    layer0.MaterialId = CType(matdico.Item(Fex), ObjectId)
+                                    layer0.MaterialId = CType(matdico.Item(Fex & If(rota = 1, "H", "")), ObjectId)
                                 End If
                             End If
 
