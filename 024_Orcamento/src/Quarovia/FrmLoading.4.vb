@@ -185,6 +185,7 @@ Partial Public Class FrmLoading
                 nomepe = "sarrafo"
                 flagdv = 0
             Case Else
+                conexão.Close()
                 Exit Sub
         End Select
         ' The label is set before the lookup, so it remains the description when no row matches. A
@@ -199,7 +200,7 @@ Partial Public Class FrmLoading
         Dim hh As String = "select * from Pecas"
         Dim cpe As SqlClient.SqlCommand = conexão.CreateCommand
         cpe.CommandText = hh
-        Dim rpe As SqlClient.SqlDataReader
+        Dim rpe As SqlClient.SqlDataReader = Nothing
         Dim y As Integer = 0
         Try
             rpe = cpe.ExecuteReader()
@@ -238,6 +239,9 @@ Partial Public Class FrmLoading
             End While
             conexão.Close()
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            conexão.Close()
+        Finally
+            If rpe IsNot Nothing Then rpe.Close()
             conexão.Close()
         End Try
     End Sub
