@@ -84,6 +84,7 @@ Partial Public Class FrmLoading
                 If LCase(Trim(RecordSet.Item(0).ToString)) = LCase(tabela) And LCase(Trim(RecordSet.Item(4).ToString)) = LCase(nomepeça) And LCase(Trim(RecordSet.Item(2).ToString)) = LCase(Trim(tipomovel)) Then
 
                     Dim qtddb As Single = RecordSet.Item(8)
+                    qtdpça = 0
 
                     ' For these doors a column 8 value above 30 is a spacing step, not a count.
                     ' The result is 1 plus floor(comprimento / step). For example, comprimento
@@ -113,9 +114,8 @@ Partial Public Class FrmLoading
                         Next
 
                     Else
-                        ' Every other case takes column 8 as the quantity. qtdpça is not reset
-                        ' between matching rows, so the spacing branches add to whatever a
-                        ' previous row left.
+                        ' Every other case takes column 8 as the quantity. qtdpça is reset for
+                        ' each matching row, so the spacing branches start from zero.
                         qtdpça = qtddb
                     End If
 
@@ -136,7 +136,7 @@ Partial Public Class FrmLoading
 
             conexão.Close()
 
-        Catch ex As ACadException
+        Catch ex As System.Exception
             conexão.Close()
         End Try
 
@@ -157,9 +157,11 @@ Partial Public Class FrmLoading
             Dim ComandoSql As New SqlCommand(Comando, conexão)
 
             Dim RecordSet As SqlDataReader = ComandoSql.ExecuteReader
+            Dim achou As Boolean = False
 
             While RecordSet.Read()
                 If Trim(LCase(cod)) = Trim(LCase(RecordSet.Item(0))) Then
+                    achou = True
                     descrCorr = Trim(RecordSet.Item(1))
                     valCorr = Trim(RecordSet.Item(2))
                     qtdCorr = 1
@@ -169,8 +171,10 @@ Partial Public Class FrmLoading
             End While
 
             conexão.Close()
+            If Not achou Then Throw New System.InvalidOperationException(cod)
 
-        Catch ex As ACadException
+        Catch ex As System.Exception
+            conexão.Close()
             Dim result As DialogResult
             ' OpCorr turns off this prompt for the rest of the run once the user answers Yes.
             If OpCorr = False Then
@@ -412,8 +416,8 @@ Partial Public Class FrmLoading
                 End If
             Next drRow
 
-        Catch Ex As ACadException
-            MsgBox(Ex.Message + ": Não existeo parâmetro " + codigo)
+        Catch Ex As System.Exception
+            MsgBox(Ex.Message)
 
         End Try
 
