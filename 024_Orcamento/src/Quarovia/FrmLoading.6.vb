@@ -233,6 +233,7 @@ Partial Public Class FrmLoading
 
                     ' Without this commit, disposing the transaction aborts it.
                     tmst.Commit()
+                    setUcsToBlockRefMatrix = True
                 Else
                     doc.Editor.WriteMessage("Select BlockRef - selected entity was no BlockRef.")
                 End If
