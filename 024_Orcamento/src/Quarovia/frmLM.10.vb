@@ -56,12 +56,13 @@ Partial Public Class frmLM
                     ' nothing is changed.
                     For Each objId As ObjectId In btr1
 
-                        Dim ent1 As Entity = d1.GetObject(objId, OpenMode.ForWrite)
+                        Dim ent1 As Entity = d1.GetObject(objId, OpenMode.ForRead)
 
 
                         ' The handle is compared as an exact string, so Hand must be in the same
                         ' form as Handle.ToString.
                         If ent1.Handle.ToString = Hand Then
+                            ent1.UpgradeOpen()
 
                             If TypeOf ent1 Is Solid3d Then
                                 Dim bx As Solid3d
@@ -128,31 +129,34 @@ Partial Public Class frmLM
                                         If TypeOf rb.Value Is String Then
                                             If Trim(rb.TypeCode.ToString) = "1001" And Trim(rb.Value) = "DOMUS" Then
                                                 achou = True
+                                            ElseIf Trim(rb.TypeCode.ToString) = "1001" Then
+                                                achou = False
                                             End If
-                                            ' achou is never cleared, so every 1000 string after
-                                            ' the DOMUS marker is parsed. The loop ends after the
-                                            ' first one with more than two fields.
+                                            ' achou is cleared by any other application name, so
+                                            ' only 1000 strings under the DOMUS marker are parsed.
+                                            ' The loop ends after the first one with more than two
+                                            ' fields.
                                             If Trim(rb.TypeCode.ToString) = "1000" And achou Then
                                                 contlista = Split(rb.Value, ";")
                                                 refCode = contlista(0)
-                                                descricao = contlista(1)
+                                                If contlista.Count > 1 Then descricao = contlista(1)
                                                 ' A record with two fields or fewer is left as it
                                                 ' is, and the loop moves to the next string.
                                                 If contlista.Count > 2 Then
                                                     refFich = contlista(2)
-                                                    fTec = contlista(3)
-                                                    obsFicha = contlista(4)
-                                                    espFicha = contlista(5)
-                                                    essenciaFicha = contlista(6)
-                                                    bordo = contlista(7)
-                                                    quantidade = contlista(8)
+                                                    If contlista.Count > 3 Then fTec = contlista(3)
+                                                    If contlista.Count > 4 Then obsFicha = contlista(4)
+                                                    If contlista.Count > 5 Then espFicha = contlista(5)
+                                                    If contlista.Count > 6 Then essenciaFicha = contlista(6)
+                                                    If contlista.Count > 7 Then bordo = contlista(7)
+                                                    If contlista.Count > 8 Then quantidade = contlista(8)
                                                     qtd = 1
                                                     If contlista.Count > 10 Then idPeca = contlista(10)
                                                     If contlista.Count > 11 Then ofor = contlista(11)
                                                     If contlista.Count > 12 Then otd = contlista(12)
                                                     If contlista.Count > 13 Then oalt = contlista(13)
                                                     ' The rewritten record always has 14 fields. Fields
-                                                    ' 0 to 8 are copied and field 9 becomes 1 whatever
+                                                    ' 0 to 8 are copied (3 to 8 empty if missing) and field 9 becomes 1 whatever
                                                     ' it held. Fields 10 to 13 are kept if present, else
                                                     ' they become empty, "0", "0", "0".
                                                     strOutros = refCode & ";" & descricao & ";" & refFich & ";" & fTec & ";" & obsFicha & ";" & espFicha & ";" & essenciaFicha & ";" & bordo & ";" & quantidade & ";" & qtd & ";" & idPeca & ";" & ofor & ";" & otd & ";" & oalt
@@ -212,21 +216,23 @@ Partial Public Class frmLM
                                         If TypeOf item.Value Is String Then
                                             If Trim(item.TypeCode.ToString) = "1001" And Trim(item.Value) = "DOMUS_ORCA_NOME" Then
                                                 achou = True
+                                            ElseIf Trim(item.TypeCode.ToString) = "1001" Then
+                                                achou = False
                                             End If
-                                            ' As for solids, achou stays set, so every 1000 string
-                                            ' after DOMUS_ORCA_NOME is parsed until one with more
-                                            ' than two fields is rewritten.
+                                            ' As for solids, only 1000 strings under the
+                                            ' DOMUS_ORCA_NOME marker are parsed, until one with
+                                            ' more than two fields is rewritten.
                                             If Trim(item.TypeCode.ToString) = "1000" And achou Then
                                                 contlista = Split(item.Value, ";")
                                                 refCode = contlista(0)
                                                 If contlista.Count > 2 Then
                                                     refFich = contlista(1)
                                                     fTec = contlista(2)
-                                                    obsFicha = contlista(3)
-                                                    espFicha = contlista(4)
-                                                    essenciaFicha = contlista(5)
-                                                    bordo = contlista(6)
-                                                    quantidade = contlista(7)
+                                                    If contlista.Count > 3 Then obsFicha = contlista(3)
+                                                    If contlista.Count > 4 Then espFicha = contlista(4)
+                                                    If contlista.Count > 5 Then essenciaFicha = contlista(5)
+                                                    If contlista.Count > 6 Then bordo = contlista(6)
+                                                    If contlista.Count > 7 Then quantidade = contlista(7)
                                                     qtd = 1
                                                     If contlista.Count > 9 Then idPeca = contlista(9)
                                                     If contlista.Count > 10 Then ofor = contlista(10)
