@@ -236,6 +236,7 @@ Partial Public Class frmLM
                                 End If
 
                                 If np = True Then GoTo npIgnore
+                                If Width = "" Or Height = "" Or Depth = "" Or Rotacao = "" Then GoTo npIgnore
 
                                 Dim NewItem As BlockReference = InsertFile(acCurDb, acTrans, acBlkTbl, blkRec, cx, cy, cz, rawa, rotao, azaa, CDbl(Rotacao), dwgFile, ComponenteTopo,
                                                             acEnt.Layer, blkobj, CodModulo, CDbl(Width), CDbl(Height), CDbl(Depth), CodPeca, Tabela)
@@ -280,6 +281,7 @@ Partial Public Class frmLM
                             End If
 
                             If np = True Then GoTo npIgnore
+                            If Width = "" Or Height = "" Or Depth = "" Or Rotacao = "" Then GoTo npIgnore
 
                             Dim NewItem As BlockReference = InsertFile(acCurDb, acTrans, acBlkTbl, blkRec, cx, cy, cz, rawa, rotao, azaa, CDbl(Rotacao), dwgFile, ComponenteTopo,
                                                             acEnt.Layer, blkobj, CodModulo, CDbl(Width), CDbl(Height), CDbl(Depth), CodPeca, Tabela)
@@ -329,6 +331,9 @@ Partial Public Class frmLM
                         Dim btr As BlockTableRecord _
                                 = idBR.GetObject(OpenMode.ForWrite)
 
+                        Dim wasEnabled As Boolean = Me.Enabled
+                        Me.Enabled = False
+                        Try
                         For Each objId As ObjectId In btr
 
                             Dim ent As Entity =
@@ -480,6 +485,9 @@ Partial Public Class frmLM
                             Application.DoEvents()
 
                         Next
+                        Finally
+                            Me.Enabled = wasEnabled
+                        End Try
 
 npIgnore:
                     End If
