@@ -44,7 +44,7 @@ Partial Public Class frmLM
                 ''''aqui tem de estar a associação com a layers
                 If entidade.Material = "ByLayer" Then
                     Dim lt As LayerTable
-                    lt = trans.GetObject(db.LayerTableId, OpenMode.ForWrite)
+                    lt = trans.GetObject(db.LayerTableId, OpenMode.ForRead)
                     If lt.Has(entidade.Layer) Then
                         lt.UpgradeOpen()
                         Dim ltId As ObjectId = lt(entidade.Layer)
@@ -58,6 +58,7 @@ Partial Public Class frmLM
             End If
             If Fex <> Nothing Then
                 CriaMat(Fex & If(rota = True, "H", ""), mGlobal.GetTextura("Revestimento", Fex), False)
+                If rota = True Then CriaMat(Fex, mGlobal.GetTextura("Revestimento", Fex), False)
             End If
             If Fin <> Nothing Then
                 CriaMat(Fin & If(rota = True, "H", ""), mGlobal.GetTextura("Revestimento", Fin), False)
@@ -178,7 +179,7 @@ Partial Public Class frmLM
                             If Fex <> Nothing Then
                                 If entidade.Material = "ByLayer" Then
                                     Dim lt As LayerTable
-                                    lt = trans.GetObject(db.LayerTableId, OpenMode.ForWrite)
+                                    lt = trans.GetObject(db.LayerTableId, OpenMode.ForRead)
                                     If lt.Has(entidade.Layer) Then
                                         lt.UpgradeOpen()
                                         Dim ltId As ObjectId = lt(entidade.Layer)
