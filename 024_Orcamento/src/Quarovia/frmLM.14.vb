@@ -201,6 +201,9 @@ Partial Public Class frmLM
                                 ' InsertFile receives the old reference and returns the
                                 ' replacement. From here on, br, entX and the face loop below all
                                 ' refer to the new one.
+                                If largura = "" Or altura = "" Or prof = "" Then
+                                    GoTo SalteH
+                                End If
                                 Dim brr As BlockReference = InsertFile(db, trans, BT, ms, sx, sy, sz, px, py, pz, sRota, altFundo, sBloco, ent.Layer, br, Modulo, CDbl(largura), CDbl(altura), CDbl(prof), CodPeca, Tabela)
                                 br = brr
                                 Dim idx As ObjectId = br.ObjectId
@@ -235,6 +238,9 @@ Partial Public Class frmLM
                         If sx_FAcad = True Then
                             GoTo SalteH
                         Else
+                            If largura = "" Or altura = "" Or prof = "" Then
+                                GoTo SalteH
+                            End If
                             Dim brr As BlockReference = InsertFile(db, trans, BT, ms, sx, sy, sz, px, py, pz, sRota, altFundo, sBloco, ent.Layer, br, Modulo, CDbl(largura), CDbl(altura), CDbl(prof), CodPeca, Tabela)
 
                             br = brr
