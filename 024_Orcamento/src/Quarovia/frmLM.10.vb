@@ -45,6 +45,7 @@ Partial Public Class frmLM
                 Dim oalt As String = 0
 
                 Dim dest As Database = Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.Database
+                Using Autodesk.AutoCAD.ApplicationServices.Core.Application.DocumentManager.MdiActiveDocument.LockDocument()
                 Using d1 As Transaction = dest.TransactionManager.StartTransaction
 
                     Dim btr1 As BlockTableRecord = d1.GetObject(dest.CurrentSpaceId, OpenMode.ForWrite)
@@ -263,6 +264,7 @@ Partial Public Class frmLM
                     ' this line, the Using block disposes the transaction uncommitted and every
                     ' change is discarded.
                     d1.Commit()
+                End Using
                 End Using
             End If
 

@@ -31,6 +31,7 @@ Partial Public Class frmLM
 
         Dim layer() As String = Nothing
 
+        Using acSysVar.DocumentManager.MdiActiveDocument.LockDocument()
         ' An exception before Commit leaves the Using block uncommitted, so AutoCAD discards every
         ' change made in this call.
         Using acTrans As Transaction = acCurDb.TransactionManager.StartTransaction
@@ -503,6 +504,7 @@ npIgnore:
             ' Commits even when the scan stopped early because a component drawing was missing.
             acTrans.Commit()
 
+        End Using
         End Using
 
     End Sub

@@ -96,15 +96,13 @@ Partial Public Class frmLM
                                             codigo = contlista(0)
                                             Dim tamlista As Integer = contlista.Count
                                             If tamlista > 1 Then
-                                                ' Exit Sub ends the whole selection loop, not just
-                                                ' this part. Commit is never reached, so the
-                                                ' transaction is disposed without committing and
-                                                ' changes to parts already handled are dropped.
+                                                ' Continue For skips only this part; the other
+                                                ' parts are still handled and committed.
                                                 If LCase(codigo) = "tampo" Or LCase(codigo) = "espelho" Then
-                                                    Exit Sub
+                                                    Continue For
                                                 End If
                                             ElseIf LCase(resultado) = "tampo" Or LCase(resultado) = "espelho" Then
-                                                Exit Sub
+                                                Continue For
                                             End If
                                             ' A single-field value only carries the code, so ipVal
                                             ' stays False and the part is left unchanged.
@@ -191,10 +189,10 @@ Partial Public Class frmLM
                                             ' when confTampos is 1. Solids are always excluded.
                                             If confTampos = 1 Then
                                                 If LCase(Trim(contlista(0))) = "tampo" Or LCase(Trim(contlista(0))) = "espelho" Then
-                                                    Exit Sub
+                                                    Continue For
                                                 End If
                                                 If LCase(Trim(resultado)) = "tampo" Or LCase(Trim(resultado)) = "espelho" Then
-                                                    Exit Sub
+                                                    Continue For
                                                 End If
                                             End If
 
@@ -308,6 +306,8 @@ Partial Public Class frmLM
             tipoM = "INF"
             conexão.Close()
 
+        Finally
+            conexão.Close()
         End Try
         Return tipoM
 
@@ -323,7 +323,7 @@ Partial Public Class frmLM
         Dim db As Database = doc.Database
         ' The current space is opened for write, which requires the document lock when running
         ' from the form.
-        doc.LockDocument()
+        Using docLock As DocumentLock = doc.LockDocument()
         ' Start the transaction
         Using tr As Transaction = db.TransactionManager.StartTransaction
 
@@ -350,6 +350,7 @@ Partial Public Class frmLM
                     Exit For
                 End If
             Next
+        End Using
         End Using
 
         ' Redraws so the new selection shows immediately.
