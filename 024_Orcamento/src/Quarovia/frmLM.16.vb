@@ -140,8 +140,7 @@ Partial Public Class frmLM
 
                                                 itemPeca = contlista(1)
                                                 ' Indexes 2 to 9 require at least 10 fields. Index
-                                                ' 10 is never read, so Borda stays empty and is
-                                                ' written back empty.
+                                                ' 10 is read only when the list holds it.
                                                 If contr > 9 Then
 
                                                     PartDescriptionB = contlista(2)
@@ -154,6 +153,9 @@ Partial Public Class frmLM
                                                     codCor = contlista(7)
                                                     Material = contlista(8)
                                                     SaveAs = contlista(9)
+                                                    If contr > 10 Then
+                                                        Borda = contlista(10)
+                                                    End If
                                                     ' Each optional trailing field is read only when the
                                                     ' list is long enough to hold it.
                                                     If contr > 11 Then
@@ -173,7 +175,9 @@ Partial Public Class frmLM
                                                     End If
                                                 End If
 
-                                                xDomusLido = True
+                                                If contr = 2 Or contr > 9 Then
+                                                    xDomusLido = True
+                                                End If
 
                                             End If
 
@@ -262,6 +266,9 @@ Partial Public Class frmLM
                                                 Material = contlista(7)
                                                 SaveAs = contlista(8)
 
+                                                If contlista.Count > 9 Then
+                                                    Borda = contlista(9)
+                                                End If
                                                 If contlista.Count > 10 Then
                                                     VGroove = contlista(10)
                                                 End If
@@ -376,7 +383,7 @@ Partial Public Class frmLM
                                             Dim strings As String = Nothing
                                             ' Block layout: it has no part-name field, and the
                                             ' dialog's Descricao goes in index 13.
-                                            strings = FrmAtributos.Peca & ";" & PartDescriptionB & ";" & x_lado & ";" & Domus_Orca_Nome & ";" & Codigo & ";" & Descricao & ";" & codCor & ";" & Material & ";" & SaveAs & ";" & Borda & ";" & VGroove & ";" & HGroove & ";" & Bolacha & ";" & FrmAtributos.Descricao & ";" & Peso
+                                            strings = FrmAtributos.Peca & ";" & PartDescriptionB & ";" & x_lado & ";" & Domus_Orca_Nome & ";" & Codigo & ";" & Descricao & ";" & codCor & ";" & Material & ";" & SaveAs & ";" & Borda & ";" & VGroove & ";" & HGroove & ";" & Bolacha & ";" & FrmAtributos.Descricao & ";" & Peso & If(contlista.Count > 15, ";" & Grupo_Corte & ";" & c_corte & ";" & Veio & ";" & tipo_furo, "")
                                             Dim arrSoliudRb(1) As TypedValue
                                             Dim strings1 = New TypedValue(1001, "DOMUS_ORCA_NOME")
                                             arrSoliudRb(0) = strings1
@@ -387,6 +394,7 @@ Partial Public Class frmLM
 
                                         End If
                                     End If
+                                    FrmAtributos.Dispose()
                                 End If
                             End If
                         End If
