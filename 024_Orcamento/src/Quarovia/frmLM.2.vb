@@ -370,6 +370,7 @@ Partial Public Class frmLM
         Dim Ds As DataSet
         Dim row2 As DataRow
         Dim qtRegistros As Integer
+        Dim qtdeInt As Integer
 
         valor = txtQtde.Text
 
@@ -385,9 +386,8 @@ Partial Public Class frmLM
         Dc.Fill(Ds, "Outros")
         qtRegistros = Ds.Tables("Outros").Rows.Count
 
-        ' IsNumeric also accepts text such as "-3" or "00"; only the exact text "0" is turned away
-        ' here.
-        If IsNumeric(valor) And valor <> "0" Then
+        ' Only text that reads as a whole number above zero is accepted here.
+        If Integer.TryParse(valor, qtdeInt) AndAlso qtdeInt > 0 Then
 
             For Each row2 In Ds.Tables("Outros").Rows
                 'Caso o ID seja igual ao nome da desrição, ele adiciona a linha 
@@ -427,7 +427,7 @@ Partial Public Class frmLM
         If flagSelectMod Then
             pctLoading3.Visible = True
             lbLoading3.Visible = True
-            DtvPecas.Rows.Clear()
+            LimparPecas()
 
             Dim Codmod As String = Nothing
             Dim codpeca As String = Nothing
@@ -516,6 +516,20 @@ Partial Public Class frmLM
         pctLoading3.Visible = False
         lbLoading3.Visible = False
 
+    End Sub
+
+    Private Sub LimparPecas()
+        Dim imagens As New List(Of Image)
+        For Each linha As DataGridViewRow In DtvPecas.Rows
+            For Each col As Integer In New Integer() {7, 9, 11, 13, 15, 17, 19}
+                Dim img As Image = TryCast(linha.Cells(col).Value, Image)
+                If img IsNot Nothing Then imagens.Add(img)
+            Next
+        Next
+        DtvPecas.Rows.Clear()
+        For Each img As Image In imagens
+            img.Dispose()
+        Next
     End Sub
 
 #Region " 2.3 Busca "
