@@ -52,8 +52,10 @@ Partial Public Class frmLM
                     Dim path As String = GetValor("Chapas", DtvPecas.Item(8, e.RowIndex).Value, 11)
                     ' File.Exists is false for an empty, missing or null path, so the resource
                     ' image is shown instead and no error is raised.
-                    Dim bitmapImage As Bitmap = If(File.Exists(path), Bitmap.FromFile(path), My.Resources.image)
+                    Dim oldImage As Image = TryCast(DtvPecas.Item(7, e.RowIndex).Value, Image)
+                    Dim bitmapImage As Bitmap = If(File.Exists(path), CarregarImagem(path), My.Resources.image)
                     DtvPecas.Item(7, e.RowIndex).Value = bitmapImage
+                    If oldImage IsNot Nothing Then oldImage.Dispose()
                     DtvPecas.UpdateCellValue(7, e.RowIndex)
                     DtvPecas.UpdateCellValue(8, e.RowIndex)
                     flagUpdateMat = True
@@ -68,7 +70,7 @@ Partial Public Class frmLM
                 If f2.DialogResult = DialogResult.OK Then
                     DtvPecas.Item(10, e.RowIndex).Value = f2.Material
                     Dim path As String = GetValor("Revestimento", DtvPecas.Item(10, e.RowIndex).Value, 10)
-                    Dim bitmapImage As Bitmap = If(File.Exists(path), Bitmap.FromFile(path), My.Resources.image)
+                    Dim bitmapImage As Bitmap = If(File.Exists(path), CarregarImagem(path), My.Resources.image)
                     DtvPecas.Item(9, e.RowIndex).Value = bitmapImage
                     DtvPecas.UpdateCellValue(9, e.RowIndex)
                     DtvPecas.UpdateCellValue(10, e.RowIndex)
@@ -84,7 +86,7 @@ Partial Public Class frmLM
                 If f3.DialogResult = DialogResult.OK Then
                     DtvPecas.Item(12, e.RowIndex).Value = f3.Material
                     Dim path As String = GetValor("Revestimento", DtvPecas.Item(12, e.RowIndex).Value, 10)
-                    Dim bitmapImage As Bitmap = If(File.Exists(path), Bitmap.FromFile(path), My.Resources.image)
+                    Dim bitmapImage As Bitmap = If(File.Exists(path), CarregarImagem(path), My.Resources.image)
                     DtvPecas.Item(11, e.RowIndex).Value = bitmapImage
                     DtvPecas.UpdateCellValue(11, e.RowIndex)
                     DtvPecas.UpdateCellValue(12, e.RowIndex)
@@ -100,7 +102,7 @@ Partial Public Class frmLM
                 If f4.DialogResult = DialogResult.OK Then
                     DtvPecas.Item(14, e.RowIndex).Value = f4.Material
                     Dim path As String = GetValor("Fitas", DtvPecas.Item(14, e.RowIndex).Value, 9)
-                    Dim bitmapImage As Bitmap = If(File.Exists(path), Bitmap.FromFile(path), My.Resources.image)
+                    Dim bitmapImage As Bitmap = If(File.Exists(path), CarregarImagem(path), My.Resources.image)
                     DtvPecas.Item(13, e.RowIndex).Value = bitmapImage
                     DtvPecas.UpdateCellValue(13, e.RowIndex)
                     DtvPecas.UpdateCellValue(14, e.RowIndex)
@@ -116,7 +118,7 @@ Partial Public Class frmLM
                 If f5.DialogResult = DialogResult.OK Then
                     DtvPecas.Item(16, e.RowIndex).Value = f5.Material
                     Dim path As String = GetValor("Fitas", DtvPecas.Item(16, e.RowIndex).Value, 9)
-                    Dim bitmapImage As Bitmap = If(File.Exists(path), Bitmap.FromFile(path), My.Resources.image)
+                    Dim bitmapImage As Bitmap = If(File.Exists(path), CarregarImagem(path), My.Resources.image)
                     DtvPecas.Item(15, e.RowIndex).Value = bitmapImage
                     DtvPecas.UpdateCellValue(15, e.RowIndex)
                     DtvPecas.UpdateCellValue(16, e.RowIndex)
@@ -132,7 +134,7 @@ Partial Public Class frmLM
                 If f6.DialogResult = DialogResult.OK Then
                     DtvPecas.Item(18, e.RowIndex).Value = f6.Material
                     Dim path As String = GetValor("Fitas", DtvPecas.Item(18, e.RowIndex).Value, 9)
-                    Dim bitmapImage As Bitmap = If(File.Exists(path), Bitmap.FromFile(path), My.Resources.image)
+                    Dim bitmapImage As Bitmap = If(File.Exists(path), CarregarImagem(path), My.Resources.image)
                     DtvPecas.Item(17, e.RowIndex).Value = bitmapImage
                     DtvPecas.UpdateCellValue(17, e.RowIndex)
                     DtvPecas.UpdateCellValue(18, e.RowIndex)
@@ -148,7 +150,7 @@ Partial Public Class frmLM
                 If f7.DialogResult = DialogResult.OK Then
                     DtvPecas.Item(20, e.RowIndex).Value = f7.Material
                     Dim path As String = GetValor("Fitas", DtvPecas.Item(20, e.RowIndex).Value, 9)
-                    Dim bitmapImage As Bitmap = If(File.Exists(path), Bitmap.FromFile(path), My.Resources.image)
+                    Dim bitmapImage As Bitmap = If(File.Exists(path), CarregarImagem(path), My.Resources.image)
                     DtvPecas.Item(19, e.RowIndex).Value = bitmapImage
                     DtvPecas.UpdateCellValue(19, e.RowIndex)
                     DtvPecas.UpdateCellValue(20, e.RowIndex)
@@ -220,7 +222,7 @@ Partial Public Class frmLM
                 If f8.DialogResult = DialogResult.OK Then
                     nomeMat = f8.Material
                     pathFita = GetValor("Fitas", f8.Material, 9)
-                    Dim bitmapImage As Bitmap = If(File.Exists(pathFita), Bitmap.FromFile(pathFita), My.Resources.image)
+                    Dim bitmapImage As Bitmap = If(File.Exists(pathFita), CarregarImagem(pathFita), My.Resources.image)
                     DtvPecas.Item(13, e.RowIndex).Value = bitmapImage
                     DtvPecas.Item(14, e.RowIndex).Value = nomeMat
                     DtvPecas.UpdateCellValue(13, e.RowIndex)
@@ -267,6 +269,12 @@ Partial Public Class frmLM
     End Sub
 
 
+    Private Shared Function CarregarImagem(ByVal caminho As String) As Bitmap
+        Using img As Image = Image.FromFile(caminho)
+            Return New Bitmap(img)
+        End Using
+    End Function
+
     Private Sub DtvPecas_CellEndEdit(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles DtvPecas.CellEndEdit
         If e.ColumnIndex = 1 And e.RowIndex >= 0 Then
             ' Editing column 1 saves the whole row again with the same arguments as a material
@@ -286,10 +294,10 @@ Partial Public Class frmLM
                 Dim grupo As Group = Nothing
                 Dim grpDict As DBDictionary = t.GetObject(db.GroupDictionaryId, OpenMode.ForWrite)
                 Try
-                    ' Any AutoCAD exception in this block is caught and ignored. It skips the
+                    ' Any AutoCAD exception in this block is caught and its message shown. It skips the
                     ' remaining steps, including the ListaModulos update, and the transaction is
                     ' still committed.
-                    grupo = t.GetObject(grpDict.Item(DtvModulos.Item(0, e.RowIndex).Value), OpenMode.ForWrite)
+                    grupo = t.GetObject(grpDict.Item(DtvModulos.Item(0, e.RowIndex).Value), OpenMode.ForRead)
                     If Not IsDBNull(grupo) Then
                         grupo.UpgradeOpen()
                         grupo.Description = DtvModulos.Item(1, e.RowIndex).Value
@@ -301,7 +309,7 @@ Partial Public Class frmLM
                         mod_find.Descricao = DtvModulos.Item(1, e.RowIndex).Value
                     End If
                 Catch ex As Autodesk.AutoCAD.Runtime.Exception
-
+                    MessageBox.Show(ex.Message)
                 End Try
                 t.Commit()
             End Using
@@ -309,7 +317,7 @@ Partial Public Class frmLM
     End Sub
 
 
-    Private Sub DtvPecas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DtvPecas.KeyDown
+    Private Sub DtvPecas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DtvPecas.KeyUp
         flagChkRotar = False
         ' Key codes 38, 40 and 13 are Up, Down and Enter. Only these refresh the other pieces and
         ' the selection.
@@ -489,6 +497,7 @@ Partial Public Class frmLM
         f.LbCarregando.Text = "Restaurando informações..."
         f.mo = 1
         f.ShowDialog()
+        f.Dispose()
         ' The lists are reloaded through a new frmLM instance after the loading dialog closes.
         ' This window is disposed last, so nothing on Me may be used after that.
         Me.Hide()
