@@ -60,7 +60,9 @@ Partial Public Class frmLM
                 If LTrim(RTrim(objLinhaPortas(0).ToString)) = b And CDbl(LTrim(RTrim(objLinhaPortas(2).ToString))) = 1 Then
                     Me.lbPorta.Text = LTrim(RTrim(objLinhaPortas(1).ToString))
                     If IO.File.Exists(LTrim(RTrim(objLinhaPortas(4).ToString))) = True Then
+                        Dim imgAnterior As Image = Me.PictureBox2.Image
                         Me.PictureBox2.Image = Image.FromFile(LTrim(RTrim(objLinhaPortas(4).ToString)))
+                        If imgAnterior IsNot Nothing Then imgAnterior.Dispose()
                     End If
                     Dim sCodigo As String = Nothing
                     Dim sNome As String = Nothing
@@ -91,7 +93,9 @@ Partial Public Class frmLM
                 ElseIf LTrim(RTrim(objLinhaPortas(0).ToString)) = b And CDbl(LTrim(RTrim(objLinhaPortas(2).ToString))) = 2 Then
                     Me.lbPorta.Text = LTrim(RTrim(objLinhaPortas(1).ToString))
                     If IO.File.Exists(LTrim(RTrim(objLinhaPortas(4).ToString))) = True Then
+                        Dim imgAnterior As Image = Me.PictureBox2.Image
                         Me.PictureBox2.Image = Image.FromFile(LTrim(RTrim(objLinhaPortas(4).ToString)))
+                        If imgAnterior IsNot Nothing Then imgAnterior.Dispose()
                     End If
                     'insere as portas que tem duas folhas 
                     Dim sCodigo As String = Nothing
