@@ -58,7 +58,7 @@ Partial Public Class frmLM
         '-------------------------
         Dim descricaoLista As String
         ' Each run overwrites these files in the add-in folder. Rows stay buffered until the
-        ' writers are closed after the Try.
+        ' writers are closed in the Finally.
         Dim enc As StreamWriter = New StreamWriter(Path.Combine(My.Application.Info.DirectoryPath, "listapecas.txt"))
         Dim encOut As StreamWriter = New StreamWriter(Path.Combine(My.Application.Info.DirectoryPath, "listaoutros.txt"))
 
@@ -129,7 +129,7 @@ Partial Public Class frmLM
 
                 For Each ObjId As ObjectId In BtR
                     'Variavel para abertura do objeto
-                    Dim oEnt As Entity = Tr.GetObject(ObjId, OpenMode.ForWrite)
+                    Dim oEnt As Entity = Tr.GetObject(ObjId, OpenMode.ForWrite, False, True)
                     'Medicao
                     '--//--
                     acesCntr = False
@@ -267,6 +267,7 @@ Dspers:
                                     End If
                                 End If
                             Next
+                            nulo = False
                             ' Only these type names produce a part. Any other type leaves nomeMod
                             ' empty, and the solid is neither written nor added to a module.
                             Select Case tipoMod
@@ -513,6 +514,9 @@ Dspers:
                         Outros = "1"
                         OutrosTabela = String.Empty
                         Acess = String.Empty
+                        Largn = 0.00
+                        Altn = 0.00
+                        Espn = 0.00
 
                         For Each attObjID As ObjectId In Atributos
                             Dim attRef As AttributeReference = Tr.GetObject(attObjID, OpenMode.ForRead)
@@ -558,7 +562,7 @@ Dspers:
                                 oiembed = modBlock.BlockTableRecord
                                 Dim cltBtR2 As BlockTableRecord = oiembed.GetObject(OpenMode.ForRead)
                                 For Each cln2 As ObjectId In cltBtR2
-                                    Dim cltEnt2 As Entity = Tr.GetObject(cln2, OpenMode.ForWrite)
+                                    Dim cltEnt2 As Entity = Tr.GetObject(cln2, OpenMode.ForWrite, False, True)
                                     If TypeOf cltEnt2 Is Face Then
                                         Dim cltFace As Face = cltEnt2
                                         Dim cltDados As ResultBuffer = cltFace.XData
@@ -601,6 +605,7 @@ Dspers:
                                                     End If
                                                 End If
                                             Next
+                                            nulo = False
                                         End If
                                     End If
                                 Next
@@ -1056,13 +1061,14 @@ Dspips:
             ' Only AutoCAD runtime exceptions are shown here. The writers below are still closed,
             ' so rows written before the error are kept.
             MsgBox(ex.Message)
+        Finally
+            enc.Close()
+            enc.Dispose()
+            encOut.Close()
+            encOut.Dispose()
+            enc_.Close()
+            enc_.Dispose()
         End Try
-        enc.Close()
-        enc.Dispose()
-        encOut.Close()
-        encOut.Dispose()
-        enc_.Close()
-        enc_.Dispose()
     End Sub
 
 End Class
