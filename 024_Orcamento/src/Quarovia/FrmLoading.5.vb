@@ -304,8 +304,8 @@ Partial Public Class FrmLoading
                                            Tiling.Tile,
                                            AutoTransform.None,
                                            New Matrix3d(New Double() {larg, comp, 0, 0,
-                                                                          comp, larg, comp, 0,
-                                                                            0, comp, 10, 0,
+                                                                          comp, larg, 0, 0,
+                                                                            0, 0, 10, 0,
                                                                             0, 0, 0, 1 / 10}))
                 Dim fTex As New ImageFileTexture() With {
                     .SourceFileName = texmat

@@ -378,7 +378,7 @@ Partial Public Class frmLM
                 ' elsewhere in the first three rows. With rota True the 0.01 values move off the
                 ' diagonal, which exchanges the X and Y terms of the mapping. The last entry, 0.1,
                 ' stays in the corner either way.
-                Dim matrix As New Ag.Matrix3d(New Double() {rotatX, rotatY, 0, 0, rotatY, rotatX, rotatY, 0, 0, rotatY, 10, 0, 0, 0, 0, 0.1})
+                Dim matrix As New Ag.Matrix3d(New Double() {rotatX, rotatY, 0, 0, rotatY, rotatX, 0, 0, 0, 0, 10, 0, 0, 0, 0, 0.1})
                 ' AutoTransform.None applies the matrix above exactly as given, with no fit to the
                 ' object, and Tile repeats the image in both directions.
                 Dim mapBasis As Autodesk.AutoCAD.GraphicsInterface.Mapper = New Autodesk.AutoCAD.GraphicsInterface.Mapper(Autodesk.AutoCAD.GraphicsInterface.Projection.Box, Autodesk.AutoCAD.GraphicsInterface.Tiling.Tile, Autodesk.AutoCAD.GraphicsInterface.Tiling.Tile, Autodesk.AutoCAD.GraphicsInterface.AutoTransform.None, matrix)
