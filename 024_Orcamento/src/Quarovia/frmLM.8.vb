@@ -19,6 +19,9 @@ Partial Public Class frmLM
 
         Dim vi As Integer
 
+        For Each r As System.Windows.Forms.DataGridViewRow In DtvChapasEst.Rows
+            If TypeOf r.Cells(0).Value Is Image Then CType(r.Cells(0).Value, Image).Dispose()
+        Next
         DtvChapasEst.Rows.Clear()
 
         DtvEstrutura.Rows.Clear()
@@ -29,13 +32,18 @@ Partial Public Class frmLM
 
         DtvModulos.Rows.Clear()
 
-        DtvPecas.Rows.Clear()
+        LimparPecas()
 
         Cbfitas.Items.Clear()
         cbptf1.Items.Clear()
         cbptf2.Items.Clear()
         cbptf3.Items.Clear()
         cbptf4.Items.Clear()
+        cbrevex.Items.Clear()
+        cbrevin.Items.Clear()
+        cbptrevex.Items.Clear()
+        cbptrevin.Items.Clear()
+        CbBordaFrontal.Items.Clear()
         Try
             Dim solicitação As String = "SELECT * FROM dbo.Chapas"
             Dim cmd As New SqlClient.SqlCommand(solicitação, conexão)
@@ -50,7 +58,10 @@ Partial Public Class frmLM
                 ' built-in mdf_cru image, so every sheet still gets a row.
                 If File.Exists(wrow.Item(11).ToString) Then
                     Try
-                        Dim img As Bitmap = Bitmap.FromFile(wrow.Item(11).ToString)
+                        Dim img As Bitmap
+                        Using fimg As Image = Bitmap.FromFile(wrow.Item(11).ToString)
+                            img = New Bitmap(fimg)
+                        End Using
 
                         ' The same row goes into both sheet grids, so their row indexes stay
                         ' aligned.
@@ -71,7 +82,7 @@ Partial Public Class frmLM
                 End If
             Next
 
-        Catch ex2 As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex2 As System.Exception
             MsgBox("Erro em Chapas: " & ex2.Message)
         End Try
         Try
@@ -98,7 +109,7 @@ Partial Public Class frmLM
                 cbptrevin.Items.Add(LTrim(RTrim(wrow.Item(1).ToString)))
             Next
 
-        Catch ex4 As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex4 As System.Exception
             MsgBox("Erro em Revestimentos: " & ex4.Message)
         End Try
         Try
@@ -156,7 +167,7 @@ Partial Public Class frmLM
             CbOutros.DisplayMember = dts3.Tables("Outros").Columns(1).ColumnName
             CbOutros.ValueMember = dts3.Tables("Outros").Columns(0).ColumnName
 
-        Catch ex5 As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex5 As System.Exception
             MsgBox("Erro em Fitas: " & ex5.Message)
         End Try
 
