@@ -136,6 +136,8 @@ Partial Public Class frmLM
         If f3 <> Nothing Then g.DrawLine(pcor, New Point(3, 3), New Point(3, 27))
         If f4 <> Nothing Then g.DrawLine(pcor, New Point(26, 3), New Point(26, 27))
 
+        pcor.Dispose()
+        g.Dispose()
         Return bm
     End Function
 
@@ -182,7 +184,7 @@ Partial Public Class frmLM
 
         Try
 
-            If flagSelectMod And DtvPecas.CurrentRow.Index > -1 Then
+            If flagSelectMod AndAlso DtvPecas.CurrentRow IsNot Nothing AndAlso DtvPecas.CurrentRow.Index > -1 Then
 
                 DtvOutros.Rows.Clear()
 
