@@ -110,8 +110,9 @@ Public Class frmDadosOutros
                 Dim tipo As Integer = tela
                 ' Each box is converted to Double using the current culture, then written back
                 ' with CStr and a comma-to-dot swap. Under a comma-decimal culture, "012,50"
-                ' becomes 12.5 and is sent as "12.5". A blank box cannot convert and throws, and
-                ' the Catch below turns that into a message and closes the form.
+                ' becomes 12.5 and is sent as "12.5". Blank boxes are first refilled with 0 by
+                ' ZeraCampos so that every box can convert.
+                ZeraCampos()
                 Dim a As Double = Me.txtA.Text
                 Dim b As Double = Me.txtB.Text
                 Dim c As Double = Me.txtC.Text
@@ -179,6 +180,7 @@ Public Class frmDadosOutros
                         comando3.Parameters.AddWithValue("@O", Replace(CStr(o), ",", "."))
                         comando3.Parameters.AddWithValue("@Codigo", txtCodigo.Text)
                         Dim intrecorfur As Integer = comando3.ExecuteNonQuery
+                        conexão.Close()
                         GoTo sair
                     End If
                 Next
