@@ -102,7 +102,7 @@ Module mGlobal
                 ListaChapas.Add(tchapa)
             End If
             conexão.Close()
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             conexão.Close()
         End Try
@@ -146,7 +146,7 @@ Module mGlobal
                 ListaBordas.Add(tbord)
             End If
             conexão.Close()
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             conexão.Close()
         End Try
@@ -185,7 +185,7 @@ Module mGlobal
                 ListaRevestimentos.Add(trev)
             End If
             conexão.Close()
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             conexão.Close()
         End Try
@@ -335,10 +335,10 @@ Module mGlobal
             While dr.Read
                 If Not IsDBNull(dr(3)) Then
                     ' Line breaks are removed so the name fits on one row of the listing.
-                    retorner = Trim((dr(3).Replace(Chr(10), "")).Replace(vbCrLf, ""))
+                    retorner = Trim((dr(3).Replace(vbCrLf, "")).Replace(Chr(10), ""))
                 End If
             End While
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As Exception
             retorner = Nothing
         End Try
         ' In VB an empty string equals Nothing here, so an empty description also uses the
@@ -466,7 +466,7 @@ Module mGlobal
                 End If
             End While
             conexão.Close()
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As Exception
             retorno = "INF"
             conexão.Close()
         End Try
