@@ -195,6 +195,27 @@ Public Class DialogosTests
         Assert.AreEqual({1D, 35D, 24.5D}, Ler(cs, "SELECT Tipo, A, B FROM OutrosFuracao WHERE Codigo = 'DOB35'").Select(Function(v) CDec(v)).ToArray())
     End Sub
 
+    ''' <summary>A measure box emptied without a key press (cut, Delete) is saved as 0 with the others.</summary>
+    <Test>
+    Public Sub Outros_AlteraComMedidaApagada()
+        Exec("INSERT INTO Outros VALUES ('DOB35', 'Dobradica', 12.5, '', '', '', '', 1, 'Blum', '')")
+        Exec("INSERT INTO OutrosFuracao (Codigo, Tipo, A, B) VALUES ('DOB35', 1, 35, 22)")
+        Dim d As New Dialogos()
+        d.Acoes("frmDadosOutros") = Sub(f)
+                                        Ctl(Of TextBox)(f, "txtA").Text = "37"
+                                        Ctl(Of TextBox)(f, "txtB").Text = ""
+                                        Ctl(Of Button)(f, "btnSalvar").PerformClick()
+                                    End Sub
+        Using tela As New Orcamento.frmDadosOutros() With {.tr = 1}
+            Ctl(Of TextBox)(tela, "txtCodigo").Text = "DOB35"
+            Ctl(Of TextBox)(tela, "txtDescricao").Text = "Dobradica"
+            tela.ObterSelect(1)
+            tela.ShowDialog()
+        End Using
+        d.Parar()
+        Assert.AreEqual({37D, 0D}, Ler(cs, "SELECT A, B FROM OutrosFuracao WHERE Codigo = 'DOB35'").Select(Function(v) CDec(v)).ToArray())
+    End Sub
+
     ''' <summary>The stored values of a new drawing for the measure dialogs; pictures in the program folder.</summary>
     Private Function Medidas() As String
         Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.Add("")
