@@ -177,6 +177,19 @@ Public Class ProgramasTests
     End Sub
 
     <Test>
+    Public Sub ExportarListasCP021ExtensaoMaiusculaViraTxt()
+        ' A drawing named in capitals still gives the project's text file, not a file named .DWG.
+        Entradas(Pecas)
+        File.WriteAllText(Path.Combine(PastaPrograma(), "projetoatual.txt"), "COZINHA.DWG" & vbCrLf)
+        Dim f = Tela("Orcamento.DadosGeraisCP, ExportarListasCP")
+        f.Show()
+        Dim r As New Respostas()
+        Clicar(f, "btnGravar")
+        r.Parar()
+        Assert.That(Directory.GetFiles("C:/CutPlanningFiles").Select(Function(a) Path.GetFileName(a)), [Is].EqualTo({"COZINHA.txt"}))
+    End Sub
+
+    <Test>
     Public Sub ExportarListasCP021SemPecaCompletaNaoExporta()
         ' A line of fewer than ten fields is no part; with none, no file is written.
         Entradas("1|Lateral|560" & vbCrLf)
