@@ -81,6 +81,26 @@ Public Class ListagemTests
     End Sub
 
     <Test>
+    Public Sub StartExportarTiraQuebraDeLinhaDoNomeDaPeca()
+        ' A part name stored with a Windows line break ends no line of exportar.txt.
+        Dim nome = Sub(n As String)
+                       conn.Open()
+                       Using cmd As New SqlCommand("UPDATE Pecas SET NomePeca = @p0 WHERE LTRIM(RTRIM(tipo)) = 'INF' AND LTRIM(RTRIM(Peça)) = 'lateral'", conn)
+                           cmd.Parameters.AddWithValue("@p0", n)
+                           cmd.ExecuteNonQuery()
+                       End Using
+                       conn.Close()
+                   End Sub
+        nome("Lateral" & vbCrLf)
+        Try
+            Call New TelaListagem(doc, conn).StartExportar()
+            Assert.That(File.ReadAllText(exportar).Replace(vbCrLf, ""), Does.Not.Contain(vbCr))
+        Finally
+            nome("Lateral")
+        End Try
+    End Sub
+
+    <Test>
     Public Sub RelatoriosAbremComTipo1NaListaDeCorteJuntandoPecasIguais()
         Dim tela As New TelaListagem(doc, conn)
         tela.tipo = 1
