@@ -112,6 +112,10 @@ Namespace Orcamento.Quarovia
                                             flag3 = False
                                             flagPorta = False
                                             flagCorr = False
+                                            flagFerr = False
+                                            Largura = 0
+                                            Profundidade = 0
+                                            Espessura = 0
 
                                             Peca = ""
                                             Parte = ""
@@ -312,6 +316,8 @@ Namespace Orcamento.Quarovia
                                                     End If
 
                                                 End If
+
+                                                tipomovel = GetTipoMovel(Movel)
 
                                                 ' tipoaju is read before FERRAGENS so that Tabela is
                                                 ' already set when UpdateOutrosPecas builds the
@@ -753,6 +759,9 @@ Namespace Orcamento.Quarovia
                                             Fex = Nothing
                                             outros = 0
                                             bName = blkref.Name
+                                            La = Nothing
+                                            Pr = Nothing
+                                            Al = Nothing
                                             Tabela = Nothing
                                             rota = 0
                                             flagMat = 0
@@ -816,7 +825,7 @@ Namespace Orcamento.Quarovia
                                                             atrRef.TextString = "npb"
                                                             Modulo = atrRef.TextString
                                                         Else
-                                                            If Not IsNothing(Trim(Modulo)) Then
+                                                            If Trim(Modulo) <> "" Then
                                                                 Modulo = atrRef.TextString
                                                             Else
                                                                 atrRef.TextString = "MODULO"
@@ -1322,7 +1331,7 @@ Namespace Orcamento.Quarovia
                                                             Dim fita As String = Nothing
 
                                                             Select Case Esp
-                                                                Case Is = Largura
+                                                                Case Is = La
 
                                                                     fita = F3
 
@@ -1342,7 +1351,7 @@ Namespace Orcamento.Quarovia
                                                                         Borda = fita
                                                                     End If
 
-                                                                Case Is = Profundidade
+                                                                Case Is = Pr
 
                                                                     If F1 <> Nothing Then
                                                                         Borda = F1
@@ -1364,7 +1373,7 @@ Namespace Orcamento.Quarovia
                                                                         Borda = fita
                                                                     End If
 
-                                                                Case Is = Espessura
+                                                                Case Is = Al
 
                                                                     fita = F2
 
@@ -1434,7 +1443,7 @@ Namespace Orcamento.Quarovia
 
                                                             FrmEdicao.NomeTabela = ModuloAtual.Tabela
 
-                                                            FrmEdicao.txtCodigoPeca.Text = Peca
+                                                            FrmEdicao.txtCodigoPeca.Text = CodPeca
                                                             FrmEdicao.txtDescriPeca.Text = DescriPeca
 
                                                             FrmEdicao.txtBase.Text = pWidth
@@ -1514,6 +1523,7 @@ Namespace Orcamento.Quarovia
                 ' Any failure, including the slide parsing at 935, ends up here with message and
                 ' stack trace. By then the Using block has discarded the transaction.
                 MsgBox(ex.Message + Chr(13) + ex.StackTrace, MsgBoxStyle.Critical)
+                Autodesk.AutoCAD.ApplicationServices.Core.Application.SetSystemVariable("PICKSTYLE", 1)
             End Try
 
         End Sub
