@@ -34,6 +34,7 @@ Partial Public Class FrmAplicaMat
             Dim lista2() As String
             Dim boolFrente As Boolean = False
             Dim ModuloFrente As String = Nothing
+            Dim posBase As Integer = pos
 
             ' Changing the drawing from a form requires a document lock.
             Using doc.LockDocument()
@@ -218,9 +219,10 @@ Partial Public Class FrmAplicaMat
                             End If
                             ' Forces pos to suit the furniture type of the module. Example: with
                             ' posqtd "inf", a pos of 0 or 2 becomes 1. With "sup", 0 or 1 becomes
-                            ' 2. With "tot", 0 becomes 4. pos is a parameter reused for every
-                            ' object in the loop, so a value forced here carries into later
-                            ' objects.
+                            ' 2. With "tot", 0 becomes 4. pos starts again from the value passed
+                            ' in for every object, so a value forced here applies to this object
+                            ' only.
+                            pos = posBase
                             Select Case posqtd
                                 Case "inf"
                                     If pos = 0 Or pos = 2 Then
@@ -234,11 +236,9 @@ Partial Public Class FrmAplicaMat
                                     If pos = 0 Then
                                         pos = 4
                                     End If
-                                ' An unknown or empty posqtd ends the whole run without
-                                ' committing. This includes a CODIGO value with no ';', because
-                                ' posqtd then keeps its previous value.
-                                Case Else
-                                    Exit Sub
+                                ' An unknown or empty posqtd leaves pos as passed in. This
+                                ' includes a CODIGO value with no ';', because posqtd then keeps
+                                ' its previous value.
                             End Select
                             'Obtem a posição
                             If blkref.Bounds.HasValue Then
@@ -534,18 +534,20 @@ Partial Public Class FrmAplicaMat
                                         End If
                                     Else
                                         ' The layer name has no '$'. If "<layer>$<ModuloFrente>"
-                                        ' does not exist yet, the existing layer is renamed in
-                                        ' place, which moves every other entity on that layer to
-                                        ' the new name as well.
+                                        ' does not exist yet, it is made with the colour of the
+                                        ' existing layer and only this front moves to it.
                                         Dim lypsel As LayerTable = CType(trans.GetObject(db.LayerTableId, OpenMode.ForWrite), LayerTable)
                                         If lypsel.Has(entselecionada.Layer + "$" + ModuloFrente) Then
                                             blkref.Layer = entselecionada.Layer + "$" + ModuloFrente
                                         Else
                                             Dim lypsel_id As ObjectId = lypsel(entselecionada.Layer)
-                                            Dim ltrExistente As LayerTableRecord = CType(trans.GetObject(lypsel_id, OpenMode.ForWrite), LayerTableRecord)
-                                            If Not ltrExistente.IsWriteEnabled Then ltrExistente.UpgradeOpen()
-                                            ltrExistente.Name = entselecionada.Layer + "$" + ModuloFrente
-                                            blkref.Layer = ltrExistente.Name
+                                            Dim ltrExistente As LayerTableRecord = CType(trans.GetObject(lypsel_id, OpenMode.ForRead), LayerTableRecord)
+                                            Dim ltrNova As New LayerTableRecord
+                                            ltrNova.Name = entselecionada.Layer + "$" + ModuloFrente
+                                            ltrNova.Color = ltrExistente.Color
+                                            lypsel.Add(ltrNova)
+                                            trans.AddNewlyCreatedDBObject(ltrNova, True)
+                                            blkref.Layer = ltrNova.Name
                                         End If
                                     End If
                                 End If
