@@ -236,6 +236,24 @@ Public Class QuaroviaTests
     End Sub
 
     <Test>
+    Public Sub RedxDaAsFerragensDaTabelaAOSolidoEscolhidoDepoisDeOutro()
+        ' The lateral picked first gets its hardware; the base picked next still gets its own.
+        Exec("INSERT INTO OutrosEscolhidosTabelas VALUES ('domus',@p0,'INF','Cantoneira','BASE','','',2,2,10,'NENHUM',10,0,0,0,3.5,1.2)", "CANT1")
+        Try
+            doc.Editor.Answers.Enqueue("1A0")
+            AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: click=btnAltera")
+            frm.Props()
+            doc.Editor.Answers.Enqueue("1A1")
+            AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: click=btnAltera")
+            frm.Props()
+            Assert.That(Salvo("solid #1A0"), Does.Contain("xdata FERRAGENS 1000=DOB1;Dobradica;"))
+            Assert.That(Salvo("solid #1A1"), Does.Contain("xdata FERRAGENS 1000=CANT1;Cantoneira;"))
+        Finally
+            Exec("DELETE FROM OutrosEscolhidosTabelas WHERE Codigo=@p0", "CANT1")
+        End Try
+    End Sub
+
+    <Test>
     Public Sub RedxTrocaORevestimentoDaPorta()
         doc.Editor.Answers.Enqueue("1A2")
         AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: RevestimentoExt=MDF15; RevestimentoInt=LACA; FitaSup=FITA2; click=btnAltera")
