@@ -227,6 +227,18 @@ Public Class QuaroviaTests
     End Sub
 
     <Test>
+    Public Sub VeioRotacionaOBlocoDeNomeVazio()
+        ' A side block whose NOME attribute is empty takes the module "MODULO" and is rotated too.
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1B1), 0), OpenMode.ForWrite), AttributeReference).TextString = ""
+            tr.Commit()
+        End Using
+        doc.Editor.Answers.Enqueue("1B0")
+        frm.RotacionarVeio()
+        Assert.That(Salvo("insert lateral$CAIXA$1.8 #1B0"), Does.Contain("layer=CAIXA$MDF18H").And.Contain("attrib NOME MODULO"))
+    End Sub
+
+    <Test>
     Public Sub RedxEditaUmaPecaEscolhida()
         doc.Editor.Answers.Enqueue("1A2")
         AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: Chapa=MDF25; click=btnAltera")
