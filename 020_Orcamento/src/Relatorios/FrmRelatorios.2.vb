@@ -23,6 +23,7 @@ Partial Public Class FrmRelatorios
             ' The colour depends on the code's position in Globals.ListaFitas, not on the code
             ' itself. The same 16-colour table is repeated for all four sides and must be kept
             ' identical.
+            Dim anterior As Pen = pen
             Select Case GetFitaCount(f1)
                 Case 0
                     pen = New Pen(Brushes.Red, 2)
@@ -46,6 +47,7 @@ Partial Public Class FrmRelatorios
                 Case 14 : pen = New Pen(Brushes.DarkRed, 2)
                 Case 15 : pen = New Pen(Brushes.Maroon, 2)
             End Select
+            If pen IsNot anterior Then anterior.Dispose()
             pen.DashStyle = Drawing2D.DashStyle.Dash
             ' Edge lines sit just inside the 1..28 frame: top at y=3, bottom at y=26, left at x=3
             ' and right at x=26.
@@ -54,6 +56,7 @@ Partial Public Class FrmRelatorios
             g.DrawLine(pen, InicioLinha, fimLinha)
         End If
         If f2 <> Nothing Then
+            Dim anterior As Pen = pen
             Select Case GetFitaCount(f2)
                 Case 0
                     pen = New Pen(Brushes.Red, 2)
@@ -77,12 +80,14 @@ Partial Public Class FrmRelatorios
                 Case 14 : pen = New Pen(Brushes.DarkRed, 2)
                 Case 15 : pen = New Pen(Brushes.Maroon, 2)
             End Select
+            If pen IsNot anterior Then anterior.Dispose()
             pen.DashStyle = Drawing2D.DashStyle.Dash
             Dim InicioLinha As New Point(3, 26)
             Dim fimLinha As New Point(27, 26)
             g.DrawLine(pen, InicioLinha, fimLinha)
         End If
         If f3 <> Nothing Then
+            Dim anterior As Pen = pen
             Select Case GetFitaCount(f3)
                 Case 0
                     pen = New Pen(Brushes.Red, 2)
@@ -106,12 +111,14 @@ Partial Public Class FrmRelatorios
                 Case 14 : pen = New Pen(Brushes.DarkRed, 2)
                 Case 15 : pen = New Pen(Brushes.Maroon, 2)
             End Select
+            If pen IsNot anterior Then anterior.Dispose()
             pen.DashStyle = Drawing2D.DashStyle.Dash
             Dim InicioLinha As New Point(3, 3)
             Dim fimLinha As New Point(3, 27)
             g.DrawLine(pen, InicioLinha, fimLinha)
         End If
         If f4 <> Nothing Then
+            Dim anterior As Pen = pen
             Select Case GetFitaCount(f4)
                 Case 0
                     pen = New Pen(Brushes.Red, 2)
@@ -135,6 +142,7 @@ Partial Public Class FrmRelatorios
                 Case 14 : pen = New Pen(Brushes.DarkRed, 2)
                 Case 15 : pen = New Pen(Brushes.Maroon, 2)
             End Select
+            If pen IsNot anterior Then anterior.Dispose()
             pen.DashStyle = Drawing2D.DashStyle.Dash
             Dim InicioLinha As New Point(26, 3)
             Dim fimLinha As New Point(26, 27)
@@ -436,6 +444,7 @@ Partial Public Class FrmRelatorios
                     e.Graphics.DrawString(CStr("R$ " & DtvResumo.Item(4, LinhaAtual).Value), f9, System.Drawing.Brushes.Black, rec, Strf)
                     e.Graphics.DrawLine(pn, New Point(rec.X - 2, rec.Y), New Point(rec.X - 2, rec.Y + rec.Height))
 
+                    pn.Dispose()
                     cont2 += 1
                     LinhaAtual += 1
                     ' Breaks the page once the next row would come within 120 px of the page
@@ -445,6 +454,7 @@ Partial Public Class FrmRelatorios
                         ' Leaves the page count reached so far in Globals.printpages.
                         Globals.printpages = paginaatual
                         e.HasMorePages = True
+                        p.Dispose() : fb11.Dispose() : fb13.Dispose() : fb10.Dispose() : fn10.Dispose() : f9.Dispose()
                         Return
                     End If
                 End If
@@ -463,6 +473,7 @@ Partial Public Class FrmRelatorios
                 e.Graphics.DrawLine(p, MarginLeft, y, MarginLeft + 780, y)
                 y += 30
             End If
+            p.Dispose() : fb11.Dispose() : fb13.Dispose() : fb10.Dispose() : fn10.Dispose() : f9.Dispose()
 
 
         Catch ex As Exception
