@@ -99,9 +99,9 @@ Partial Public Class FrmRelatorios
                                     ' are written. A module with no matching parts adds no line.
                                     If ListaPecasTemp(i).CodModulo = linha.Cells(0).Value Then
                                         ' Each line starts with the module code, followed by that
-                                        ' part's fields. DescriMat and Valor have their dots
+                                        ' part's fields. Quantidade and Valor have their dots
                                         ' turned into commas.
-                                        Arquivo.WriteLine(Trim(linha.Cells(0).Value) & ";" & Trim(ListaPecasTemp(i).CodMat) & ";" & Trim(ListaPecasTemp(i).DescriMat).Replace(".", ",") & ";" & Trim(ListaPecasTemp(i).Quantidade) & ";" & Trim(ListaPecasTemp(i).Unidades) & ";" & Trim(ListaPecasTemp(i).Valor).Replace(".", ","))
+                                        Arquivo.WriteLine(Trim(linha.Cells(0).Value) & ";" & Trim(ListaPecasTemp(i).CodMat) & ";" & Trim(ListaPecasTemp(i).DescriMat) & ";" & Trim(ListaPecasTemp(i).Quantidade).Replace(".", ",") & ";" & Trim(ListaPecasTemp(i).Unidades) & ";" & Trim(ListaPecasTemp(i).Valor).Replace(".", ","))
                                     End If
                                 Next
                             Next

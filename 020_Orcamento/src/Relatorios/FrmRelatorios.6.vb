@@ -86,7 +86,7 @@ Partial Public Class FrmRelatorios
                                         ' The module code goes first on each line, so every line
                                         ' names its module.
                                         If ListaPecasTemp(i).CodModulo = row.Cells(0).Value Then
-                                            csv.WriteLine(Trim(row.Cells(0).Value) + ";" + Trim(ListaPecasTemp(i).CodMat) + ";" + Trim(ListaPecasTemp(i).DescriMat).Replace(".", ",") + ";" + Trim(ListaPecasTemp(i).Quantidade) + ";" + Trim(ListaPecasTemp(i).Unidades) + ";" + Trim(ListaPecasTemp(i).Valor).Replace(".", ","))
+                                            csv.WriteLine(Trim(row.Cells(0).Value) + ";" + Trim(ListaPecasTemp(i).CodMat) + ";" + Trim(ListaPecasTemp(i).DescriMat) + ";" + Trim(ListaPecasTemp(i).Quantidade).Replace(".", ",") + ";" + Trim(ListaPecasTemp(i).Unidades) + ";" + Trim(ListaPecasTemp(i).Valor).Replace(".", ","))
                                         End If
                                     Next
 
