@@ -492,6 +492,7 @@ Partial Public Class FrmRelatorios
                             e.Graphics.DrawImage(img, recf)
                             img.Dispose()
                             e.Graphics.DrawLine(_P2, New Point(recf.X - 2, recf.Y), New Point(recf.X - 2, recf.Y + recf.Height))
+                            _P2.Dispose()
                             ' The component price and the module total are drawn only when
                             ' ocultarpreco is 0.
                             If ocultarpreco = 0 Then
