@@ -406,6 +406,37 @@ Public Class RelatoriosTests
         Assert.That(File.ReadAllText(dcc), Does.Contain("[LISTAUSI]"))
     End Sub
 
+    ''' <summary>USI, the drilling plans of all modules as the printer gets them: the door's and the
+    ''' side's plans fill one page, and no empty page follows the last plan.</summary>
+    <Test>
+    Public Sub UsiImprimeOsPlanosSemPaginaVazia()
+        Exec("UPDATE Parametros SET Valor='1' WHERE Codigo='cobrarsusinagem'")
+        Dim dlg As New Dialogos
+        Dim pd As Printing.PrintDocument = Nothing
+        Dim paginas As Integer = 0
+        dlg.Acoes("FrmPrint") = Fechando(Sub(f) pd = Ctl(Of PrintPreviewControl)(f, "PrintPreviewControl1").Document)
+        dlg.Acoes("FrmUsinagens") = Fechando(
+            Sub(f)
+                dlg.Respostas.Enqueue(DialogResult.Yes)
+                Clicar(Ctl(Of ToolStrip)(f, "ToolStrip3"), "btnPrintPlanos")
+                ' Once the preview is closed, the screen has set its counters back.
+                Using bmp As New Bitmap(850, 1100), g = Graphics.FromImage(bmp)
+                    Dim args As Printing.PrintPageEventArgs
+                    Do
+                        args = New Printing.PrintPageEventArgs(g, New Rectangle(100, 100, 650, 900), New Rectangle(0, 0, 850, 1100), Nothing)
+                        GetType(Printing.PrintDocument).GetMethod("OnPrintPage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pd, {args})
+                        paginas += 1
+                    Loop While args.HasMorePages AndAlso paginas < 5
+                End Using
+            End Sub)
+        Try
+            Rodar(2, dlg)
+        Finally
+            Exec("UPDATE Parametros SET Valor='0' WHERE Codigo='cobrarsusinagem'")
+        End Try
+        Assert.That(paginas, [Is].EqualTo(1), String.Join(" / ", dlg.Mensagens))
+    End Sub
+
     ''' <summary>Sheets bought whole (ModCalc 1): the 0,441 sheet used is charged as 1; the extra
     ''' 0,559 x 300 = 167,74 goes into the material's cost and, half each, into the two modules.</summary>
     <Test>
