@@ -406,6 +406,37 @@ Public Class RelatoriosTests
         Assert.That(File.ReadAllText(dcc), Does.Contain("[LISTAUSI]"))
     End Sub
 
+    ''' <summary>USI, three pins (Tipo 18) along the door's left edge into a side standing beside
+    ''' it, 50 from the bottom and 100 from the top: the middle pin is at 50 + (718 - 150) / 2 = 334
+    ''' in the side as in the door.</summary>
+    <Test>
+    Public Sub UsiFuraOPinoDoMeioNaAlturaDaPeca()
+        Dim dwg = doc.Name
+        doc.CloseAndDiscard()
+        File.WriteAllText(dwg, File.ReadAllText(dwg).Replace("group balcao description=Balcao members=1A0,1A1,1A2,1A3",
+            "solid #1A9 min=-1.8,-55,0 max=0,0,72 layer=""CAIXA$1.8""" & vbLf & "  xdata DOMUS 1000=""lateral;balcao;MDF18;;;FITA1;;;;0;domus;0;0;0;Lateral extra;0""" & vbLf &
+            "  xdata tipoaju 1000=domus" & vbLf & "group balcao description=Balcao members=1A0,1A1,1A2,1A3,1A9"))
+        doc = Application.DocumentManager.Open(dwg)
+        ' The pin's holes: 8 x 10 in the door (A, C), 8 x 12 in the side (D, E).
+        Exec("INSERT INTO Materiais (Codigo,Descricao,Marca,Tipo,Preco,Desp,Veio,ModCalc,Img,A,B,C,D,E) VALUES ('PINO1','Pino 8','1',18,1,0,0,0,'',8,0,10,8,12)")
+        Exec("INSERT INTO OutrosEscolhidosTabelas VALUES ('domus','PINO1','INF','Pino 8','ptabrir','','',1,3,3,'SOMENTE ESQUERDA',50,100,0,0,0,0)")
+        Exec("UPDATE Parametros SET Valor='1' WHERE Codigo='cobrarsusinagem'")
+        Try
+            Rodar(2, New Dialogos)
+        Finally
+            Exec("UPDATE Parametros SET Valor='0' WHERE Codigo='cobrarsusinagem'")
+            Exec("DELETE FROM OutrosEscolhidosTabelas WHERE Codigo='PINO1'")
+            Exec("DELETE FROM Materiais WHERE Codigo='PINO1'")
+        End Try
+        ' The heights of the 8 mm holes in a piece's file (FURO, face, x, y, diam, prof, FIMFURO).
+        Dim alturas = Function(arquivo As String)
+                          Dim ls = File.ReadAllLines(Path.Combine(pasta, "usinagem", arquivo))
+                          Return Enumerable.Range(0, ls.Length - 4).Where(Function(k) ls(k) = "FURO" AndAlso ls(k + 4) = "8").Select(Function(k) ls(k + 3)).ToList
+                      End Function
+        Assert.That(alturas("balcao-Porta-3.txt"), [Is].EqualTo({"50", "334", "618"}))
+        Assert.That(alturas("balcao-Lateral extra-4.txt"), [Is].EqualTo({"50", "334", "618"}))
+    End Sub
+
     ''' <summary>USI, the drilling plans of all modules as the printer gets them: the door's and the
     ''' side's plans fill one page, and no empty page follows the last plan.</summary>
     <Test>
