@@ -29,7 +29,7 @@ Partial Public Class FrmAplicaMat
                     acLyrTbl = trans.GetObject(db.LayerTableId, OpenMode.ForRead)
                     If acLyrTbl.Has(ent.Layer) Then
                         acLyrTbl.UpgradeOpen()
-                        Dim acLyrTblRec As LayerTableRecord = trans.GetObject(acLyrTbl(ent.Layer), OpenMode.ForRead)
+                        Dim acLyrTblRec As LayerTableRecord = trans.GetObject(acLyrTbl(ent.Layer), OpenMode.ForWrite)
                         acLyrTblRec.MaterialId = MATDICTIONARY(m.Codigo & If(rota, "H", ""))
                     End If
                 End If
@@ -104,7 +104,7 @@ Partial Public Class FrmAplicaMat
                             acLyrTbl = trans.GetObject(db.LayerTableId, OpenMode.ForRead)
                             If acLyrTbl.Has(ent.Layer) Then
                                 acLyrTbl.UpgradeOpen()
-                                Dim acLyrTblRec As LayerTableRecord = trans.GetObject(acLyrTbl(ent.Layer), OpenMode.ForRead)
+                                Dim acLyrTblRec As LayerTableRecord = trans.GetObject(acLyrTbl(ent.Layer), OpenMode.ForWrite)
                                 If Not IsDBNull(MATDICTIONARY(Fex & If(rota, "H", ""))) Then
                                     acLyrTblRec.MaterialId = MATDICTIONARY(Fex & If(rota, "H", ""))
                                 End If
