@@ -29,12 +29,16 @@ Partial Public Class EditaMaterial
                     If System.IO.File.Exists(texturaPlaca) Then bmp = Image.FromFile(Replace(texturaPlaca, "\", "/"))
                     ' This draws through CreateGraphics, so the drawing is not kept and is lost on
                     ' the panel's next repaint.
-                    btn.CreateGraphics.DrawImage(bmp, rec_image)
+                    Using g As Graphics = btn.CreateGraphics
+                        g.DrawImage(bmp, rec_image)
+                    End Using
                     bmp.Dispose()
                     rec_image = New Rectangle(btn.Height + 10, 5, btn.Width - (btn.Height + 10), btn.Height - 10)
                     Dim drawFormat As New StringFormat
                     drawFormat.LineAlignment = StringAlignment.Center
-                    btn.CreateGraphics.DrawString(Desc, font, Brushes.Black, rec_image, drawFormat)
+                    Using g As Graphics = btn.CreateGraphics
+                        g.DrawString(Desc, font, Brushes.Black, rec_image, drawFormat)
+                    End Using
                     Select Case btn.Name
                         Case "btnPlaca" : btnDelChapa.Visible = True
                         Case "btnRevExt" : btnDelRevex.Visible = True
@@ -253,6 +257,7 @@ Partial Public Class EditaMaterial
                         If PecaAtual.Rota = 1 Then i.RotateFlip(RotateFlipType.Rotate270FlipX)
                 End Select
                 g1.DrawImage(i, _rectC)
+                i.Dispose()
             Else
                 g1.FillRectangle(c, _rectC)
             End If
