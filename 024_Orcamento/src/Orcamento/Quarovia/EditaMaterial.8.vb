@@ -41,9 +41,6 @@ Partial Public Class EditaMaterial
             ' An empty grid draws only the bare panel.
             If DtvOutros.Rows.Count > 0 Then
                 For rr As Integer = 0 To DtvOutros.Rows.Count - 1
-                    ' Handles pending window messages once per row. Other events, including
-                    ' another Paint of this box, can run before the loop ends.
-                    Application.DoEvents()
                     ' Rows with an empty first cell are skipped, such as the grid's blank new-row
                     ' line.
                     If DtvOutros.Item(0, rr).Value <> Nothing Then
@@ -386,9 +383,9 @@ Partial Public Class EditaMaterial
                                     Dim dlt As Single = _pt.X + wwf - qt - 1
                                     Dim ft As Single = _pt.Y + ql
                                     ' Mirror of ft. For example, with hh 190 and ql 30, ft is 50
-                                    ' and fu is 180. The circle's box then starts 30 px above the
-                                    ' bottom edge, at Y 210.
-                                    Dim fu As Single = (_pt.Y + hhf) - ql
+                                    ' and fu is 180 - dfu. The circle's box then ends 30 px above
+                                    ' the bottom edge, at Y 210.
+                                    Dim fu As Single = (_pt.Y + hhf) - ql - dfu
                                     si = New Size(dfu, dfu)
                                     If qua > 1 Then
                                         For fs As Integer = 0 To qua - 1
@@ -473,7 +470,7 @@ Partial Public Class EditaMaterial
                                         End If
                                     End If
                                 End If
-                            ' Same layout as FACE Y, plus a second row at fu, which is ql back
+                            ' Same layout as FACE Y, plus a second row whose circles end ql back
                             ' from _pt.X + wwf.
                             Case "FACE Y ESPELHADA"
                                 If qua > 0 Then
@@ -482,7 +479,7 @@ Partial Public Class EditaMaterial
                                     Dim dff As Single = _pt.Y + qf - 1
                                     Dim dft As Single = _pt.Y + hhf - qt - 1
                                     Dim ft As Single = _pt.X + ql
-                                    Dim fu As Single = (_pt.X + wwf) - ql
+                                    Dim fu As Single = (_pt.X + wwf) - ql - dfu
                                     si = New Size(dfu, dfu)
                                     If qua > 1 Then
                                         For fus As Integer = 0 To qua - 1
