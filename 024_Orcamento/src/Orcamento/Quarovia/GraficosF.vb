@@ -199,7 +199,10 @@ Public Class GraficosF
             ' MaxWidth.
             Dim rp As New Rectangle(px, 3, MaxWidth, 17)
             g.DrawString(desc, ft, brush, rp)
+            ft.Dispose()
         End If
+        pene.Dispose()
+        fonte.Dispose()
     End Sub
     ''' <summary>
     ''' Draws one dashed line per band code just inside the outline: b1 top, b2 bottom, b3 left, b4
@@ -518,6 +521,8 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
             pena.DashStyle = Drawing2D.DashStyle.Dash
             _g.DrawRectangle(pena, _rectC)
             _g.FillRectangle(solid, _rectC)
+            solid.Dispose()
+            pena.Dispose()
         Catch ex As Exception
             MsgBox("GPRINT.CreatePeca: " & ex.Message & vbCrLf & ex.StackTrace)
         End Try
@@ -533,6 +538,7 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
         Dim bb As Brush = Brushes.White
         Dim bf As Brush = Brushes.Lime
         Dim Penn As Pen = New Pen(b, 2)
+        Dim PenCur As Pen = New Pen(bf, 3)
         ' Print mode uses larger text, circles and arrowheads: 12 point and 30 pixels, against 9
         ' point and 20 pixels on screen.
         Dim font As Font = New Font("Calibri", If(print, 12, 9))
@@ -570,7 +576,7 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
         Select Case dir.Substring(0, dir.Length - (dir.Length - 1))
             Case "Y"
                 If cur Then
-                    _g.DrawLine(New Pen(bf, 3), x1, y1, x2, y2)
+                    _g.DrawLine(PenCur, x1, y1, x2, y2)
                     _g.FillPolygon(bf, posc)
                     _g.FillPolygon(bf, posc1)
                 End If
@@ -579,7 +585,7 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
                 _g.DrawString(Id, font, b, rp1, sf)
             Case "X"
                 If cur Then
-                    _g.DrawLine(New Pen(bf, 3), x1, y1, x2, y2)
+                    _g.DrawLine(PenCur, x1, y1, x2, y2)
                     _g.FillPolygon(bf, posf)
                     _g.FillPolygon(bf, posf1)
                 End If
@@ -590,7 +596,7 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
                 Select Case dir.Substring(0, dir.Length - (dir.Length - 2))
                 Case "RY"
                     If cur Then
-                        _g.DrawLine(New Pen(bf, 3), x1, y1, x2, y2)
+                        _g.DrawLine(PenCur, x1, y1, x2, y2)
                         _g.FillPolygon(bf, posc)
                         _g.FillPolygon(bf, posc1)
                     End If
@@ -599,7 +605,7 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
                     _g.DrawString(Id, font, b, rp1, sf)
                 Case "RX"
                     If cur Then
-                        _g.DrawLine(New Pen(bf, 3), x1, y1, x2, y2)
+                        _g.DrawLine(PenCur, x1, y1, x2, y2)
                         _g.FillPolygon(bf, posf)
                         _g.FillPolygon(bf, posf1)
                     End If
@@ -608,6 +614,9 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
                     _g.DrawString(Id, font, b, rp0, sf)
             End Select
         End Select
+        Penn.Dispose()
+        PenCur.Dispose()
+        font.Dispose()
     End Sub
     ''' <summary>
     ''' Returns the position of cod in Globals.ListaFitas, which picks its colour from the palette.
@@ -713,6 +722,7 @@ FFace4:     Dim p1 As New Point(CInt(px - 2 + width), CInt(py + 2))
                 End If
             Next
         End If
+        g.Dispose()
         Return thisBitmapDraw
     End Function
     ''' <summary>
@@ -1007,6 +1017,7 @@ FFace4:     Dim p1 As New Point(CInt(px + width - 3), py + 3)
                 g.DrawString(b4, font, Brushes.Black, r, sf)
             End If
         End If
+        font.Dispose()
     End Sub
     ''' <summary>
     ''' px and py are 5 pixels above and to the left of the label. The base text therefore lands 5
@@ -1037,6 +1048,7 @@ FFace4:     Dim p1 As New Point(CInt(px + width - 3), py + 3)
         Dim rVert As New Rectangle(ptVert, szVert)
         sf.FormatFlags = StringFormatFlags.DirectionVertical
         g.DrawString(al, font, brush, rVert, sf)
+        font.Dispose()
     End Sub
 #End Region
 
