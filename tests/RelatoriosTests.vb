@@ -563,4 +563,21 @@ Public Class RelatoriosTests
         End Try
     End Sub
 
+    ''' <summary>A handle and a hinge each related to the other: both are loaded once and the
+    ''' pricing ends.</summary>
+    <Test>
+    Public Sub RelacaoMutuaCarregaCadaMaterialUmaVez()
+        Exec("INSERT INTO MateriaisRelacoes VALUES (1,'PUX1','DOB1',1)")
+        Exec("INSERT INTO MateriaisRelacoes VALUES (2,'DOB1','PUX1',1)")
+        Dim dlg As New Dialogos
+        Dim resumo As List(Of String) = Nothing
+        dlg.Acoes("FrmRelatorios") = Fechando(Sub(f) resumo = Linhas(Ctl(Of DataGridView)(f, "DtvResumo")))
+        Try
+            Rodar(1, dlg)
+        Finally
+            Exec("DELETE FROM MateriaisRelacoes")
+        End Try
+        Assert.That(resumo.Select(Function(l) l.Split("|"c)(0)), [Is].EqualTo({"MDF18", "FITA1", "PUX1", "DOB1"}))
+    End Sub
+
 End Class
