@@ -324,6 +324,27 @@ Public Class RelatoriosTests
         Assert.That(File.ReadAllLines(Path.Combine(pasta, "listapecas.txt")), Has.Some.StartsWith("balcao,59.80,71.80,1.80,ptabrir_se,FRENTE$npA1,"))
     End Sub
 
+    ''' <summary>RELM with a door edged in two tapes: the second tape is charged too and taken off
+    ''' the door's cut size.</summary>
+    <Test>
+    Public Sub RelmCobraCadaFitaDaPorta()
+        Dim dwg = doc.Name
+        doc.CloseAndDiscard()
+        File.WriteAllText(dwg, File.ReadAllText(dwg).Replace("ptabrir;MDF18;;;FITA1;FITA1;FITA1;FITA1;", "ptabrir;MDF18;;;FITA1;FITA2;FITA1;FITA1;"))
+        doc = Application.DocumentManager.Open(dwg)
+        Exec("INSERT INTO Materiais (Codigo,Descricao,Marca,Tipo,Preco,Desp,Base,Altura,Espessura,Veio,ModCalc,Img) VALUES ('FITA2','Fita preta 22','1',3,60,0,50000,22,1,0,0,'')")
+        Dim dlg As New Dialogos
+        Dim resumo As List(Of String) = Nothing
+        dlg.Acoes("FrmRelatorios") = Fechando(Sub(f) resumo = Linhas(Ctl(Of DataGridView)(f, "DtvResumo")))
+        Try
+            Rodar(1, dlg)
+        Finally
+            Exec("DELETE FROM Materiais WHERE Codigo='FITA2'")
+        End Try
+        Assert.That(resumo, Has.Some.StartsWith("FITA2|Fita preta 22|"))
+        Assert.That(File.ReadAllLines(Path.Combine(pasta, "listapecas.txt")), Has.Some.StartsWith("balcao,59.80,71.80,1.80,ptabrir_se,"))
+    End Sub
+
     ''' <summary>RELM, the modules report printed with all its components: page 1 shows a price
     ''' line for every component the modules export lists, the first of each module included, and
     ''' each module's total.</summary>
