@@ -256,4 +256,22 @@ Public Class EditorPortasTests
         Assert.That(Valor("SELECT COUNT(*) FROM Portas WHERE Codigo='npD1'"), [Is].EqualTo(0))
     End Sub
 
+    ''' <summary>Salvar writes back the rail count and position the door model has stored.</summary>
+    <Test>
+    Public Sub GerenciarSalvarGuardaAsTravessasDoModelo()
+        Exec("UPDATE Portas SET qtrav='2', postrav='H' WHERE Codigo='npB1'")
+        Try
+            NoEditor(Sub(f)
+                         Dim g = Ctl(Of DataGridView)(f, "DtvFrentes")
+                         g.CurrentCell = g.Rows.Cast(Of DataGridViewRow).First(Function(r) Trim(r.Cells(1).Value) = "npB1").Cells(1)
+                         Ctl(Of Button)(f, "btnSalvar").PerformClick()
+                         Ctl(Of Button)(f, "btnCancelar").PerformClick()
+                     End Sub)
+            Clicar(Ctl(Of Button)(frm, "btnGerenciar"))
+            Assert.That({"qtrav", "postrav"}.Select(Function(c) Trim(Valor("SELECT " & c & " FROM Portas WHERE Codigo='npB1'").ToString)), [Is].EqualTo({"2", "H"}))
+        Finally
+            Exec("UPDATE Portas SET qtrav='', postrav='' WHERE Codigo='npB1'")
+        End Try
+    End Sub
+
 End Class
