@@ -1750,7 +1750,6 @@ proxPeca:
                     If Not ucsTab.Has("domuscad") Then
                         ucsRec = New UcsTableRecord
                         ucsRec.Name = "domuscad"
-                        ucsTab.UpgradeOpen()
                         ucsTab.Add(ucsRec)
                         MAIN_TRANS.AddNewlyCreatedDBObject(ucsRec, True)
                         ucsRec.Dispose()
