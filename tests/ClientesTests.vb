@@ -137,7 +137,7 @@ Public Class ClientesTests
         Dim ends = Ler("SELECT * FROM Clientes_enderecos WHERE Codigo='4'")
         Assert.AreEqual("Av. Brasil|Manaus|AM", Trim(ends.Rows(0)("Endereco")) & "|" & Trim(ends.Rows(0)("Cidade")) & "|" & Trim(ends.Rows(0)("UF")))
         Assert.AreEqual("Bia", Trim(Ler("SELECT * FROM Clientes_contatos WHERE Codigo='4'").Rows(0)("NomeContato")))
-        ' The list reopened after the insert still knows the user (it used to reopen without it).
+        ' The list reopened after the insert still knows the user.
         Assert.AreEqual("ana", respReaberta)
     End Sub
 

@@ -87,7 +87,7 @@ Public Class DialogosTests
         End Using
     End Sub
 
-    ''' <summary>Add stores the edge tape chosen and the waste with its decimals (both slips).</summary>
+    ''' <summary>Add stores the edge tape chosen and the waste with its decimals.</summary>
     <Test>
     Public Sub Chapas_Adiciona()
         Dim d As New Dialogos()
