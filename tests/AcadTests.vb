@@ -157,7 +157,7 @@ Public Class AcadTests
             Assert.That(br.XData.ToString(), Does.Contain("(1001,DOMUS_ORCA_NOME)(1000,A10;Modulo;1B0;domus;600;550;720;;1;cozinha;").And.Contain("(1001,tipoaju)(1000,cozinha)"))
             Assert.That(Grupo("M2").Description, [Is].EqualTo("Balcao"))
             Assert.That(Grupo("M2").GetAllEntityIds(), Has.Length.EqualTo(4))
-            Assert.That(CType(Obj("1A2").XData.ToString(), String), Does.Not.Contain("tipoaju"))
+            Assert.That(Obj("1A2").XData.ToString(), Does.Not.Contain("tipoaju"))
         End Using
     End Sub
 
