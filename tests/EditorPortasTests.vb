@@ -207,7 +207,7 @@ Public Class EditorPortasTests
     Public Sub UmaGuardaADescricaoComParenteses()
         Using tr = doc.Database.TransactionManager.StartTransaction()
             CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1B2), 0), OpenMode.ForWrite), Entity).XData =
-                New ResultBuffer(New TypedValue(1001, "DOMUS_ORCA_NOME"), New TypedValue(1000, "ptabrir_sd;MDF18;;;FITA1;FITA1;FITA1;FITA1;0;domus;0;0;0;Porta (vidro);0;;PUX0;2;0"))
+                New ResultBuffer(New TypedValue(DxfCode.ExtendedDataRegAppName, "DOMUS_ORCA_NOME"), New TypedValue(DxfCode.ExtendedDataAsciiString, "ptabrir_sd;MDF18;;;FITA1;FITA1;FITA1;FITA1;0;domus;0;0;0;Porta (vidro);0;;PUX0;2;0"))
             tr.Commit()
         End Using
         doc.Editor.Answers.Enqueue("1B2")
