@@ -57,7 +57,7 @@ Public Class MateriaisTests
     End Function
 
     Private Sub Exec(sql As String, ParamArray p() As Object)
-        Using cn As New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")
+        Using cn As New SqlConnection(cs)
             cn.Open()
             Dim cmd As New SqlCommand(sql, cn)
             For k = 0 To p.Length - 1
