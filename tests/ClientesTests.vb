@@ -114,12 +114,12 @@ Public Class ClientesTests
                 Ctl(Of CheckBox)(c, "chkJuridica").Checked = True
                 Ctl(Of TextBox)(c, "txtCnpj").Text = "99.888.777/0001-66"
                 Ctl(Of Button)(c, "btnAddEndereco").PerformClick()
-                Dim e = Ctl(Of DataGridView)(c, "DtvEnderecos")
-                e(1, 0).Value = "Av. Brasil" : e(2, 0).Value = "500" : e(5, 0).Value = "AM"
-                e(4, 0).Value = "Manaus"
+                Dim enderecos = Ctl(Of DataGridView)(c, "DtvEnderecos")
+                enderecos(1, 0).Value = "Av. Brasil" : enderecos(2, 0).Value = "500" : enderecos(5, 0).Value = "AM"
+                enderecos(4, 0).Value = "Manaus"
                 Ctl(Of Button)(c, "btnAddContato").PerformClick()
-                Dim k = Ctl(Of DataGridView)(c, "DtvContatos")
-                k(0, 0).Value = "Bia" : k(2, 0).Value = "9999-0000"
+                Dim contatos = Ctl(Of DataGridView)(c, "DtvContatos")
+                contatos(0, 0).Value = "Bia" : contatos(2, 0).Value = "9999-0000"
                 Ctl(Of Button)(c, "btnSalvar").PerformClick()
             End Sub,
             Sub(f) Botao(f, "btnAdd").PerformClick(),
