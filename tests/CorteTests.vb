@@ -183,12 +183,11 @@ Public Class CorteTests
     ''' with grain (not 2).</summary>
     <Test>
     Public Sub SobrasDoPlanoSaoUsadas()
-        Dim o = sobras
         For Each m In {"MDF18T", "MDP15T"}
-            Validar(o, m)
+            Validar(sobras, m)
         Next
-        Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDF18T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(2))
-        Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDP15T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(1))
+        Assert.That(sobras.ListaChapas.FindAll(Function(c) c.Codigo = "MDF18T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(2))
+        Assert.That(sobras.ListaChapas.FindAll(Function(c) c.Codigo = "MDP15T").Sum(Function(c) Math.Max(c.Duplicatas, 1)), [Is].EqualTo(1))
     End Sub
 
     ''' <summary>With unified areas (uniareas 1) a row of equal pieces is cut as a block: the area
