@@ -3,7 +3,7 @@ Partial Public Class DataEntryForm
 
     ''' <summary>
     ''' Values read by CarregaVariaveis: the file paths, the codigos.txt and corredicas3.txt lines
-    ''' and the stored option numbers, all kept as text like the fields of DataEntryForm.4.vb.
+    ''' and the stored option numbers, all kept as text like the fields of DataEntryForm.ImagensTotaisGerais.vb.
     ''' </summary>
     Dim tipoaju, arquivo, arquivocod, cod01a, cod01b, cod01c, cod02a, cod03a, cod04a, cod05a, cod06a, cod06b,
          cod06c, cod06d, cod06e, cod07a, cod08a, cod09a, cod09b, cod11a, cod11b, cod11c, cod12a, cod13a,
