@@ -2583,11 +2583,9 @@ segue4:
         Dim min As Integer = 128
         Dim max As Integer = 250
 
-        Dim col = _rnd
-
-        Dim r = col.Next(min, max)
-        Dim g = col.Next(min, max)
-        Dim b = col.Next(min, max)
+        Dim r = _rnd.Next(min, max)
+        Dim g = _rnd.Next(min, max)
+        Dim b = _rnd.Next(min, max)
 
         Return New SolidBrush(Color.FromArgb(255, r, g, b))
 
