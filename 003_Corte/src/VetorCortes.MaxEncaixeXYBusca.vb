@@ -788,14 +788,12 @@ Partial Public Class VetorCortes
 
     Private Function Lista_hvprud(ByVal l As Lista) As Boolean
         If vlcur < 0 OrElse vlcur > ListaPecas.Count - 1 Then Return False
-        Dim atual As Lista = ListaPecas(vlcur)
-        Return (l IsNot atual) And (l.Codigo = ccur) And (l.Quantidade > 0) And (l.Altura <= hpecas)
+        Return (l IsNot ListaPecas(vlcur)) And (l.Codigo = ccur) And (l.Quantidade > 0) And (l.Altura <= hpecas)
     End Function
 
     Private Function Lista_vvprud(ByVal l As Lista) As Boolean
         If vlcur < 0 OrElse vlcur > ListaPecas.Count - 1 Then Return False
-        Dim atual As Lista = ListaPecas(vlcur)
-        Return (l IsNot atual) And (l.Codigo = ccur) And (l.Quantidade > 0) And (l.Base <= wpecas)
+        Return (l IsNot ListaPecas(vlcur)) And (l.Codigo = ccur) And (l.Quantidade > 0) And (l.Base <= wpecas)
     End Function
 
 End Class
