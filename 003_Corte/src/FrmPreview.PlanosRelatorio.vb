@@ -71,8 +71,7 @@ Partial Public Class FrmPreview
 
         Dim mat As Material = xListaMateriais.Find(Function(m) m.Codigo = codigo)
         If Not IsNothing(mat) Then lbMaterialUtil.Text = mat.Descricao
-        Dim folhas As Integer = xIDsViewers.Where(Function(c) c.eSobra = 0).Sum(Function(c) If(c.Duplicatas > 0, c.Duplicatas, 1))
-        lbQtdePlacas.Text = folhas
+        lbQtdePlacas.Text = xIDsViewers.Where(Function(c) c.eSobra = 0).Sum(Function(c) If(c.Duplicatas > 0, c.Duplicatas, 1))
         Dim sobras As List(Of Pedaco) = xListaPedacos.FindAll(Function(pe) pe.Codigo = codigo And pe.Id = "s")
         lbSobrasUtil.Text = sobras.Count
         lbTotalSobrasUtil.Text = Math.Round(sobras.Sum(Function(pe) pe.Base * pe.Altura / 1000000), 3)
