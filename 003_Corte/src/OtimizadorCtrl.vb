@@ -62,7 +62,7 @@ Public Class OtimizadorCtrl
         Next
 
         ' Only sheet materials are cut; a band or any other type keeps its pieces out.
-        Dim mats As List(Of Material) = xListaMateriais.FindAll(Function(m) ListaPartes.Exists(Function(pt) Trim(pt.Codigo) = m.Codigo) And (m.Tipo = 0 Or m.Tipo = 1 Or m.Tipo = 2 Or m.Tipo = 26 Or m.Tipo = 27 Or m.Tipo = 28 Or (m.Tipo >= 5 And m.Tipo <= 8)))
+        Dim mats As List(Of Material) = xListaMateriais.FindAll(Function(m) ListaPartes.Exists(Function(pt) Trim(pt.Codigo) = m.Codigo) And (m.Tipo = 0 Or m.Tipo = 1 Or m.Tipo = 2 Or m.Tipo = 26 Or m.Tipo = 27 Or m.Tipo = 28 Or (m.Tipo >= Material.Tipos.Faqueada And m.Tipo <= Material.Tipos.BeRusticoL)))
         For Each m As Material In mats
             m.Otimizado = True
         Next
@@ -160,7 +160,7 @@ Public Class OtimizadorCtrl
     Private Sub SelecionarMateriais(mats As List(Of Material))
         Dim frm As New FrmRefilarMateriais
         For Each m As Material In mats
-            frm.DtvSobras.Rows.Add(1, If(m.Tipo >= 5 And m.Tipo <= 8, 0, 1), m.Codigo, m.Descricao, m.Base, m.Altura, m.Base - RX, m.Altura - RY)
+            frm.DtvSobras.Rows.Add(1, If(m.Tipo >= Material.Tipos.Faqueada And m.Tipo <= Material.Tipos.BeRusticoL, 0, 1), m.Codigo, m.Descricao, m.Base, m.Altura, m.Base - RX, m.Altura - RY)
         Next
         If frm.ShowDialog() = DialogResult.OK Then
             For Each row As DataGridViewRow In frm.DtvSobras.Rows
