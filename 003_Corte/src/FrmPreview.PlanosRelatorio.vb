@@ -125,7 +125,7 @@ Partial Public Class FrmPreview
     End Sub
 
     ''' <summary>
-    ''' Page count and code of the plans a print covers: every sheet (tipoPrint 1) or the plans of
+    ''' Page count of the plans a print covers: every sheet (tipoPrint 1) or the plans of
     ''' the chosen material.
     ''' </summary>
     Private Function PlanosImpressao() As Integer
@@ -133,7 +133,7 @@ Partial Public Class FrmPreview
     End Function
 
     ''' <summary>
-    ''' Draws plan curview on a page bitmap the size pdPlanos_PDF uses: title, company footer, the
+    ''' Draws plan iv on a page bitmap the size pdPlanos_PDF uses: title, company footer, the
     ''' plan's data, its drawing and the list of its pieces.
     ''' </summary>
     Private Function PaginaPlano(iv As Integer) As Bitmap
