@@ -75,7 +75,7 @@ Partial Public Class FrmPreview
         Dim sobras As List(Of Pedaco) = xListaPedacos.FindAll(Function(pe) pe.Codigo = codigo And pe.Id = "s")
         lbSobrasUtil.Text = sobras.Count
         lbTotalSobrasUtil.Text = Math.Round(sobras.Sum(Function(pe) pe.Base * pe.Altura / 1000000), 3)
-        lbQtdePecas.Text = xListaPedacos.Where(Function(pe) pe.Codigo = codigo And IsNumeric(pe.Id) AndAlso CStr(pe.Id) <> "0").Sum(Function(pe) If(pe.Duplicatas > 0, pe.Duplicatas, 1))
+        lbQtdePecas.Text = xListaPedacos.Where(Function(pe) pe.Codigo = codigo And IsNumeric(pe.Id) AndAlso pe.Id <> "0").Sum(Function(pe) If(pe.Duplicatas > 0, pe.Duplicatas, 1))
         lbQtdeCorte.Text = xListaCortes.Where(Function(c) c.Codigo = codigo And c.Ok = False).Sum(Function(c) If(c.Duplicatas > 0, c.Duplicatas, 1))
         LbM2.Text = Math.Round(xIDsViewers.Sum(Function(c) c.Base * c.Altura * If(c.Duplicatas > 0, c.Duplicatas, 1) / 1000000), 3)
         If Not IsNothing(Otimizador) AndAlso Otimizador.Processos.ContainsKey(codigo) Then
@@ -116,7 +116,7 @@ Partial Public Class FrmPreview
         lbNroPlano.Text = CStr(ixch + 1) & " de " & CStr(qtchapas) & " - Quantidade ( " & If(ch.Duplicatas <> 0, ch.Duplicatas, 1) & " )"
         lbPBase.Text = ch.Base
         lbPAltura.Text = ch.Altura
-        lbQtdPecasPlacas.Text = xListaPedacos.Where(Function(pe) pe.Codigo = ch.Codigo And pe.Plano = ch.Plano And IsNumeric(pe.Id) AndAlso CStr(pe.Id) <> "0").Count
+        lbQtdPecasPlacas.Text = xListaPedacos.Where(Function(pe) pe.Codigo = ch.Codigo And pe.Plano = ch.Plano And IsNumeric(pe.Id) AndAlso pe.Id <> "0").Count
         lbQtdeCortesPlaca.Text = xListaCortes.Where(Function(c) c.Codigo = ch.Codigo And c.Plano = ch.Plano And c.Ok = False).Count
         LbCorteInit.Text = ch.Corte
         lbSobraUtilId.Text = If(ch.eSobra = 1, CStr(ch.IdSobra), "")
@@ -154,7 +154,7 @@ Partial Public Class FrmPreview
         gr.DrawString("GRÁFICOS DO PLANO DE CORTE", ft1, Brushes.Black, New Rectangle(100, 10, 790, 40), sf)
         gr.DrawString(Local & ", " & DateTime.Now.Day.ToString & " de " & MonthName(DateTime.Now.Month) & " de  " & DateTime.Now.Year.ToString, ft2, Brushes.Black, pl + 600, 50)
         pa = 80
-        Dim npci As Integer = xListaPedacos.Where(Function(pe) pe.Codigo = ch.Codigo And pe.Plano = ch.Plano And IsNumeric(pe.Id) AndAlso CStr(pe.Id) <> "0").Count
+        Dim npci As Integer = xListaPedacos.Where(Function(pe) pe.Codigo = ch.Codigo And pe.Plano = ch.Plano And IsNumeric(pe.Id) AndAlso pe.Id <> "0").Count
         Dim npc As Integer = xListaCortes.Where(Function(c) c.Codigo = ch.Codigo And c.Plano = ch.Plano And c.Ok = False).Count
         Dim planos As List(Of Chapa) = If(tipoPrint = 1, xListaChapas.FindAll(Function(c) c.Codigo = ch.Codigo), xIDsViewers)
         gr.DrawString("Material: ", ft2, Brushes.Black, pl, pa)
@@ -180,7 +180,7 @@ Partial Public Class FrmPreview
         pa += ft3.Height + 2
         gr.DrawLine(pen, pl, pa, pl + 970, pa)
         pa += 3
-        Dim pecas = xListaPedacos.Where(Function(pe) pe.Codigo = ch.Codigo And pe.Plano = ch.Plano And IsNumeric(pe.Id) AndAlso CStr(pe.Id) <> "0").GroupBy(Function(pe) pe.Id)
+        Dim pecas = xListaPedacos.Where(Function(pe) pe.Codigo = ch.Codigo And pe.Plano = ch.Plano And IsNumeric(pe.Id) AndAlso pe.Id <> "0").GroupBy(Function(pe) pe.Id)
         For Each grp In pecas
             If pa + ft3.Height > 1330 Then Exit For
             Dim pe As Pedaco = grp.First
