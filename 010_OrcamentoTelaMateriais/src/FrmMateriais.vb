@@ -547,7 +547,7 @@ Partial Public Class FrmMateriais
                 ' columns, from @p0 to Codigo through @p66 to mat3. Adding or removing a value
                 ' without its column shifts every later one. The "0" at position 36 is written to
                 ' Enable.
-                Dim valores As String() = {codigo, descr, forne, CStr(imarca), tipo, CStr(preco), CStr(desp1), CStr(markp), vf, CStr(unt), CStr(bs), CStr(al), CStr(esp), CStr(peso), h21, CStr(ve), codf, " ", CStr(ac), CStr(bst), CStr(h23), h25, CStr(bwh1), CStr(bwh2), CStr(bwh3), CStr(alpha1), CStr(alpha2), CStr(alpha3), CStr(alpha4), CStr(bumpim), hbumplo1, CStr(hbumpval), "0", h22, h20, h24, "0", vp1, vp2, vp3, vp4, vp5, vp6, vp7, vp8, vp9, vp10, vp11, vp12, vp13, vp14, vp15, vp16, vp17, vp18, vp19, vp20, vp21, vp22, vp23, vp24, vp25, vp26, "0", Mat1, Mat2, Mat3}
+                Dim valores As String() = {codigo, descr, forne, CStr(imarca), tipo, preco, desp1, markp, vf, CStr(unt), bs, al, esp, CStr(peso), h21, CStr(ve), codf, " ", ac, bst, CStr(h23), h25, CStr(bwh1), CStr(bwh2), CStr(bwh3), CStr(alpha1), CStr(alpha2), CStr(alpha3), CStr(alpha4), CStr(bumpim), hbumplo1, CStr(hbumpval), "0", h22, h20, h24, "0", vp1, vp2, vp3, vp4, vp5, vp6, vp7, vp8, vp9, vp10, vp11, vp12, vp13, vp14, vp15, vp16, vp17, vp18, vp19, vp20, vp21, vp22, vp23, vp24, vp25, vp26, "0", Mat1, Mat2, Mat3}
                 Dim nomesParam As New List(Of String)
                 For i = 0 To valores.Length - 1
                     nomesParam.Add("@p" & i)
