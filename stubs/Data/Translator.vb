@@ -330,7 +330,6 @@ Namespace DataStandIn
                         ' A type name in a column definition: bare, and text types take the collation.
                         If ddl AndAlso TypeNames.Contains(w) AndAlso (toks(prevSig(i)).Kind = TokenKind.Word OrElse toks(prevSig(i)).Kind = TokenKind.Quoted) AndAlso Not isWord(prevSig(i), "as") Then
                             out.Append(w)
-                            Dim endType = i
                             If isOp(n1, "(") Then
                                 Dim n2 = nextSig(n1)
                                 If isWord(n2, "max") AndAlso isOp(nextSig(n2), ")") Then
