@@ -334,9 +334,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             End Get
         End Property
         Public Sub AddPoint(p As Point3d)
-            Dim a = New Point3d(Math.Min(_min.X, p.X), Math.Min(_min.Y, p.Y), Math.Min(_min.Z, p.Z))
+            _min = New Point3d(Math.Min(_min.X, p.X), Math.Min(_min.Y, p.Y), Math.Min(_min.Z, p.Z))
             _max = New Point3d(Math.Max(_max.X, p.X), Math.Max(_max.Y, p.Y), Math.Max(_max.Z, p.Z))
-            _min = a
         End Sub
         Public Sub AddExtents(e As Extents3d)
             AddPoint(e.MinPoint)
@@ -347,8 +346,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             _min = t._min : _max = t._max
         End Sub
         Friend Function Transformed(m As Matrix3d) As Extents3d
-            Dim pts = Corners().Select(Function(p) p.TransformBy(m)).ToArray()
-            Return FromPoints(pts)
+            Return FromPoints(Corners().Select(Function(p) p.TransformBy(m)).ToArray())
         End Function
         Friend Function Corners() As Point3d()
             Return {New Point3d(_min.X, _min.Y, _min.Z), New Point3d(_max.X, _min.Y, _min.Z),
@@ -484,8 +482,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 For Each g In groups
                     Dim app = CStr(g(0).Value)
                     If DbInternal IsNot Nothing Then
-                        Dim rat = DbInternal.RegAppTableInternal
-                        If Not rat.Has(app) Then Throw New Runtime.Exception(ErrorStatus.RegappIdNotFound)
+                        If Not DbInternal.RegAppTableInternal.Has(app) Then Throw New Runtime.Exception(ErrorStatus.RegappIdNotFound)
                     End If
                     Dim i = current.FindIndex(Function(c) String.Equals(CStr(c(0).Value), app, StringComparison.OrdinalIgnoreCase))
                     If g.Count = 1 Then

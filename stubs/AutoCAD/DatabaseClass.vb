@@ -91,10 +91,9 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             ModelSpaceInternal = Rec(BlockTableInternal, New BlockTableRecord(), BlockTableRecord.ModelSpace, &H1F)
             ActiveViewportInternal = Rec(ViewportTableInternal, New ViewportTableRecord(), "*Active", &H29)
             For Each m In {"ByBlock", "ByLayer", "Global"}
-                Dim mat As New Material With {.NameValue = m}
-                Entry(MaterialDictInternal, mat, m, &H41 + Array.IndexOf({"ByBlock", "ByLayer", "Global"}, m))
+                Entry(MaterialDictInternal, New Material With {.NameValue = m}, m, &H41 + Array.IndexOf({"ByBlock", "ByLayer", "Global"}, m))
             Next
-            CType(LayerTableInternal(("0")).Obj, LayerTableRecord).MaterialIdValue = MaterialDictInternal.GetAt("Global")
+            CType(LayerTableInternal("0").Obj, LayerTableRecord).MaterialIdValue = MaterialDictInternal.GetAt("Global")
         End Sub
 
         ''' <summary>Makes the object part of this drawing: a handle, an owner, open for write in the top transaction.</summary>
@@ -274,8 +273,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         ''' blockName (redefining a block of that name), with the blocks, layers, materials and
         ''' reg apps its entities use.</summary>
         Public Function Insert(blockName As String, dataBase As Database, preserveSourceDatabase As Boolean) As ObjectId
-            Dim map As New Dictionary(Of DBObject, ObjectId)
-            Return CopyBlock(dataBase, dataBase.ModelSpaceInternal, blockName, True, map)
+            Return CopyBlock(dataBase, dataBase.ModelSpaceInternal, blockName, True, New Dictionary(Of DBObject, ObjectId))
         End Function
 
         Private Function CopyBlock(src As Database, srcBtr As BlockTableRecord, name As String, redefine As Boolean, map As Dictionary(Of DBObject, ObjectId)) As ObjectId

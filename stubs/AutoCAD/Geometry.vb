@@ -349,8 +349,7 @@ Namespace Autodesk.AutoCAD.Geometry
                 t * u.X * u.Y + s * u.Z, t * u.Y * u.Y + c, t * u.Y * u.Z - s * u.X, 0,
                 t * u.X * u.Z - s * u.Y, t * u.Y * u.Z + s * u.X, t * u.Z * u.Z + c, 0,
                 0, 0, 0, 1}
-            Dim rot As New Matrix3d(r)
-            Return Displacement(center.GetAsVector()) * rot * Displacement(center.GetAsVector().Negate())
+            Return Displacement(center.GetAsVector()) * New Matrix3d(r) * Displacement(center.GetAsVector().Negate())
         End Function
         ''' <summary>Mirror through a line (a half turn about it), as AutoCAD's Mirroring(Line3d).</summary>
         Public Shared Function Mirroring(line As Line3d) As Matrix3d
