@@ -500,7 +500,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         Friend Shared Function SplitXData(values As TypedValue()) As List(Of List(Of TypedValue))
             Dim groups As New List(Of List(Of TypedValue))
             For Each v In values
-                If v.TypeCode = 1001 Then
+                If v.TypeCode = DxfCode.ExtendedDataRegAppName Then
                     groups.Add(New List(Of TypedValue) From {v})
                 ElseIf groups.Count = 0 Then
                     Throw New Runtime.Exception(ErrorStatus.BadDxfSequence)

@@ -324,7 +324,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
             End If
             CopyMaterial(src, e.MaterialName)
             For Each v In e.XDataInternal
-                If v.TypeCode = 1001 Then EnsureRegApp(CStr(v.Value), 0)
+                If v.TypeCode = DxfCode.ExtendedDataRegAppName Then EnsureRegApp(CStr(v.Value), 0)
             Next
         End Sub
         Private Sub CopyMaterial(src As Database, name As String)

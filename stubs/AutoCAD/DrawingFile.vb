@@ -182,7 +182,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                             If owner Is Nothing Then Fail(l, "xdata without an entity before it")
                             Dim app = l.Words(1)
                             db.EnsureRegApp(app, 0)
-                            Dim vals As New List(Of TypedValue) From {New TypedValue(1001, app)}
+                            Dim vals As New List(Of TypedValue) From {New TypedValue(DxfCode.ExtendedDataRegAppName, app)}
                             ' values in the order written: re-tokenize to keep the order of repeated codes
                             For Each t In Tokens(raw).Skip(2)
                                 If t.StartsWith(ChrW(1)) Then t = t.Substring(1)
@@ -241,9 +241,9 @@ Namespace Autodesk.AutoCAD.DatabaseServices
 
         Private Function XValue(code As Integer, text As String) As Object
             Select Case code
-                Case 1070 : Return Short.Parse(text, Inv)
-                Case 1071 : Return Integer.Parse(text, Inv)
-                Case 1040, 1041, 1042 : Return Double.Parse(text, Inv)
+                Case DxfCode.ExtendedDataInteger16 : Return Short.Parse(text, Inv)
+                Case DxfCode.ExtendedDataInteger32 : Return Integer.Parse(text, Inv)
+                Case DxfCode.ExtendedDataReal, DxfCode.ExtendedDataDist, DxfCode.ExtendedDataScale : Return Double.Parse(text, Inv)
                 Case 1010, 1011, 1012, 1013 : Return P3(text.Trim("("c, ")"c))
                 Case Else : Return text
             End Select

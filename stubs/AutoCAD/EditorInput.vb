@@ -212,9 +212,9 @@ Namespace Autodesk.AutoCAD.EditorInput
             For Each v In _values
                 Dim text As String = Nothing
                 Select Case v.TypeCode
-                    Case 0 : text = RXClass_DxfName(e)
-                    Case 8 : text = e.Layer
-                    Case 2 : text = If(TypeOf e Is BlockReference, CType(e, BlockReference).Name, Nothing)
+                    Case DxfCode.Start : text = RXClass_DxfName(e)
+                    Case DxfCode.LayerName : text = e.Layer
+                    Case DxfCode.BlockName : text = If(TypeOf e Is BlockReference, CType(e, BlockReference).Name, Nothing)
                     Case Else : Continue For
                 End Select
                 If text Is Nothing OrElse Not Wild(CStr(v.Value), text) Then Return False

@@ -1195,7 +1195,7 @@ Namespace Autodesk.AutoCAD.DatabaseServices
         End Property
         Public ReadOnly Property IsLayout As Boolean
             Get
-                Return NameValue.StartsWith("*Model_Space", StringComparison.OrdinalIgnoreCase) OrElse NameValue.StartsWith("*Paper_Space", StringComparison.OrdinalIgnoreCase)
+                Return NameValue.StartsWith(ModelSpace, StringComparison.OrdinalIgnoreCase) OrElse NameValue.StartsWith(PaperSpace, StringComparison.OrdinalIgnoreCase)
             End Get
         End Property
         Public ReadOnly Property IsAnonymous As Boolean
