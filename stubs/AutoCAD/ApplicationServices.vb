@@ -182,7 +182,7 @@ Namespace Autodesk.AutoCAD.ApplicationServices
         Implements IEnumerable
         Private ReadOnly _docs As New List(Of Document)
         Private _active As Document
-        Private _count As Integer
+        Private _newDrawingCount As Integer
         Friend Sub New()
         End Sub
         Public Property MdiActiveDocument As Document
@@ -225,8 +225,8 @@ Namespace Autodesk.AutoCAD.ApplicationServices
         End Function
         ''' <summary>A new empty drawing, made the active document.</summary>
         Public Function Add(templateFileName As String) As Document
-            _count += 1
-            Dim doc As New Document(New Database(True, False), Path.GetFullPath("Drawing" & _count & ".dwg"))
+            _newDrawingCount += 1
+            Dim doc As New Document(New Database(True, False), Path.GetFullPath("Drawing" & _newDrawingCount & ".dwg"))
             _docs.Add(doc)
             _active = doc
             Return doc

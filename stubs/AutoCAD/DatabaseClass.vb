@@ -300,8 +300,8 @@ Namespace Autodesk.AutoCAD.DatabaseServices
                 CopySupport(src, e, map)
                 Dim br = TryCast(c, BlockReference)
                 If br IsNot Nothing Then
-                    Dim sb = CType(CType(e, BlockReference).BtrId.Obj, BlockTableRecord)
-                    br.BtrId = CopyBlock(src, sb, sb.NameValue, False, map)
+                    Dim srcBlock = CType(CType(e, BlockReference).BtrId.Obj, BlockTableRecord)
+                    br.BtrId = CopyBlock(src, srcBlock, srcBlock.NameValue, False, map)
                     For Each a In br.PendingAttributes
                         CopySupport(src, a, map)
                     Next
@@ -313,14 +313,14 @@ Namespace Autodesk.AutoCAD.DatabaseServices
 
         Private Sub CopySupport(src As Database, e As Entity, map As Dictionary(Of DBObject, ObjectId))
             If Not LayerTableInternal.Has(e.LayerName) AndAlso src.LayerTableInternal.Has(e.LayerName) Then
-                Dim sl = CType(src.LayerTableInternal(e.LayerName).Obj, LayerTableRecord)
-                Dim sm = CType(sl.MaterialIdValue.Obj, Material)
+                Dim srcLayer = CType(src.LayerTableInternal(e.LayerName).Obj, LayerTableRecord)
+                Dim srcMaterial = CType(srcLayer.MaterialIdValue.Obj, Material)
                 Dim matId = ObjectId.Null
-                If sm IsNot Nothing Then
-                    CopyMaterial(src, sm.NameValue)
-                    matId = MaterialDictInternal.GetAt(sm.NameValue)
+                If srcMaterial IsNot Nothing Then
+                    CopyMaterial(src, srcMaterial.NameValue)
+                    matId = MaterialDictInternal.GetAt(srcMaterial.NameValue)
                 End If
-                EnsureLayer(sl.NameValue, 0, matId).ColorValue = sl.ColorValue
+                EnsureLayer(srcLayer.NameValue, 0, matId).ColorValue = srcLayer.ColorValue
             End If
             CopyMaterial(src, e.MaterialName)
             For Each v In e.XDataInternal

@@ -71,35 +71,35 @@ Namespace Autodesk.AutoCAD.EditorInput
 
     Public Class KeywordCollection
         Implements IEnumerable
-        Private ReadOnly _k As New List(Of Keyword)
+        Private ReadOnly _keywords As New List(Of Keyword)
         Public Sub Add(globalName As String)
-            _k.Add(New Keyword(globalName))
+            _keywords.Add(New Keyword(globalName))
         End Sub
         Public Sub Add(globalName As String, localName As String)
-            _k.Add(New Keyword(globalName))
+            _keywords.Add(New Keyword(globalName))
         End Sub
         Public Sub Add(globalName As String, localName As String, displayName As String)
-            _k.Add(New Keyword(globalName))
+            _keywords.Add(New Keyword(globalName))
         End Sub
         Public ReadOnly Property Count As Integer
             Get
-                Return _k.Count
+                Return _keywords.Count
             End Get
         End Property
         Public Sub Clear()
-            _k.Clear()
+            _keywords.Clear()
         End Sub
         Friend Function Match(text As String) As String
-            For Each k In _k
+            For Each k In _keywords
                 If String.Equals(k.GlobalName, text, StringComparison.OrdinalIgnoreCase) Then Return k.GlobalName
             Next
-            For Each k In _k
+            For Each k In _keywords
                 If k.GlobalName.StartsWith(text, StringComparison.OrdinalIgnoreCase) Then Return k.GlobalName
             Next
             Return Nothing
         End Function
         Public Function GetEnumerator() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return _k.GetEnumerator()
+            Return _keywords.GetEnumerator()
         End Function
     End Class
 
@@ -212,7 +212,7 @@ Namespace Autodesk.AutoCAD.EditorInput
             For Each v In _values
                 Dim text As String = Nothing
                 Select Case v.TypeCode
-                    Case DxfCode.Start : text = RXClass_DxfName(e)
+                    Case DxfCode.Start : text = DxfNameOf(e)
                     Case DxfCode.LayerName : text = e.Layer
                     Case DxfCode.BlockName : text = If(TypeOf e Is BlockReference, CType(e, BlockReference).Name, Nothing)
                     Case Else : Continue For
@@ -221,7 +221,7 @@ Namespace Autodesk.AutoCAD.EditorInput
             Next
             Return True
         End Function
-        Private Shared Function RXClass_DxfName(e As Entity) As String
+        Private Shared Function DxfNameOf(e As Entity) As String
             Return Runtime.RXClass.GetClass(e.GetType()).DxfName
         End Function
         Private Shared Function Wild(pattern As String, text As String) As Boolean
