@@ -128,7 +128,7 @@ Public Class Atualiza
                 Preco = vrETC
                 ' Thickness keeps its fractions, as for the bands below.
                 If IsDBNull(drCurrent.Item("Espessura")) = False Then Espessura = CDbl(drCurrent.Item("Espessura")) Else Espessura = 0
-                Descricao = CType(drCurrent.Item("Descricao").ToString, String)
+                Descricao = drCurrent.Item("Descricao").ToString
 
                 If i < numMat + numRev Then
                     Giro = CBool(drCurrent.Item("Veio").ToString)
@@ -189,7 +189,7 @@ xpp:
                 veio = 0
                 ' A null thickness is stored as 0.
                 If IsDBNull(drCurrent.Item("Espessura")) = False Then Espessura = CDbl(drCurrent.Item("Espessura")) Else Espessura = 0
-                Descricao = CType(drCurrent.Item("Descricao").ToString, String)
+                Descricao = drCurrent.Item("Descricao").ToString
                 For Each dr As DataRow In ds.Tables("materiais").Rows
                     If LTrim(RTrim(dr.Item(0).ToString)) = LTrim(RTrim(Codigo)) Then
                         CodigoInterno = dr.Item(0).ToString
