@@ -78,29 +78,29 @@ Public Class FrmListaClientes
         Me.Close()
     End Sub
     Private Sub AddCliente()
-        Dim klk As New Clientes.FrmCliente
-        klk.vl = 0
-        klk.CarregarPais(klk.CbPais)
+        Dim frmNovoCliente As New Clientes.FrmCliente
+        frmNovoCliente.vl = 0
+        frmNovoCliente.CarregarPais(frmNovoCliente.CbPais)
         ' The new code is taken before the dialog opens and is shown in lblChave; the same value
         ' keys the client row and every address and contact row saved below.
         Dim idnvoc = GerarCodigo("ClientesN")
-        klk.lblChave.Text = idnvoc
-        klk.lbResponsavel.Text = Globals.Usuario
-        klk.chkJuridica.Checked = True
-        klk.ShowDialog()
+        frmNovoCliente.lblChave.Text = idnvoc
+        frmNovoCliente.lbResponsavel.Text = Globals.Usuario
+        frmNovoCliente.chkJuridica.Checked = True
+        frmNovoCliente.ShowDialog()
 
         Dim trans As SqlTransaction = Nothing
         Try
-            If klk.DialogResult = DialogResult.OK Then
-                Dim NewCodigo = klk.lblChave.Text
-                Dim NewResp = klk.lbResponsavel.Text
-                Dim newrazao = klk.txtRazao.Text
-                Dim newfantasia = klk.txtFantasia.Text
-                Dim NewSocio = klk.TxtSocio.Text
-                Dim NewCPF = klk.txtCnpj.Text
-                Dim NewIE = klk.TxtIE.Text
-                Dim NewTipo = klk.tp
-                Dim newpais As String = klk.CbPais.SelectedItem
+            If frmNovoCliente.DialogResult = DialogResult.OK Then
+                Dim NewCodigo = frmNovoCliente.lblChave.Text
+                Dim NewResp = frmNovoCliente.lbResponsavel.Text
+                Dim newrazao = frmNovoCliente.txtRazao.Text
+                Dim newfantasia = frmNovoCliente.txtFantasia.Text
+                Dim NewSocio = frmNovoCliente.TxtSocio.Text
+                Dim NewCPF = frmNovoCliente.txtCnpj.Text
+                Dim NewIE = frmNovoCliente.TxtIE.Text
+                Dim NewTipo = frmNovoCliente.tp
+                Dim newpais As String = frmNovoCliente.CbPais.SelectedItem
                 Dim sql As String
 
                 ' Closing first puts the shared connection in a known state, so Open does not fail
@@ -129,40 +129,40 @@ Public Class FrmListaClientes
                 ' Grid cells map to columns by position: 0 TipoEndereco, 1 Endereco, 2 Numero, 3
                 ' Bairro, 4 Cidade, 5 UF, 6 CEP, 7 Complemento. Reordering the grid columns
                 ' changes what is stored where.
-                If klk.DtvEnderecos.Rows.Count > 0 Then
-                    For Each row As DataGridViewRow In klk.DtvEnderecos.Rows
+                If frmNovoCliente.DtvEnderecos.Rows.Count > 0 Then
+                    For Each row As DataGridViewRow In frmNovoCliente.DtvEnderecos.Rows
 
-                        Dim Exixclidepends2 As String = "INSERT INTO Clientes_enderecos ([Codigo],[TipoEndereco],[Endereco],[Numero],[Bairro],[Cidade],[UF],[CEP],[Complemento]) VALUES (" &
+                        Dim sqlInsert As String = "INSERT INTO Clientes_enderecos ([Codigo],[TipoEndereco],[Endereco],[Numero],[Bairro],[Cidade],[UF],[CEP],[Complemento]) VALUES (" &
                             "@Codigo,@TipoEndereco,@Endereco,@Numero,@Bairro,@Cidade,@UF,@CEP,@Complemento)"
 
-                        Dim Subexccomand4 As New SqlCommand(Exixclidepends2, conexão, trans)
-                        Subexccomand4.Parameters.AddWithValue("@Codigo", NewCodigo)
-                        Subexccomand4.Parameters.AddWithValue("@TipoEndereco", Convert.ToString(row.Cells(0).Value))
-                        Subexccomand4.Parameters.AddWithValue("@Endereco", Convert.ToString(row.Cells(1).Value))
-                        Subexccomand4.Parameters.AddWithValue("@Numero", Convert.ToString(row.Cells(2).Value))
-                        Subexccomand4.Parameters.AddWithValue("@Bairro", Convert.ToString(row.Cells(3).Value))
-                        Subexccomand4.Parameters.AddWithValue("@Cidade", Convert.ToString(row.Cells(4).Value))
-                        Subexccomand4.Parameters.AddWithValue("@UF", Convert.ToString(row.Cells(5).Value))
-                        Subexccomand4.Parameters.AddWithValue("@CEP", Convert.ToString(row.Cells(6).Value))
-                        Subexccomand4.Parameters.AddWithValue("@Complemento", Convert.ToString(row.Cells(7).Value))
-                        Dim SqlResulte4 = Subexccomand4.ExecuteNonQuery
+                        Dim cmdInsert As New SqlCommand(sqlInsert, conexão, trans)
+                        cmdInsert.Parameters.AddWithValue("@Codigo", NewCodigo)
+                        cmdInsert.Parameters.AddWithValue("@TipoEndereco", Convert.ToString(row.Cells(0).Value))
+                        cmdInsert.Parameters.AddWithValue("@Endereco", Convert.ToString(row.Cells(1).Value))
+                        cmdInsert.Parameters.AddWithValue("@Numero", Convert.ToString(row.Cells(2).Value))
+                        cmdInsert.Parameters.AddWithValue("@Bairro", Convert.ToString(row.Cells(3).Value))
+                        cmdInsert.Parameters.AddWithValue("@Cidade", Convert.ToString(row.Cells(4).Value))
+                        cmdInsert.Parameters.AddWithValue("@UF", Convert.ToString(row.Cells(5).Value))
+                        cmdInsert.Parameters.AddWithValue("@CEP", Convert.ToString(row.Cells(6).Value))
+                        cmdInsert.Parameters.AddWithValue("@Complemento", Convert.ToString(row.Cells(7).Value))
+                        cmdInsert.ExecuteNonQuery()
 
                     Next
                 End If
 
-                If klk.DtvContatos.Rows.Count > 0 Then
-                    For Each row As DataGridViewRow In klk.DtvContatos.Rows
-                        Dim Exixclidepends2 As String = "INSERT INTO Clientes_contatos ([Codigo],[NomeContato],[Cargo],[Tel1],[Tel2],[Email]) VALUES (" &
+                If frmNovoCliente.DtvContatos.Rows.Count > 0 Then
+                    For Each row As DataGridViewRow In frmNovoCliente.DtvContatos.Rows
+                        Dim sqlInsert As String = "INSERT INTO Clientes_contatos ([Codigo],[NomeContato],[Cargo],[Tel1],[Tel2],[Email]) VALUES (" &
                             "@Codigo,@NomeContato,@Cargo,@Tel1,@Tel2,@Email)"
 
-                        Dim Subexccomand4 As New SqlCommand(Exixclidepends2, conexão, trans)
-                        Subexccomand4.Parameters.AddWithValue("@Codigo", NewCodigo)
-                        Subexccomand4.Parameters.AddWithValue("@NomeContato", Convert.ToString(row.Cells(0).Value))
-                        Subexccomand4.Parameters.AddWithValue("@Cargo", Convert.ToString(row.Cells(1).Value))
-                        Subexccomand4.Parameters.AddWithValue("@Tel1", Convert.ToString(row.Cells(2).Value))
-                        Subexccomand4.Parameters.AddWithValue("@Tel2", Convert.ToString(row.Cells(3).Value))
-                        Subexccomand4.Parameters.AddWithValue("@Email", Convert.ToString(row.Cells(4).Value))
-                        Dim SqlResulte4 = Subexccomand4.ExecuteNonQuery
+                        Dim cmdInsert As New SqlCommand(sqlInsert, conexão, trans)
+                        cmdInsert.Parameters.AddWithValue("@Codigo", NewCodigo)
+                        cmdInsert.Parameters.AddWithValue("@NomeContato", Convert.ToString(row.Cells(0).Value))
+                        cmdInsert.Parameters.AddWithValue("@Cargo", Convert.ToString(row.Cells(1).Value))
+                        cmdInsert.Parameters.AddWithValue("@Tel1", Convert.ToString(row.Cells(2).Value))
+                        cmdInsert.Parameters.AddWithValue("@Tel2", Convert.ToString(row.Cells(3).Value))
+                        cmdInsert.Parameters.AddWithValue("@Email", Convert.ToString(row.Cells(4).Value))
+                        cmdInsert.ExecuteNonQuery()
 
                     Next
                 End If
@@ -173,9 +173,9 @@ Public Class FrmListaClientes
                 ' The refreshed list is shown by a new instance while this one stays hidden; the
                 ' connection is closed first because ShowDialog blocks until that window closes.
                 Me.Hide()
-                Dim formmsgg As New FrmListaClientes
+                Dim frmClassificacao As New FrmListaClientes
                 conexão.Close()
-                formmsgg.ShowDialog()
+                frmClassificacao.ShowDialog()
 
             End If
         Catch ex As System.Exception
@@ -349,9 +349,9 @@ Public Class FrmListaClientes
                 Dim CountrowsEffect3 As Integer = delCMD3.ExecuteNonQuery
 
                 Me.Hide()
-                Dim formmsgg As New FrmListaClientes
+                Dim frmClassificacao As New FrmListaClientes
                 conexão.Close()
-                formmsgg.ShowDialog()
+                frmClassificacao.ShowDialog()
                 Exit Sub
             Else
                 conexão.Close()
@@ -359,9 +359,9 @@ Public Class FrmListaClientes
         Catch ex As System.Exception
 
             MsgBox(ex.Message)
-            Dim formmsgg As New FrmListaClientes
+            Dim frmClassificacao As New FrmListaClientes
             conexão.Close()
-            formmsgg.ShowDialog()
+            frmClassificacao.ShowDialog()
         End Try
 
     End Sub
