@@ -125,6 +125,20 @@ Public Class DialogosTests
         Assert.AreEqual({199.9D, "1", "SG1", "PC1", True, 2, "FC02"}, {CDec(r(0)), Trim(r(1)), Trim(r(2)), Trim(r(3)), CBool(r(4)), CInt(r(5)), Trim(r(6))})
     End Sub
 
+    ''' <summary>Saving an existing sheet with no tape chosen in the list saves it with no tape.</summary>
+    <Test>
+    Public Sub Chapas_SalvaSemFitaEscolhida()
+        Using f As New Orcamento.frmDadosChapa() With {.tr = 1}
+            For Each c In {"txtCodigo=MDF18CV", "txtDescricao=MDF Carvalho 18mm", "txtBase=2750", "txtAltura=1830", "txtEspessura=18", "txtPreco=250", "txtDesperdicio=12,5"}
+                Ctl(Of TextBox)(f, c.Split("="c)(0)).Text = c.Split("="c)(1)
+            Next
+            f.Show()
+            Ctl(Of Button)(f, "btnSalvar").PerformClick()
+        End Using
+        Dim r = Ler(cs, "SELECT Preco, Fita FROM Chapas WHERE Codigo = 'MDF18CV'")
+        Assert.AreEqual({250D, ""}, {CDec(r(0)), Trim(r(1))})
+    End Sub
+
     <Test>
     Public Sub Chapas_Duplica()
         Dim d As New Dialogos()

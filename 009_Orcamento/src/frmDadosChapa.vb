@@ -40,9 +40,9 @@ Public Class frmDadosChapa
     Sub btnSalvar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSalvar.Click
         ' tr 1 updates an existing sheet and tr 2 inserts a new one; any other value saves
         ' nothing here (the caller inserts on tr 0). Every path looks up ffita from the combo box.
-            ' Blank or "Sem fita de borda" means the sheet has no edge tape and saves an empty
-            ' Fita.
-            If LTrim(RTrim(ComboBox1.SelectedItem.ToString())) = "Sem fita de borda" Or LTrim(RTrim(ComboBox1.SelectedItem.ToString())) = "" Then
+            ' Blank, no item or "Sem fita de borda" means the sheet has no edge tape and saves an
+            ' empty Fita.
+            If LTrim(RTrim(CStr(ComboBox1.SelectedItem))) = "Sem fita de borda" Or LTrim(RTrim(CStr(ComboBox1.SelectedItem))) = "" Then
                 ffita = ""
             Else
                 Try
