@@ -285,6 +285,27 @@ Public Class ProgramasTests
             "MDP15|MDP Carvalho 15mm|Chapa|m2|149.5|2750|1850|15|True"}))
     End Sub
 
+    ''' <summary>A catalogue code with a space before it still matches and is updated; a covering with no
+    ''' sizes, price or grain is copied with zeros, and the bands after it are copied too.</summary>
+    <Test>
+    Public Sub Atualiza017CodigoComEspacoELinhaSemValores()
+        Materiais()
+        Sql(Produto, "INSERT INTO Revestimento (Codigo,Descricao) VALUES ('LAM02','Laminado sem preço')")
+        Sql(Cadastro, "INSERT INTO materiais (Codigo,Descricao,Categoria,Preco) VALUES (' MDF18','antigo','Chapa',1)")
+        Dim a As Object = Activator.CreateInstance(Type.GetType("Orcamento.Atualiza, Orcamento.Atualiza", True))
+        Dim r As New Respostas()
+        a.Atualizar()
+        r.Parar()
+        Assert.That(r.Textos, [Is].EqualTo({"Atualizando os registros do DomusCUT com os dados do Orçamento"}))
+        Assert.That(Sql(Cadastro, "SELECT Codigo,Descricao,Preco,Parametro1,Parametro2,Veio FROM materiais ORDER BY Codigo"), [Is].EqualTo({
+            "MDF18|MDF Branco 18mm|189.9|2750|1840|False",
+            "FB22|Fita branca 22|1.2|0|0|False",
+            "FC22||2.5|0|0|False",
+            "LAM01|Laminado nogueira|320|3080|1250|True",
+            "LAM02|Laminado sem preço|0|0|0|False",
+            "MDP15|MDP Carvalho 15mm|149.5|2750|1850|True"}))
+    End Sub
+
     <Test>
     Public Sub AtualizaLepton002AtualizaPorCodExtOuInsereComProximoCodigo()
         Materiais()

@@ -114,8 +114,9 @@ Public Class Atualiza
                 If i < numMat + numRev Then
                     ' Sizes are kept when expmed is "mm" and otherwise scaled by 0.1. Base is an
                     ' Integer, so 1835 becomes 183.5 and is rounded to even, giving 184.
-                    Base = CDbl(drCurrent.Item("Base").ToString) * If(tipoexp = "mm", 1, 0.1)
-                    Altura = CDbl(drCurrent.Item("Altura").ToString) * If(tipoexp = "mm", 1, 0.1)
+                    ' A null size is stored as 0.
+                    If IsDBNull(drCurrent.Item("Base")) = False Then Base = CDbl(drCurrent.Item("Base").ToString) * If(tipoexp = "mm", 1, 0.1) Else Base = 0
+                    If IsDBNull(drCurrent.Item("Altura")) = False Then Altura = CDbl(drCurrent.Item("Altura").ToString) * If(tipoexp = "mm", 1, 0.1) Else Altura = 0
                 Else
                     Base = 0
                     Altura = 0
@@ -124,14 +125,14 @@ Public Class Atualiza
                 ' With Base 2750 and Altura 1850 this gives 100 / (0.275 * 0.185) ≈ 1965.6. Zero
                 ' sizes give Infinity as a Double rather than an exception.
                 m2 = 100 / ((Base * 0.0001) * (Altura * 0.0001))
-                vrETC = CDbl(drCurrent.Item("Preco"))
+                If IsDBNull(drCurrent.Item("Preco")) = False Then vrETC = CDbl(drCurrent.Item("Preco")) Else vrETC = 0
                 Preco = vrETC
                 ' Thickness keeps its fractions, as for the bands below.
                 If IsDBNull(drCurrent.Item("Espessura")) = False Then Espessura = CDbl(drCurrent.Item("Espessura")) Else Espessura = 0
                 Descricao = drCurrent.Item("Descricao").ToString
 
                 If i < numMat + numRev Then
-                    Giro = CBool(drCurrent.Item("Veio").ToString)
+                    If IsDBNull(drCurrent.Item("Veio")) = False Then Giro = CBool(drCurrent.Item("Veio").ToString) Else Giro = False
                     If Giro = True Then
                         veio = "1"
                     Else
@@ -183,7 +184,7 @@ xpp:
                 ' Tipo 1 makes the SQL write category "Fita" with unit "ml" instead of "Chapa" and
                 ' "m2".
                 Tipo = 1
-                Preco = CType(drCurrent.Item("Preco").ToString, Double)
+                If IsDBNull(drCurrent.Item("Preco")) = False Then Preco = CType(drCurrent.Item("Preco").ToString, Double) Else Preco = 0
                 Base = 0
                 Altura = 0
                 veio = 0
@@ -272,13 +273,13 @@ xpf:
         cn3.Close()
         cn3.Open()
         Dim cmd As OleDbCommand = cn3.CreateCommand
-        ' Positional parameters again: Descricao, CodFornecedor, then the Codigo in the WHERE
-        ' clause. Changing the order of the Add calls below changes which value lands where.
+        ' Positional parameters again: Descricao, CodFornecedor, then the matched catalogue code
+        ' (CodigoInterno) in the WHERE clause. Changing the order of the Add calls below changes which value lands where.
         Dim update As String = "UPDATE materiais SET [Descricao] = ?, [Categoria] = '" & If(Tipo = 0, "Chapa", "Fita") & "', [Unidade] = '" & If(Tipo = 0, "m2", "ml") & "', [Preco] = " & Replace(CStr(Preco), ",", ".") & ", [Valor final] = " & Replace(CStr(Preco), ",", ".") & ", [Parametro1] = " & Replace(CStr(Base), ",", ".") & ", [Parametro2] = " & Replace(CStr(Altura), ",", ".") & ", [Parametro3] = " & Replace(CStr(Espessura), ",", ".") & ", [Img] = '', [Veio] = " & veio & ", [CodFornecedor] = ?, [Data] = '" & CStr(Date.Now) & "', [Qtde] = " & CStr(1) & ", [ValorEstoque] = " & Replace(CStr(Preco * 1), ",", ".") & " WHERE [Codigo] = ?"
         cmd = New OleDbCommand(update, cn3)
         cmd.Parameters.AddWithValue("@Descricao", Trim(Descricao))
         cmd.Parameters.AddWithValue("@CodFornecedor", Codigo)
-        cmd.Parameters.AddWithValue("@Codigo", Codigo)
+        cmd.Parameters.AddWithValue("@Codigo", CodigoInterno)
         Dim xx As Integer = cmd.ExecuteNonQuery()
         i = i + 1
         cn3.Close()
