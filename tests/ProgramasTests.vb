@@ -254,6 +254,24 @@ Public Class ProgramasTests
             "MDP15|MDP Carvalho 15mm|Chapa|m2|149.5|2750|1850|15|True|300"}))
     End Sub
 
+    ''' <summary>A sheet with no grain and a band with no price or thickness are copied with zeros, and
+    ''' the rows after them are copied too.</summary>
+    <Test>
+    Public Sub AtualizaCorte001LinhasSemValoresNaoParamACopia()
+        Sql(Produto, "INSERT INTO Chapas (Codigo,Descricao,Base,Altura,Espessura,Preco) VALUES ('MDF06','MDF Cru 6mm',2750,1840,6,59.9)",
+            "INSERT INTO Fitas (Codigo,Descricao) VALUES ('FA10','Fita sem preço')")
+        Materiais()
+        Sql(Cadastro, "SELECT Codigo FROM materiais")   ' the stand-in lays out the catalogue
+        Dim r As New Respostas()
+        Dim f = Tela("Orcamento.FrmAtualizaCorte, AtualizaCorte")
+        f.Show()
+        EsperarFechar(f)
+        r.Parar()
+        Assert.That(r.Textos, [Is].Empty)
+        Assert.That(Sql(Cadastro, "SELECT Codigo,Preco,Parametro3,Veio FROM materiais ORDER BY Codigo"), [Is].EqualTo({
+            "FA10|0|0|False", "FB22|1.2|0.45|False", "FC22|2.5|1|False", "MDF06|59.9|6|False", "MDF18|189.9|18|False", "MDP15|149.5|15|True"}))
+    End Sub
+
     <Test>
     Public Sub AtualizaCorte001SemTabelaDeFitasAvisaEFecha()
         ' A database without the Fitas table: the failed read is shown, and the program still closes.

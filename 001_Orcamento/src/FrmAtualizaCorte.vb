@@ -97,8 +97,8 @@ Public Class FrmAtualizaCorte
         'ProgBar
         Dim y As Integer
         Dim x As Integer
-        ' A row that cannot be converted, such as a DBNull in Base or Preco, lands in this Catch
-        ' and ends both loops. Rows already written stay written.
+        ' A null grain, price or thickness is stored as 0. A row that cannot be converted lands in
+        ' this Catch and ends both loops. Rows already written stay written.
             i = 1
             Prog = 0
             For y = 0 To dsChapas.Tables("Chapas").Rows.Count - 1
@@ -124,7 +124,7 @@ Public Class FrmAtualizaCorte
                 Preco = drCurrent.Item("Preco")
                 Valor = drCurrent.Item("Preco")
                 Espessura = drCurrent.Item("Espessura")
-                veio = drCurrent.Item("Veio")
+                If Not IsDBNull(drCurrent.Item("Veio")) Then veio = drCurrent.Item("Veio") Else veio = "0"
                 ' Sheets get a fixed minimum of 300 by 300. Bands get a Base of 100 and zero
                 ' height and minimums.
                 BaseMin = 300
@@ -164,9 +164,9 @@ Public Class FrmAtualizaCorte
                 Tipo = "Fita"
                 Base = 100
                 Altura = 0
-                Preco = drCurrent.Item("Preco")
-                Valor = drCurrent.Item("Preco")
-                Espessura = drCurrent.Item("Espessura")
+                If Not IsDBNull(drCurrent.Item("Preco")) Then Preco = drCurrent.Item("Preco") Else Preco = 0
+                If Not IsDBNull(drCurrent.Item("Preco")) Then Valor = drCurrent.Item("Preco") Else Valor = 0
+                If Not IsDBNull(drCurrent.Item("Espessura")) Then Espessura = drCurrent.Item("Espessura") Else Espessura = 0
                 veio = "0"
                 BaseMin = 0
                 AlturaMin = 0
