@@ -274,7 +274,8 @@ xpf:
         cn3.Open()
         Dim cmd As OleDbCommand = cn3.CreateCommand
         ' Positional parameters again: Descricao, CodFornecedor, then the matched catalogue code
-        ' (CodigoInterno) in the WHERE clause. Changing the order of the Add calls below changes which value lands where.
+        ' (CodigoInterno) in the WHERE clause. Changing the order of the Add calls below changes
+        ' which value lands where.
         Dim update As String = "UPDATE materiais SET [Descricao] = ?, [Categoria] = '" & If(Tipo = 0, "Chapa", "Fita") & "', [Unidade] = '" & If(Tipo = 0, "m2", "ml") & "', [Preco] = " & Replace(CStr(Preco), ",", ".") & ", [Valor final] = " & Replace(CStr(Preco), ",", ".") & ", [Parametro1] = " & Replace(CStr(Base), ",", ".") & ", [Parametro2] = " & Replace(CStr(Altura), ",", ".") & ", [Parametro3] = " & Replace(CStr(Espessura), ",", ".") & ", [Img] = '', [Veio] = " & veio & ", [CodFornecedor] = ?, [Data] = '" & CStr(Date.Now) & "', [Qtde] = " & CStr(1) & ", [ValorEstoque] = " & Replace(CStr(Preco * 1), ",", ".") & " WHERE [Codigo] = ?"
         cmd = New OleDbCommand(update, cn3)
         cmd.Parameters.AddWithValue("@Descricao", Trim(Descricao))
