@@ -59,23 +59,22 @@ Public Class FrmDadosModulo
         CbTipos.SelectedIndex = 0
     End Sub
     Private Sub btnAltera_Click(sender As Object, e As EventArgs) Handles btnAltera.Click
-        ' When Add is True nothing is saved and the dialog only closes.
+        ' Reverse of the mapping in Load. Index 4 (ESPECIAIS) saves as "IRR", so a module
+        ' loaded with any other code is written back as "IRR". When adding, the caller stores Tipo.
+        Select Case CbTipos.SelectedIndex
+            Case 0
+                Tipo = "INF"
+            Case 1
+                Tipo = "SUP"
+            Case 2
+                Tipo = "TOT"
+            Case 3
+                Tipo = "INT"
+            Case Else
+                Tipo = "IRR"
+        End Select
+        ' When Add is True nothing is saved here and the dialog only closes.
         If Add = False Then
-
-            ' Reverse of the mapping in Load. Index 4 (ESPECIAIS) saves as "IRR", so a module
-            ' loaded with any other code is written back as "IRR".
-            Select Case CbTipos.SelectedIndex
-                Case 0
-                    Tipo = "INF"
-                Case 1
-                    Tipo = "SUP"
-                Case 2
-                    Tipo = "TOT"
-                Case 3
-                    Tipo = "INT"
-                Case Else
-                    Tipo = "IRR"
-            End Select
 
 
             Try

@@ -317,8 +317,9 @@ Public Class FrmEditorModulos
 
                 conexão.Close()
 
-            Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            Catch ex As System.Exception
             Finally
+                conexão.Close()
             End Try
         End If
 
@@ -335,8 +336,8 @@ Public Class FrmEditorModulos
 
             Dim Vnome As String = nform.txtCodigoPeca.Text
             Dim Vpeca As String
-            ' Tipo comes from this window's category selection, not from the dialog.
-            Dim Vtipo As String = CbTipos.SelectedItem.ToString
+            ' Tipo is the code (INF, SUP, TOT, INT, IRR) of the type chosen in the dialog.
+            Dim Vtipo As String = nform.Tipo
             Vpeca = nform.txtPeca.Text
 
             Try
@@ -351,12 +352,12 @@ Public Class FrmEditorModulos
 
                 conexão.Close()
                 MsgBox("Item adicionado!", MsgBoxStyle.Information)
-            Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            Catch ex As System.Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical)
             Finally
             End Try
 
-            PreencherLista(Vtipo, TxtFiltro.Text)
+            PreencherLista(CbTipos.SelectedItem.ToString, TxtFiltro.Text)
 
         End If
 
