@@ -318,4 +318,16 @@ Public Class EditaListaTests
         Clicar(Ctl(Of Button)(frm, "btnDel"))
         Assert.That(Linhas("SELECT Codigo FROM CodigoTipo WHERE Codigo = 'gaveteiro'"), [Is].Empty)
     End Sub
+
+    <Test>
+    Public Sub EmdApagaComErroNoBancoEFechaAConexao()
+        Dim frm As New FrmEditorModulos(doc, conexao)
+        frm.Show()
+        Ctl(Of ComboBox)(frm, "CbTipos").SelectedItem = "INFERIORES"
+        Linha(Ctl(Of DataGridView)(frm, "DtvPecas"), 0, "balcao")
+        Exec("DROP TABLE CodigoTipo")
+        AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+        Clicar(Ctl(Of Button)(frm, "btnDel"))
+        Assert.That(conexao.State, [Is].EqualTo(ConnectionState.Closed))
+    End Sub
 End Class

@@ -241,7 +241,7 @@ Public Class FrmEditorModulos
                 cmd.ExecuteNonQuery()
                 Globals.conexão.Close()
             Catch ex As System.Exception
-
+                Globals.conexão.Close()
             End Try
         End If
     End Sub
