@@ -263,6 +263,32 @@ Public Class EditaListaTests
         Assert.That(Linhas("SELECT COUNT(*) FROM Pecas WHERE NomeTabela = 'domus'")(0), [Is].Not.EqualTo("0"))
     End Sub
 
+    <Test>
+    Public Sub LtabApagaMesmoComErroNoBanco()
+        Dim frm = Lista()
+        Dim tabs = Ctl(Of ComboBox)(frm, "CbTabelas")
+        ' No hardware table: the pieces and the file still go, after the error message.
+        Exec("DROP TABLE OutrosEscolhidosTabelas")
+        AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+        Ctl(Of Button)(frm, "btnDelTab").PerformClick()
+        Assert.That(Linhas("SELECT COUNT(*) FROM Pecas WHERE NomeTabela = 'cozinha'"), [Is].EqualTo({"0"}))
+        Assert.That(File.Exists(Path.Combine(acima, "cozinha.txt")), [Is].False)
+        ' Another user holds Pecas in a transaction: the delete times out, the pieces stay, and the
+        ' table leaves the list on "delete the file?" Yes.
+        Dim outro As New SqlConnection(conexao.ConnectionString)
+        outro.Open()
+        Dim tr = outro.BeginTransaction()
+        Call New SqlCommand("UPDATE Pecas SET Outros = 0 WHERE 1 = 0", outro) With {.Transaction = tr}.ExecuteNonQuery()
+        tabs.SelectedItem = "banheiro"
+        AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+        AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
+        Ctl(Of Button)(frm, "btnDelTab").PerformClick()
+        tr.Rollback()
+        outro.Close()
+        Assert.That(tabs.Items, [Is].EqualTo({"domus"}))
+        Assert.That(Linhas("SELECT COUNT(*) FROM Pecas WHERE NomeTabela = 'banheiro'"), [Is].EqualTo({"3"}))
+    End Sub
+
     Private Function Modulos(tipo As String) As String()
         Dim frm As New FrmEditorModulos(doc, conexao)
         frm.Show()

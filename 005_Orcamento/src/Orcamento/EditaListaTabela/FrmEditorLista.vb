@@ -502,7 +502,7 @@ Public Class FrmEditorLista
 
                 conexão.Close()
 
-            Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            Catch ex As Exception
                 If MsgBox(ex.Message & " --> Essa tabela não possui materiais alocados! Deseja deletar o arquivo do Ajuste de Medidas?", vbYesNo) = vbYes Then
 
                     ' Skips the hardware delete and goes straight to the file cleanup.
@@ -528,7 +528,7 @@ Public Class FrmEditorLista
 
                 conexão.Close()
 
-            Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            Catch ex As Exception
                 MsgBox(ex.Message & " --> " & ex.StackTrace)
 
             End Try
@@ -605,7 +605,7 @@ ApagarArquivo:
                 conexão.Close()
 
 
-            Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            Catch ex As Exception
 
             End Try
 
@@ -744,7 +744,7 @@ ApagarArquivo:
             Loop
             conexão.Close()
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As Exception
 
             conexão.Close()
         End Try
