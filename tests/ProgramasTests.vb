@@ -370,4 +370,27 @@ Public Class ProgramasTests
         Assert.That(log.Select(Function(l) l.Split(CChar(vbTab)).Last), [Is].EqualTo({"Sucess - Ok", "Sucess - Ok"}))
     End Sub
 
+    <Test>
+    Public Sub ResDb016UmaPecaQueFalhaNaoDeixaVaziasAsOutrasTabelas()
+        Environment.SetEnvironmentVariable("ORCAMENTO_DATA", Path.Combine(pasta, "antigo"))
+        Sql(Produto, "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Cozinha','INF','base',0)",
+            "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Cozinha','INF','base',0)",
+            "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Banheiro','SUP','lateral',0)")
+        Environment.SetEnvironmentVariable("ORCAMENTO_DATA", Nothing)
+        Directory.CreateDirectory("C:/Orcamento/Backup2018")
+        File.Copy(Path.Combine(pasta, "antigo", "Orcamento.db"), "C:/Orcamento/Backup2018/ORCAMENTO.mdf")
+        ' The current database holds both tables and one piece of a type and name per table, so the
+        ' doubled "base" of Cozinha fails; Banheiro, emptied before the copy, is still refilled.
+        Sql(Produto, "CREATE UNIQUE INDEX PecaUnica ON Pecas (NomeTabela,tipo,[Peça])",
+            "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Cozinha','INF','velha',0)",
+            "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Banheiro','SUP','velha',0)")
+        Dim f = Tela("ResDb.FrmRestore, ResDb")
+        f.Show()
+        Dim r As New Respostas(DialogResult.OK, DialogResult.Yes)
+        Clicar(f, "btnUpdate")
+        r.Parar()
+        f.Close()
+        Assert.That(Sql(Produto, "SELECT NomeTabela,[Peça] FROM Pecas WHERE NomeTabela <> 'domus' ORDER BY NomeTabela"), [Is].EqualTo({"Banheiro|lateral", "Cozinha|base"}))
+    End Sub
+
 End Class

@@ -1054,9 +1054,10 @@ Public Class FrmRestore
                                     Catch ex As Exception
                                         conexão.Close()
                                         MsgBox(ex.Message & vbCr & ex.StackTrace, MsgBoxStyle.Critical)
-                                        ' Exit Sub abandons every remaining table, including
-                                        ' tables whose old rows were already deleted above.
-                                        Exit Sub
+                                        ' Exit For stops this table's pieces at the failing row;
+                                        ' the remaining tables, whose old rows were already
+                                        ' deleted above, are still copied.
+                                        Exit For
                                     End Try
                                 End If
                             End If
@@ -1144,7 +1145,7 @@ Public Class FrmRestore
                     0 & "','" & _
                     0 & "','" & _
                     0 & "')", MsgBoxStyle.Critical)
-                                        Exit Sub
+                                        Exit For
                                     End Try
                                 End If
                             End If
