@@ -699,7 +699,7 @@ zz:
                         Dim AcBlkTblRec As BlockTableRecord
                         AcBlkTblRec = AcTrans.GetObject(AcBlkTbl(BlockTableRecord.ModelSpace), OpenMode.ForWrite)
 
-                        Dim dic As DBDictionary = AcTrans.GetObject(db.GroupDictionaryId, OpenMode.ForWrite)
+                        Dim dic As DBDictionary = AcTrans.GetObject(db.GroupDictionaryId, OpenMode.ForRead)
                         Dim grp As Group
                         ' The group is named after the module and made selectable. SetAt and
                         ' AddNewlyCreatedDBObject make it database-resident before any entity is
