@@ -140,6 +140,33 @@ Public Class AcadTests
         End Using
     End Sub
 
+    ''' <summary>modulo.dwg with two more blocks whose NOME is empty: the one-letter block "x" (#1C0)
+    ''' and the part label named etiqueta (#1C2).</summary>
+    Private Sub AbrirComBlocosDeNomeCurto(etiqueta As String)
+        Dim desenho = Path.Combine(trabalho, "modulo.dwg")
+        File.Copy(Path.Combine(TestContext.CurrentContext.TestDirectory, "..", "..", "data", "modulo.dwg"), desenho)
+        For Each b In {({"x", "1C0", "1C1"}), ({etiqueta, "1C2", "1C3"})}
+            File.AppendAllText(desenho, "block " & b(0) & " base=0,0,0" & vbLf & "  attdef NOME """" at=0,0,0 height=30" & vbLf & "end" & vbLf &
+                                        "insert " & b(0) & " #" & b(1) & " at=100,300,0" & vbLf & "  attrib NOME """" #" & b(2) & " at=100,300,0 height=30" & vbLf)
+        Next
+        doc = Core.Application.DocumentManager.Open(desenho)
+    End Sub
+
+    <Test>
+    Public Sub NmvDoPluginNomeiaBlocosDeNomeCurto()
+        ' The one-letter block takes the module name; the part label "np" with an empty NOME, "npb".
+        AbrirComBlocosDeNomeCurto("np")
+        doc.Editor.Answers.Enqueue("1A0 1B0 1C0 1C2")
+        doc.Editor.Answers.Enqueue("300,-200,0")
+        ScreenUser.Answers.Enqueue("window: FrmNomeMod: TextBox1=M1; TextBox2=Balcao 600; click=BtnOk")
+        Call New Orcamento.ListarEntidades().NomearMovel()
+        Using tr = doc.TransactionManager.StartTransaction()
+            Assert.That(Atributo(CType(Obj("1C0"), BlockReference), "NOME"), [Is].EqualTo("M1"))
+            Assert.That(Atributo(CType(Obj("1C2"), BlockReference), "NOME"), [Is].EqualTo("npb"))
+            Assert.That(Grupo("M1").GetAllEntityIds(), Has.Length.EqualTo(5))
+        End Using
+    End Sub
+
     <Test>
     Public Sub NmvDaBibliotecaNomeiaOModulo()
         File.WriteAllText(Arquivo("listaaju.txt"), "domus" & vbCrLf & "cozinha" & vbCrLf)

@@ -893,11 +893,11 @@ zz:
                                                 nomeatributo = acAttRef.TextString
 
                                                 ' teste do nome dos módulos onde existam e definição se nome da agrupagem
-                                                If AcBlkRef.Name.Substring(0, 2) <> "np" And AcBlkRef.Name.Substring(0, 2) <> "gv" Then
+                                                If Left(AcBlkRef.Name, 2) <> "np" And Left(AcBlkRef.Name, 2) <> "gv" Then
                                                     acAttRef.TextString = NomeModulo
                                                     reescrtamp = False
                                                 Else
-                                                    If LCase(nomeatributo.Substring(0, 2)) <> "np" And LCase(nomeatributo.Substring(0, 2)) <> "gv" Then acAttRef.TextString = "npb"
+                                                    If LCase(Left(nomeatributo, 2)) <> "np" And LCase(Left(nomeatributo, 2)) <> "gv" Then acAttRef.TextString = "npb"
                                                     reescrtamp = True
                                                 End If
                                             End If
