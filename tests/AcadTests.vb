@@ -168,6 +168,21 @@ Public Class AcadTests
     End Sub
 
     <Test>
+    Public Sub NmvDaBibliotecaNomeiaBlocosDeNomeCurto()
+        ' As in the plug-in's NMV, with the two-letter part label "gv".
+        AbrirComBlocosDeNomeCurto("gv")
+        doc.Editor.Answers.Enqueue("1A0 1B0 1C0 1C2")
+        doc.Editor.Answers.Enqueue("300,-200,0")
+        ScreenUser.Answers.Enqueue("window: FrmNomeMod: txtCodigo=M2; txtDescri=Balcao; click=BtnOk")
+        Call New Orcamento.NomeModulo.NomearPecas(doc, New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")).NomearMovel()
+        Using tr = doc.TransactionManager.StartTransaction()
+            Assert.That(Atributo(CType(Obj("1C0"), BlockReference), "NOME"), [Is].EqualTo("M2"))
+            Assert.That(Atributo(CType(Obj("1C2"), BlockReference), "NOME"), [Is].EqualTo("npb"))
+            Assert.That(Grupo("M2").Description, [Is].EqualTo("Balcao"))
+        End Using
+    End Sub
+
+    <Test>
     Public Sub NmvDaBibliotecaNomeiaOModulo()
         File.WriteAllText(Arquivo("listaaju.txt"), "domus" & vbCrLf & "cozinha" & vbCrLf)
         Abrir("modulo.dwg")

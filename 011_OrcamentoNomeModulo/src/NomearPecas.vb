@@ -92,7 +92,7 @@ Public Class NomearPecas
                         acBlkTblRec = acTrans.GetObject(acBlkTbl(BlockTableRecord.ModelSpace),
                                                         OpenMode.ForWrite)
                         Dim acGroupDict As DBDictionary =
-                             acTrans.GetObject(acCurDb.GroupDictionaryId, OpenMode.ForWrite)
+                             acTrans.GetObject(acCurDb.GroupDictionaryId, OpenMode.ForRead)
                         ' The module code is both the group name and its key in the group
                         ' dictionary.
                         Dim group As Group = New Group(registro, True)
@@ -257,19 +257,18 @@ Public Class NomearPecas
                                                                                                    OpenMode.ForWrite)
                                             If acAttRef.Tag = "NOME" Or acAttRef.Tag = "nome" Then
                                                 domeNomePeca = acAttRef.TextString
-                                                ' Block names must have at least three characters
-                                                ' here. Blocks not starting with "np", "gv" or "fre"
+                                                ' Blocks not starting with "np", "gv" or "fre"
                                                 ' take the module code as NOME. For the others, a
                                                 ' NOME not starting with np or gv, in any case, is
                                                 ' reset to "npb". The block-name test is
                                                 ' case-sensitive.
-                                                If acBlkRef.Name.Substring(0, 2) <> "np" And
-                                                   acBlkRef.Name.Substring(0, 2) <> "gv" And
-                                                                            acBlkRef.Name.Substring(0, 3) <> "fre" Then
+                                                If Left(acBlkRef.Name, 2) <> "np" And
+                                                   Left(acBlkRef.Name, 2) <> "gv" And
+                                                                            Left(acBlkRef.Name, 3) <> "fre" Then
                                                     acAttRef.TextString = registro
                                                 ElseIf LCase(Left(domeNomePeca, 2)) <> "np" And
                                                    LCase(Left(domeNomePeca, 2)) <> "gv" And
-                                                                             acBlkRef.Name.Substring(0, 3) <> "fre" Then
+                                                                             Left(acBlkRef.Name, 3) <> "fre" Then
                                                     acAttRef.TextString = "npb"
                                                 End If
 
@@ -521,7 +520,7 @@ Public Class NomearPecas
         Dim primeiraTabela As String = "domus"
         Dim verifprimeirorun As Boolean = False
         Dim acGroupDict As DBDictionary =
-                             trans.GetObject(db.GroupDictionaryId, OpenMode.ForWrite, False)
+                             trans.GetObject(db.GroupDictionaryId, OpenMode.ForRead, False)
         For Each acSSObj As SelectedObject In acSSet
 
             System.Windows.Forms.Application.DoEvents()
@@ -566,7 +565,7 @@ Public Class NomearPecas
                             If smod <> "" Then
                                 Try
                                     Dim acGroup As Group =
-                                        trans.GetObject(CType(acGroupDict.Item(smod), ObjectId), OpenMode.ForWrite)
+                                        trans.GetObject(CType(acGroupDict.Item(smod), ObjectId), OpenMode.ForRead)
 
                                     ' Must run before the description check, because GetTipoMovel
                                     ' sets modDescri. When no type matches, modDescri keeps the
@@ -618,13 +617,13 @@ Public Class NomearPecas
                             If acAttRef.Tag = "NOME" Or acAttRef.Tag = "nome" Then
                                 ' Blocks not starting with np, gv or fre take their code from
                                 ' NOME, and the loop then stops, so CODIGO is never read for them.
-                                If acBlkRef.Name.Substring(0, 2) <> "np" And
-                                   acBlkRef.Name.Substring(0, 2) <> "gv" And
-                                                                                acBlkRef.Name.Substring(0, 3) <> "fre" Then
+                                If Left(acBlkRef.Name, 2) <> "np" And
+                                   Left(acBlkRef.Name, 2) <> "gv" And
+                                                                                Left(acBlkRef.Name, 3) <> "fre" Then
                                     smod = acAttRef.TextString
                                 ElseIf LCase(Left(acAttRef.TextString, 2)) <> "np" And
                                        LCase(Left(acAttRef.TextString, 2)) <> "gv" And
-                                                                                acBlkRef.Name.Substring(0, 3) <> "fre" Then
+                                                                                Left(acBlkRef.Name, 3) <> "fre" Then
                                     ExisteTexto = True
                                     acAttRef.TextString = "npb"
                                 Else
@@ -658,7 +657,7 @@ Public Class NomearPecas
                         If smod <> "" Then
                             Try
                                 Dim acGroup As Group =
-                                        trans.GetObject(CType(acGroupDict.Item(smod), ObjectId), OpenMode.ForWrite)
+                                        trans.GetObject(CType(acGroupDict.Item(smod), ObjectId), OpenMode.ForRead)
 
                                 modDescri = ""
                                 stipo = GetTipoMovel(smod)
