@@ -265,6 +265,41 @@ Public Class QuaroviaTests
         End Try
     End Sub
 
+    ''' <summary>SetOutrosPeca on the window filled as APM fills it (which rewrites the records), after
+    ''' the DOMUS record of solid h is set to registro, each piece with the hardware row to write.</summary>
+    Private Sub Outros(h As Long, registro As String, ParamArray pecasDesenho() As String)
+        frm.meload()
+        Ctl(Of DataGridView)(frm, "DtvModulos").CurrentCell = Ctl(Of DataGridView)(frm, "DtvModulos").Item(0, 0)
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(h), 0), OpenMode.ForWrite), Entity).XData =
+                New ResultBuffer(New TypedValue(1001, "DOMUS"), New TypedValue(1000, registro))
+            tr.Commit()
+        End Using
+        Dim pecas = Ctl(Of DataGridView)(frm, "DtvPecas")
+        pecas.CurrentCell = pecas.Item(0, 0)
+        Dim tipo = GetType(FrmAplicaMat), f = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        For Each p In pecasDesenho
+            tipo.GetField("nvalxdata", f).SetValue(frm, "DOB1;Dobradica;2;3;6")
+            tipo.GetMethod("SetOutrosPeca", f).Invoke(frm, {p})
+        Next
+    End Sub
+
+    <Test>
+    Public Sub OutrosLeSoORegistroDaPecaDeCadaSolido()
+        ' 1A1's short record is followed by tipoaju; 1B6 has tipoaju before its record, read after 1A0's.
+        Outros(&H1A1, "BASE;balcao", "1A1", "1A0", "1B6")
+        Assert.That(AcadStandIn.ScreenUser.Seen, Has.None.Contains("Erro:"))
+        Assert.That(Salvo("solid #1A1"), Does.Contain("1000=BASE;balcao" & vbLf).And.Contain("xdata FERRAGENS 1000=DOB1;Dobradica;2;3;6"))
+        Assert.That(Salvo("solid #1B6"), Does.Contain(";1;domus;0;0;0" & vbLf).And.Contain("xdata FERRAGENS 1000=DOB1;Dobradica;2;3;6"))
+    End Sub
+
+    <Test>
+    Public Sub OutrosComRegistroCurtoAvisaENadaMuda()
+        Outros(&H1A0, "lateral;balcao;MDF18", "1A0")
+        Assert.That(AcadStandIn.ScreenUser.Seen, Has.Some.Contains("Erro:"))
+        Assert.That(Salvo("solid #1A0"), Does.Contain("1000=lateral;balcao;MDF18" & vbLf).And.Not.Contain("FERRAGENS"))
+    End Sub
+
     <Test>
     Public Sub RedxTrocaORevestimentoDaPorta()
         doc.Editor.Answers.Enqueue("1A2")

@@ -97,6 +97,8 @@ Partial Public Class FrmAplicaMat
 
                                         If Trim(typedVal.TypeCode.ToString) = "1001" And Trim(typedVal.Value) = "DOMUS" Then 'se identificar a posicao da peca
                                             flag3 = True
+                                        ElseIf Trim(typedVal.TypeCode.ToString) = "1001" Then
+                                            flag3 = False
                                         End If
                                         If Trim(typedVal.TypeCode.ToString) = "1000" And flag3 = True Then 'obtem linha final a ser atualizada
                                             contlista = Split(typedVal.Value, ";")
@@ -104,8 +106,8 @@ Partial Public Class FrmAplicaMat
                                             Modulo = contlista(1)
                                             ' A count above 2 is the only guard, but indexes 3 to
                                             ' 8 are read directly, so the record needs at least 9
-                                            ' fields. A shorter one throws, and only AutoCAD
-                                            ' runtime exceptions are caught below.
+                                            ' fields. A shorter one throws, and the handler below
+                                            ' shows the error with nothing saved.
                                             If contlista.Count > 2 Then
                                                 Ch = contlista(2)
                                                 Fex = contlista(3)
@@ -116,8 +118,8 @@ Partial Public Class FrmAplicaMat
                                                 F4 = contlista(8)
                                                 outros = 1
                                                 If contlista.Count > 10 Then Tabela = contlista(10)
-                                                ' CInt throws on a non-numeric field, and that
-                                                ' exception is not caught by this handler.
+                                                ' CInt throws on a non-numeric field, and the
+                                                ' handler below shows that error.
                                                 If contlista.Count > 11 Then rota = CInt(contlista(11))
                                                 If contlista.Count > 12 Then flagMat = CInt(contlista(12))
                                                 If contlista.Count > 13 Then RevBordas = CInt(contlista(13))
@@ -176,6 +178,8 @@ Partial Public Class FrmAplicaMat
                                     If TypeOf typedVal.Value Is String Then
                                         If Trim(typedVal.TypeCode.ToString) = "1001" And Trim(typedVal.Value) = "DOMUS_ORCA_NOME" Then 'se identificar a posicao da peca
                                             flag3 = True
+                                        ElseIf Trim(typedVal.TypeCode.ToString) = "1001" Then
+                                            flag3 = False
                                         End If
                                         If Trim(typedVal.TypeCode.ToString) = "1000" And flag3 = True Then 'obtem linha final a ser atualizada
                                             contlista = Split(typedVal.Value, ";")
@@ -223,7 +227,7 @@ Partial Public Class FrmAplicaMat
             End If
 
             Exit Sub
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox($"Erro: {ex.Message}" & vbCrLf & ex.StackTrace) 'provisorio
         End Try
     End Sub
