@@ -197,6 +197,31 @@ Public Class TelaMateriaisTests
     End Sub
 
     <Test>
+    Public Sub MiniaturaBmpDoDwg()
+        ' The preview directory lists header data (right after it) and a 2x2 24-bit bitmap whose
+        ' BITMAPINFOHEADER is at its address.
+        Using w As New BinaryWriter(File.Create(Path.Combine(tex, "pux.dwg")))
+            w.Write(New Byte(12) {}) : w.Write(44) : w.Write(New Byte(46) {})
+            w.Write(CByte(2)) : w.Write(CByte(1)) : w.Write(83) : w.Write(45) : w.Write(CByte(2)) : w.Write(128) : w.Write(56)
+            w.Write(Enumerable.Repeat(CByte(255), 45).ToArray())
+            w.Write(40) : w.Write(2) : w.Write(2) : w.Write(CShort(1)) : w.Write(CShort(24)) : w.Write(0) : w.Write(16) : w.Write(New Byte(15) {})
+            For k = 1 To 2 : w.Write(New Byte() {0, 0, 255, 0, 0, 255, 0, 0}) : Next
+        End Using
+        Exec("UPDATE Materiais SET Dwg='\pux.dwg' WHERE Codigo='MDFBR15'")
+        Dim img As Bitmap = Nothing
+        Dim d As New Dialogos()
+        d.Acoes("DadosMaterial") = Sub(f)
+                                       img = Ctl(Of PictureBox)(f, "Picdwg").Image
+                                       f.Close()
+                                   End Sub
+        Linha(Grade(), 0, "MDFBR15")
+        Botao(frm, "btnEditar")
+        d.Parar()
+        Assert.That(img?.Size, [Is].EqualTo(New Size(2, 2)))
+        Assert.That(img.GetPixel(1, 0).ToArgb, [Is].EqualTo(Color.Red.ToArgb))
+    End Sub
+
+    <Test>
     Public Sub EditaMantemAsMedidasDoTipo()
         ' The detail control of the material's type shows its letters; OK writes them back unchanged.
         Exec("UPDATE Materiais SET Tipo=9, A=128, B=160, D=1 WHERE Codigo='FITABR22'")

@@ -58,6 +58,7 @@ Friend NotInheritable Class ThumbnailReader
                         size = br.ReadInt32()
 
                         If (imageType = 2) Then
+                            fs.Seek(adress, SeekOrigin.Begin)
                             br.ReadBytes(14)
                             Dim bitsPerPixel As UInt16 = br.ReadUInt16()
                             br.ReadBytes(4)
