@@ -255,6 +255,33 @@ Public Class TelaMateriaisTests
     End Sub
 
     <Test>
+    Public Sub AdicionaEDuplicaComMedidasDecimais()
+        ' The size boxes take only digits and "."; a typed 1.5 is one and a half, not 15.
+        Dim d As New Dialogos()
+        Dim medidas As Action(Of Form) = Sub(f)
+                                             Ctl(Of MaskedTextBox)(f, "txtPar6").Text = "1.5"
+                                             Ctl(Of MaskedTextBox)(f, "txtLarguraTex").Text = "1200.5"
+                                             Ctl(Of Button)(f, "btnOkm").PerformClick()
+                                         End Sub
+        d.Acoes("DadosMaterial") = Sub(f)
+                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "MDFCV25"
+                                       medidas(f)
+                                   End Sub
+        Linha(Grade(), 0, "MDFCV18")
+        Botao(frm, "btnDuplicar")
+        d.Acoes("DadosMaterial") = Sub(f)
+                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "TAMPO1"
+                                       Ctl(Of ComboBox)(f, "CbMarca").SelectedItem = "2-Arauco"
+                                       medidas(f)
+                                   End Sub
+        Botao(frm, "btnAdd")
+        d.Parar()
+        For Each c In {"MDFCV25", "TAMPO1"}
+            Assert.That(Ler(cs, "SELECT Aumento, MatWidth FROM Materiais WHERE Codigo='" & c & "'").Select(Function(v) CDbl(v)), [Is].EqualTo({1.5, 1200.5}), c)
+        Next
+    End Sub
+
+    <Test>
     Public Sub ApagaVarios()
         Dim d As New Dialogos()
         Grade().ClearSelection()

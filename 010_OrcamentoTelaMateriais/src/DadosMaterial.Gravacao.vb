@@ -210,8 +210,8 @@ Partial Public Class DadosMaterial
     End Sub
 
     ''' <summary>
-    ''' Inserts the form as a new row under txtCodigo. Unlike Editando, most numbers are converted
-    ''' in VB and written inline, and only text fields are parameters.
+    ''' Inserts the form as a new row under txtCodigo. Unlike Editando, most numbers are written
+    ''' inline (decimals as text with a point), and only text fields are parameters.
     ''' </summary>
     Private Sub Duplicando()
 
@@ -289,7 +289,7 @@ Partial Public Class DadosMaterial
         ' Comparing a String with Nothing using <> treats Nothing as "", so only an empty box
         ' falls back to the default. The defaults are 0 here, 100 for texture width, height and
         ' rotation, and " " for the image and drawing paths.
-        Dim Custom As Single = If(txtPar6.Text <> Nothing, txtPar6.Text, 0)
+        Dim Custom As String = If(txtPar6.Text <> Nothing, Replace(txtPar6.Text, ",", "."), 0)
         Dim Filtro As String = txtPar7.Text
         Dim BarCode As String = txtPar8.Text
         Dim Imagem As String = If(LbDiret.Text <> Nothing, LbDiret.Text, " ")
@@ -297,9 +297,9 @@ Partial Public Class DadosMaterial
 
         Dim useColor As Integer = If(CheckColor.Checked, 1, 0)
         Dim Color As String = btnColor.BackColor.ToArgb()
-        Dim matWidth As Single = If(txtLarguraTex.Text <> Nothing, txtLarguraTex.Text, 100)
-        Dim matHeight As Single = If(txtAlturaTex.Text <> Nothing, txtAlturaTex.Text, 100)
-        Dim matRot As Single = If(txtRotaTex.Text <> Nothing, txtRotaTex.Text, 100)
+        Dim matWidth As String = If(txtLarguraTex.Text <> Nothing, Replace(txtLarguraTex.Text, ",", "."), 100)
+        Dim matHeight As String = If(txtAlturaTex.Text <> Nothing, Replace(txtAlturaTex.Text, ",", "."), 100)
+        Dim matRot As String = If(txtRotaTex.Text <> Nothing, Replace(txtRotaTex.Text, ",", "."), 100)
         Dim matBritness As Single = If(TxtBritness.Text <> Nothing, TxtBritness.Text, 0)
         Dim matGlossness As Single = If(TxtGlossness.Text <> Nothing, TxtGlossness.Text, 0)
         Dim matreflection As Single = If(TxtReflection.Text <> Nothing, TxtReflection.Text, 0)

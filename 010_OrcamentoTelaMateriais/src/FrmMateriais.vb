@@ -486,7 +486,7 @@ Partial Public Class FrmMateriais
             Dim ve As Integer = If(DadosMaterialForm.chkVeio.Checked, 1, 0)
             Dim codf As String = DadosMaterialForm.TxtCodFornecedor.Text
             Dim unt As Integer = If(DadosMaterialForm.RdUnidTotal.Checked, 1, 0)
-            Dim peso As Single = If(Not DadosMaterialForm.txtPar6.Text = Nothing, CSng(DadosMaterialForm.txtPar6.Text), CSng(0))
+            Dim peso As String = If(Not DadosMaterialForm.txtPar6.Text = Nothing, Replace(DadosMaterialForm.txtPar6.Text, ",", "."), "0")
             Dim h20 As String = DadosMaterialForm.txtPar7.Text
             Dim h24 As String = DadosMaterialForm.txtPar8.Text
             Dim h21 As String = If(Not DadosMaterialForm.LbDiret.Text = Nothing, DadosMaterialForm.LbDiret.Text, " ")
@@ -497,9 +497,9 @@ Partial Public Class FrmMateriais
             Dim h25 As String = DadosMaterialForm.btnColor.BackColor.ToArgb()
             ' An empty texture width, height or rotation is stored as 100. The four lighting
             ' values below default to 0.
-            Dim bwh1 As Single = If(Not DadosMaterialForm.txtLarguraTex.Text = Nothing, DadosMaterialForm.txtLarguraTex.Text, 100)
-            Dim bwh2 As Single = If(Not DadosMaterialForm.txtAlturaTex.Text = Nothing, DadosMaterialForm.txtAlturaTex.Text, 100)
-            Dim bwh3 As Single = If(Not DadosMaterialForm.txtRotaTex.Text = Nothing, DadosMaterialForm.txtRotaTex.Text, 100)
+            Dim bwh1 As String = If(Not DadosMaterialForm.txtLarguraTex.Text = Nothing, Replace(DadosMaterialForm.txtLarguraTex.Text, ",", "."), 100)
+            Dim bwh2 As String = If(Not DadosMaterialForm.txtAlturaTex.Text = Nothing, Replace(DadosMaterialForm.txtAlturaTex.Text, ",", "."), 100)
+            Dim bwh3 As String = If(Not DadosMaterialForm.txtRotaTex.Text = Nothing, Replace(DadosMaterialForm.txtRotaTex.Text, ",", "."), 100)
             Dim alpha1 As Single = If(Not DadosMaterialForm.TxtBritness.Text = Nothing, DadosMaterialForm.TxtBritness.Text, 0)
             Dim alpha2 As Single = If(Not DadosMaterialForm.TxtGlossness.Text = Nothing, DadosMaterialForm.TxtGlossness.Text, 0)
             Dim alpha3 As Single = If(Not DadosMaterialForm.TxtReflection.Text = Nothing, DadosMaterialForm.TxtReflection.Text, 0)
