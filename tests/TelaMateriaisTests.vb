@@ -367,6 +367,28 @@ Public Class TelaMateriaisTests
     End Sub
 
     <Test>
+    Public Sub ImportaArquivoComLinhaEmBranco()
+        Dim arq = Path.Combine(dados, "tabela.csv")
+        File.WriteAllText(arq, "descricao;codigo;preco" & vbCrLf & "Tampo granito;TAMPO1;350" & vbCrLf & vbCrLf & "Tampo marmore;TAMPO2;420" & vbCrLf, Text.Encoding.Default)
+        Dim d As New Dialogos()
+        d.Acoes("TipoImport") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
+        d.Acoes("DialogForm") = Sub(f) Arquivo(f, arq)
+        d.Acoes("FrmProcessando") = Sub(f) f.Refresh()
+        d.Acoes("FrmImportCadastro") = Sub(f)
+                                           Ctl(Of CheckBox)(f, "ChkPrimeiraLinha").Checked = True
+                                           Ctl(Of ComboBox)(f, "TxtCodigo").SelectedIndex = 2
+                                           Ctl(Of ComboBox)(f, "TxtDescricao").SelectedIndex = 1
+                                           Ctl(Of ComboBox)(f, "TxtPreco").SelectedIndex = 3
+                                           Ctl(Of Button)(f, "btnOk").PerformClick()
+                                       End Sub
+        d.Acoes("FrmMateriais") = Sub(f) f.Close()
+        Botao(frm, "btnImport")
+        d.Parar()
+        Assert.That(CDbl(Ler(cs, "SELECT Preco FROM Materiais WHERE Codigo='TAMPO1'")(0)), [Is].EqualTo(350))
+        Assert.That(CDbl(Ler(cs, "SELECT Preco FROM Materiais WHERE Codigo='TAMPO2'")(0)), [Is].EqualTo(420))
+    End Sub
+
+    <Test>
     Public Sub ImportaPastaDeTexturas()
         Directory.CreateDirectory(Path.Combine(tex, "Madeiras"))
         For Each n In {"Carvalho Natural.png", "Nogal Ébano.png"}

@@ -168,7 +168,7 @@ Public Class FrmProcessando
                             Else
                                 dia = lin.Split(delimit)
 
-                                If LTrim(RTrim(dia((indexCod) - 1))) = "" Then
+                                If indexCod < 1 OrElse dia.Length < indexCod OrElse LTrim(RTrim(dia((indexCod) - 1))) = "" Then
                                     ' A row with a blank code jumps past the progress update. It
                                     ' still counts in cont, but not in contador, so the bar can
                                     ' finish below 100 %.
@@ -310,7 +310,7 @@ statuslabel:
                             Else
                                 dia = lin.Split(delimit)
 
-                                If LTrim(RTrim(dia((indexCod) - 1))) = "" Then
+                                If indexCod < 1 OrElse dia.Length < indexCod OrElse LTrim(RTrim(dia((indexCod) - 1))) = "" Then
                                     GoTo statuslabel2
                                 End If
                                 LbRegistro.Text = "Registro: " & dia((indexCod) - 1)
