@@ -389,6 +389,28 @@ Public Class TelaMateriaisTests
     End Sub
 
     <Test>
+    Public Sub ImportaTexturasParaAoSairNoErro()
+        ' AB15 and its shortened codes exist, so the first insert fails; answering Yes (leave) ends the run.
+        Directory.CreateDirectory(Path.Combine(tex, "Sub1"))
+        For Each n In {"AB.png", Path.Combine("Sub1", "CD.png")}
+            Using b As New Bitmap(4, 4) : b.Save(Path.Combine(tex, n)) : End Using
+        Next
+        For Each c In {"AB15", "A15", "15"}
+            Exec("INSERT INTO Materiais (Codigo,Descricao,Enable) VALUES (@p0,'Existente',0)", c)
+        Next
+        Dim log = Path.Combine(New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath, "import.txt")
+        Dim d As New Dialogos()
+        Dim f As New FrmImportTextura()   ' as FrmMateriais' import opens it, but not modal: Mono's loop outlives a disposed dialog
+        f.Show()
+        Ctl(Of TextBox)(f, "TextBox1").Text = tex
+        Ctl(Of Button)(f, "Button1").PerformClick()
+        d.Parar()
+        File.Delete(log)
+        Assert.That(d.Textos(0), Does.Contain("Deseja sair da aplicação"))
+        Assert.That(Ler(cs, "SELECT COUNT(*) FROM Materiais WHERE Codigo IN ('AB18', 'SUCD15')")(0), [Is].EqualTo(0))
+    End Sub
+
+    <Test>
     Public Sub ImportaPastaDeTexturas()
         Directory.CreateDirectory(Path.Combine(tex, "Madeiras"))
         For Each n In {"Carvalho Natural.png", "Nogal Ébano.png"}

@@ -170,7 +170,7 @@ Public Class FrmImportTextura
     ''' the type in tipoItem, then recurses into subfolders.
     ''' </summary>
     Private Sub Cadastrar(dir As String, flagLinha As Boolean)
-        If Directory.Exists(dir) Then
+        If Directory.Exists(dir) And Not IsDisposed Then
             Try
                 'import files from dir
                 Dim dirF As New DirectoryInfo(dir)
@@ -970,6 +970,7 @@ Public Class FrmImportTextura
     ''' Fields a Case does not set keep the value left by the previous record.
     ''' </summary>
     Private Sub SetRegistro()
+        If IsDisposed Then Exit Sub
         Try
             'cadastrar o material
             conexão.Close()

@@ -417,6 +417,7 @@ statuslabel2:
     End Sub
 
     Private Sub SetRegistro(Optional Update As Boolean = True)
+        If IsDisposed Then Exit Sub
         Try
             ' Closing first makes every call start from a closed connection, whatever an earlier
             ' failed call left open.

@@ -1195,6 +1195,7 @@ Public Class FrmRestore
     'FUNCAO RESPONSAVEL PELA INSERCAO DE VALORES EM MATERIAIS
     Private Sub SetRegistro()
         ' Opens and closes conexão for every record.
+        If IsDisposed Then Exit Sub
         Try
             conexão.Close()
             conexão.Open()
