@@ -211,15 +211,18 @@ Public Class ProcessMaterialCtrl
                         If Index = 1 Then
                             Dim vOrdenados As List(Of VetorCortes) = vetCorte.OrderBy(Function(vvvv) vvvv.AreaSobr).ToList
                             Dim vBest As VetorCortes = vOrdenados.Find(Function(vec) vec.AreaSobr > minAreaSobra)
-                            iT = vetCorte.FindIndex(Function(vec) vec.Index = vBest.Index)
+                            ' With every candidate on the same area there is none above it, and iT
+                            ' keeps the minimum-area choice.
+                            If vBest IsNot Nothing Then iT = vetCorte.FindIndex(Function(vec) vec.Index = vBest.Index)
 
                         ElseIf Index = 2 Then
                             Dim vOrdenados As List(Of VetorCortes) = vetCorte.OrderBy(Function(vvvv) vvvv.AreaSobr).ToList
                             Dim vPrimeiro As VetorCortes = vOrdenados.Find(Function(vec) vec.AreaSobr > minAreaSobra)
                             ' vSegundo is the first area strictly above vPrimeiro's. For areas 4,
-                            ' 4, 6, 6, 9 that picks the 9.
-                            Dim vSegundo As VetorCortes = vOrdenados.Find(Function(vec) vec.AreaSobr > vPrimeiro.AreaSobr)
-                            iT = vetCorte.FindIndex(Function(vec) vec.Index = vSegundo.Index)
+                            ' 4, 6, 6, 9 that picks the 9. With fewer than three distinct areas
+                            ' there is none, and iT keeps the minimum-area choice.
+                            Dim vSegundo As VetorCortes = vOrdenados.Find(Function(vec) vPrimeiro IsNot Nothing AndAlso vec.AreaSobr > vPrimeiro.AreaSobr)
+                            If vSegundo IsNot Nothing Then iT = vetCorte.FindIndex(Function(vec) vec.Index = vSegundo.Index)
 
                         ElseIf Index = 3 Then
                             'duplicadas / menor pecas faltantes
@@ -317,8 +320,9 @@ Public Class ProcessMaterialCtrl
                             ' Strategy 2 switches to the most-shared candidate when its leftover
                             ' area is less than 10 above the minimum, or when it shares more
                             ' edges. For example, areas 12 and 5 give a difference of 7, which
-                            ' switches even with equal shares.
-                            If (vDup(vetC0).AreaSobr - vDup(vetCMin0).AreaSobr < 10) Or (vDup(vetC0).Duplicatas > vDup(vetCMin0).Duplicatas) Then
+                            ' switches even with equal shares. A minimum-area candidate sharing at
+                            ' most one edge is not in vDup, so the most-shared one is taken.
+                            If vetCMin0 < 0 OrElse ((vDup(vetC0).AreaSobr - vDup(vetCMin0).AreaSobr < 10) Or (vDup(vetC0).Duplicatas > vDup(vetCMin0).Duplicatas)) Then
                                 vetCMin0 = vetC0
                             End If
                         Else
