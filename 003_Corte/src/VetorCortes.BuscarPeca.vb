@@ -199,8 +199,8 @@ Partial Public Class VetorCortes
                                                                  And c.Base <> c.Altura)
                         ' Max throws on an empty list. When no piece has quantity 1 with
                         ' unequal sides, the catch below returns -1 for this call.
-                        Dim maxQA As Integer = ListaEncaixe.Max(Function(c) c.Quantidade * c.Base * c.Altura)
-                        itmmaxID = ListaPecas.FindIndex(Function(c) c.Id = maxQA)
+                        Dim maxQA As Single = ListaEncaixe.Max(Function(c) c.Quantidade * c.Base * c.Altura)
+                        itmmaxID = ListaPecas.IndexOf(ListaEncaixe.Find(Function(c) c.Quantidade * c.Base * c.Altura = maxQA))
                         If itmmaxID > -1 Then
                             ' Same And-before-Or reading as the swap tests above.
                             If ListaPecas(itmmaxID).Base > wpedaco Or ListaPecas(itmmaxID).Altura > hpedaco And ListaPecas(itmmaxID).Rotaciona = 1 Then
