@@ -288,6 +288,49 @@ Public Class CorteTests
         End Try
     End Sub
 
+    ''' <summary>Selection strategy 2 (ProcessMaterialCtrl Index 2) on pieces whose candidates leave
+    ''' only two distinct offcut areas, and on pieces whose smallest-offcut candidate shares no
+    ''' plan: the material is optimised instead of stopping on an index error.</summary>
+    <Test>
+    Public Sub EstrategiaDoisEscolheUmCandidato()
+        Dim globais = GetType(Corte.OtimizadorCtrl).Assembly.GetType("Corte.Globals")
+        Try
+            For Each pecas In {({({1, 2700, 1800}), ({1, 2600, 1800})}), ({({5, 2000, 1000}), ({7, 700, 450})})}
+                Dim o As New Corte.OtimizadorCtrl
+                For Each t In pecas
+                    o.ListaPartes.Add(Peca(o.ListaPartes.Count + 1, "MDF18T", t(0), t(1), t(2)))
+                Next
+                host.Controls.Add(o)
+                o.Processar(conn, False, False)
+                host.Controls.Remove(o)
+                Dim mats = CType(globais.GetField("xListaMateriais").GetValue(Nothing), List(Of Corte.Material))
+                Dim pm As New Corte.ProcessMaterialCtrl(2, mats.FindIndex(Function(m) m.Codigo = "MDF18T"), o)
+                GetType(Corte.ProcessMaterialCtrl).GetMethod("CopiarVetores", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pm, Nothing)
+                pm.OtimizarMaterial()
+                Assert.That(pm.Finalizado)
+                Assert.That(pm.ListaPecas.Where(Function(p) p.Codigo = "MDF18T").Sum(Function(p) p.Quantidade), [Is].EqualTo(0))
+            Next
+        Finally
+            ' The global lists that the preview reads are opt's again for the other tests.
+            host.Controls.Add(opt)
+            opt.Processar(conn, False, False)
+            host.Controls.Remove(opt)
+        End Try
+    End Sub
+
+    ''' <summary>Rules 40 to 49 outside strips, when one copy is left of each piece: the piece with
+    ''' the largest area is chosen (not one whose Id equals that area).</summary>
+    <Test>
+    Public Sub RegraQtdeUmaEscolheAMaiorPeca()
+        Dim v As New Corte.VetorCortes(New List(Of Corte.Lista), New List(Of Corte.Corte), New List(Of Corte.Borda), New List(Of Corte.Sobra), New Corte.Colagem)
+        v.Index = 40
+        v.vListaPecas = New List(Of Corte.Lista) From {Peca(1, "MDF18T", 1, 600, 400), Peca(2, "MDF18T", 1, 800, 500), Peca(3, "MDF18T", 1, 300, 200)}
+        Dim f = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(Corte.VetorCortes).GetField("wpedaco", f).SetValue(v, 2750.0F)
+        GetType(Corte.VetorCortes).GetField("hpedaco", f).SetValue(v, 1830.0F)
+        Assert.That(GetType(Corte.VetorCortes).GetMethod("BuscarPeca", f).Invoke(v, {0, "MDF18T", 0}), [Is].EqualTo(1))
+    End Sub
+
     Private Function PastaPrograma() As String
         Return New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath
     End Function
