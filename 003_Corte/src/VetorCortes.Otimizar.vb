@@ -530,12 +530,14 @@ L0:
         '=======================================================================================================================================
         '=======================================================================================================================================
         If PecasTotal = 0 AndAlso Issobra = 1 Then
-            ' An offcut that received no pieces is taken out: its whole-area entry at index 0 and
-            ' its entry in this candidate's ListaSobras (the chosen candidate's list replaces the
-            ' stock afterwards). The method then returns before the missing-piece totals are
-            ' counted.
+            ' An offcut that received no pieces is taken out: its whole-area entry at index 0 is
+            ' removed, and its entry in this candidate's ListaSobras gets the offcut back and is
+            ' marked Usado, so later passes skip it (the chosen candidate's list replaces the
+            ' stock afterwards). idxSobra still holds it when a later pass reset indexSob. The
+            ' method then returns before the missing-piece totals are counted.
             ListaPedacos.RemoveAt(0)
-            ListaSobras.RemoveAt(indexSob)
+            ListaSobras(idxSobra).Quantidade += 1
+            ListaSobras(idxSobra).Usado = 1
 
             _Otimizado = True
 
