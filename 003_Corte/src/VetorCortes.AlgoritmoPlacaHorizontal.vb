@@ -21,7 +21,7 @@ Partial Public Class VetorCortes
                 If Index < 20 Then
                     ' FasesCorte = 0 means no phase limit. Otherwise this is true for every phase
                     ' but the last. For example, FasesCorte = 3 lets Fase 0 and 1 through, and
-                    ' Fase 2 goes to the Else.
+                    ' Fase 2 goes to the Else, which cuts H only, as the single-piece path does.
                     If FasesCorte = 0 Or (FasesCorte > 0 And Fase < FasesCorte - 1) Then
                         ' Unificar = 1 selects the multiple-cut routine, which takes no encx. Any
                         ' other value selects the in-line routine, which receives encx.
@@ -32,9 +32,9 @@ Partial Public Class VetorCortes
                         End If
                     Else
                         If Unificar = 1 Then
-                            CortarMultiplosEmHeV(p, mmm, indicepedaco, qp, True)
+                            CortarMultiplosEmH(p, mmm, indicepedaco, qp, True)
                         Else
-                            CortarEmLinhaHeV(p, mmm, indicepedaco, qp, encx, True)
+                            CortarEmLinhaH(p, mmm, indicepedaco, qp, encx, True)
                         End If
                     End If
                 Else

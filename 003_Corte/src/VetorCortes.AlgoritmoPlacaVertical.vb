@@ -24,7 +24,8 @@ Partial Public Class VetorCortes
                         ' And binds tighter than Or, so this reads FasesCorte = 0 Or (FasesCorte >
                         ' 0 And Fase < FasesCorte - 1). It holds when stages are unlimited (zero)
                         ' or before the last stage. With FasesCorte = 3 it is true for Fase 0 and
-                        ' 1 and false for Fase 2. The same test recurs below.
+                        ' 1 and false for Fase 2. The same test recurs below. The last phase
+                        ' cuts V only, as the single-piece path does.
                         If FasesCorte = 0 Or FasesCorte > 0 And Fase < FasesCorte - 1 Then
                             If Unificar = 1 Then
                                 CortarMultiplosEmHeV(p, mmm, indicepedaco, qp, True)
@@ -33,9 +34,9 @@ Partial Public Class VetorCortes
                             End If
                         Else
                             If Unificar = 1 Then
-                                CortarMultiplosEmHeV(p, mmm, indicepedaco, qp, True)
+                                CortarMultiplosEmV(p, mmm, indicepedaco, qp, True)
                             Else
-                                CortarEmLinhaHeV(p, mmm, indicepedaco, qp, encx, True)
+                                CortarEmLinhaV(p, mmm, indicepedaco, qp, encx, True)
                             End If
                         End If
                     Else
