@@ -288,28 +288,41 @@ Public Class CorteTests
         End Try
     End Sub
 
+    ''' <summary>Processes o, then optimises its material MDF18T with selection strategy indice on this
+    ''' thread (Processar always uses 0), from the offcut stock sobras.</summary>
+    Private Shared Function OtimizarMDF18(o As Corte.OtimizadorCtrl, indice As Integer, Optional sobras As List(Of Corte.Sobra) = Nothing) As Corte.ProcessMaterialCtrl
+        Dim globais = GetType(Corte.OtimizadorCtrl).Assembly.GetType("Corte.Globals")
+        host.Controls.Add(o)
+        o.Processar(conn, False, False)
+        host.Controls.Remove(o)
+        If sobras IsNot Nothing Then globais.GetField("xListaSobras").SetValue(Nothing, sobras)
+        Dim mats = CType(globais.GetField("xListaMateriais").GetValue(Nothing), List(Of Corte.Material))
+        Dim pm As New Corte.ProcessMaterialCtrl(indice, mats.FindIndex(Function(m) m.Codigo = "MDF18T"), o)
+        GetType(Corte.ProcessMaterialCtrl).GetMethod("CopiarVetores", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pm, Nothing)
+        pm.OtimizarMaterial()
+        Assert.That(pm.Finalizado)
+        Assert.That(pm.ListaPecas.Where(Function(p) p.Codigo = "MDF18T").Sum(Function(p) p.Quantidade), [Is].EqualTo(0))
+        Return pm
+    End Function
+
     ''' <summary>Selection strategy 2 (ProcessMaterialCtrl Index 2) on pieces whose candidates leave
     ''' only two distinct offcut areas, and on pieces whose smallest-offcut candidate shares no
-    ''' plan: the material is optimised instead of stopping on an index error.</summary>
+    ''' plan: the material is optimised instead of stopping on an index error. An offcut in stock
+    ''' that takes none of the pieces is left in stock, with its quantity.</summary>
     <Test>
-    Public Sub EstrategiaDoisEscolheUmCandidato()
-        Dim globais = GetType(Corte.OtimizadorCtrl).Assembly.GetType("Corte.Globals")
+    Public Sub EstrategiasESobrasEmEstoque()
         Try
             For Each pecas In {({({1, 2700, 1800}), ({1, 2600, 1800})}), ({({5, 2000, 1000}), ({7, 700, 450})})}
                 Dim o As New Corte.OtimizadorCtrl
                 For Each t In pecas
                     o.ListaPartes.Add(Peca(o.ListaPartes.Count + 1, "MDF18T", t(0), t(1), t(2)))
                 Next
-                host.Controls.Add(o)
-                o.Processar(conn, False, False)
-                host.Controls.Remove(o)
-                Dim mats = CType(globais.GetField("xListaMateriais").GetValue(Nothing), List(Of Corte.Material))
-                Dim pm As New Corte.ProcessMaterialCtrl(2, mats.FindIndex(Function(m) m.Codigo = "MDF18T"), o)
-                GetType(Corte.ProcessMaterialCtrl).GetMethod("CopiarVetores", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pm, Nothing)
-                pm.OtimizarMaterial()
-                Assert.That(pm.Finalizado)
-                Assert.That(pm.ListaPecas.Where(Function(p) p.Codigo = "MDF18T").Sum(Function(p) p.Quantidade), [Is].EqualTo(0))
+                OtimizarMDF18(o, 2)
             Next
+            Dim s As New Corte.OtimizadorCtrl
+            s.ListaPartes.Add(Peca(1, "MDF18T", 2, 1000, 500))
+            Dim pm = OtimizarMDF18(s, 0, New List(Of Corte.Sobra) From {New Corte.Sobra With {.Index = 1, .Codigo = "MDF18T", .Base = 300, .Altura = 200, .Quantidade = 2, .QuantidadeOrig = 2}})
+            Assert.That(pm.ListaSobras.Where(Function(x) x.Codigo = "MDF18T").Sum(Function(x) x.Quantidade), [Is].EqualTo(2))
         Finally
             ' The global lists that the preview reads are opt's again for the other tests.
             host.Controls.Add(opt)
