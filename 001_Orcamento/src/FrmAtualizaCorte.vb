@@ -165,7 +165,7 @@ Public Class FrmAtualizaCorte
                 Base = 100
                 Altura = 0
                 If Not IsDBNull(drCurrent.Item("Preco")) Then Preco = drCurrent.Item("Preco") Else Preco = 0
-                If Not IsDBNull(drCurrent.Item("Preco")) Then Valor = drCurrent.Item("Preco") Else Valor = 0
+                Valor = Preco
                 If Not IsDBNull(drCurrent.Item("Espessura")) Then Espessura = drCurrent.Item("Espessura") Else Espessura = 0
                 veio = "0"
                 BaseMin = 0
