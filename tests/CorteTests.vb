@@ -106,21 +106,13 @@ Public Class CorteTests
         unificada.ListaPartes.Add(Peca(1, "MDF18T", 11, 680, 1580))
         unificada.ListaPartes.Last.Rotaciona = 0
         avisos = New Respostas()
-        host.Controls.Add(sobras)
-        sobras.Processar(conn, False, False)
-        host.Controls.Remove(sobras)
-        host.Controls.Add(deitadas)
-        deitadas.Processar(conn, False, False)
-        host.Controls.Remove(deitadas)
+        Processar(sobras)
+        Processar(deitadas)
         For Each o In veio
-            host.Controls.Add(o)
-            o.Processar(conn, False, False)
-            host.Controls.Remove(o)
+            Processar(o)
         Next
         Exec("UPDATE Parametros SET Valor = @p0 WHERE Codigo = @p1", "1", "uniareas")
-        host.Controls.Add(unificada)
-        unificada.Processar(conn, False, False)
-        host.Controls.Remove(unificada)
+        Processar(unificada)
         Exec("UPDATE Parametros SET Valor = @p0 WHERE Codigo = @p1", "0", "uniareas")
         host.Controls.Add(opt)
         opt.Processar(conn, False, False)
@@ -267,9 +259,7 @@ Public Class CorteTests
         ' opt's preview, if shown, would repaint from the lists of this run.
         opt.FrmPrw.Close()
         Try
-            host.Controls.Add(o)
-            o.Processar(conn, False, False)
-            host.Controls.Remove(o)
+            Processar(o)
             Assert.That(o.ListaChapas.FindAll(Function(c) c.Codigo = "MDF15T").Count, [Is].EqualTo(5))
             Dim f = o.FrmPrw
             f.Show()
@@ -282,9 +272,7 @@ Public Class CorteTests
         Finally
             If o.FrmPrw IsNot Nothing Then o.FrmPrw.Close()
             ' The global lists that the preview reads are opt's again for the other tests.
-            host.Controls.Add(opt)
-            opt.Processar(conn, False, False)
-            host.Controls.Remove(opt)
+            Processar(opt)
         End Try
     End Sub
 
@@ -292,9 +280,7 @@ Public Class CorteTests
     ''' thread (Processar always uses 0), from the offcut stock sobras.</summary>
     Private Shared Function OtimizarMDF18(o As Corte.OtimizadorCtrl, indice As Integer, Optional sobras As List(Of Corte.Sobra) = Nothing) As Corte.ProcessMaterialCtrl
         Dim globais = GetType(Corte.OtimizadorCtrl).Assembly.GetType("Corte.Globals")
-        host.Controls.Add(o)
-        o.Processar(conn, False, False)
-        host.Controls.Remove(o)
+        Processar(o)
         If sobras IsNot Nothing Then globais.GetField("xListaSobras").SetValue(Nothing, sobras)
         Dim mats = CType(globais.GetField("xListaMateriais").GetValue(Nothing), List(Of Corte.Material))
         Dim pm As New Corte.ProcessMaterialCtrl(indice, mats.FindIndex(Function(m) m.Codigo = "MDF18T"), o)
@@ -325,9 +311,7 @@ Public Class CorteTests
             Assert.That(pm.ListaSobras.Where(Function(x) x.Codigo = "MDF18T").Sum(Function(x) x.Quantidade), [Is].EqualTo(2))
         Finally
             ' The global lists that the preview reads are opt's again for the other tests.
-            host.Controls.Add(opt)
-            opt.Processar(conn, False, False)
-            host.Controls.Remove(opt)
+            Processar(opt)
         End Try
     End Sub
 
@@ -342,6 +326,13 @@ Public Class CorteTests
         GetType(Corte.VetorCortes).GetField("wpedaco", f).SetValue(v, 2750.0F)
         GetType(Corte.VetorCortes).GetField("hpedaco", f).SetValue(v, 1830.0F)
         Assert.That(GetType(Corte.VetorCortes).GetMethod("BuscarPeca", f).Invoke(v, {0, "MDF18T", 0}), [Is].EqualTo(1))
+    End Sub
+
+    ''' <summary>Processes o as the program does, with o on the host form.</summary>
+    Private Shared Sub Processar(o As Corte.OtimizadorCtrl)
+        host.Controls.Add(o)
+        o.Processar(conn, False, False)
+        host.Controls.Remove(o)
     End Sub
 
     Private Function PastaPrograma() As String

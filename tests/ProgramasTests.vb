@@ -341,16 +341,21 @@ Public Class ProgramasTests
             "5|FC22||1|2.5|0|0|10||0"}))
     End Sub
 
-    <Test>
-    Public Sub ResDb016RestauraOsGruposDoBancoAnterior()
-        ' The old database: a product database made in another folder, copied into C:\Orcamento\Backup2018.
+    ''' <summary>The old database: a product database made in another folder with these rows, copied
+    ''' into C:\Orcamento\Backup2018.</summary>
+    Private Sub BancoAntigo(ParamArray linhas() As String)
         Environment.SetEnvironmentVariable("ORCAMENTO_DATA", Path.Combine(pasta, "antigo"))
-        Sql(Produto, "INSERT INTO Chapas (Codigo,Descricao,Base,Altura,Espessura,Preco,Desperdicio,Veio,Textura,Tipo) VALUES ('MDF18','MDF Branco 18mm',2750,1840,18,189.9,10,0,'C:\DomusCADTexturas\branco.jpg',1)",
-            "INSERT INTO Fitas (Codigo,Descricao,Largura,Espessura,Preco,Sobras,Textura) VALUES ('FB22','Fita branca 22',22,0.45,1.2,5,NULL)",
-            "INSERT INTO Pecas (NomeTabela,tipo,[Peça],NomePeca,Movel,EnderecoEspessura,Material,FitaEsq,Outros) VALUES ('Cozinha 2018','INF','lateral','Lateral','ARMARIO',1,'MDF18','FB22',0)")
+        Sql(Produto, linhas)
         Environment.SetEnvironmentVariable("ORCAMENTO_DATA", Nothing)
         Directory.CreateDirectory("C:/Orcamento/Backup2018")
         File.Copy(Path.Combine(pasta, "antigo", "Orcamento.db"), "C:/Orcamento/Backup2018/ORCAMENTO.mdf")
+    End Sub
+
+    <Test>
+    Public Sub ResDb016RestauraOsGruposDoBancoAnterior()
+        BancoAntigo("INSERT INTO Chapas (Codigo,Descricao,Base,Altura,Espessura,Preco,Desperdicio,Veio,Textura,Tipo) VALUES ('MDF18','MDF Branco 18mm',2750,1840,18,189.9,10,0,'C:\DomusCADTexturas\branco.jpg',1)",
+            "INSERT INTO Fitas (Codigo,Descricao,Largura,Espessura,Preco,Sobras,Textura) VALUES ('FB22','Fita branca 22',22,0.45,1.2,5,NULL)",
+            "INSERT INTO Pecas (NomeTabela,tipo,[Peça],NomePeca,Movel,EnderecoEspessura,Material,FitaEsq,Outros) VALUES ('Cozinha 2018','INF','lateral','Lateral','ARMARIO',1,'MDF18','FB22',0)")
         ' The current database already has MDF18 and the table "Cozinha 2018": both are replaced.
         Sql(Produto, "INSERT INTO Materiais (Codigo,Descricao,Tipo,Preco) VALUES ('MDF18','MDF antigo',0,100)",
             "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Material,Outros) VALUES ('Cozinha 2018','SUP','velha','MDF18',0)")
@@ -372,13 +377,9 @@ Public Class ProgramasTests
 
     <Test>
     Public Sub ResDb016UmaPecaQueFalhaNaoDeixaVaziasAsOutrasTabelas()
-        Environment.SetEnvironmentVariable("ORCAMENTO_DATA", Path.Combine(pasta, "antigo"))
-        Sql(Produto, "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Cozinha','INF','base',0)",
+        BancoAntigo("INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Cozinha','INF','base',0)",
             "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Cozinha','INF','base',0)",
             "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Banheiro','SUP','lateral',0)")
-        Environment.SetEnvironmentVariable("ORCAMENTO_DATA", Nothing)
-        Directory.CreateDirectory("C:/Orcamento/Backup2018")
-        File.Copy(Path.Combine(pasta, "antigo", "Orcamento.db"), "C:/Orcamento/Backup2018/ORCAMENTO.mdf")
         ' The current database holds both tables and one piece of a type and name per table, so the
         ' doubled "base" of Cozinha fails; Banheiro, emptied before the copy, is still refilled.
         Sql(Produto, "CREATE UNIQUE INDEX PecaUnica ON Pecas (NomeTabela,tipo,[Peça])",
