@@ -328,6 +328,25 @@ Public Class CorteTests
         Assert.That(GetType(Corte.VetorCortes).GetMethod("BuscarPeca", f).Invoke(v, {0, "MDF18T", 0}), [Is].EqualTo(1))
     End Sub
 
+    ''' <summary>Rules 40 to 49 outside strips, when no piece is down to one copy: the general search
+    ''' picks the piece of largest remaining area, with no error box.</summary>
+    <Test>
+    Public Sub RegraQtdeUmaSemPecaUnicaUsaABuscaGeral()
+        Dim v As New Corte.VetorCortes(New List(Of Corte.Lista), New List(Of Corte.Corte), New List(Of Corte.Borda), New List(Of Corte.Sobra), New Corte.Colagem)
+        v.Index = 40
+        v.vListaPecas = New List(Of Corte.Lista) From {Peca(1, "MDF18T", 2, 600, 400), Peca(2, "MDF18T", 2, 800, 500)}
+        Dim f = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        GetType(Corte.VetorCortes).GetField("wpedaco", f).SetValue(v, 2750.0F)
+        GetType(Corte.VetorCortes).GetField("hpedaco", f).SetValue(v, 1830.0F)
+        Dim r As New Respostas()
+        Try
+            Assert.That(GetType(Corte.VetorCortes).GetMethod("BuscarPeca", f).Invoke(v, {0, "MDF18T", 0}), [Is].EqualTo(1))
+        Finally
+            r.Parar()
+        End Try
+        Assert.That(r.Vistos, [Is].Empty)
+    End Sub
+
     ''' <summary>Processes o as the program does, with o on the host form.</summary>
     Private Shared Sub Processar(o As Corte.OtimizadorCtrl)
         host.Controls.Add(o)

@@ -197,9 +197,9 @@ Partial Public Class VetorCortes
                         Dim itmmaxID As Integer = -1
                         ListaEncaixe = ListaPecas.FindAll(Function(c) c.Quantidade = 1 _
                                                                  And c.Base <> c.Altura)
-                        ' Max throws on an empty list. When no piece has quantity 1 with
-                        ' unequal sides, the catch below returns -1 for this call.
-                        Dim maxQA As Single = ListaEncaixe.Max(Function(c) c.Quantidade * c.Base * c.Altura)
+                        ' When no piece has quantity 1 with unequal sides, maxQA is -1, no
+                        ' piece matches it and the general search below chooses.
+                        Dim maxQA As Single = If(ListaEncaixe.Count > 0, ListaEncaixe.Max(Function(c) c.Quantidade * c.Base * c.Altura), -1)
                         itmmaxID = ListaPecas.IndexOf(ListaEncaixe.Find(Function(c) c.Quantidade * c.Base * c.Altura = maxQA))
                         If itmmaxID > -1 Then
                             ' Same And-before-Or reading as the swap tests above.
@@ -845,7 +845,6 @@ BuscaLista:
             End If
 
         Catch ex As Exception
-            ' Includes the Max on an empty list in the TipoTira 3 rules.
             MsgBox(ex.Message & vbCr & ex.StackTrace)
             Return -1
         End Try
