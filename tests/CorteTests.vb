@@ -347,6 +347,22 @@ Public Class CorteTests
         Assert.That(r.Vistos, [Is].Empty)
     End Sub
 
+    ''' <summary>Rules 20 to 29 in a horizontal strip: a piece is turned to lie as most entries of its
+    ''' size lie. 300x200 beside two entries of 200x300 is placed 200 wide and 300 high.</summary>
+    <Test>
+    Public Sub TiraHorizontalViraPecaComoAsDeMesmoTamanho()
+        Dim v As New Corte.VetorCortes(New List(Of Corte.Lista), New List(Of Corte.Corte), New List(Of Corte.Borda), New List(Of Corte.Sobra), New Corte.Colagem)
+        v.Index = 20
+        v.vListaPecas = New List(Of Corte.Lista) From {Peca(1, "MDF18T", 3, 300, 200), Peca(2, "MDF18T", 1, 200, 300), Peca(3, "MDF18T", 1, 200, 300)}
+        Dim f = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim t = GetType(Corte.VetorCortes)
+        t.GetField("TipoTira", f).SetValue(v, 1)
+        t.GetField("wpedaco", f).SetValue(v, 2750.0F)
+        t.GetField("hpedaco", f).SetValue(v, 1830.0F)
+        Assert.That(t.GetMethod("BuscarPeca", f).Invoke(v, {0, "MDF18T", 1}), [Is].EqualTo(0))
+        Assert.That({t.GetField("wpecas", f).GetValue(v), t.GetField("hpecas", f).GetValue(v)}, [Is].EqualTo({200.0F, 300.0F}))
+    End Sub
+
     ''' <summary>Processes o as the program does, with o on the host form.</summary>
     Private Shared Sub Processar(o As Corte.OtimizadorCtrl)
         host.Controls.Add(o)

@@ -200,7 +200,7 @@ Partial Public Class VetorCortes
       End If
 
       'a direita
-      pp = ListaPecas.FindAll(Function(p) p.Altura = base And p.Base = altura And p.Rotaciona = p1.Rotaciona)
+      pp = ListaPecas.FindAll(Function(p) p.Altura = altura And p.Base = base And p.Rotaciona = p1.Rotaciona)
 
 
       If pp.Count > 0 Then
