@@ -151,6 +151,20 @@ Public Class DialogosTests
         Assert.AreEqual({"MDF Branco 15mm", "1", "SG1", "FC02"}, r.Select(Function(v) Trim(v.ToString)).ToArray())
     End Sub
 
+    ''' <summary>A sheet with no Grupo (price mode) is duplicated whole, priced by M2.</summary>
+    <Test>
+    Public Sub Chapas_DuplicaSemGrupo()
+        Exec("UPDATE Chapas SET Grupo = NULL WHERE Codigo = 'MDF15BR'")
+        Dim d As New Dialogos()
+        d.Acoes("frmDadosChapa") = Sub(f)
+                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF15B2"
+                                       Ctl(Of Button)(f, "btnSalvar").PerformClick()
+                                   End Sub
+        NaTelaDeChapas("MDF15BR", "btnDuplicar", d)
+        Dim r = Ler(cs, "SELECT Descricao, Grupo, SubGrupo, PlContas, Veio, Fita FROM Chapas WHERE Codigo = 'MDF15B2'")
+        Assert.AreEqual({"MDF Branco 15mm", "0", "SG1", "PC1", "True", "FC02"}, r.Select(Function(v) Trim(v.ToString)).ToArray())
+    End Sub
+
     <Test>
     Public Sub Chapas_Elimina()
         NaTelaDeChapas("MDF18CV", "btnEliminar", New Dialogos() With {.Resposta = DialogResult.Yes})

@@ -390,7 +390,7 @@ Public Class frmChapas
                     Form2.txtEspessura.Text = Trim(reader.Item(4))
                     Form2.txtPreco.Text = Trim(reader.Item(5))
                     Form2.txtDesperdicio.Text = Trim(Val(reader.Item(6)))
-                    Form2.tipo = Trim(reader.Item(7))
+                    Form2.tipo = If(Not IsDBNull(reader.Item(7)) And IsNumeric(reader.Item(7)), reader.Item(7), 0)
                     Form2.txtSubGrupo.Text = Trim(reader.Item(8))
                     Form2.txtContas.Text = Trim(reader.Item(9))
 
