@@ -125,6 +125,22 @@ Public Class DialogosTests
         Assert.AreEqual({199.9D, "1", "SG1", "PC1", True, 2, "FC02"}, {CDec(r(0)), Trim(r(1)), Trim(r(2)), Trim(r(3)), CBool(r(4)), CInt(r(5)), Trim(r(6))})
     End Sub
 
+    ''' <summary>Edit that changes the code renames the sheet and keeps the other edits.</summary>
+    <Test>
+    Public Sub Chapas_EditaMudaCodigo()
+        Dim d As New Dialogos()
+        d.Acoes("frmDadosChapa") = Sub(f)
+                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF15BX"
+                                       Ctl(Of TextBox)(f, "txtPreco").Text = "199,90"
+                                       Ctl(Of Button)(f, "btnSalvar").PerformClick()
+                                   End Sub
+        NaTelaDeChapas("MDF15BR", "btnEditar", d)
+        Assert.IsNull(Ler(cs, "SELECT * FROM Chapas WHERE Codigo = 'MDF15BR'"))
+        Dim r = Ler(cs, "SELECT Descricao, Preco, SubGrupo FROM Chapas WHERE Codigo = 'MDF15BX'")
+        Assert.IsNotNull(r)
+        Assert.AreEqual({"MDF Branco 15mm", 199.9D, "SG1"}, {Trim(r(0)), CDec(r(1)), Trim(r(2))})
+    End Sub
+
     ''' <summary>Saving an existing sheet with no tape chosen in the list saves it with no tape.</summary>
     <Test>
     Public Sub Chapas_SalvaSemFitaEscolhida()

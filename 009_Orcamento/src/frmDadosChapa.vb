@@ -13,9 +13,14 @@ Public Class frmDadosChapa
     Public chk As Integer
     Public tipo As Integer
     Public tr As Integer
+    ''' <summary>
+    ''' The code the sheet had when the form opened; an update finds its row by it.
+    ''' </summary>
+    Dim codigoAntigo As String
 
     Private Sub frmDadosChapa_Load() Handles MyBase.Load
 
+        codigoAntigo = Trim(txtCodigo.Text)
         ActiveControl = txtCodigo
         txtCodigo.Focus()
 
@@ -80,13 +85,14 @@ Public Class frmDadosChapa
                 End If
                 Dim sqry As String
 
-                ' The row is found by the code it is being set to, so this cannot rename a code.
-                ' If no row has that code, zero rows change and no error is raised.
+                ' The row is found by the code it had when the form opened, so a changed code
+                ' renames it. If no row has that code, zero rows change and no error is raised.
                 sqry = "UPDATE  dbo.Chapas  SET  Codigo = @Codigo, Descricao = @Descricao, Base= @Base, Altura = @Altura," _
-                & " Espessura = @Espessura, Preco = @Preco, Desperdicio = @Desperdicio,Veio= @Veio, Grupo = @Grupo, SubGrupo = @SubGrupo, PlContas = @Conta, Textura = @Textura, Tipo = @Tipo, Fita = @Fita WHERE Codigo = @Codigo"
+                & " Espessura = @Espessura, Preco = @Preco, Desperdicio = @Desperdicio,Veio= @Veio, Grupo = @Grupo, SubGrupo = @SubGrupo, PlContas = @Conta, Textura = @Textura, Tipo = @Tipo, Fita = @Fita WHERE Codigo = @CodigoAntigo"
                 Dim cm As New SqlCommand(sqry, conexão)
 
                 cm.Parameters.AddWithValue("@Codigo", Trim(txtCodigo.Text))
+                cm.Parameters.AddWithValue("@CodigoAntigo", codigoAntigo)
                 cm.Parameters.AddWithValue("@Descricao", Trim(txtDescricao.Text))
                 ' The key filters allow only digits and a comma, so the comma is swapped for a dot
                 ' before the text reaches SQL, e.g. "2750,5" becomes "2750.5".
