@@ -423,6 +423,28 @@ Public Class DialogosTests
         Assert.AreEqual("(command ""_.IMPORT"" """ & Path.Combine(dados, "app", "iskp", "skp", "Mesas", "MesaRedonda.skp") & """ '(10 20 0)) ", comandos)
     End Sub
 
+    ''' <summary>Enter on a SketchUp model hands it to AutoCAD's IMPORT, as Inserir does.</summary>
+    <Test>
+    Public Sub Acessorios_InsereSkpComEnter()
+        Dim d As New Dialogos()
+        d.Acoes("FrmAce") = Sub(f)
+                                Ctl(Of TabControl)(f, "TabControl1").SelectedIndex = 2
+                                Escolhe(f, "DataGridView3", "Mesas")
+                                Ctl(Of Button)(f, "Button6").PerformClick()
+                                Escolhe(f, "DataGridView3", "MesaRedonda.skp")
+                                GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of DataGridView)(f, "DataGridView3"), {New KeyEventArgs(Keys.Enter)})
+                            End Sub
+        Dim comandos As String
+        Using tela = Acessorios()
+            Dim doc = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument
+            doc.Editor.Answers.Enqueue("10,20,0")
+            tela.ShowDialog()
+            comandos = String.Join(vbLf, doc.PendingCommands)
+        End Using
+        d.Parar()
+        Assert.AreEqual("(command ""_.IMPORT"" """ & Path.Combine(dados, "app", "iskp", "skp", "Mesas", "MesaRedonda.skp") & """ '(10 20 0)) ", comandos)
+    End Sub
+
     ''' <summary>On each tab, Back climbs from a subfolder and, at the root, lists the root again.</summary>
     <Test>
     Public Sub Acessorios_Volta()

@@ -1521,8 +1521,7 @@ Public Class FrmAce
                 End Try
             ElseIf Exists(dir) Then
                 Button6.DialogResult = DialogResult.OK
-                Class1.EscreveVar("diracessorio", dir)
-                Class1.EscreveVar("acessorio", nomeArq)
+                Class1.InsertSkp(dir)
                 Me.Close()
             End If
             Pic2.Visible = False
