@@ -375,6 +375,22 @@ Public Class ProgramasTests
         Assert.That(log.Select(Function(l) l.Split(CChar(vbTab)).Last), [Is].EqualTo({"Sucess - Ok", "Sucess - Ok"}))
     End Sub
 
+    ''' <summary>With no dirtex row in Parametros, image paths outside the default texture folder are
+    ''' copied whole (digits included).</summary>
+    <Test>
+    Public Sub ResDb016SemDirtexCopiaOsCaminhosDasImagensInteiros()
+        BancoAntigo("INSERT INTO Chapas (Codigo,Descricao,Base,Altura,Espessura,Preco,Desperdicio,Veio,Textura,Tipo) VALUES ('MDF18','MDF Branco 18mm',2750,1840,18,189.9,10,0,'D:\Texturas\carvalho01.jpg',1)",
+            "INSERT INTO Fitas (Codigo,Descricao,Largura,Espessura,Preco,Sobras,Textura) VALUES ('FB22','Fita branca 22',22,0.45,1.2,5,'D:\Texturas\fita10.jpg')")
+        Sql(Produto, "DELETE FROM Parametros WHERE Codigo = 'dirtex'")
+        Dim f = Tela("ResDb.FrmRestore, ResDb")
+        f.Show()
+        Dim r As New Respostas(DialogResult.OK, DialogResult.Yes, DialogResult.OK)
+        Clicar(f, "btnUpdate")
+        r.Parar()
+        f.Close()
+        Assert.That(Sql(Produto, "SELECT Codigo,Img FROM Materiais ORDER BY Codigo"), [Is].EqualTo({"FB22|D:\Texturas\fita10.jpg", "MDF18|D:\Texturas\carvalho01.jpg"}))
+    End Sub
+
     <Test>
     Public Sub ResDb016UmaPecaQueFalhaNaoDeixaVaziasAsOutrasTabelas()
         BancoAntigo("INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Cozinha','INF','base',0)",

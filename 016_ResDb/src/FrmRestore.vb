@@ -204,9 +204,10 @@ Public Class FrmRestore
         ' Seeds pastaBkp with the first row. ResgatarDados reads the current row again at click
         ' time, so the row selected then wins.
         If DtvDbs.CurrentRow IsNot Nothing AndAlso DtvDbs.CurrentRow.Index >= 0 Then pastaBkp = CStr(DtvDbs.Item(1, DtvDbs.CurrentRow.Index).Value)
-        ' dirTex comes from Parametros here and replaces the default. With no dirtex row it
-        ' becomes "0", which the copy methods then look for in image paths.
-        dirTex = CStr(GetConfig("dirtex"))
+        ' dirTex comes from Parametros here and replaces the default. With no dirtex row
+        ' GetConfig gives "0" and the default stays.
+        Dim cfgTex As String = CStr(GetConfig("dirtex"))
+        If cfgTex <> "0" Then dirTex = cfgTex
     End Sub
 
     Private Function ExistDb(pasta As DirectoryInfo) As Boolean
