@@ -120,10 +120,9 @@ Partial Public Class frmLM
                                             If contr > 1 Then
 
                                                 If LCase(itemCodigo) = "tampo" Or LCase(itemCodigo) = "espelho" Then
-                                                    ' Exit Sub leaves the Using without Commit, so
-                                                    ' changes already made to earlier parts in this
-                                                    ' selection are dropped as well.
-                                                    Exit Sub
+                                                    ' The part is skipped; the other parts of the
+                                                    ' selection are still handled and committed.
+                                                    Continue For
                                                 End If
 
                                             Else
@@ -131,7 +130,7 @@ Partial Public Class frmLM
                                                 ' The comparison ignores case but does not trim
                                                 ' spaces here.
                                                 If LCase(sDomus) = "tampo" Or LCase(sDomus) = "espelho" Then
-                                                    Exit Sub
+                                                    Continue For
                                                 End If
 
                                             End If
@@ -241,12 +240,12 @@ Partial Public Class frmLM
                                             If confTampos = 1 Then
 
                                                 If LCase(Trim(contlista(0))) = "tampo" Or LCase(Trim(contlista(0))) = "espelho" Then
-                                                    Exit Sub
+                                                    Continue For
                                                 End If
 
 
                                                 If LCase(Trim(sDomus)) = "tampo" Or LCase(Trim(sDomus)) = "espelho" Then
-                                                    Exit Sub
+                                                    Continue For
                                                 End If
 
                                             End If
@@ -403,7 +402,7 @@ Partial Public Class frmLM
 
                 End If
 
-                ' Reached when no part is a countertop or backsplash. It also runs when the
+                ' Countertop and backsplash parts were skipped above. It also runs when the
                 ' selection is cancelled, with nothing changed.
                 myt.Commit()
 
