@@ -300,6 +300,28 @@ Public Class QuaroviaTests
         Assert.That(Salvo("solid #1A0"), Does.Contain("1000=lateral;balcao;MDF18" & vbLf).And.Not.Contain("FERRAGENS"))
     End Sub
 
+    ''' <summary>UpdateUmaPorta on the fronts picked by their handles (the window filled as APM fills
+    ''' it): the generic door model with board MDF18, edge FITA1 and handle pux at position pos.</summary>
+    Private Sub Portas(pecas As String, pux As String, pos As Integer)
+        doc.Editor.Answers.Enqueue(pecas)
+        Dim sel = doc.Editor.GetSelection()
+        GetType(FrmAplicaMat).GetMethod("UpdateUmaPorta", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(frm,
+            {"npA1", 0, "2", "MDF18", "FITA1", "", pux, pos, "", 0, "", sel})
+    End Sub
+
+    <Test>
+    Public Sub PortaSemTabelaDeAjustesAvisa()
+        ' A front without tipoaju has no table file to read: the error is shown, nothing changes.
+        frm.meload()
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1A2), 0), OpenMode.ForWrite), Entity).XData = New ResultBuffer(New TypedValue(1001, "tipoaju"))
+            tr.Commit()
+        End Using
+        Portas("1A2", "", 0)
+        Assert.That(AcadStandIn.ScreenUser.Seen, Has.Some.Contains(".txt"))
+        Assert.That(Salvo("insert np01 #1A2"), Does.Contain("1000=ptabrir;MDF18;LACA;"))
+    End Sub
+
     <Test>
     Public Sub RedxTrocaORevestimentoDaPorta()
         doc.Editor.Answers.Enqueue("1A2")

@@ -22,7 +22,7 @@ Partial Public Class FrmAplicaMat
         Dim modelo As String = codigo.Substring(0, 2) & b & a & codigo.Substring(2)
 
         ' Templates sit in the parent of the application folder, with a trailing backslash.
-        Dim Caminho As String = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf("\")) & "\"
+        Dim Caminho As String = My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "\"
         Dim di As New IO.DirectoryInfo(Caminho)
         If File.Exists(Caminho + modelo + ".dwg") Then
             ModeloPorta = Caminho + modelo + ".dwg"

@@ -317,7 +317,7 @@ Partial Public Class FrmAplicaMat
                                 End If
                                 ' The table file sits in the parent of the application folder.
                                 ' Example: a folder "<dir>\bin" gives "<dir>\" & Tabela & ".txt".
-                                Dim LeituraTab As New StreamReader(My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf("\")) & "\" & Tabela & ".txt")
+                                Dim LeituraTab As New StreamReader(My.Application.Info.DirectoryPath.Substring(0, My.Application.Info.DirectoryPath.LastIndexOf(IO.Path.DirectorySeparatorChar)) & "\" & Tabela & ".txt")
                                 ContentTabela = LeituraTab.ReadToEnd
                                 LeituraTab.Close()
                                 ' A String passed to Split here is converted to its first Char, so
@@ -326,8 +326,8 @@ Partial Public Class FrmAplicaMat
                                 ItemTabela = ContentTabela.Split(vbCrLf)
                                 ' These fixed line positions require the table file to have at
                                 ' least 194 lines. A shorter file raises an
-                                ' IndexOutOfRangeException, which is not an AutoCAD exception, so
-                                ' the Catch below does not handle it.
+                                ' IndexOutOfRangeException, which the Catch below shows, and no
+                                ' front is saved.
                                 posInfH = ItemTabela(54)
                                 posInfV = ItemTabela(55)
                                 posSupH = ItemTabela(102)
@@ -856,9 +856,9 @@ Partial Public Class FrmAplicaMat
                 trans.Commit()
             End Using
             End Using
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
-            ' Only AutoCAD exceptions are shown here. Others propagate to the caller. In both
-            ' cases the transaction is disposed without commit.
+        Catch ex As System.Exception
+            ' Any exception, such as a missing table file when the front has no tipoaju entry,
+            ' is shown here. The transaction is disposed without commit.
             MsgBox(ex.Message & vbCrLf & ex.StackTrace, MsgBoxStyle.OkOnly)
         End Try
     End Sub
