@@ -323,6 +323,37 @@ Public Class QuaroviaTests
     End Sub
 
     <Test>
+    Public Sub PortasDoMesmoTamanhoGuardamCadaUmaOSeuPuxador()
+        ' A second door of the same size on the same layer; the first gets handle PUX1 (type 8) on top,
+        ' which shortens its panel by the handle, the second none.
+        Dim f = Path.Combine(dados, "quarovia.dwg"), pai = Path.GetDirectoryName(pasta)
+        frm.Dispose()
+        doc.CloseAndDiscard()
+        File.AppendAllText(f, String.Join(vbLf, {"insert np01 #1C0 at=100,-1.8,0 scale=60,1.8,72 layer=""FRENTE$npA1""",
+            "  xdata tipoaju 1000=domus", "  xdata DOMUS_ORCA_NOME 1000=""ptabrir;MDF18;LACA;;FITA1;FITA1;FITA1;FITA1;0;domus;0;0;0;Porta;0;;;1;0;1""",
+            "  attrib NOME ""npA1"" #1C1 at=100,-1.8,0 height=1", "  attrib CODIGO ""ptabrir;balcao"" #1C2 at=100,-1.8,0 height=1",
+            "  attrib LARGURA 60 #1C3 at=100,-1.8,0 height=1", "  attrib ALTURA 72 #1C4 at=100,-1.8,0 height=1",
+            "  attrib PROFUNDIDADE 1.8 #1C5 at=100,-1.8,0 height=1", ""}))
+        doc = Application.DocumentManager.Open(f)
+        frm = New FrmAplicaMat(doc, conexao)
+        File.WriteAllText(Path.Combine(pai, "domus.txt"), String.Join(vbCrLf, Enumerable.Repeat("0", 200)))
+        File.Copy(Path.Combine(pasta, "..", "..", "data", "frente.dwg"), Path.Combine(pasta, "frente.dwg"), True)
+        File.WriteAllText(Path.Combine(pasta, "frentee.dwg"), "AcadStandIn drawing 1" & vbLf & "attdef NOME """" at=0,0,0 height=0.01 prompt=""Nome""")
+        Try
+            frm.meload()
+            Portas("1A2", "PUX1", 1)
+            Portas("1C0", "", 0)
+            Dim porta = Salvo("insert frentee")
+            Assert.That(porta, Does.Contain(";PUX1;"))
+            Assert.That(Salvo("block " & porta.Split(" "c)(1) & " "), Does.Contain("scale=-60,1.8,71.7999"))
+        Finally
+            File.Delete(Path.Combine(pai, "domus.txt"))
+            File.Delete(Path.Combine(pasta, "frente.dwg"))
+            File.Delete(Path.Combine(pasta, "frentee.dwg"))
+        End Try
+    End Sub
+
+    <Test>
     Public Sub RedxTrocaORevestimentoDaPorta()
         doc.Editor.Answers.Enqueue("1A2")
         AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: RevestimentoExt=MDF15; RevestimentoInt=LACA; FitaSup=FITA2; click=btnAltera")

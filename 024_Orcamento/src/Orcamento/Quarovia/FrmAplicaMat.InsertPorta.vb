@@ -49,14 +49,15 @@ Partial Public Class FrmAplicaMat
                 ' An empty side database with no document, as ReadDwgFile needs; it is disposed
                 ' once Insert has copied its content in.
                 Using dwgbloco As New Database(False, True)
-                    ' The sizes and the layer are joined with no separator: nome "porta", 600,
-                    ' 700, 18 and layer "L1" give "porta60070018$L1".
-                    Dim blockdwg As String = nome & atlarg & atalt & atprof & "$" & lay
-                    ' The frentee definition gets its own name per size and layer. Panels, bands
-                    ' and handle solids are appended to that definition below, so doors that share
-                    ' all four values share that content.
-                    Dim blockdwga As String = "frentee" & atlarg & atalt & atprof & "$" & lay
-                    Dim nomeant As String = nome & "$" & lay
+                    ' The sizes and the replaced front's handle are joined before the layer:
+                    ' nome "porta", 600, 700, 18, handle "2A0" and layer "L1" give
+                    ' "porta60070018_2A0$L1".
+                    Dim blockdwg As String = nome & atlarg & atalt & atprof & "_" & block.Handle.ToString & "$" & lay
+                    ' Panels, bands, handle solids and face materials are this door's own and go
+                    ' into the definitions below, so each door gets definitions of its own, named
+                    ' after the front it replaces.
+                    Dim blockdwga As String = "frentee" & atlarg & atalt & atprof & "_" & block.Handle.ToString & "$" & lay
+                    Dim nomeant As String = nome & "_" & block.Handle.ToString & "$" & lay
                     Dim attr As AttributeReference
                     Dim attrdef As AttributeDefinition
 
@@ -103,11 +104,11 @@ Partial Public Class FrmAplicaMat
                     Dim bt1 As BlockTable = CType(tran.GetObject(dwgdb.BlockTableId, OpenMode.ForRead), BlockTable)
 
                     ' This is the frentee definition itself, opened for write. Everything appended
-                    ' to blkrefporta below becomes part of the shared definition, so it shows in
-                    ' every reference to this name, not only in blkrefante.
+                    ' to blkrefporta below becomes part of this door's definition, so it shows in
+                    ' every reference to this name.
                     Dim blkrefporta As BlockTableRecord = CType(tran.GetObject(blkrefante.BlockTableRecord, OpenMode.ForWrite), BlockTableRecord)
-                    ' Only nome "frente" nests its panel under nomeant (frente$lay). Any other
-                    ' name nests blockdwg, whose name carries the sizes.
+                    ' Only nome "frente" nests its panel under nomeant (frente_<handle>$lay). Any
+                    ' other name nests blockdwg, whose name carries the sizes.
                     If nome <> "frente" Then
                         Using dwgbloco2 As New Database(False, True)
                             If Not bt.Has(blockdwg) Then
@@ -209,7 +210,7 @@ Partial Public Class FrmAplicaMat
                             Dim ponto1, ponto2, ponto3, ponto4, ponto5 As Point3d
                             Dim pline2 As Polyline3d
                             Dim pointes As Point3dCollection
-                            ' Only a reference named exactly nome$lay is sized here. With nome
+                            ' Only a reference named exactly nomeant is sized here. With nome
                             ' "frente" that is the panel nested above. The blockdwg panel nested
                             ' for any other name goes to the bounds rescale at the end of this
                             ' loop.
