@@ -169,6 +169,27 @@ Public Class EditorPortasTests
         Assert.That(d.Where(Function(o) o.StartsWith("insert puxador")).Select(Function(o) o.Split(" "c)(1)), [Is].EquivalentTo({"puxadorid", "puxadorsd"}))
     End Sub
 
+    ''' <summary>A block of a one-letter name in the drawing is passed over: the doors still change.</summary>
+    <Test>
+    Public Sub TodoPassaPorUmBlocoDeNomeDeUmaLetra()
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            Dim bt = CType(tr.GetObject(doc.Database.BlockTableId, OpenMode.ForWrite), BlockTable)
+            Dim b As New BlockTableRecord With {.Name = "x"}
+            bt.Add(b)
+            tr.AddNewlyCreatedDBObject(b, True)
+            Dim ms = CType(tr.GetObject(bt(BlockTableRecord.ModelSpace), OpenMode.ForWrite), BlockTableRecord)
+            Dim r As New BlockReference(New Autodesk.AutoCAD.Geometry.Point3d(300, 0, 0), b.ObjectId)
+            ms.AppendEntity(r)
+            tr.AddNewlyCreatedDBObject(r, True)
+            tr.Commit()
+        End Using
+        Escolher("npB1")
+        Clicar(Ctl(Of Button)(frm, "btnTodo"))
+        Dim d = Salvo()
+        Assert.That(d.Where(Function(o) o.StartsWith("insert np01 ")), [Is].Empty)
+        Assert.That(d.Any(Function(o) o.StartsWith("insert x ")))
+    End Sub
+
     ''' <summary>Leaving the window (Cancelar) leaves the drawing unlocked.</summary>
     <Test>
     Public Sub CancelarDestravaODesenho()

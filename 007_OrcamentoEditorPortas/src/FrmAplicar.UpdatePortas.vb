@@ -259,7 +259,7 @@ ProximoPux:
 
                         ' Only the "np" prefix test ignores case. The "frente" test is
                         ' case-sensitive on bName.
-                        If bName.Length > 2 And (LCase(bName.Substring(0, 2)) = "np" Or LCase(bName.Contains("frente"))) Then
+                        If bName.Length > 2 AndAlso (LCase(bName.Substring(0, 2)) = "np" Or LCase(bName.Contains("frente"))) Then
                             For Each atc As ObjectId In attc
                                 Dim getatt As AttributeReference = MAIN_TRANS.GetObject(atc, OpenMode.ForWrite)
                                 Dim ATTDEF As New AttributeDefinition
