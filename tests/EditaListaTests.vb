@@ -247,6 +247,20 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub LtabNaoDeixaMeiaCopiaQuandoOArquivoNaoSeCopia()
+        Dim frm = Lista()
+        acoes("FrmDuplicar") = Sub(f)
+                                   ' No folder "falta" beside the tables: the file copy fails after the inserts.
+                                   Ctl(Of TextBox)(f, "txtNomeTabelaNova").Text = "falta/copia"
+                                   Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                   If f.Visible Then f.Close()
+                               End Sub
+        Ctl(Of Button)(frm, "btnDuplicar").PerformClick()
+        Assert.That(Linhas("SELECT COUNT(*) FROM Pecas WHERE NomeTabela = 'falta/copia'").Concat(Linhas("SELECT COUNT(*) FROM OutrosEscolhidosTabelas WHERE NomeTabela = 'falta/copia'")),
+                    [Is].EqualTo({"0", "0"}))
+    End Sub
+
+    <Test>
     Public Sub LtabApagaATabelaMasNaoADomus()
         Dim frm = Lista()
         Dim tabs = Ctl(Of ComboBox)(frm, "CbTabelas")

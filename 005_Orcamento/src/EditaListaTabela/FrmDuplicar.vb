@@ -15,6 +15,9 @@ Public Class FrmDuplicar
 
 
     Private Sub btnAltera_Click(sender As Object, e As EventArgs) Handles btnAltera.Click
+        ' Holds the inserts into both tables until the file is copied; a failure before that rolls
+        ' them back, so no half-copied table is left.
+        Dim transacao As DbTransaction = Nothing
         Try
             If Trim(txtNomeTabelaNova.Text) = "" Then
                 MsgBox("O nome da tabela não pode ser vazio!", MsgBoxStyle.Exclamation)
@@ -81,6 +84,7 @@ Public Class FrmDuplicar
             ' before the connection is reused.
             conexão.Close()
             conexão.Open()
+            transacao = conexão.BeginTransaction()
             Dim lastid As Integer
 
 
@@ -92,6 +96,7 @@ Public Class FrmDuplicar
                 ' above; change both together.
                 Dim valoresPecas() As String = {linha(0), linha(1), linha(2), linha(3), linha(5), linha(6), linha(13), linha(14), linha(15), linha(16), linha(17), linha(18), linha(22)}
                 Dim cmd As New SqlClient.SqlCommand(instruçãoSQL2, conexão)
+                cmd.Transaction = transacao
                 For p As Integer = 0 To valoresPecas.Length - 1
                     cmd.Parameters.AddWithValue("@p" & p, valoresPecas(p))
                 Next
@@ -103,6 +108,7 @@ Public Class FrmDuplicar
             Dim sqlQuery As String
             sqlQuery = "SELECT * FROM OutrosEscolhidosTabelas WHERE LOWER(Rtrim(Ltrim(NomeTabela))) = @tabela ORDER BY NomeTabela"
             Dim command As New SqlClient.SqlCommand(sqlQuery, conexão)
+            command.Transaction = transacao
             command.Parameters.AddWithValue("@tabela", LCase(LTrim(RTrim(tabela))))
             Dim adaptador As New SqlClient.SqlDataAdapter(command)
             Dim qualquer As New DataSet
@@ -110,28 +116,25 @@ Public Class FrmDuplicar
             Dim result As Integer
 
             ' Fill loads every row into memory first, so the insert loop below can run on the
-            ' reopened connection.
+            ' same connection.
             adaptador.Fill(qualquer, "OutrosTabelas")
-            conexão.Close()
 
-            conexão.Open()
             For Each linhaSQL In qualquer.Tables("OutrosTabelas").Rows
                 Dim instruçãoSQL3 As String = "INSERT INTO [OutrosEscolhidosTabelas]([NomeTabela],[Codigo],[TipoMovel],[Descricao],[Peca],[CodigoMovel],[NomePeca],[Valor],[Quantidade],[ValorTotal],[TipoFix],[Dist1],[Dist2])VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12)"
                 ' CDbl reads the number in the current culture and its text is written back with a
                 ' dot, so 12,5 is sent as "12.5". A null in these columns makes CDbl throw and
-                ' ends the copy at that row.
+                ' the whole copy is rolled back.
                 Dim valoresOutros() As String = {txtNomeTabelaNova.Text, linhaSQL.Item(1).ToString, linhaSQL.Item(2).ToString, linhaSQL.Item(3).ToString, linhaSQL.Item(4).ToString,
                     linhaSQL.Item(5).ToString, linhaSQL.Item(6).ToString, Replace(CDbl(linhaSQL.Item(7).ToString), ",", "."), Replace(CDbl(linhaSQL.Item(8).ToString), ",", "."),
                     Replace(CDbl(linhaSQL.Item(9).ToString), ",", "."), linhaSQL.Item(10).ToString, Replace(CDbl(linhaSQL.Item(11).ToString), ",", "."),
                     Replace(CDbl(linhaSQL.Item(12).ToString), ",", ".")}
                 Dim cmd As New SqlClient.SqlCommand(instruçãoSQL3, conexão)
+                cmd.Transaction = transacao
                 For p As Integer = 0 To valoresOutros.Length - 1
                     cmd.Parameters.AddWithValue("@p" & p, valoresOutros(p))
                 Next
                 result = cmd.ExecuteNonQuery()
             Next
-
-            conexão.Close()
 
             'Listar lista de ajuste
             If File.Exists(listaaju) Then
@@ -145,6 +148,8 @@ Public Class FrmDuplicar
             ' Overwrites any existing file of the new name; the source file was checked before
             ' anything was written.
             File.Copy(My.Application.Info.DirectoryPath & "\" & RTrim(LTrim(tabela)) & ".txt", My.Application.Info.DirectoryPath & "\" & RTrim(LTrim(txtNomeTabelaNova.Text)) & ".txt", True)
+            transacao.Commit()
+            conexão.Close()
 
             MsgBox("Tabela copiada com sucesso", MsgBoxStyle.Information)
 
@@ -153,7 +158,8 @@ Public Class FrmDuplicar
             Me.DialogResult = DialogResult.OK
             Me.Close()
         Catch ex As Exception
-            ' Rows inserted before a failure are not removed.
+            ' Rows inserted before a failure are rolled back.
+            If transacao IsNot Nothing AndAlso transacao.Connection IsNot Nothing Then transacao.Rollback()
             MsgBox(ex.Message & vbNewLine & ex.StackTrace, MsgBoxStyle.Critical)
         End Try
     End Sub

@@ -19,6 +19,9 @@ Public Class FrmDuplicar
     End Sub
 
     Private Sub btnAltera_Click(sender As Object, e As EventArgs) Handles btnAltera.Click
+        ' Holds the inserts into both tables until the file is copied; a failure before that rolls
+        ' them back, so no half-copied table is left.
+        Dim transacao As Data.Common.DbTransaction = Nothing
         Try
             If Trim(txtNomeTabelaNova.Text) = "" Then
                 MsgBox("O nome da tabela não pode ser vazio!", vbExclamation)
@@ -86,6 +89,7 @@ Public Class FrmDuplicar
             Dim w As Integer = 0
             conexão.Close()
             conexão.Open()
+            transacao = conexão.BeginTransaction()
             ' Order must match the INSERT column list, since parameter k takes Matriz column
             ' colunas(k); for example, @p4 reads column 5 into EnderecoEspessura.
             Dim colunas() As Integer = {0, 1, 2, 3, 5, 6, 13, 14, 15, 16, 17, 18, 22}
@@ -94,6 +98,7 @@ Public Class FrmDuplicar
                                "(@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12)  "
 
                 Dim cmn As New SqlClient.SqlCommand(sqn, conexão)
+                cmn.Transaction = transacao
                 For k As Integer = 0 To colunas.Length - 1
                     cmn.Parameters.AddWithValue("@p" & k, Matriz(w, colunas(k)))
                 Next
@@ -103,18 +108,18 @@ Public Class FrmDuplicar
             ' Only the parameter is trimmed here, while the Pecas query trims both sides.
             Dim tZ As String = "SELECT * FROM OutrosEscolhidosTabelas WHERE NomeTabela=Rtrim(Ltrim (@tabela))"
             Dim tcmZ As New SqlClient.SqlCommand(tZ, conexão)
+            tcmZ.Transaction = transacao
             tcmZ.Parameters.AddWithValue("@tabela", tabela)
             Dim tadpZ As New SqlClient.SqlDataAdapter(tcmZ)
             Dim tdsZ As New DataSet
 
             tadpZ.Fill(tdsZ, "OutrosTabelas")
-            conexão.Close()
-            conexão.Open()
             For Each pe As DataRow In tdsZ.Tables("OutrosTabelas").Rows
                 Dim sqn As String = "INSERT INTO [OutrosEscolhidosTabelas]([NomeTabela],[Codigo],[TipoMovel],[Descricao],[Peca],[CodigoMovel],[NomePeca],[Valor],[Quantidade],[ValorTotal],[TipoFix],[Dist1],[Dist2],[Dist3],[Lado],[Diam],[Prof])" &
                 "VALUES (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14,@p15,@p16)"
 
                 Dim tcm2 As New SqlClient.SqlCommand(sqn, conexão)
+                tcm2.Transaction = transacao
                 tcm2.Parameters.AddWithValue("@p0", txtNomeTabelaNova.Text)
                 ' k indexes both the source DataRow and the parameter, so the table's columns 1 to
                 ' 16 must follow the INSERT list order; column 0 is replaced by the new name.
@@ -127,7 +132,6 @@ Public Class FrmDuplicar
                 Next
                 tcm2.ExecuteNonQuery()
             Next
-            conexão.Close()
             ' Tabela fonte
 
             If File.Exists(listaaju) Then
@@ -141,11 +145,14 @@ Public Class FrmDuplicar
             ' Overwrites any existing file of the new name; the source file was checked before
             ' anything was written.
             File.Copy(diretorio & "\" & RTrim(LTrim(tabela)) & ".txt", diretorio & "\" & RTrim(LTrim(txtNomeTabelaNova.Text)) & ".txt", True)
+            transacao.Commit()
+            conexão.Close()
 
             MsgBox("Tabela copiada com sucesso", vbInformation)
             Me.DialogResult = DialogResult.OK
             Me.Close()
         Catch ex As Exception
+            If transacao IsNot Nothing AndAlso transacao.Connection IsNot Nothing Then transacao.Rollback()
             MsgBox(ex.Message + vbCrLf + vbCrLf + ex.StackTrace)
         End Try
     End Sub
