@@ -191,6 +191,22 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub LtabAdicionaComErroNoBancoMostraOErro()
+        Dim frm = Lista()
+        acoes("EditaMaterial_old") = Sub(f)
+                                         Ctl(Of TextBox)(f, "txtCodigoPeca").Text = "divisoria"
+                                         Ctl(Of TextBox)(f, "txtPeca").Text = "Divisoria"
+                                         Ctl(Of DataGridView)(f, "DtvChapas").CurrentCell = Ctl(Of DataGridView)(f, "DtvChapas").Item(1, 0)
+                                         ' Pecas has lost its column Outros: inserting the piece fails.
+                                         Exec("EXEC sp_rename 'Pecas.Outros', 'Rotacao', 'COLUMN'")
+                                         Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                     End Sub
+        Ctl(Of Button)(frm, "btnAdd").PerformClick()
+        Assert.That(AcadStandIn.ScreenUser.Seen, Has.Some.Contains("Outros"))
+        Assert.That(System.Windows.Forms.Application.OpenForms.OfType(Of EditaMaterial_old), [Is].Empty)
+    End Sub
+
+    <Test>
     Public Sub LtabApagaAPecaSoDaTabelaEscolhida()
         Dim frm = Lista()
         Dim g = Ctl(Of DataGridView)(frm, "DtvPecas")

@@ -310,7 +310,7 @@ Public Class EditaMaterial
                             MsgBox("Nada foi Inserido  em outros")
                         End If
                         conexão.Close()
-                    Catch ex As Autodesk.AutoCAD.Runtime.Exception
+                    Catch ex As System.Exception
                         MsgBox("Erro ao inserir acessórios na tabela: " & ex.Message)
                     End Try
 
@@ -351,7 +351,7 @@ Public Class EditaMaterial
                     conexão.Close()
                 Next
 
-            Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            Catch ex As System.Exception
                 MsgBox(ex.Message & " --> " & ex.ToString)
             End Try
 
@@ -411,7 +411,7 @@ Public Class EditaMaterial
                     End If
                 Next
 
-            Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            Catch ex As System.Exception
                 MsgBox(ex.Message & " --> " & ex.ToString)
             End Try
 

@@ -246,7 +246,7 @@ Public Class EditaMaterial_old
                             MsgBox("Nada foi Inserido  em outros")
                         End If
                         conexão.Close()
-                    Catch ex As Autodesk.AutoCAD.Runtime.Exception
+                    Catch ex As System.Exception
                         MsgBox("Erro ao inserir acessórios na tabela: " + ex.Message)
                     End Try
                     Next
@@ -285,7 +285,7 @@ Public Class EditaMaterial_old
                     cmd.ExecuteNonQuery()
                     conexão.Close()
                 Next
-            Catch ex As Autodesk.AutoCAD.Runtime.Exception
+            Catch ex As System.Exception
                 MsgBox(ex.Message + " --> " + ex.ToString)
             End Try
             Me.Close()
@@ -370,7 +370,7 @@ Public Class EditaMaterial_old
 
 
             '-------------------------------------------------------
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox(ex.Message + " --> " + ex.ToString)
         End Try
         Me.Close()
