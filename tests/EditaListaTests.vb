@@ -376,6 +376,17 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub EmdSemLinhasNaoEditaNemApaga()
+        Dim frm As New FrmEditorModulos(doc, conexao)
+        frm.Show()
+        Ctl(Of TextBox)(frm, "TxtFiltro").Text = "nenhum"
+        Ctl(Of ComboBox)(frm, "CbTipos").SelectedItem = "INFERIORES"
+        Assert.That(Ctl(Of DataGridView)(frm, "DtvPecas").Rows.Count, [Is].EqualTo(0))
+        Assert.DoesNotThrow(Sub() Ctl(Of Button)(frm, "btnEditar").PerformClick())
+        Assert.DoesNotThrow(Sub() Clicar(Ctl(Of Button)(frm, "btnDel")))
+    End Sub
+
+    <Test>
     Public Sub EmdApagaComErroNoBancoEFechaAConexao()
         Dim frm As New FrmEditorModulos(doc, conexao)
         frm.Show()

@@ -263,7 +263,8 @@ Public Class FrmEditorModulos
     End Sub
 
     Private Sub btnEditar_Click(sender As Object, e As EventArgs) Handles btnEditar.Click
-        ' CurrentRow is Nothing when the grid has no rows.
+        ' CurrentRow is Nothing when the grid has no rows; then there is nothing to edit.
+        If IsNothing(DtvPecas.CurrentRow) Then Exit Sub
         Dim Lactual As Integer = DtvPecas.CurrentRow.Index
 
         Dim nform As FrmDadosModulo
@@ -291,6 +292,7 @@ Public Class FrmEditorModulos
 
     Private Sub btnDel_Click(sender As Object, e As EventArgs) Handles btnDel.Click
 
+        If IsNothing(DtvPecas.CurrentRow) Then Exit Sub
         Dim Lactual As Integer = DtvPecas.CurrentRow.Index
 
         Dim Vnome As String = Trim(DtvPecas.Item(0, Lactual).Value)

@@ -198,7 +198,8 @@ Public Class FrmEditorModulos
     End Sub
 
     Private Sub btnEditar_Click(sender As Object, e As EventArgs) Handles btnEditar.Click
-        ' Needs a current row; with an empty grid CurrentRow is Nothing.
+        ' Needs a current row; with an empty grid CurrentRow is Nothing and there is nothing to edit.
+        If IsNothing(DtvPecas.CurrentRow) Then Exit Sub
         Dim indexrow As Integer = DtvPecas.CurrentRow.Index
         Dim frm As New FrmDadosModulo
         frm.PreencherTipos()
@@ -220,6 +221,7 @@ Public Class FrmEditorModulos
 
     Private Sub btnDel_Click(sender As Object, e As EventArgs) Handles btnDel.Click
         ' Needs a current row; code and type together pick the database rows to delete.
+        If IsNothing(DtvPecas.CurrentRow) Then Exit Sub
         Dim indexrow As Integer = DtvPecas.CurrentRow.Index
         Dim codigo As String = Trim(DtvPecas.Item(0, indexrow).Value)
         Dim tipo As String = Trim(DtvPecas.Item(1, indexrow).Value)
