@@ -351,6 +351,21 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub EmdAdicionaComErroNoBancoEFechaAConexao()
+        Dim frm As New FrmEditorModulos(doc, conexao)
+        frm.Show()
+        ' CodigoTipo has lost its column NomeMovel: the insert fails, the list still reads.
+        Exec("EXEC sp_rename 'CodigoTipo.NomeMovel', 'Nome', 'COLUMN'")
+        acoes("FrmDadosModulo") = Sub(f)
+                                      Ctl(Of TextBox)(f, "txtCodigoPeca").Text = "bancada"
+                                      Ctl(Of TextBox)(f, "txtPeca").Text = "BANCADA"
+                                      Ctl(Of Button)(f, "btnAltera").PerformClick()
+                                  End Sub
+        Ctl(Of Button)(frm, "btnAdd").PerformClick()
+        Assert.That(conexao.State, [Is].EqualTo(ConnectionState.Closed))
+    End Sub
+
+    <Test>
     Public Sub EmdEditaMostrandoAFotoEApaga()
         Arquivo(Path.Combine(pasta, "balcao.jpg"), "")
         Using b As New Bitmap(8, 8) : b.Save(Path.Combine(pasta, "balcao.jpg"), Imaging.ImageFormat.Jpeg) : End Using

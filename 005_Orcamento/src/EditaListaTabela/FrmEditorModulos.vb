@@ -357,6 +357,7 @@ Public Class FrmEditorModulos
             Catch ex As System.Exception
                 MsgBox(ex.Message, MsgBoxStyle.Critical)
             Finally
+                conexão.Close()
             End Try
 
             PreencherLista(CbTipos.SelectedItem.ToString, TxtFiltro.Text)

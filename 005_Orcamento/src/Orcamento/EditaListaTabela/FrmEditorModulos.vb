@@ -273,6 +273,7 @@ Public Class FrmEditorModulos
                 Globals.conexão.Close()
                 MsgBox("Item adicionado!", vbInformation)
             Catch ex As System.Exception
+                Globals.conexão.Close()
                 MsgBox(ex.Message, vbCritical)
             End Try
             ' The list is rebuilt from CodigoTipoDS after the insert, whether or not it succeeded.
