@@ -389,6 +389,31 @@ Public Class TelaMateriaisTests
     End Sub
 
     <Test>
+    Public Sub ImportaArquivoComMilharEMedidaEmBranco()
+        Dim arq = Path.Combine(dados, "tabela.csv")
+        File.WriteAllText(arq, "codigo;preco;base;altura" & vbCrLf & "TAMPO1;R$ 1.234,56;2750;1840" & vbCrLf & "TAMPO2;420;;1840" & vbCrLf & "TAMPO3;12.50;600;600" & vbCrLf, Text.Encoding.Default)
+        Dim d As New Dialogos()
+        d.Acoes("TipoImport") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
+        d.Acoes("DialogForm") = Sub(f) Arquivo(f, arq)
+        d.Acoes("FrmProcessando") = Sub(f) f.Refresh()
+        d.Acoes("FrmImportCadastro") = Sub(f)
+                                           Ctl(Of CheckBox)(f, "ChkPrimeiraLinha").Checked = True
+                                           Ctl(Of ComboBox)(f, "TxtCodigo").SelectedIndex = 1
+                                           Ctl(Of ComboBox)(f, "TxtPreco").SelectedIndex = 2
+                                           Ctl(Of ComboBox)(f, "TxtBase").SelectedIndex = 3
+                                           Ctl(Of ComboBox)(f, "TxtAltura").SelectedIndex = 4
+                                           Ctl(Of Button)(f, "btnOk").PerformClick()
+                                       End Sub
+        d.Acoes("FrmMateriais") = Sub(f) f.Close()
+        Botao(frm, "btnImport")
+        d.Parar()
+        For Each esperado In {({"TAMPO1", 1234.56, 2750}), ({"TAMPO2", 420, 0}), ({"TAMPO3", 12.5, 600})}
+            Dim m = Ler(cs, "SELECT Preco, Base FROM Materiais WHERE Codigo='" & esperado(0) & "'")
+            Assert.That(m?.Select(Function(v) CDbl(v)), [Is].EqualTo({esperado(1), esperado(2)}), esperado(0))
+        Next
+    End Sub
+
+    <Test>
     Public Sub ImportaTexturasParaAoSairNoErro()
         ' AB15 and its shortened codes exist, so the first insert fails; answering Yes (leave) ends the run.
         Directory.CreateDirectory(Path.Combine(tex, "Sub1"))

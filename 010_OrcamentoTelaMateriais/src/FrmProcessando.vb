@@ -202,8 +202,11 @@ Public Class FrmProcessando
                                 If indexPreco > 0 Then
                                     ' "R$" is dropped and a dot becomes sepDecimalNum before CDbl
                                     ' parses by the current culture. If sepDecimalNum is ",",
-                                    ' "R$12.50" becomes "12,50" and reads as 12.5.
-                                    Dim valdolares As String = dia((indexPreco) - 1).ToString.Replace("R$", "").Replace(".", sepDecimalNum)
+                                    ' "R$12.50" becomes "12,50" and reads as 12.5. A price that
+                                    ' already holds sepDecimalNum keeps its dots as thousands
+                                    ' separators: "R$ 1.234,56" reads as 1234.56.
+                                    Dim valdolares As String = dia((indexPreco) - 1).ToString.Replace("R$", "")
+                                    If Not valdolares.Contains(sepDecimalNum) Then valdolares = valdolares.Replace(".", sepDecimalNum)
                                     Valor = CDbl(valdolares)
                                 End If
                                 If indexDesp > 0 Then
@@ -224,13 +227,25 @@ Public Class FrmProcessando
                                     End If
                                 End If
                                 If indexBase > 0 Then
-                                    Base = dia((indexBase) - 1)
+                                    If LTrim(RTrim(dia((indexBase) - 1))) <> "" Then
+                                        Base = LTrim(RTrim(dia((indexBase) - 1)))
+                                    Else
+                                        Base = 0
+                                    End If
                                 End If
                                 If indexAlt > 0 Then
-                                    Altura = dia((indexAlt) - 1)
+                                    If LTrim(RTrim(dia((indexAlt) - 1))) <> "" Then
+                                        Altura = LTrim(RTrim(dia((indexAlt) - 1)))
+                                    Else
+                                        Altura = 0
+                                    End If
                                 End If
                                 If indexEsp > 0 Then
-                                    Espess = dia((indexEsp) - 1)
+                                    If LTrim(RTrim(dia((indexEsp) - 1))) <> "" Then
+                                        Espess = LTrim(RTrim(dia((indexEsp) - 1)))
+                                    Else
+                                        Espess = 0
+                                    End If
                                 End If
                                 If indexImg > 0 Then
                                     Prev = dia((indexImg) - 1)
@@ -338,7 +353,8 @@ statuslabel:
                                     End If
                                 End If
                                 If indexPreco > 0 Then
-                                    Dim valdolares As String = dia((indexPreco) - 1).ToString.Replace("R$", "").Replace(".", sepDecimalNum)
+                                    Dim valdolares As String = dia((indexPreco) - 1).ToString.Replace("R$", "")
+                                    If Not valdolares.Contains(sepDecimalNum) Then valdolares = valdolares.Replace(".", sepDecimalNum)
                                     Valor = CDbl(valdolares)
                                 End If
                                 If indexDesp > 0 Then
@@ -356,13 +372,25 @@ statuslabel:
                                     End If
                                 End If
                                 If indexBase > 0 Then
-                                    Base = dia((indexBase) - 1)
+                                    If LTrim(RTrim(dia((indexBase) - 1))) <> "" Then
+                                        Base = LTrim(RTrim(dia((indexBase) - 1)))
+                                    Else
+                                        Base = 0
+                                    End If
                                 End If
                                 If indexAlt > 0 Then
-                                    Altura = dia((indexAlt) - 1)
+                                    If LTrim(RTrim(dia((indexAlt) - 1))) <> "" Then
+                                        Altura = LTrim(RTrim(dia((indexAlt) - 1)))
+                                    Else
+                                        Altura = 0
+                                    End If
                                 End If
                                 If indexEsp > 0 Then
-                                    Espess = dia((indexEsp) - 1)
+                                    If LTrim(RTrim(dia((indexEsp) - 1))) <> "" Then
+                                        Espess = LTrim(RTrim(dia((indexEsp) - 1)))
+                                    Else
+                                        Espess = 0
+                                    End If
                                 End If
                                 If indexImg > 0 Then
                                     Prev = dia((indexImg) - 1)
