@@ -414,6 +414,28 @@ Public Class TelaMateriaisTests
     End Sub
 
     <Test>
+    Public Sub ImportaArquivoParaAoSairNoErro()
+        ' With no Materiais table the first row fails to insert and to update; answering Yes (leave) ends the run.
+        Dim arq = Path.Combine(dados, "tabela.csv")
+        File.WriteAllText(arq, "TAMPO1;350" & vbCrLf & "TAMPO2;420" & vbCrLf, Text.Encoding.Default)
+        Exec("sp_rename 'Materiais', 'MateriaisAntes'")
+        Dim d As New Dialogos()
+        d.Acoes("FrmImportCadastro") = Sub(f)
+                                           Ctl(Of ComboBox)(f, "TxtCodigo").SelectedIndex = 1
+                                           Ctl(Of ComboBox)(f, "TxtPreco").SelectedIndex = 2
+                                           Ctl(Of Button)(f, "btnOk").PerformClick()
+                                       End Sub
+        ' As FrmMateriais' import opens it, but not modal: Mono's loop outlives a disposed dialog.
+        Dim proc As New FrmProcessando With {.Processo = 1, .tipoarq = 2, .nomearq = arq}
+        Dim registro = Ctl(Of Label)(proc, "LbRegistro")
+        proc.Show()
+        Esperar(Function() proc.IsDisposed)
+        d.Parar()
+        Assert.That(d.Textos.Last, Does.Contain("Deseja sair da aplicação"))
+        Assert.That(registro.Text, [Is].EqualTo("Registro: TAMPO1"))
+    End Sub
+
+    <Test>
     Public Sub ImportaTexturasParaAoSairNoErro()
         ' AB15 and its shortened codes exist, so the first insert fails; answering Yes (leave) ends the run.
         Directory.CreateDirectory(Path.Combine(tex, "Sub1"))

@@ -276,6 +276,8 @@ Public Class FrmProcessando
                                 End If
 
                                 SetRegistro()
+                                ' A Yes to leaving after a failed row disposed the form: the import stops.
+                                If IsDisposed Then Exit Sub
 
                             End If
 
@@ -421,6 +423,8 @@ statuslabel:
                                 End If
 
                                 SetRegistro(0)
+                                ' A Yes to leaving after a failed row disposed the form: the import stops.
+                                If IsDisposed Then Exit Sub
                             End If
 
 
