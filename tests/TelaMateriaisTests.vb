@@ -458,6 +458,28 @@ Public Class TelaMateriaisTests
     End Sub
 
     <Test>
+    Public Sub ImportaDobradicaComMiniatura()
+        ' A drawing and its preview image of the same name make one hinge.
+        File.WriteAllText(Path.Combine(tex, "DOB1.dwg"), "")
+        Using b As New Bitmap(4, 4) : b.Save(Path.Combine(tex, "DOB1.png")) : End Using
+        Dim log = Path.Combine(New Microsoft.VisualBasic.ApplicationServices.ApplicationBase().Info.DirectoryPath, "Duratex.txt")
+        Dim d As New Dialogos() With {.Resposta = DialogResult.OK}
+        Dim f As New FrmImportTextura()   ' as in ImportaTexturasParaAoSairNoErro
+        f.Show()
+        Ctl(Of ComboBox)(f, "CbTipo").SelectedIndex = 7
+        Ctl(Of ComboBox)(f, "CbMarcas").SelectedItem = "1=Duratex"
+        Ctl(Of TextBox)(f, "TextBox1").Text = tex
+        Ctl(Of Button)(f, "Button1").PerformClick()
+        d.Parar()
+        f.Dispose()
+        File.Delete(log)
+        Assert.That(d.Textos.Single, Does.Contain("Processo concluído"))
+        Assert.That(Ler(cs, "SELECT COUNT(*) FROM Materiais WHERE Tipo=16")(0), [Is].EqualTo(1))
+        Dim m = Ler(cs, "SELECT Codigo, Img, Dwg FROM Materiais WHERE Tipo=16")
+        Assert.That(m.Select(Function(v) Trim(v.ToString)), [Is].EqualTo({"DuDOB1", "/DOB1.png", "/DOB1.dwg"}))
+    End Sub
+
+    <Test>
     Public Sub ImportaPastaDeTexturas()
         Directory.CreateDirectory(Path.Combine(tex, "Madeiras"))
         For Each n In {"Carvalho Natural.png", "Nogal Ébano.png"}

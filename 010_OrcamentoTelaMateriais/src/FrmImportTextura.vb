@@ -145,9 +145,9 @@ Public Class FrmImportTextura
                     ' it. Any exception in this Try ends the count for the rest of this folder
                     ' without a message.
                     If RemoveCaractEsp(file.Name) <> file.Name Then Rename(file.FullName, file.FullName.Substring(0, file.FullName.LastIndexOf(IO.Path.DirectorySeparatorChar)) & IO.Path.DirectorySeparatorChar & RemoveCaractEsp(file.Name))
-                    ' Indexes 3 to 5 count only .dwg files, matching the files Cadastrar turns
+                    ' Indexes 3 to 11 count only .dwg files, matching the files Cadastrar turns
                     ' into records for them.
-                    If (tipoItem >= 3) And (tipoItem < 6) Then
+                    If (tipoItem >= 3) And (tipoItem < 12) Then
                         If LCase(file.Extension) = ".dwg" Then
                             Total += 1
                         End If
@@ -436,7 +436,7 @@ Public Class FrmImportTextura
 
                         Case 3  'perfis
                             ' Only drawings create records here; images next to them serve as
-                            ' previews. Contabilizar counts only .dwg files for indexes 3 to 5 to
+                            ' previews. Contabilizar counts only .dwg files for indexes 3 to 11 to
                             ' match this.
                             If LCase(arq.Extension) <> ".dwg" Then
                                 Continue For
@@ -620,6 +620,9 @@ Public Class FrmImportTextura
 
 
                         Case 7  'dobradiças 
+                            If LCase(arq.Extension) <> ".dwg" Then
+                                Continue For
+                            End If
                             Codigo = If(nomemarca <> Nothing, nomemarca.Substring(0, 2), Nothing) & If(linha <> Nothing, linha.ToUpper.Substring(0, 2), Nothing) & codItem
                             CodFornecedor = "DOB-" & If(linha <> Nothing, linha.ToUpper & "-", Nothing) & descTex.ToUpper
                             Descricao = "DOBRADIÇA " & If(linha <> Nothing, linha.ToUpper & " - ", Nothing) & descTex.ToUpper
@@ -659,6 +662,9 @@ Public Class FrmImportTextura
 
 
                         Case 8  'corredicas
+                            If LCase(arq.Extension) <> ".dwg" Then
+                                Continue For
+                            End If
                             ' Creates eight records per file, for lengths 250 to 600 in steps of
                             ' 50. i / 10 gives 25 to 60, all whole numbers, so the code ends in
                             ' two digits (for example "…25"). The retry in SetRegistro keeps those
@@ -705,6 +711,9 @@ Public Class FrmImportTextura
                                 SetRegistro()
                             Next
                         Case 9  'dispositivos
+                            If LCase(arq.Extension) <> ".dwg" Then
+                                Continue For
+                            End If
                             Codigo = If(nomemarca <> Nothing, nomemarca.Substring(0, 2), Nothing) & If(linha <> Nothing, linha.ToUpper.Substring(0, 2), Nothing) & codItem
                             CodFornecedor = Codigo
                             Descricao = "DISP. " & If(linha <> Nothing, linha.ToUpper & " - ", Nothing) & descTex.ToUpper
@@ -743,6 +752,9 @@ Public Class FrmImportTextura
                             SetRegistro()
 
                         Case 10  'parafusos
+                            If LCase(arq.Extension) <> ".dwg" Then
+                                Continue For
+                            End If
                             Codigo = If(nomemarca <> Nothing, nomemarca.Substring(0, 2), Nothing) & If(linha <> Nothing, linha.ToUpper.Substring(0, 2), Nothing) & codItem
                             CodFornecedor = Codigo
                             Descricao = If(linha <> Nothing, linha.ToUpper & " - ", Nothing) & descTex.ToUpper
@@ -782,6 +794,9 @@ Public Class FrmImportTextura
                         ' CbTipo lists index 11 as RODIZIOS PORTAS CORRER, so that selection
                         ' inserts here with Categoria 15.
                         Case 11 'par. fita dupla.
+                            If LCase(arq.Extension) <> ".dwg" Then
+                                Continue For
+                            End If
                             Codigo = If(nomemarca <> Nothing, nomemarca.Substring(0, 2), Nothing) & If(linha <> Nothing, linha.ToUpper.Substring(0, 2), Nothing) & codItem
                             CodFornecedor = Codigo
                             Descricao = If(linha <> Nothing, linha.ToUpper & " - ", Nothing) & descTex.ToUpper
