@@ -152,8 +152,8 @@ Partial Public Class FrmMateriais
 
             ajimatch = 0
 
-            ' The list is built from the rows already held in MateriaisDS. No query runs here, so
-            ' the grid shows only what that dataset holds.
+            ' MateriaisDS runs SELECT * FROM Materiais on each call, so the list shows the table as
+            ' it is now, with rows added or deleted since the last fill.
             For Each YC In MateriaisDS.Tables("Materiais").Rows
 
                 ajimatch = 0
