@@ -319,28 +319,18 @@ Public Class CorteTests
     ''' the largest area is chosen (not one whose Id equals that area).</summary>
     <Test>
     Public Sub RegraQtdeUmaEscolheAMaiorPeca()
-        Dim v As New Corte.VetorCortes(New List(Of Corte.Lista), New List(Of Corte.Corte), New List(Of Corte.Borda), New List(Of Corte.Sobra), New Corte.Colagem)
-        v.Index = 40
-        v.vListaPecas = New List(Of Corte.Lista) From {Peca(1, "MDF18T", 1, 600, 400), Peca(2, "MDF18T", 1, 800, 500), Peca(3, "MDF18T", 1, 300, 200)}
-        Dim f = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        GetType(Corte.VetorCortes).GetField("wpedaco", f).SetValue(v, 2750.0F)
-        GetType(Corte.VetorCortes).GetField("hpedaco", f).SetValue(v, 1830.0F)
-        Assert.That(GetType(Corte.VetorCortes).GetMethod("BuscarPeca", f).Invoke(v, {0, "MDF18T", 0}), [Is].EqualTo(1))
+        Dim v = Vetor(40, 0, Peca(1, "MDF18T", 1, 600, 400), Peca(2, "MDF18T", 1, 800, 500), Peca(3, "MDF18T", 1, 300, 200))
+        Assert.That(BuscarPeca(v, 0), [Is].EqualTo(1))
     End Sub
 
     ''' <summary>Rules 40 to 49 outside strips, when no piece is down to one copy: the general search
     ''' picks the piece of largest remaining area, with no error box.</summary>
     <Test>
     Public Sub RegraQtdeUmaSemPecaUnicaUsaABuscaGeral()
-        Dim v As New Corte.VetorCortes(New List(Of Corte.Lista), New List(Of Corte.Corte), New List(Of Corte.Borda), New List(Of Corte.Sobra), New Corte.Colagem)
-        v.Index = 40
-        v.vListaPecas = New List(Of Corte.Lista) From {Peca(1, "MDF18T", 2, 600, 400), Peca(2, "MDF18T", 2, 800, 500)}
-        Dim f = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
-        GetType(Corte.VetorCortes).GetField("wpedaco", f).SetValue(v, 2750.0F)
-        GetType(Corte.VetorCortes).GetField("hpedaco", f).SetValue(v, 1830.0F)
+        Dim v = Vetor(40, 0, Peca(1, "MDF18T", 2, 600, 400), Peca(2, "MDF18T", 2, 800, 500))
         Dim r As New Respostas()
         Try
-            Assert.That(GetType(Corte.VetorCortes).GetMethod("BuscarPeca", f).Invoke(v, {0, "MDF18T", 0}), [Is].EqualTo(1))
+            Assert.That(BuscarPeca(v, 0), [Is].EqualTo(1))
         Finally
             r.Parar()
         End Try
@@ -351,17 +341,31 @@ Public Class CorteTests
     ''' size lie. 300x200 beside two entries of 200x300 is placed 200 wide and 300 high.</summary>
     <Test>
     Public Sub TiraHorizontalViraPecaComoAsDeMesmoTamanho()
-        Dim v As New Corte.VetorCortes(New List(Of Corte.Lista), New List(Of Corte.Corte), New List(Of Corte.Borda), New List(Of Corte.Sobra), New Corte.Colagem)
-        v.Index = 20
-        v.vListaPecas = New List(Of Corte.Lista) From {Peca(1, "MDF18T", 3, 300, 200), Peca(2, "MDF18T", 1, 200, 300), Peca(3, "MDF18T", 1, 200, 300)}
-        Dim f = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+        Dim v = Vetor(20, 1, Peca(1, "MDF18T", 3, 300, 200), Peca(2, "MDF18T", 1, 200, 300), Peca(3, "MDF18T", 1, 200, 300))
+        Assert.That(BuscarPeca(v, 1), [Is].EqualTo(0))
         Dim t = GetType(Corte.VetorCortes)
-        t.GetField("TipoTira", f).SetValue(v, 1)
-        t.GetField("wpedaco", f).SetValue(v, 2750.0F)
-        t.GetField("hpedaco", f).SetValue(v, 1830.0F)
-        Assert.That(t.GetMethod("BuscarPeca", f).Invoke(v, {0, "MDF18T", 1}), [Is].EqualTo(0))
-        Assert.That({t.GetField("wpecas", f).GetValue(v), t.GetField("hpecas", f).GetValue(v)}, [Is].EqualTo({200.0F, 300.0F}))
+        Assert.That({t.GetField("wpecas", Privado).GetValue(v), t.GetField("hpecas", Privado).GetValue(v)}, [Is].EqualTo({200.0F, 300.0F}))
     End Sub
+
+    Private Const Privado = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+
+    ''' <summary>A cutter at rule index on a 2750 x 1830 sheet in strip type tipoTira, holding pecas.</summary>
+    Private Shared Function Vetor(index As Integer, tipoTira As Integer, ParamArray pecas() As Corte.Lista) As Corte.VetorCortes
+        Dim v As New Corte.VetorCortes(New List(Of Corte.Lista), New List(Of Corte.Corte), New List(Of Corte.Borda), New List(Of Corte.Sobra), New Corte.Colagem)
+        v.Index = index
+        v.vListaPecas = pecas.ToList()
+        Dim t = GetType(Corte.VetorCortes)
+        t.GetField("TipoTira", Privado).SetValue(v, tipoTira)
+        t.GetField("wpedaco", Privado).SetValue(v, 2750.0F)
+        t.GetField("hpedaco", Privado).SetValue(v, 1830.0F)
+        Return v
+    End Function
+
+    ''' <summary>v's BuscarPeca for sheet piece 0 of MDF18T, with tira as given.</summary>
+    Private Shared Function BuscarPeca(v As Corte.VetorCortes, tira As Integer) As Object
+        Return GetType(Corte.VetorCortes).GetMethod("BuscarPeca", Privado).Invoke(v, {0, "MDF18T", tira})
+    End Function
+
 
     ''' <summary>Processes o as the program does, with o on the host form.</summary>
     Private Shared Sub Processar(o As Corte.OtimizadorCtrl)

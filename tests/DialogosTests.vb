@@ -411,13 +411,7 @@ Public Class DialogosTests
                                 Escolhe(f, "DataGridView3", "MesaRedonda.skp")
                                 Ctl(Of Button)(f, "Button6").PerformClick()
                             End Sub
-        Dim comandos As String
-        Using tela = Acessorios()
-            Dim doc = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument
-            doc.Editor.Answers.Enqueue("10,20,0")
-            tela.ShowDialog()
-            comandos = String.Join(vbLf, doc.PendingCommands)
-        End Using
+        Dim comandos = ComandosDoSkp()
         d.Parar()
         Assert.AreEqual("MesaRedonda.skp", lista)
         Assert.AreEqual("(command ""_.IMPORT"" """ & Path.Combine(dados, "app", "iskp", "skp", "Mesas", "MesaRedonda.skp") & """ '(10 20 0)) ", comandos)
@@ -434,16 +428,22 @@ Public Class DialogosTests
                                 Escolhe(f, "DataGridView3", "MesaRedonda.skp")
                                 GetType(Control).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Ctl(Of DataGridView)(f, "DataGridView3"), {New KeyEventArgs(Keys.Enter)})
                             End Sub
-        Dim comandos As String
+        Dim comandos = ComandosDoSkp()
+        d.Parar()
+        Assert.AreEqual("(command ""_.IMPORT"" """ & Path.Combine(dados, "app", "iskp", "skp", "Mesas", "MesaRedonda.skp") & """ '(10 20 0)) ", comandos)
+    End Sub
+
+    ''' <summary>Shows the accessories window with the point 10,20,0 waiting in AutoCAD and gives the
+    ''' commands left for AutoCAD to run.</summary>
+    Private Function ComandosDoSkp() As String
         Using tela = Acessorios()
             Dim doc = Autodesk.AutoCAD.ApplicationServices.Application.DocumentManager.MdiActiveDocument
             doc.Editor.Answers.Enqueue("10,20,0")
             tela.ShowDialog()
-            comandos = String.Join(vbLf, doc.PendingCommands)
+            Return String.Join(vbLf, doc.PendingCommands)
         End Using
-        d.Parar()
-        Assert.AreEqual("(command ""_.IMPORT"" """ & Path.Combine(dados, "app", "iskp", "skp", "Mesas", "MesaRedonda.skp") & """ '(10 20 0)) ", comandos)
-    End Sub
+    End Function
+
 
     ''' <summary>On each tab, Back climbs from a subfolder and, at the root, lists the root again.</summary>
     <Test>

@@ -342,25 +342,31 @@ Public Class TelaMateriaisTests
         Assert.That(linhas(0), Does.StartWith("MDFCV18;MDF Carvalho 18mm;;2;0;200,00;"))
     End Sub
 
-    <Test>
-    Public Sub ImportaArquivoComMapeamento()
+    ''' <summary>Imports texto as a .csv through the list's Importar, its first line skipped, each
+    ''' field read from the column mapped to it (1 = the first).</summary>
+    Private Sub Importar(texto As String, ParamArray colunas() As (Campo As String, Coluna As Integer))
         Dim arq = Path.Combine(dados, "tabela.csv")
-        File.WriteAllText(arq, "codigo;descricao;preco;markup" & vbCrLf & "TAMPO1;Tampo granito;350,00;1,5" & vbCrLf & "MDFBR15;MDF Branco TX 15mm;120;1" & vbCrLf, Text.Encoding.Default)
+        File.WriteAllText(arq, texto, Text.Encoding.Default)
         Dim d As New Dialogos()
         d.Acoes("TipoImport") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
         d.Acoes("DialogForm") = Sub(f) Arquivo(f, arq)
         d.Acoes("FrmProcessando") = Sub(f) f.Refresh()   ' works on its own
         d.Acoes("FrmImportCadastro") = Sub(f)
                                            Ctl(Of CheckBox)(f, "ChkPrimeiraLinha").Checked = True
-                                           Ctl(Of ComboBox)(f, "TxtCodigo").SelectedIndex = 1
-                                           Ctl(Of ComboBox)(f, "TxtDescricao").SelectedIndex = 2
-                                           Ctl(Of ComboBox)(f, "TxtPreco").SelectedIndex = 3
-                                           Ctl(Of ComboBox)(f, "TxtMarkup").SelectedIndex = 4
+                                           For Each c In colunas
+                                               Ctl(Of ComboBox)(f, c.Campo).SelectedIndex = c.Coluna
+                                           Next
                                            Ctl(Of Button)(f, "btnOk").PerformClick()
                                        End Sub
         d.Acoes("FrmMateriais") = Sub(f) f.Close()   ' the fresh list the import opens
         Botao(frm, "btnImport")
         d.Parar()
+    End Sub
+
+    <Test>
+    Public Sub ImportaArquivoComMapeamento()
+        Importar("codigo;descricao;preco;markup" & vbCrLf & "TAMPO1;Tampo granito;350,00;1,5" & vbCrLf & "MDFBR15;MDF Branco TX 15mm;120;1" & vbCrLf,
+                 ("TxtCodigo", 1), ("TxtDescricao", 2), ("TxtPreco", 3), ("TxtMarkup", 4))
         Dim m = Ler(cs, "SELECT Descricao, Preco, Markup FROM Materiais WHERE Codigo='TAMPO1'")
         Assert.That({Trim(m(0)), CDbl(m(1)), CDbl(m(2))}, [Is].EqualTo({"Tampo granito", 350, 1.5}))
         Assert.That(Trim(Ler(cs, "SELECT Descricao FROM Materiais WHERE Codigo='MDFBR15'")(0)), [Is].EqualTo("MDF Branco TX 15mm"))
@@ -368,45 +374,17 @@ Public Class TelaMateriaisTests
 
     <Test>
     Public Sub ImportaArquivoComLinhaEmBranco()
-        Dim arq = Path.Combine(dados, "tabela.csv")
-        File.WriteAllText(arq, "descricao;codigo;preco" & vbCrLf & "Tampo granito;TAMPO1;350" & vbCrLf & vbCrLf & "Tampo marmore;TAMPO2;420" & vbCrLf, Text.Encoding.Default)
-        Dim d As New Dialogos()
-        d.Acoes("TipoImport") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
-        d.Acoes("DialogForm") = Sub(f) Arquivo(f, arq)
-        d.Acoes("FrmProcessando") = Sub(f) f.Refresh()
-        d.Acoes("FrmImportCadastro") = Sub(f)
-                                           Ctl(Of CheckBox)(f, "ChkPrimeiraLinha").Checked = True
-                                           Ctl(Of ComboBox)(f, "TxtCodigo").SelectedIndex = 2
-                                           Ctl(Of ComboBox)(f, "TxtDescricao").SelectedIndex = 1
-                                           Ctl(Of ComboBox)(f, "TxtPreco").SelectedIndex = 3
-                                           Ctl(Of Button)(f, "btnOk").PerformClick()
-                                       End Sub
-        d.Acoes("FrmMateriais") = Sub(f) f.Close()
-        Botao(frm, "btnImport")
-        d.Parar()
+        Importar("descricao;codigo;preco" & vbCrLf & "Tampo granito;TAMPO1;350" & vbCrLf & vbCrLf & "Tampo marmore;TAMPO2;420" & vbCrLf,
+                 ("TxtCodigo", 2), ("TxtDescricao", 1), ("TxtPreco", 3))
         Assert.That(CDbl(Ler(cs, "SELECT Preco FROM Materiais WHERE Codigo='TAMPO1'")(0)), [Is].EqualTo(350))
         Assert.That(CDbl(Ler(cs, "SELECT Preco FROM Materiais WHERE Codigo='TAMPO2'")(0)), [Is].EqualTo(420))
     End Sub
 
     <Test>
     Public Sub ImportaArquivoComMilharEMedidaEmBranco()
-        Dim arq = Path.Combine(dados, "tabela.csv")
-        File.WriteAllText(arq, "codigo;preco;base;altura" & vbCrLf & "TAMPO1;R$ 1.234,56;2750;1840" & vbCrLf & "TAMPO2;420;;1840" & vbCrLf & "TAMPO3;12.50;600;600" & vbCrLf, Text.Encoding.Default)
-        Dim d As New Dialogos()
-        d.Acoes("TipoImport") = Sub(f) Ctl(Of Button)(f, "btnOk").PerformClick()
-        d.Acoes("DialogForm") = Sub(f) Arquivo(f, arq)
-        d.Acoes("FrmProcessando") = Sub(f) f.Refresh()
-        d.Acoes("FrmImportCadastro") = Sub(f)
-                                           Ctl(Of CheckBox)(f, "ChkPrimeiraLinha").Checked = True
-                                           Ctl(Of ComboBox)(f, "TxtCodigo").SelectedIndex = 1
-                                           Ctl(Of ComboBox)(f, "TxtPreco").SelectedIndex = 2
-                                           Ctl(Of ComboBox)(f, "TxtBase").SelectedIndex = 3
-                                           Ctl(Of ComboBox)(f, "TxtAltura").SelectedIndex = 4
-                                           Ctl(Of Button)(f, "btnOk").PerformClick()
-                                       End Sub
-        d.Acoes("FrmMateriais") = Sub(f) f.Close()
-        Botao(frm, "btnImport")
-        d.Parar()
+        Importar("codigo;preco;base;altura" & vbCrLf & "TAMPO1;R$ 1.234,56;2750;1840" & vbCrLf & "TAMPO2;420;;1840" & vbCrLf & "TAMPO3;12.50;600;600" & vbCrLf,
+                 ("TxtCodigo", 1), ("TxtPreco", 2), ("TxtBase", 3), ("TxtAltura", 4))
+
         For Each esperado In {({"TAMPO1", 1234.56, 2750}), ({"TAMPO2", 420, 0}), ({"TAMPO3", 12.5, 600})}
             Dim m = Ler(cs, "SELECT Preco, Base FROM Materiais WHERE Codigo='" & esperado(0) & "'")
             Assert.That(m?.Select(Function(v) CDbl(v)), [Is].EqualTo({esperado(1), esperado(2)}), esperado(0))
