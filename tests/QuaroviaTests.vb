@@ -265,6 +265,14 @@ Public Class QuaroviaTests
         End Try
     End Sub
 
+    <Test>
+    Public Sub ZoomWinCentraAVistaNaJanela()
+        GetType(FrmAplicaMat).GetMethod("ZoomWin", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).Invoke(Nothing,
+            {doc.Editor, New Autodesk.AutoCAD.Geometry.Point3d(10, 20, 0), New Autodesk.AutoCAD.Geometry.Point3d(70, 100, 5)})
+        Dim v = doc.Editor.GetCurrentView()
+        Assert.That({v.CenterPoint.X, v.CenterPoint.Y, v.Width, v.Height}, [Is].EqualTo({40, 60, 60, 80}))
+    End Sub
+
     ''' <summary>SetOutrosPeca on the window filled as APM fills it (which rewrites the records), after
     ''' the DOMUS record of solid h is set to registro, each piece with the hardware row to write.</summary>
     Private Sub Outros(h As Long, registro As String, ParamArray pecasDesenho() As String)

@@ -296,7 +296,7 @@ Partial Public Class FrmAplicaMat
         Dim view As ViewTableRecord = New ViewTableRecord
         view.Height = (maxPt.Y - minPt.Y)
         view.Width = (maxPt.X - minPt.X)
-        view.Target = max
+        view.CenterPoint = New Point2d((minPt.X + maxPt.X) / 2, (minPt.Y + maxPt.Y) / 2)
         ed.SetCurrentView(view)
     End Sub
     Private Sub chkPreview_CheckedChanged(sender As Object, e As EventArgs) Handles chkPreview.CheckedChanged
