@@ -249,8 +249,10 @@ Public Class QuaroviaTests
 
     <Test>
     Public Sub RedxDaAsFerragensDaTabelaAOSolidoEscolhidoDepoisDeOutro()
-        ' The lateral picked first gets its hardware; the base picked next still gets its own.
+        ' The lateral picked first gets its hardware; the base picked next still gets its own; the
+        ' shelf of module "aereo" gets the row of that module's type (SUP).
         Exec("INSERT INTO OutrosEscolhidosTabelas VALUES ('domus',@p0,'INF','Cantoneira','BASE','','',2,2,10,'NENHUM',10,0,0,0,3.5,1.2)", "CANT1")
+        Exec("INSERT INTO OutrosEscolhidosTabelas VALUES ('domus',@p0,'SUP','Suporte','prateleira','','',1,4,10,'NENHUM',10,0,0,0,3.5,1.2)", "SUP1")
         Try
             doc.Editor.Answers.Enqueue("1A0")
             AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: click=btnAltera")
@@ -258,10 +260,14 @@ Public Class QuaroviaTests
             doc.Editor.Answers.Enqueue("1A1")
             AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: click=btnAltera")
             frm.Props()
+            doc.Editor.Answers.Enqueue("1B6")
+            AcadStandIn.ScreenUser.Answers.Enqueue("window: EditaMaterial: click=btnAltera")
+            frm.Props()
             Assert.That(Salvo("solid #1A0"), Does.Contain("xdata FERRAGENS 1000=DOB1;Dobradica;"))
             Assert.That(Salvo("solid #1A1"), Does.Contain("xdata FERRAGENS 1000=CANT1;Cantoneira;"))
+            Assert.That(Salvo("solid #1B6"), Does.Contain("xdata FERRAGENS 1000=SUP1;Suporte;"))
         Finally
-            Exec("DELETE FROM OutrosEscolhidosTabelas WHERE Codigo=@p0", "CANT1")
+            Exec("DELETE FROM OutrosEscolhidosTabelas WHERE Codigo IN (@p0,@p1)", "CANT1", "SUP1")
         End Try
     End Sub
 

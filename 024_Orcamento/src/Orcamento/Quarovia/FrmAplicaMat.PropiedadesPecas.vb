@@ -187,6 +187,7 @@ Namespace Orcamento.Quarovia
                                                     If cont > 1 Then
 
                                                         Modulo = PecaOriginal(1)
+                                                        Movel = Modulo
 
                                                         ' Materials and all later fields are read only when
                                                         ' the list has at least ten fields. With fewer, Ch
@@ -306,8 +307,8 @@ Namespace Orcamento.Quarovia
 
                                                         End If
 
-                                                        ' Trim of Nothing is empty, so a Movel still unset
-                                                        ' from 98 becomes "IRREGULAR". That is the value
+                                                        ' Trim of Nothing is empty, so a blank module field
+                                                        ' becomes "IRREGULAR". That is the value
                                                         ' GetTipoMovel receives at 386.
                                                         If Trim(Movel) = Nothing Then
                                                             Movel = "IRREGULAR"
