@@ -139,6 +139,7 @@ Partial Public Class FrmAplicaMat
 
                                             If Lista > 1 Then
                                                 Modulo = PecaOriginal(1)
+                                                Movel = Modulo
                                                 ' Fields 2 to 9 are read only when the record has at
                                                 ' least ten entries. Each later field has its own
                                                 ' count check, so shorter records still parse.
