@@ -43,8 +43,9 @@ Partial Public Class FrmAplicaMat
                     ' Look for the entity with the given handle in current space
                     For Each objId As ObjectId In acBlkTblRec
                         Dim acEnt As Entity = acTrans.GetObject(objId,
-                                                                OpenMode.ForWrite)
+                                                                OpenMode.ForRead)
                         If acEnt.Handle.ToString = Hand Then
+                            acEnt.UpgradeOpen()
                             ' Do something to the entity depending on its type
                             If TypeOf acEnt Is Solid3d Then
                                 Solido = acEnt
