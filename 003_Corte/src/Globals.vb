@@ -558,7 +558,7 @@ Module Globals
                     ' (DirExpo), b is 5 (PosDisc), c is 6 (EmpMax), d is 7 (Acrescimo), e is 8
                     ' (RefiloInterno) and f is 9 (position string). Inserting or reordering
                     ' columns shifts every one of these.
-                    Dim SqlCreateStr As String = "CREATE TABLE maquinas (id int PRIMARY KEY, Marca varchar(50), Modelo varchar(50), ativado int, a varchar(MAX), b varchar(30), c varchar(30), d varchar(30), e varchar(30), f varchar(20), g varchar(20), h varchar(20), i varchar(20), j varchar(20), k varchar(20))"
+                    Dim SqlCreateStr As String = "CREATE TABLE maquinas (id int PRIMARY KEY, Marca varchar(50), Modelo varchar(50), ativado int, a varchar(MAX), b varchar(30), c varchar(30), d varchar(30), e varchar(30), f varchar(MAX), g varchar(20), h varchar(20), i varchar(20), j varchar(20), k varchar(20))"
 
                     Dim cmdcreate As New SqlCommand(SqlCreateStr, conexão)
                     cmdcreate.ExecuteNonQuery()
