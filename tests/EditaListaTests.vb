@@ -218,6 +218,16 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub LtabSemLinhasNaoEditaNemApaga()
+        Dim frm = Lista()
+        Ctl(Of TextBox)(frm, "TxtFiltro").Text = "nenhum"
+        Ctl(Of ComboBox)(frm, "CbTipos").SelectedItem = "INFERIORES"
+        Assert.That(Ctl(Of DataGridView)(frm, "DtvPecas").Rows.Count, [Is].EqualTo(0))
+        Assert.DoesNotThrow(Sub() Ctl(Of Button)(frm, "btnEditar").PerformClick())
+        Assert.DoesNotThrow(Sub() Clicar(Ctl(Of Button)(frm, "btnDel")))
+    End Sub
+
+    <Test>
     Public Sub LtabDuplicaATabela()
         Dim frm = Lista()
         acoes("FrmDuplicar") = Sub(f)

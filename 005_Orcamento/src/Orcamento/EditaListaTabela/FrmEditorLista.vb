@@ -336,7 +336,8 @@ Public Class FrmEditorLista
 
     Private Sub btnEditar_Click(sender As Object, e As EventArgs) Handles btnEditar.Click
 
-        ' A row must be current; with an empty grid CurrentRow is Nothing.
+        ' A row must be current; with an empty grid CurrentRow is Nothing and there is nothing to edit.
+        If IsNothing(DtvPecas.CurrentRow) Then Exit Sub
         Dim linha As Integer = DtvPecas.CurrentRow.Index
 
         Dim txtP As New Quarovia.EditaMaterial
@@ -576,6 +577,7 @@ ApagarArquivo:
 
     Private Sub btnDel_Click(sender As Object, e As EventArgs) Handles btnDel.Click
 
+        If IsNothing(DtvPecas.CurrentRow) Then Exit Sub
         Dim linha As Integer = DtvPecas.CurrentRow.Index
 
         Dim nome As String = DtvPecas.Item(2, linha).Value
