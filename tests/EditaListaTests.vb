@@ -398,6 +398,7 @@ Public Class EditaListaTests
         AcadStandIn.ScreenUser.Answers.Enqueue("msgbox: Yes")
         Clicar(Ctl(Of Button)(frm, "btnDel"))
         Assert.That(Linhas("SELECT Codigo FROM CodigoTipo WHERE Codigo = 'gaveteiro'"), [Is].Empty)
+        Assert.That(Grade(g), Has.None.StartsWith("gaveteiro;"))
     End Sub
 
     <Test>

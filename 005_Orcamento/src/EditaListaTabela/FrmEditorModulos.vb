@@ -318,6 +318,7 @@ Public Class FrmEditorModulos
                 Dim result As Integer = command2.ExecuteNonQuery
 
                 conexão.Close()
+                PreencherLista(CbTipos.SelectedItem.ToString, TxtFiltro.Text)
 
             Catch ex As System.Exception
             Finally

@@ -242,6 +242,7 @@ Public Class FrmEditorModulos
                 cmd.Parameters.AddWithValue("@tipo", tipo)
                 cmd.ExecuteNonQuery()
                 Globals.conexão.Close()
+                PreencherLista(CbTipos.SelectedItem.ToString, TxtFiltro.Text)
             Catch ex As System.Exception
                 Globals.conexão.Close()
             End Try
