@@ -228,6 +228,16 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub LtabFerragemSemFixacaoNaoHerdaADaAnterior()
+        Lista()
+        Exec("INSERT INTO OutrosEscolhidosTabelas (NomeTabela,Codigo,TipoMovel,Descricao,Peca,Quantidade) VALUES ('cozinha','PUX1','INF','Puxador','ptabrir',1)")
+        Dim f As New EditaMaterial_old With {.NomeTabela = "cozinha", .CodigoPeca = "ptabrir", .Tipo = "INF", .Chapa = "MDF25"}
+        f.Show()
+        Dim r = Ctl(Of DataGridView)(f, "DtvOutros").Rows(1)
+        Assert.That(r.Cells(0).Value & ";" & r.Cells(4).Value & ";" & r.Cells(5).Value & ";" & r.Cells(6).Value, [Is].EqualTo("PUX1;;0;0"))
+    End Sub
+
+    <Test>
     Public Sub LtabDuplicaATabela()
         Dim frm = Lista()
         acoes("FrmDuplicar") = Sub(f)
