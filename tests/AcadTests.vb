@@ -94,6 +94,18 @@ Public Class AcadTests
     End Sub
 
     <Test>
+    Public Sub LnvSemTabelaDeParametrosListaOTampo()
+        ' With no Parametros table "Tampos" reads as absent (0): the top stays in the list.
+        Using cn As New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")
+            cn.Open()
+            Call New SqlCommand("DROP TABLE Parametros", cn).ExecuteNonQuery()
+        End Using
+        Abrir("modulo-nomeado.dwg")
+        Call New Orcamento.ListarEntidades().Entidades()
+        Assert.That(File.ReadAllLines(Arquivo("listaelementos.txt")).Any(Function(l) l.Contains(",TAMPO,")))
+    End Sub
+
+    <Test>
     Public Sub LnvDaACadaPecaSuasFerragens()
         ' Each line ends with its own piece's FERRAGENS value; a solid with FERRAGENS only is no piece.
         Abrir("ferragens.dwg")

@@ -1155,7 +1155,7 @@ zz:
                 End If
             Next
 
-        Catch ex As Autodesk.AutoCAD.Runtime.Exception
+        Catch ex As System.Exception
             MsgBox(ex.Message & ": Não existeo parâmetro " & codigo)
 
         End Try
