@@ -347,11 +347,16 @@ Public Class RelatoriosTests
 
     ''' <summary>RELM, the modules report printed with all its components: page 1 shows a price
     ''' line for every component the modules export lists, the first of each module included, and
-    ''' each module's total.</summary>
+    ''' each module's total; a long piece name stays out of the price column (no band there taller
+    ''' than a line).</summary>
     <Test>
     Public Sub RelmImprimeTodosOsComponentesDosModulos()
+        Dim dwg = doc.Name
+        doc.CloseAndDiscard()
+        File.WriteAllText(dwg, File.ReadAllText(dwg).Replace("0;Lateral direita;0", "0;Lateral direita com furos para as dobradiças do puxador e dos suportes da prateleira;0"))
+        doc = Application.DocumentManager.Open(dwg)
         Dim dlg As New Dialogos
-        Dim faixas As Integer
+        Dim faixas, maior As Integer
         Dim csv As String() = Nothing
         Dim pd As Printing.PrintDocument = Nothing
         dlg.Acoes("FrmTipoExport") = Sub(f) Ctl(Of Button)(f, "btnRelatorio").PerformClick()
@@ -377,6 +382,7 @@ Public Class RelatoriosTests
                         Next
                         If tinta Then
                             alto += 1
+                            maior = Math.Max(maior, alto)
                         Else
                             If alto >= 3 Then faixas += 1
                             alto = 0
@@ -389,6 +395,7 @@ Public Class RelatoriosTests
         Rodar(1, dlg)
         ' A line per exported component and a total per module (balcao, aereo).
         Assert.That(faixas, [Is].EqualTo(csv.Length + 2), String.Join(" / ", dlg.Mensagens))
+        Assert.That(maior, [Is].LessThan(15))
     End Sub
 
     ''' <summary>USI: with machining charged, the door's two hinges are drilled into the door (cup and

@@ -309,7 +309,7 @@ proximo:
                             e.Graphics.DrawImage(ImgFita, Rec5)
                             ImgFita.Dispose()
 
-                            Dim Rec6 As Rectangle = New Rectangle(PosX + 700, ydif, 150, 25)
+                            Dim Rec6 As Rectangle = New Rectangle(PosX + 700, ydif, 80, 25)
 
                             If ocultarrel = 0 Then
                                 e.Graphics.DrawString("R$ " & ListaPecasTemp(CtPeca).Valor, font, Brushes.Black, Rec6, FormatoCelula)

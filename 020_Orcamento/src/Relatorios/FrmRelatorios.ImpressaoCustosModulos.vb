@@ -464,7 +464,7 @@ Partial Public Class FrmRelatorios
                             recf = New Rectangle(distX + 480, LineCount, 110, 25)
                             e.Graphics.DrawString(modulo.ListaComponentes(i).Unidades, F4, Brushes.Black, recf, sf)
                             e.Graphics.DrawLine(_P2, New Point(recf.X - 2, recf.Y), New Point(recf.X - 2, recf.Y + recf.Height))
-                            recf = New Rectangle(distX + 590, LineCount, 170, 25)
+                            recf = New Rectangle(distX + 590, LineCount, If(ocultarpreco = 0, 110, 170), 25)
                             e.Graphics.DrawString(modulo.ListaComponentes(i).DescriPeca, F4, Brushes.Black, recf, sf)
                             e.Graphics.DrawLine(_P2, New Point(recf.X - 2, recf.Y), New Point(recf.X - 2, recf.Y + recf.Height))
                             Dim result_cm As String()
@@ -496,7 +496,7 @@ Partial Public Class FrmRelatorios
                             ' The component price and the module total are drawn only when
                             ' ocultarpreco is 0.
                             If ocultarpreco = 0 Then
-                                recf = New Rectangle(distX + 700, LineCount, 150, 25)
+                                recf = New Rectangle(distX + 700, LineCount, 60, 25)
                             End If
                             If ocultarpreco = 0 Then
                                 e.Graphics.DrawString("R$ " & modulo.ListaComponentes(i).Valor.ToString("0.00"), F4, Brushes.Black, recf, sf)
