@@ -400,6 +400,9 @@ Partial Public Class Carregando
                         pedLargura = Nothing
                         pedProfundidade = Nothing
                         pedAltura = Nothing
+                        DimensaoLarg = Nothing
+                        DimensaoProf = Nothing
+                        DimensaoAlt = Nothing
                         pedFerragem = Nothing
                         pedEspessura = Nothing
                         pedMaterialPeca = Nothing
@@ -434,9 +437,8 @@ Partial Public Class Carregando
                             End If
 
                             If acAttRef.Tag = "LARGURA" Or acAttRef.Tag = "largura" Then
-                                ' DimensaoLarg, DimensaoProf and DimensaoAlt are not cleared
-                                ' between blocks, so a block missing one of these tags keeps an
-                                ' earlier block's value.
+                                ' DimensaoLarg, DimensaoProf and DimensaoAlt are cleared for each
+                                ' block, so a block missing one of these tags reads it as 0.
                                 DimensaoLarg = acAttRef.TextString
                             End If
 
