@@ -97,7 +97,7 @@ Public Class FrmPesquisa
                     ' The text filter is a case-insensitive substring match over the columns
                     ' listed here. The first matching column is enough.
                     If Cont = 0 Or Cont = 1 Or Cont = 4 Or Cont = 5 Or Cont = 16 Or Cont = 18 Then
-                        If LCase(Trim(row(Cont))).Contains(LCase(TxtFiltro.Text)) Then
+                        If LCase(Trim(row(Cont).ToString)).Contains(LCase(TxtFiltro.Text)) Then
                             TemFiltro = True
                             Exit Do
                         End If
