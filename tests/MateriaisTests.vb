@@ -303,4 +303,21 @@ Public Class MateriaisTests
         d.Parar()
         Assert.That(d.Vistos, [Is].EqualTo({"MessageBoxForm"}))
     End Sub
+
+    <Test>
+    Public Sub PesquisaFiltraPorTextoEFornecedor()
+        ' The text filter passes over empty (NULL) columns; a supplier picked while the list loads gives one list, not two.
+        Dim p As New Orcamento.FrmPesquisa With {.TipoMat = {0, 0}}
+        p.Show()
+        Dim cb = Ctl(Of ComboBox)(p, "CbFornecedor")
+        Dim vistos = Function() Ctl(Of TableLayoutPanel)(p, "TableLayoutPanel1").Controls.OfType(Of Button).Where(Function(b) b.Visible).Select(Function(b) b.Text).ToList
+        Ctl(Of TextBox)(p, "TxtFiltro").Text = "cinza"
+        cb.SelectedIndex = 1
+        Assert.That(vistos(), [Is].EqualTo({"MDF Cinza 18mm"}))
+        Ctl(Of TextBox)(p, "TxtFiltro").Text = ""
+        p.BeginInvoke(Sub() cb.SelectedIndex = 1)
+        cb.SelectedIndex = 0
+        Assert.That(vistos(), [Is].EquivalentTo({"MDF Branco 18mm", "MDF Cinza 18mm", "MDF Cru 15mm"}))
+        p.Dispose()
+    End Sub
 End Class

@@ -61,7 +61,6 @@ Public Class FrmPesquisa
         End If
 
         For Each row In Ds2.Tables("Materiais").Rows
-            Application.DoEvents()
             Dim TemTipoMat As Boolean = True
             Dim TemMarca As Boolean = True
             Dim TemFiltro As Boolean = True
