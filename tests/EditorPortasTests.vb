@@ -169,6 +169,27 @@ Public Class EditorPortasTests
         Assert.That(d.Where(Function(o) o.StartsWith("insert puxador")).Select(Function(o) o.Split(" "c)(1)), [Is].EquivalentTo({"puxadorid", "puxadorsd"}))
     End Sub
 
+    ''' <summary>Inf with the handle at the right (pos 4): a middle front takes position 3, the cabinet's front after it keeps 4.</summary>
+    <Test>
+    Public Sub InfDaACadaPortaASuaPosicao()
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1A4), 0), OpenMode.ForWrite), AttributeReference).TextString = "ptextinf_im;balcao1"
+            CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1B4), 0), OpenMode.ForWrite), AttributeReference).TextString = "ptabrir_sd;balcao1"
+            CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1B8), 0), OpenMode.ForWrite), Entity).Erase()
+            tr.Commit()
+        End Using
+        Exec("UPDATE Portas SET pos='4' WHERE Codigo='npB1'")
+        Try
+            Escolher("npB1")
+            Clicar(Ctl(Of Button)(frm, "btnInf"))
+        Finally
+            Exec("UPDATE Portas SET pos='0' WHERE Codigo='npB1'")
+        End Try
+        Dim d = Salvo().Where(Function(o) o.StartsWith("insert frente$")).ToList
+        Assert.That(d.Single(Function(o) o.Contains("CODIGO ptextinf_im")), Does.Contain(";PUX1;3;0"))
+        Assert.That(d.Single(Function(o) o.Contains("CODIGO ptabrir_sd")), Does.Contain(";PUX1;4;0"))
+    End Sub
+
     ''' <summary>A block of a one-letter name in the drawing is passed over: the doors still change.</summary>
     <Test>
     Public Sub TodoPassaPorUmBlocoDeNomeDeUmaLetra()

@@ -346,12 +346,12 @@ ProximoPux:
 
                                         End Select
 
-                                        ' pposition is declared outside the loop and starts at
-                                        ' pos, so a value set for one front stays for the next
-                                        ' unless it is reassigned here. Lower fronts get 1 and
-                                        ' upper fronts get 2. Tall fronts get 2 when the code
-                                        ' contains "ptbasc" and 4 otherwise. These apply only when
-                                        ' pos is 0 or tipo is 4.
+                                        ' pposition starts again at pos for each front, so a
+                                        ' value set for one front does not carry to the next.
+                                        ' Lower fronts get 1 and upper fronts get 2. Tall fronts
+                                        ' get 2 when the code contains "ptbasc" and 4 otherwise.
+                                        ' These apply only when pos is 0 or tipo is 4.
+                                        pposition = pos
                                         Select Case TipoModulo
                                             Case "inf"
                                                 If tipo = 4 Or pos = 0 Then
