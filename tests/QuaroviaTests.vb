@@ -314,6 +314,19 @@ Public Class QuaroviaTests
         Assert.That(Salvo("solid #1A0"), Does.Contain("1000=lateral;balcao;MDF18" & vbLf).And.Not.Contain("FERRAGENS"))
     End Sub
 
+    <Test>
+    Public Sub ApmGuardaAEspessuraComDecimais()
+        ' A board 18.5 mm thick keeps its half millimetre in the materials APM reads.
+        Exec("UPDATE Materiais SET Espessura=18.5 WHERE Codigo='MDF18'")
+        Try
+            frm.meload()
+        Finally
+            Exec("UPDATE Materiais SET Espessura=18 WHERE Codigo='MDF18'")
+        End Try
+        Dim mats = CType(GetType(FrmAplicaMat).Assembly.GetType("Orcamento.Quarovia.Globals").GetField("ListaMateriais").GetValue(Nothing), List(Of Materiais))
+        Assert.That(mats.Single(Function(m) m.Codigo = "MDF18").Espessura, [Is].EqualTo(18.5))
+    End Sub
+
     ''' <summary>UpdateUmaPorta on the fronts picked by their handles (the window filled as APM fills
     ''' it): the generic door model with board MDF18, edge FITA1 and handle pux at position pos.</summary>
     Private Sub Portas(pecas As String, pux As String, pos As Integer)

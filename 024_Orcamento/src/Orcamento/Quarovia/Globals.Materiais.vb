@@ -19,7 +19,7 @@ Partial Module Globals
     ''' Only the outputs reset below start empty; aa to zz keep the caller's value when there is no
     ''' match or the column is null. Returns True only if at least one row matched.
     ''' </summary>
-    Public Function GetMaterial(ByVal codigo As String, ByRef descri As String, ByRef texmat As String, ByRef refr As Double, ByRef refl As Double, ByRef opac As Double, ByRef clr As Integer, ByRef base As Double, ByRef altu As Double, ByRef esp As Integer, ByRef tipo As Integer, ByRef valor As Double, ByRef link1 As String, ByRef link2 As String, ByRef link3 As String,
+    Public Function GetMaterial(ByVal codigo As String, ByRef descri As String, ByRef texmat As String, ByRef refr As Double, ByRef refl As Double, ByRef opac As Double, ByRef clr As Integer, ByRef base As Double, ByRef altu As Double, ByRef esp As Double, ByRef tipo As Integer, ByRef valor As Double, ByRef link1 As String, ByRef link2 As String, ByRef link3 As String,
                                    ByRef aa As String, ByRef bb As String, ByRef cc As String, ByRef dd As String, ByRef ee As String, ByRef ff As String, ByRef gg As String, ByRef hh As String, ByRef ii As String, ByRef jj As String, ByRef kk As String, ByRef ll As String, ByRef mm As String, ByRef nn As String, ByRef oo As String, ByRef pp As String, ByRef qq As String, ByRef rr As String, ByRef ss As String, ByRef tt As String, ByRef uu As String, ByRef vv As String, ByRef ww As String, ByRef xx As String, ByRef yy As String, ByRef zz As String) As Boolean
         Dim retorno As Boolean = False
         Try
@@ -248,8 +248,7 @@ Partial Module Globals
                 Dim aa, bb, cc, dd, ee, ff, gg, hh, ii, jj, kk, ll, mm, nn, oo, pp, qq, rr, ss, tt, uu, vv, ww, xx, yy, zz As Single
 
                 ' The aa to zz variables are Single but the parameters are ByRef String, so VB
-                ' converts each value back on return; those text columns must hold numbers. mespes
-                ' is converted to Integer the same way.
+                ' converts each value back on return; those text columns must hold numbers.
                 Dim ret2 As Boolean = GetMaterial(Codigo, mdescri, mtexture, mrefr, mrefl, mopac, mcor, mbase, maltu, mespes, mtipo, mvalor, mlink1, mlink2, mlink3, aa, bb, cc, dd, ee, ff, gg, hh, ii, jj, kk, ll, mm, nn, oo, pp, qq, rr, ss, tt, uu, vv, ww, xx, yy, zz)
                 If ret2 Then 'Material existe
                     Dim m As New Materiais
