@@ -190,6 +190,30 @@ Public Class EditorPortasTests
         Assert.That(d.Single(Function(o) o.Contains("CODIGO ptabrir_sd")), Does.Contain(";PUX1;4;0"))
     End Sub
 
+    ''' <summary>Under pt-BR, as the product runs: the part record keeps a width's decimal point, the material cache a fractional thickness.</summary>
+    <Test>
+    Public Sub InfGuardaAsMedidasComDecimais()
+        Dim cultura = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        Exec("UPDATE Materiais SET Espessura=18.5 WHERE Codigo='MDF25'")
+        Using tr = doc.Database.TransactionManager.StartTransaction()
+            CType(tr.GetObject(doc.Database.GetObjectId(False, New Handle(&H1A5), 0), OpenMode.ForWrite), AttributeReference).TextString = "59.5"
+            tr.Commit()
+        End Using
+        Try
+            Escolher("npB1")
+            Clicar(Ctl(Of Button)(frm, "btnInf"))
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+            Exec("UPDATE Materiais SET Espessura=18 WHERE Codigo='MDF25'")
+        End Try
+        Dim g = frm.GetType().Assembly.GetType("Orcamento.EditorPortas.Globals")
+        Dim peca = CType(g.GetField("ListaPecas").GetValue(Nothing), List(Of Orcamento.Quarovia.Pecas)).Single()
+        Assert.That({peca.Base, peca.Altura, peca.Esp}, [Is].EqualTo({59.5F, 72, 1.85F}))
+        Dim mats = CType(g.GetField("ListaMateriais").GetValue(Nothing), List(Of Orcamento.Quarovia.Materiais))
+        Assert.That(mats.Single(Function(m) m.Codigo = "MDF25").Espessura, [Is].EqualTo(18.5))
+    End Sub
+
     ''' <summary>A block of a one-letter name in the drawing is passed over: the doors still change.</summary>
     <Test>
     Public Sub TodoPassaPorUmBlocoDeNomeDeUmaLetra()

@@ -1314,9 +1314,9 @@ ProximoPux:
                                                         .Handle = idHand
                                                         .Codigo = CodPeca
                                                         .Descricao = DescriPeca
-                                                        .Base = CSng(La)
-                                                        .Altura = CSng(Al)
-                                                        .Esp = CSng(Pr)
+                                                        .Base = CSng(La.Replace(".", ","))
+                                                        .Altura = CSng(Al.Replace(".", ","))
+                                                        .Esp = CSng(Pr.Replace(".", ","))
                                                         .Layer = idlayer
                                                         .Ch = Ch
                                                         .Rex = Fex
