@@ -87,6 +87,19 @@ Public Class DialogosTests
         End Using
     End Sub
 
+    ''' <summary>Edit and Duplicate do nothing when the filter has cleared the current row.</summary>
+    <Test>
+    Public Sub Chapas_EditaEDuplicaSemLinhaAtual()
+        Using tela As New Orcamento.frmChapas()
+            tela.Show()
+            Ctl(Of TextBox)(tela, "TextBox1").Text = "branco"
+            Assert.IsNull(Ctl(Of DataGridView)(tela, "DataGridView1").CurrentRow)
+            Ctl(Of Button)(tela, "btnEditar").PerformClick()
+            Ctl(Of Button)(tela, "btnDuplicar").PerformClick()
+            Assert.AreEqual(ConnectionState.Closed, tela.conexão.State)
+        End Using
+    End Sub
+
     ''' <summary>Add stores the edge tape chosen and the waste with its decimals.</summary>
     <Test>
     Public Sub Chapas_Adiciona()

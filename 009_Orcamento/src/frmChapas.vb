@@ -184,7 +184,8 @@ Public Class frmChapas
     Private Sub btnEditarCh_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEditar.Click
         AbreConexao()
         ' A selected row is needed. CurrentRow is Nothing when the grid is empty or after the
-        ' filter has cleared the current cell.
+        ' filter has cleared the current cell; then there is nothing to edit.
+        If DataGridView1.CurrentRow Is Nothing Then conexão.Close() : Exit Sub
         Dim registro As Integer = DataGridView1.CurrentRow.Index
         ' Grid column 0 is bound to Codigo.
         Dim codigo As String = DataGridView1.Item(0, registro).Value
@@ -350,6 +351,8 @@ Public Class frmChapas
         Form2.tr = 2
 
         AbreConexao()
+        ' Nothing to duplicate without a current row (empty grid or a filter cleared the cell).
+        If DataGridView1.CurrentRow Is Nothing Then conexão.Close() : Exit Sub
         Dim registro As Integer = DataGridView1.CurrentRow.Index
         Dim codigo As String = DataGridView1.Item(0, registro).Value
         Dim cmdTxt As String = "SELECT * FROM Chapas WHERE Codigo = @codigo  ORDER BY Codigo"
