@@ -391,6 +391,21 @@ Public Class ProgramasTests
         Assert.That(Sql(Produto, "SELECT Codigo,Img FROM Materiais ORDER BY Codigo"), [Is].EqualTo({"FB22|D:\Texturas\fita10.jpg", "MDF18|D:\Texturas\carvalho01.jpg"}))
     End Sub
 
+    ''' <summary>Leaving after a sheet failed to copy (no Materiais table) stops the restore there.</summary>
+    <Test>
+    Public Sub ResDb016SairNaFalhaParaACopia()
+        BancoAntigo("INSERT INTO Chapas (Codigo,Descricao,Base,Altura,Espessura,Preco,Desperdicio,Veio,Tipo) VALUES ('MDF18','MDF Branco 18mm',2750,1840,18,189.9,10,0,1)",
+            "INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Cozinha','INF','base',0)")
+        Sql(Produto, "sp_rename 'Materiais', 'MateriaisAntes'")
+        Dim f = Tela("ResDb.FrmRestore, ResDb")
+        f.Show()
+        Dim r As New Respostas(DialogResult.OK, DialogResult.Yes)
+        Clicar(f, "btnUpdate")
+        r.Parar()
+        Assert.That(r.Textos.Last, Does.Contain("Deseja sair da aplicação"))
+        Assert.That(Sql(Produto, "SELECT NomeTabela FROM Pecas WHERE NomeTabela <> 'domus'"), [Is].Empty)
+    End Sub
+
     <Test>
     Public Sub ResDb016UmaPecaQueFalhaNaoDeixaVaziasAsOutrasTabelas()
         BancoAntigo("INSERT INTO Pecas (NomeTabela,tipo,[Peça],Outros) VALUES ('Cozinha','INF','base',0)",

@@ -452,21 +452,21 @@ Public Class FrmRestore
                             Application.DoEvents()
                         End If
 
-                        If Fitas Then
+                        If Fitas AndAlso Not IsDisposed Then
                             CopiaFitas()
                             Application.DoEvents()
                         End If
 
-                        If Revestimentos Then
+                        If Revestimentos AndAlso Not IsDisposed Then
                             CopiaRevest()
                             Application.DoEvents()
                         End If
 
-                        If Outros Then
+                        If Outros AndAlso Not IsDisposed Then
                             CopiaOutros()
                         End If
 
-                        If Tabelas Then
+                        If Tabelas AndAlso Not IsDisposed Then
                             CopiaTabelas()
                             Application.DoEvents()
                         End If
@@ -486,7 +486,7 @@ Public Class FrmRestore
             End If
 
             sw.Close()
-            MsgBox("Dados copiados com sucesso!", MsgBoxStyle.Information)
+            If Not IsDisposed Then MsgBox("Dados copiados com sucesso!", MsgBoxStyle.Information)
 
         Catch ex As Exception
             sw.Close()
@@ -609,6 +609,8 @@ Public Class FrmRestore
                 ModCalc = dtr.Item(12)
 
                 SetRegistro()
+                ' A Yes to leaving after a failed row disposed the form: the copy stops.
+                If IsDisposed Then Exit Sub
                 LbStatus.Text = "Copiando Chapas..." & vbCr & Codigo
                 Application.DoEvents()
             Next
@@ -697,6 +699,8 @@ Public Class FrmRestore
                 wCont += 1
 
                 SetRegistro()
+                ' A Yes to leaving after a failed row disposed the form: the copy stops.
+                If IsDisposed Then Exit Sub
 
                 ' wCont counts every row handed to SetRegistro, failed ones included.
                 LbStatus.Text = "Copiando Fitas..." & wCont & ": " & vbCr & Codigo
@@ -778,6 +782,8 @@ Public Class FrmRestore
                 ModCalc = 0
 
                 SetRegistro()
+                ' A Yes to leaving after a failed row disposed the form: the copy stops.
+                If IsDisposed Then Exit Sub
 
                 LbStatus.Text = "Copiando Revestimentos..." & vbCr & Codigo
                 Application.DoEvents()
@@ -891,6 +897,8 @@ Public Class FrmRestore
                 ModCalc = 0
 
                 SetRegistro()
+                ' A Yes to leaving after a failed row disposed the form: the copy stops.
+                If IsDisposed Then Exit Sub
 
                 LbStatus.Text = "Copiando Outros..." & vbCr & Codigo
                 Application.DoEvents()
