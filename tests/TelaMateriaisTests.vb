@@ -391,13 +391,15 @@ Public Class TelaMateriaisTests
         Next
     End Sub
 
-    <Test>
-    Public Sub ImportaArquivoParaAoSairNoErro()
-        ' With no Materiais table the first row fails to insert and to update; answering Yes (leave) ends the run.
+    <TestCase(DialogResult.Yes, "Registro: TAMPO1")>
+    <TestCase(DialogResult.No, "Registro: TAMPO2")>
+    Public Sub ImportaArquivoParaAoSairNoErro(resposta As DialogResult, ultimo As String)
+        ' With no Materiais table the first row fails to insert; answering Yes (update and leave) ends the run.
+        ' No (add only, stay) shows each failed row too and goes on.
         Dim arq = Path.Combine(dados, "tabela.csv")
         File.WriteAllText(arq, "TAMPO1;350" & vbCrLf & "TAMPO2;420" & vbCrLf, Text.Encoding.Default)
         Exec("sp_rename 'Materiais', 'MateriaisAntes'")
-        Dim d As New Dialogos()
+        Dim d As New Dialogos() With {.Resposta = resposta}
         d.Acoes("FrmImportCadastro") = Sub(f)
                                            Ctl(Of ComboBox)(f, "TxtCodigo").SelectedIndex = 1
                                            Ctl(Of ComboBox)(f, "TxtPreco").SelectedIndex = 2
@@ -410,7 +412,7 @@ Public Class TelaMateriaisTests
         Esperar(Function() proc.IsDisposed)
         d.Parar()
         Assert.That(d.Textos.Last, Does.Contain("Deseja sair da aplicação"))
-        Assert.That(registro.Text, [Is].EqualTo("Registro: TAMPO1"))
+        Assert.That(registro.Text, [Is].EqualTo(ultimo))
     End Sub
 
     <Test>

@@ -479,12 +479,11 @@ statuslabel2:
             cmd_insert.ExecuteNonQuery()
             conexão.Close()
         Catch ex As Exception
-            ' -2146232060 is the HResult every SqlException carries, so any SQL error from the
-            ' insert leads here, not only a clash on an existing Codigo. All other exceptions go
-            ' to the message below.
-            If ex.HResult = -2146232060 Then
-                ' In add-only mode (called as SetRegistro(0)) a row whose insert failed is skipped
-                ' without any message, and the import moves on to the next line.
+            ' Only a clash on an existing Codigo (SQL Server error 2627) leads here. Every other
+            ' error, SQL or not, goes to the message below.
+            If TypeOf ex Is SqlException AndAlso CType(ex, SqlException).Number = 2627 Then
+                ' In add-only mode (called as SetRegistro(0)) a row whose code already exists is
+                ' skipped without any message, and the import moves on to the next line.
                 If Update = False Then
                     Exit Sub
                 End If
