@@ -460,6 +460,21 @@ Public Class TelaMateriaisTests
     End Sub
 
     <Test>
+    Public Sub ImportaTexturasSemAPasta()
+        ' The texture folder is missing: the import window says so and closes, back to the list.
+        Exec("UPDATE Parametros SET Valor=@p0 WHERE Codigo='dirtex'", Path.Combine(dados, "nada"))
+        Dim d As New Dialogos() With {.Resposta = DialogResult.OK}
+        d.Acoes("TipoImport") = Sub(f)
+                                    Ctl(Of RadioButton)(f, "RdTextura").Checked = True
+                                    Ctl(Of Button)(f, "btnOk").PerformClick()
+                                End Sub
+        d.Acoes("FrmImportTextura") = Sub(f) f.Refresh()   ' closes on its own
+        Botao(frm, "btnImport")
+        d.Parar()
+        Assert.That(d.Textos.Single, Does.Contain("O diretório das texturas não foi encontrado"))
+    End Sub
+
+    <Test>
     Public Sub ImportaPastaDeTexturas()
         Directory.CreateDirectory(Path.Combine(tex, "Madeiras"))
         For Each n In {"Carvalho Natural.png", "Nogal Ébano.png"}

@@ -69,7 +69,8 @@ Public Class FrmImportTextura
         dirTex = GetConfig("dirtex")
         If Not Directory.Exists(dirTex) Then
             MsgBox("O diretório das texturas não foi encontrado! Defina o diretório das texturas nas configurações do programa.")
-            Dispose()
+            Close()
+            Exit Sub
         End If
 
         PreencherMarcas()
