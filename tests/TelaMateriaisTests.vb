@@ -382,10 +382,11 @@ Public Class TelaMateriaisTests
 
     <Test>
     Public Sub ImportaArquivoComMilharEMedidaEmBranco()
-        Importar("codigo;preco;base;altura" & vbCrLf & "TAMPO1;R$ 1.234,56;2750;1840" & vbCrLf & "TAMPO2;420;;1840" & vbCrLf & "TAMPO3;12.50;600;600" & vbCrLf,
-                 ("TxtCodigo", 1), ("TxtPreco", 2), ("TxtBase", 3), ("TxtAltura", 4))
+        ' Waste and mark-up are left blank; TAMPO4 has no price either.
+        Importar("codigo;preco;base;altura;desp;markup" & vbCrLf & "TAMPO1;R$ 1.234,56;2750;1840;;" & vbCrLf & "TAMPO2;420;;1840;;" & vbCrLf & "TAMPO3;12.50;600;600;;" & vbCrLf & "TAMPO4;;600;600;;" & vbCrLf,
+                 ("TxtCodigo", 1), ("TxtPreco", 2), ("TxtBase", 3), ("TxtAltura", 4), ("TxtDesp", 5), ("TxtMarkup", 6))
 
-        For Each esperado In {({"TAMPO1", 1234.56, 2750}), ({"TAMPO2", 420, 0}), ({"TAMPO3", 12.5, 600})}
+        For Each esperado In {({"TAMPO1", 1234.56, 2750}), ({"TAMPO2", 420, 0}), ({"TAMPO3", 12.5, 600}), ({"TAMPO4", 0, 600})}
             Dim m = Ler(cs, "SELECT Preco, Base FROM Materiais WHERE Codigo='" & esperado(0) & "'")
             Assert.That(m?.Select(Function(v) CDbl(v)), [Is].EqualTo({esperado(1), esperado(2)}), esperado(0))
         Next

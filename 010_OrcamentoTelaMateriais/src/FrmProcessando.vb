@@ -207,15 +207,15 @@ Public Class FrmProcessando
                                     ' separators: "R$ 1.234,56" reads as 1234.56.
                                     Dim valdolares As String = dia((indexPreco) - 1).ToString.Replace("R$", "")
                                     If Not valdolares.Contains(sepDecimalNum) Then valdolares = valdolares.Replace(".", sepDecimalNum)
-                                    Valor = CDbl(valdolares)
+                                    Valor = If(Trim(valdolares) = "", 0, CDbl(valdolares))
                                 End If
                                 If indexDesp > 0 Then
                                     ' A trailing percent sign is dropped, so "15%" is stored as
                                     ' 15.
-                                    Desp = CDbl(dia((indexDesp) - 1).Replace("%", "").Replace(".", sepDecimalNum))
+                                    Desp = If(Trim(dia((indexDesp) - 1)) = "", 0, CDbl(dia((indexDesp) - 1).Replace("%", "").Replace(".", sepDecimalNum)))
                                 End If
                                 If indexMarkup > 0 Then
-                                    Markup = CDbl(dia((indexMarkup) - 1).Replace(".", sepDecimalNum))
+                                    Markup = If(Trim(dia((indexMarkup) - 1)) = "", 0, CDbl(dia((indexMarkup) - 1).Replace(".", sepDecimalNum)))
                                 End If
                                 'Veio
                                 If indexVeio > 0 Then
@@ -357,13 +357,13 @@ statuslabel:
                                 If indexPreco > 0 Then
                                     Dim valdolares As String = dia((indexPreco) - 1).ToString.Replace("R$", "")
                                     If Not valdolares.Contains(sepDecimalNum) Then valdolares = valdolares.Replace(".", sepDecimalNum)
-                                    Valor = CDbl(valdolares)
+                                    Valor = If(Trim(valdolares) = "", 0, CDbl(valdolares))
                                 End If
                                 If indexDesp > 0 Then
-                                    Desp = CDbl(dia((indexDesp) - 1).Replace("%", "").Replace(".", sepDecimalNum))
+                                    Desp = If(Trim(dia((indexDesp) - 1)) = "", 0, CDbl(dia((indexDesp) - 1).Replace("%", "").Replace(".", sepDecimalNum)))
                                 End If
                                 If indexMarkup > 0 Then
-                                    Markup = CDbl(dia((indexMarkup) - 1).Replace(".", sepDecimalNum))
+                                    Markup = If(Trim(dia((indexMarkup) - 1)) = "", 0, CDbl(dia((indexMarkup) - 1).Replace(".", sepDecimalNum)))
                                 End If
                                 'Veio
                                 If indexVeio > 0 Then
