@@ -218,16 +218,6 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
-    Public Sub LtabSemLinhasNaoEditaNemApaga()
-        Dim frm = Lista()
-        Ctl(Of TextBox)(frm, "TxtFiltro").Text = "nenhum"
-        Ctl(Of ComboBox)(frm, "CbTipos").SelectedItem = "INFERIORES"
-        Assert.That(Ctl(Of DataGridView)(frm, "DtvPecas").Rows.Count, [Is].EqualTo(0))
-        Assert.DoesNotThrow(Sub() Ctl(Of Button)(frm, "btnEditar").PerformClick())
-        Assert.DoesNotThrow(Sub() Clicar(Ctl(Of Button)(frm, "btnDel")))
-    End Sub
-
-    <Test>
     Public Sub LtabFerragemSemFixacaoNaoHerdaADaAnterior()
         Lista()
         Exec("INSERT INTO OutrosEscolhidosTabelas (NomeTabela,Codigo,TipoMovel,Descricao,Peca,Quantidade) VALUES ('cozinha','PUX1','INF','Puxador','ptabrir',1)")
@@ -411,9 +401,11 @@ Public Class EditaListaTests
         Assert.That(Grade(g), Has.None.StartsWith("gaveteiro;"))
     End Sub
 
-    <Test>
-    Public Sub EmdSemLinhasNaoEditaNemApaga()
-        Dim frm As New FrmEditorModulos(doc, conexao)
+    ''' <summary>LTAB and EMD: with the filter leaving no rows, edit and delete do nothing.</summary>
+    <TestCase(False)>
+    <TestCase(True)>
+    Public Sub EmdSemLinhasNaoEditaNemApaga(ltab As Boolean)
+        Dim frm As Form = If(ltab, CType(Lista(), Form), New FrmEditorModulos(doc, conexao))
         frm.Show()
         Ctl(Of TextBox)(frm, "TxtFiltro").Text = "nenhum"
         Ctl(Of ComboBox)(frm, "CbTipos").SelectedItem = "INFERIORES"
