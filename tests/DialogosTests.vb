@@ -168,22 +168,12 @@ Public Class DialogosTests
         Assert.AreEqual({250D, ""}, {CDec(r(0)), Trim(r(1))})
     End Sub
 
-    <Test>
-    Public Sub Chapas_Duplica()
-        Dim d As New Dialogos()
-        d.Acoes("frmDadosChapa") = Sub(f)
-                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF15B2"
-                                       Ctl(Of Button)(f, "btnSalvar").PerformClick()
-                                   End Sub
-        NaTelaDeChapas("MDF15BR", "btnDuplicar", d)
-        Dim r = Ler(cs, "SELECT Descricao, Grupo, SubGrupo, Fita FROM Chapas WHERE Codigo = 'MDF15B2'")
-        Assert.AreEqual({"MDF Branco 15mm", "1", "SG1", "FC02"}, r.Select(Function(v) Trim(v.ToString)).ToArray())
-    End Sub
-
-    ''' <summary>A sheet with no Grupo (price mode) is duplicated whole, priced by M2.</summary>
-    <Test>
-    Public Sub Chapas_DuplicaSemGrupo()
-        Exec("UPDATE Chapas SET Grupo = NULL WHERE Codigo = 'MDF15BR'")
+    ''' <summary>Duplicate copies the sheet whole; one with no Grupo (price mode) is copied priced
+    ''' by M2 (Grupo 0).</summary>
+    <TestCase("1")>
+    <TestCase("0")>
+    Public Sub Chapas_Duplica(grupo As String)
+        If grupo = "0" Then Exec("UPDATE Chapas SET Grupo = NULL WHERE Codigo = 'MDF15BR'")
         Dim d As New Dialogos()
         d.Acoes("frmDadosChapa") = Sub(f)
                                        Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF15B2"
@@ -191,7 +181,7 @@ Public Class DialogosTests
                                    End Sub
         NaTelaDeChapas("MDF15BR", "btnDuplicar", d)
         Dim r = Ler(cs, "SELECT Descricao, Grupo, SubGrupo, PlContas, Veio, Fita FROM Chapas WHERE Codigo = 'MDF15B2'")
-        Assert.AreEqual({"MDF Branco 15mm", "0", "SG1", "PC1", "True", "FC02"}, r.Select(Function(v) Trim(v.ToString)).ToArray())
+        Assert.AreEqual({"MDF Branco 15mm", grupo, "SG1", "PC1", "True", "FC02"}, r.Select(Function(v) Trim(v.ToString)).ToArray())
     End Sub
 
     <Test>

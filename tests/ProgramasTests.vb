@@ -96,6 +96,18 @@ Public Class ProgramasTests
         Assert.That(f.IsDisposed, "a janela não se fechou")
     End Sub
 
+    ''' <summary>001 FrmAtualizaCorte run to its close over the catalogue the stand-in lays out; the
+    ''' messages it showed.</summary>
+    Private Shared Function AtualizaCorte() As Respostas
+        Sql(Cadastro, "SELECT Codigo FROM materiais")
+        Dim r As New Respostas()
+        Dim f = Tela("Orcamento.FrmAtualizaCorte, AtualizaCorte")
+        f.Show()
+        EsperarFechar(f)
+        r.Parar()
+        Return r
+    End Function
+
     Private Shared Sub Clicar(f As Form, botao As String)
         CType(f.Controls.Find(botao, True)(0), Button).PerformClick()
     End Sub
@@ -261,12 +273,7 @@ Public Class ProgramasTests
         Sql(Produto, "INSERT INTO Chapas (Codigo,Descricao,Base,Altura,Espessura,Preco) VALUES ('MDF06','MDF Cru 6mm',2750,1840,6,59.9)",
             "INSERT INTO Fitas (Codigo,Descricao) VALUES ('FA10','Fita sem preço')")
         Materiais()
-        Sql(Cadastro, "SELECT Codigo FROM materiais")   ' the stand-in lays out the catalogue
-        Dim r As New Respostas()
-        Dim f = Tela("Orcamento.FrmAtualizaCorte, AtualizaCorte")
-        f.Show()
-        EsperarFechar(f)
-        r.Parar()
+        Dim r = AtualizaCorte()
         Assert.That(r.Textos, [Is].Empty)
         Assert.That(Sql(Cadastro, "SELECT Codigo,Preco,Parametro3,Veio FROM materiais ORDER BY Codigo"), [Is].EqualTo({
             "FA10|0|0|False", "FB22|1.2|0.45|False", "FC22|2.5|1|False", "MDF06|59.9|6|False", "MDF18|189.9|18|False", "MDP15|149.5|15|True"}))
@@ -276,12 +283,7 @@ Public Class ProgramasTests
     Public Sub AtualizaCorte001SemTabelaDeFitasAvisaEFecha()
         ' A database without the Fitas table: the failed read is shown, and the program still closes.
         Sql(Produto, "DROP TABLE Fitas")
-        Sql(Cadastro, "SELECT Codigo FROM materiais")   ' the stand-in lays out the catalogue
-        Dim r As New Respostas()
-        Dim f = Tela("Orcamento.FrmAtualizaCorte, AtualizaCorte")
-        f.Show()
-        EsperarFechar(f)
-        r.Parar()
+        Dim r = AtualizaCorte()
         Assert.That(r.Textos.Single, Does.Contain("Fitas"))
     End Sub
 
