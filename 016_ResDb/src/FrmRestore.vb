@@ -283,14 +283,14 @@ Public Class FrmRestore
         End Try
 
         ' Only Stopped and StopPending trigger a start; any other state, Paused included, is
-        ' reported as ready. WaitForStatus has no timeout here, so the window waits until the
-        ' service reports Running.
+        ' reported as ready. WaitForStatus gives up after 30 seconds; a service that has not
+        ' reported Running by then is shown as an error and False is returned.
         If service.Status.Equals(ServiceControllerStatus.Stopped) Or service.Status.Equals(ServiceControllerStatus.StopPending) Then
             Try
                 Application.DoEvents()
                 LbStatus.Text = "Iniciando Serviço de banco de dados"
                 service.Start()
-                service.WaitForStatus(ServiceControllerStatus.Running)
+                service.WaitForStatus(ServiceControllerStatus.Running, TimeSpan.FromSeconds(30))
                 LbStatus.Text = "Serviço iniciado!"
                 Return True
 
