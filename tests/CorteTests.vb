@@ -347,6 +347,14 @@ Public Class CorteTests
         Assert.That({t.GetField("wpecas", Privado).GetValue(v), t.GetField("hpecas", Privado).GetValue(v)}, [Is].EqualTo({200.0F, 300.0F}))
     End Sub
 
+    ''' <summary>Rule 1 with no earlier match falls back to a piece as long as the area is wide: one
+    ''' whose other side is taller than the area (2000 on 1830) is passed over for one that fits.</summary>
+    <Test>
+    Public Sub RegraUmNaoEscolhePecaMaiorQueAArea()
+        Dim v = Vetor(1, 0, Peca(1, "MDF18T", 1, 2000, 2750), Peca(2, "MDF18T", 1, 500, 2750), Peca(3, "MDF18T", 1, 600, 400))
+        Assert.That(BuscarPeca(v, 0), [Is].EqualTo(1))
+    End Sub
+
     Private Const Privado = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
 
     ''' <summary>A cutter at rule index on a 2750 x 1830 sheet in strip type tipoTira, holding pecas.</summary>

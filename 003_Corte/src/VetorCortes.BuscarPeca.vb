@@ -391,8 +391,10 @@ BuscaLista:
                         End If
                         If itmm = -1 Then
                             Dim sbr As Integer = 0
-                            ' This fallback checks only Altura = wpedaco; Base is not limited.
-                            itmm = ListaPecas.FindIndex(Function(pe) pe.Altura = wpedaco + sbr)
+                            ' Fallback: Altura equal to the area width and Base leaving lsobramin
+                            ' of height, as in the other groups.
+                            itmm = ListaPecas.FindIndex(Function(pe) pe.Altura = wpedaco + sbr _
+                                                        AndAlso pe.Base <= hpedaco - lsobramin)
                         End If
                         Exit Select
                     Case 2, 7, 12, 17, 22, 27, 32, 37, 42, 47, 52, 57, 62, 67, 72, 77, 82, 87, 92, 97
