@@ -130,7 +130,7 @@ Partial Public Class FrmAplicar
                 MODEL_SPACE = MAIN_TRANS.GetObject(db.CurrentSpaceId, OpenMode.ForWrite, True)
 
                 For Each OID As ObjectId In MODEL_SPACE
-                    Dim ENT As Entity = MAIN_TRANS.GetObject(OID, OpenMode.ForWrite)
+                    Dim ENT As Entity = MAIN_TRANS.GetObject(OID, OpenMode.ForRead)
                     ' check if the object is type block reference
                     If TypeOf ENT Is BlockReference Then
                         bref = ENT
@@ -148,20 +148,25 @@ Partial Public Class FrmAplicar
                             Select Case tipo
                                 Case 1 'INFERIOR
                                     If TipoModulo = "inf" Then
+                                        bref.UpgradeOpen()
                                         bref.Erase()
                                     End If
                                 Case 2 'SUPERIOR
                                     If TipoModulo = "sup" Then
+                                        bref.UpgradeOpen()
                                         bref.Erase()
                                     End If
                                 Case 3 'TOTAL
                                     If TipoModulo = "tot" Then
+                                        bref.UpgradeOpen()
                                         bref.Erase()
                                     End If
                                 Case 4 'TODOS
+                                    bref.UpgradeOpen()
                                     bref.Erase()
                                 Case 5 'ARMÁRIO
                                     If ModSelect <> "" AndAlso ModSelect = gr Then
+                                        bref.UpgradeOpen()
                                         bref.Erase()
                                     End If
                             End Select
@@ -194,7 +199,7 @@ ProximoPux:
                 Dim CONT As Integer = 0
 
                 For Each OID As ObjectId In MODEL_SPACE
-                    Dim ENT As Entity = MAIN_TRANS.GetObject(OID, OpenMode.ForWrite)
+                    Dim ENT As Entity = MAIN_TRANS.GetObject(OID, OpenMode.ForRead)
                     ' These values are not locals of this loop, so each is cleared for every
                     ' block; otherwise data read from the previous front would carry into this
                     ' one. CodPeca, La, Al and Pr are not cleared here and keep the last block's
@@ -261,7 +266,7 @@ ProximoPux:
                         ' case-sensitive on bName.
                         If bName.Length > 2 AndAlso (LCase(bName.Substring(0, 2)) = "np" Or LCase(bName.Contains("frente"))) Then
                             For Each atc As ObjectId In attc
-                                Dim getatt As AttributeReference = MAIN_TRANS.GetObject(atc, OpenMode.ForWrite)
+                                Dim getatt As AttributeReference = MAIN_TRANS.GetObject(atc, OpenMode.ForRead)
                                 Dim ATTDEF As New AttributeDefinition
 
                                 ' Tags match only when they are all upper case or all lower case.
@@ -551,6 +556,7 @@ ProximoPux:
                                         End If
 
                                         If CodPeca <> "" Then
+                                            bref.UpgradeOpen()
 
                                             ' Parsing follows the current culture, so a "." in the
                                             ' attribute is turned into "," and a comma decimal
