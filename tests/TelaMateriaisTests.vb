@@ -516,6 +516,21 @@ Public Class TelaMateriaisTests
         Assert.That(Ler(cs, "SELECT Material FROM Pecas WHERE NomeTabela='domus' AND [Peça]='topo' AND tipo='SUP'")(0).ToString.TrimEnd(" "c), [Is].EqualTo("SUJO1"))
     End Sub
 
+    ''' <summary>"AB12" + line feed cleaned collides with "AB12": the error is shown and its references stay.</summary>
+    <Test>
+    Public Sub F12CodigoQueColideGuardaAsReferencias()
+        Exec("INSERT INTO Materiais (Codigo,Descricao,Enable) VALUES ('AB12','Limpo',0), (@p0,'Sujo',0)", "AB12" & vbLf)
+        Exec("UPDATE Pecas SET Material=@p0, FitaEsq=@p0 WHERE NomeTabela='domus' AND [Peça]='topo' AND tipo='SUP'", "AB12" & vbLf)
+        Exec("INSERT INTO OutrosEscolhidosTabelas (NomeTabela,Codigo) VALUES ('domus',@p0)", "AB12" & vbLf)
+        Dim d As New Dialogos()
+        Tecla(frm, Keys.F12)
+        d.Parar()
+        Assert.That(d.Textos.Count, [Is].EqualTo(2))
+        Assert.That(Ler(cs, "SELECT Codigo FROM Materiais WHERE Descricao='Sujo'")(0).ToString.TrimEnd(" "c), [Is].EqualTo("AB12" & vbLf))
+        Assert.That(Ler(cs, "SELECT Material, FitaEsq FROM Pecas WHERE NomeTabela='domus' AND [Peça]='topo' AND tipo='SUP'").Select(Function(v) v.ToString.TrimEnd(" "c)), [Is].EqualTo({"AB12" & vbLf, "AB12" & vbLf}))
+        Assert.That(Ler(cs, "SELECT Codigo FROM OutrosEscolhidosTabelas")(0).ToString.TrimEnd(" "c), [Is].EqualTo("AB12" & vbLf))
+    End Sub
+
     <Test>
     Public Sub F11Marcas()
         Dim d As New Dialogos()

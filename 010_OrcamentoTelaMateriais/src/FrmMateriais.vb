@@ -1615,8 +1615,10 @@ Partial Public Class FrmMateriais
                 ' Each code loses its line feeds and surrounding spaces; "AB12" followed by a line
                 ' feed becomes "AB12". The old values come from the in-memory datasets, and a code
                 ' that is already clean is updated to the same value.
+                Dim falhos As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
                 For Each YC In MateriaisDS.Tables("Materiais").Rows
-                    ' A failing update is skipped silently and the loop moves on to the next row.
+                    ' A failing update (e.g. the cleaned code already exists) is shown, and the references
+                    ' to that code in the other tables are left as they are.
                     Try
                         Dim sqlup As String = "UPDATE Materiais SET Codigo=@novo WHERE Codigo=@antigo"
                         Dim combup As New SqlCommand(sqlup, conexão)
@@ -1624,6 +1626,8 @@ Partial Public Class FrmMateriais
                         combup.Parameters.AddWithValue("@antigo", YC(0).ToString)
                         combup.ExecuteNonQuery()
                     Catch ex As Exception
+                        MsgBox(YC(0).ToString & vbCrLf & ex.Message, vbCritical)
+                        falhos.Add(YC(0).ToString)
 
                     End Try
 
@@ -1649,7 +1653,7 @@ Partial Public Class FrmMateriais
 
                 For Each YC In OutrosEscolhidosTabelasDS.Tables("OutrosEscolhidosTabelas").Rows
                     Try
-
+                        If falhos.Contains(YC(1).ToString) Then Exit Try
                         Dim sqlup As String = "UPDATE OutrosEscolhidosTabelas SET Codigo=@novo WHERE Codigo=@antigo"
                         Dim combup As New SqlCommand(sqlup, conexão)
                         combup.Parameters.AddWithValue("@novo", Trim(YC(1).ToString.Replace(vbLf, "")))
@@ -1681,9 +1685,11 @@ Partial Public Class FrmMateriais
                 ProgBar = PecasDS.Tables("Pecas").Rows.Count
 
                 ' The same cleanup is applied to every Pecas column that stores a material code.
-                ' Those references then still match the cleaned codes in Materiais.
+                ' Those references then still match the codes in Materiais, as those of a code whose
+                ' Materiais update failed are left as they are.
                 For Each YC In PecasDS.Tables("Pecas").Rows
                     Try
+                        If falhos.Contains(YC(6).ToString) Then Exit Try
                         Dim sqlup As String = "UPDATE Pecas SET Material=@novo WHERE Material=@antigo"
                         Dim combup As New SqlCommand(sqlup, conexão)
                         combup.Parameters.AddWithValue("@novo", Trim(YC(6).ToString.Replace(vbLf, "")))
@@ -1693,6 +1699,7 @@ Partial Public Class FrmMateriais
 
                     End Try
                     Try
+                        If falhos.Contains(YC(13).ToString) Then Exit Try
                         Dim sqlup1 As String = "UPDATE Pecas SET RevestimentoExt=@novo WHERE RevestimentoExt=@antigo"
                         Dim combup1 As New SqlCommand(sqlup1, conexão)
                         combup1.Parameters.AddWithValue("@novo", Trim(YC(13).ToString.Replace(vbLf, "")))
@@ -1702,6 +1709,7 @@ Partial Public Class FrmMateriais
 
                     End Try
                     Try
+                        If falhos.Contains(YC(14).ToString) Then Exit Try
                         Dim sqlup2 As String = "UPDATE Pecas SET RevestimentoInt=@novo WHERE RevestimentoInt=@antigo"
                         Dim combu2 As New SqlCommand(sqlup2, conexão)
                         combu2.Parameters.AddWithValue("@novo", Trim(YC(14).ToString.Replace(vbLf, "")))
@@ -1711,6 +1719,7 @@ Partial Public Class FrmMateriais
 
                     End Try
                     Try
+                        If falhos.Contains(YC(15).ToString) Then Exit Try
                         Dim sqlup3 As String = "UPDATE Pecas SET FitaEsq=@novo WHERE FitaEsq=@antigo"
                         Dim combup3 As New SqlCommand(sqlup3, conexão)
                         combup3.Parameters.AddWithValue("@novo", Trim(YC(15).ToString.Replace(vbLf, "")))
@@ -1720,6 +1729,7 @@ Partial Public Class FrmMateriais
 
                     End Try
                     Try
+                        If falhos.Contains(YC(16).ToString) Then Exit Try
                         Dim sqlup4 As String = "UPDATE Pecas SET FitaAcima=@novo WHERE FitaAcima=@antigo"
                         Dim combup4 As New SqlCommand(sqlup4, conexão)
                         combup4.Parameters.AddWithValue("@novo", Trim(YC(16).ToString.Replace(vbLf, "")))
@@ -1729,6 +1739,7 @@ Partial Public Class FrmMateriais
 
                     End Try
                     Try
+                        If falhos.Contains(YC(17).ToString) Then Exit Try
                         Dim sqlup5 As String = "UPDATE Pecas SET FitaDir=@novo WHERE FitaDir=@antigo"
                         Dim combup5 As New SqlCommand(sqlup5, conexão)
                         combup5.Parameters.AddWithValue("@novo", Trim(YC(17).ToString.Replace(vbLf, "")))
@@ -1738,6 +1749,7 @@ Partial Public Class FrmMateriais
 
                     End Try
                     Try
+                        If falhos.Contains(YC(18).ToString) Then Exit Try
                         Dim sqlup6 As String = "UPDATE Pecas SET FitaAbaixo=@novo WHERE FitaAbaixo=@antigo"
                         Dim combup6 As New SqlCommand(sqlup6, conexão)
                         combup6.Parameters.AddWithValue("@novo", Trim(YC(18).ToString.Replace(vbLf, "")))
