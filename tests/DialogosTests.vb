@@ -138,16 +138,22 @@ Public Class DialogosTests
         Assert.AreEqual({199.9D, "1", "SG1", "PC1", True, 2, "FC02"}, {CDec(r(0)), Trim(r(1)), Trim(r(2)), Trim(r(3)), CBool(r(4)), CInt(r(5)), Trim(r(6))})
     End Sub
 
-    ''' <summary>Edit that changes the code renames the sheet and keeps the other edits.</summary>
+    ''' <summary>Edit that changes the code renames the sheet and keeps the other edits; a failed save
+    ''' (a code already taken) clears the dialog's result, so it stays open to correct it.</summary>
     <Test>
     Public Sub Chapas_EditaMudaCodigo()
         Dim d As New Dialogos()
+        Dim aposFalha As DialogResult
         d.Acoes("frmDadosChapa") = Sub(f)
-                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF15BX"
+                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF18CV"
                                        Ctl(Of TextBox)(f, "txtPreco").Text = "199,90"
+                                       Ctl(Of Button)(f, "btnSalvar").PerformClick()
+                                       aposFalha = f.DialogResult
+                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF15BX"
                                        Ctl(Of Button)(f, "btnSalvar").PerformClick()
                                    End Sub
         NaTelaDeChapas("MDF15BR", "btnEditar", d)
+        Assert.AreEqual(DialogResult.None, aposFalha)
         Assert.IsNull(Ler(cs, "SELECT * FROM Chapas WHERE Codigo = 'MDF15BR'"))
         Dim r = Ler(cs, "SELECT Descricao, Preco, SubGrupo FROM Chapas WHERE Codigo = 'MDF15BX'")
         Assert.IsNotNull(r)
@@ -169,17 +175,23 @@ Public Class DialogosTests
     End Sub
 
     ''' <summary>Duplicate copies the sheet whole; one with no Grupo (price mode) is copied priced
-    ''' by M2 (Grupo 0).</summary>
+    ''' by M2 (Grupo 0). A failed save (a code already taken) clears
+    ''' the dialog's result, so it stays open to correct it.</summary>
     <TestCase("1")>
     <TestCase("0")>
     Public Sub Chapas_Duplica(grupo As String)
         If grupo = "0" Then Exec("UPDATE Chapas SET Grupo = NULL WHERE Codigo = 'MDF15BR'")
         Dim d As New Dialogos()
+        Dim aposFalha As DialogResult
         d.Acoes("frmDadosChapa") = Sub(f)
+                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF18CV"
+                                       Ctl(Of Button)(f, "btnSalvar").PerformClick()
+                                       aposFalha = f.DialogResult
                                        Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF15B2"
                                        Ctl(Of Button)(f, "btnSalvar").PerformClick()
                                    End Sub
         NaTelaDeChapas("MDF15BR", "btnDuplicar", d)
+        Assert.AreEqual(DialogResult.None, aposFalha)
         Dim r = Ler(cs, "SELECT Descricao, Grupo, SubGrupo, PlContas, Veio, Fita FROM Chapas WHERE Codigo = 'MDF15B2'")
         Assert.AreEqual({"MDF Branco 15mm", grupo, "SG1", "PC1", "True", "FC02"}, r.Select(Function(v) Trim(v.ToString)).ToArray())
     End Sub

@@ -122,12 +122,13 @@ Public Class frmDadosChapa
 
                 Dim retorno = cm.ExecuteNonQuery()
                 conexão.Close()
-                ' The form closes after both success and failure of the update.
+                ' The form closes after a successful update. A failure clears the result the button
+                ' set, which keeps the dialog open to correct the entry (Mono closes it all the same).
                 Close()
             Catch ex As Exception
                 MsgBox(ex.Message)
                 conexão.Close()
-                Close()
+                Me.DialogResult = DialogResult.None
             End Try
         Else
             If tr = 2 Then
@@ -211,6 +212,7 @@ Public Class frmDadosChapa
                     MsgBox(ex.Message)
                     Me.Update()
                     Me.Visible = True
+                    Me.DialogResult = DialogResult.None
                 End Try
 
             End If
