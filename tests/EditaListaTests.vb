@@ -228,6 +228,22 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub LtabEditaComOutroTipoNoComboGravaAPecaCarregada()
+        Lista()
+        Dim f As New EditaMaterial_old With {.NomeTabela = "cozinha", .CodigoPeca = "ptabrir", .NomePeca1 = "Porta de abrir", .Tipo = "INF", .Chapa = "MDF25",
+                                             .listaTabelas = {"domus", "cozinha", "banheiro", Nothing}}
+        f.Show()
+        Ctl(Of ComboBox)(f, "CbTipos").SelectedIndex = 1
+        Ctl(Of TextBox)(f, "txtPeca").Text = "Porta nova"
+        Ctl(Of DataGridView)(f, "DtvChapas").CurrentCell = Ctl(Of DataGridView)(f, "DtvChapas").Item(1, 0)
+        Ctl(Of Button)(f, "btnAltera").PerformClick()
+        ' The INF piece that was loaded is saved, in every table; domus's SUP ptabrir is not touched.
+        Assert.That(Linhas("SELECT NomeTabela, tipo, Material FROM Pecas WHERE [Peça] = 'ptabrir' AND NomePeca = 'Porta nova'"),
+                    [Is].EquivalentTo({"domus;INF;", "cozinha;INF;MDF18", "banheiro;INF;MDF25"}))
+        Assert.That(Linhas("SELECT Codigo, TipoMovel FROM OutrosEscolhidosTabelas WHERE Peca = 'ptabrir'"), [Is].EqualTo({"DOB1;INF"}))
+    End Sub
+
+    <Test>
     Public Sub LtabDuplicaATabela()
         Dim frm = Lista()
         acoes("FrmDuplicar") = Sub(f)

@@ -22,6 +22,7 @@ Public Class EditaMaterial_old
     Public CodigoPeca As String
     Public porta, gaveta As Integer
     Public PecaAtual As String
+    Public TipoAtual As String
     Public GvTipo As Integer
     Public FGvTipo As Integer
     Public VisibFrm1 As Boolean
@@ -186,7 +187,7 @@ Public Class EditaMaterial_old
             Dim cmd As New Data.SqlClient.SqlCommand(sSql, conexão)
             cmd.Parameters.AddWithValue("@Peca", RTrim(LTrim(PecaAtual)))
             cmd.Parameters.AddWithValue("@NomeTabela", LTrim(RTrim(txtTabela.Text)))
-            cmd.Parameters.AddWithValue("@TipoMovel", Tipo)
+            cmd.Parameters.AddWithValue("@TipoMovel", If(Add, Tipo, TipoAtual))
             cmd.ExecuteNonQuery()
             conexão.Close()
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
@@ -228,7 +229,7 @@ Public Class EditaMaterial_old
                         ' The stored code gets a leading space. Trim at the cell read strips it on
                         ' the next save, so the space does not pile up across saves.
                         cmdInsere.Parameters.AddWithValue("@Codigo", " " & iItensOutros)
-                        cmdInsere.Parameters.AddWithValue("@TipoMovel", Tipo)
+                        cmdInsere.Parameters.AddWithValue("@TipoMovel", If(Add, Tipo, TipoAtual))
                         cmdInsere.Parameters.AddWithValue("@Descricao", tipoFixineo)
                         cmdInsere.Parameters.AddWithValue("@Peca", RTrim(LTrim(If(Add, txtCodigoPeca.Text, PecaAtual))))
                         ' NomePeca receives the piece code, the same value as @Peca but untrimmed.
@@ -302,9 +303,9 @@ Public Class EditaMaterial_old
             conexão.Close()
             conexão.Open()
             ' Both sides of the WHERE are trimmed, so padding stored in Peça, NomeTabela or tipo
-            ' does not stop a match. Tipo appears only in the WHERE. Changing the combo never
-            ' moves a row to another type; it updates the row stored under the newly chosen type,
-            ' if one exists.
+            ' does not stop a match. The WHERE takes the type the piece was loaded with
+            ' (TipoAtual), and tipo is not in the SET, so changing the combo never moves the row
+            ' to another type nor touches the row stored under the newly chosen type.
             Dim sSql As String = "UPDATE dbo.Pecas " + "SET " _
             & "NomePeca=@NomePeca, " _
             & "Material= @Material, " _
@@ -331,7 +332,7 @@ Public Class EditaMaterial_old
             cmd.Parameters.AddWithValue("@Outros", CStr(iRotar))
             cmd.Parameters.AddWithValue("@Peca", Trim(RTrim(LTrim(PecaAtual))))
             cmd.Parameters.AddWithValue("@NomeTabela", Trim(RTrim(LTrim(txtTabela.Text))))
-            cmd.Parameters.AddWithValue("@Tipo", Tipo)
+            cmd.Parameters.AddWithValue("@Tipo", TipoAtual)
             cmd.ExecuteNonQuery()
             conexão.Close()
 
@@ -361,7 +362,7 @@ Public Class EditaMaterial_old
                     cmd2.Parameters.AddWithValue("@NomePeca", Trim(txtPeca.Text))
                     cmd2.Parameters.AddWithValue("@Peca", Trim(RTrim(LTrim(PecaAtual))))
                     cmd2.Parameters.AddWithValue("@NomeTabela", If(listaTabelas(PCT), ""))
-                    cmd2.Parameters.AddWithValue("@Tipo", Tipo)
+                    cmd2.Parameters.AddWithValue("@Tipo", TipoAtual)
                     cmd2.ExecuteNonQuery()
                     conexão.Close()
                 End If
@@ -434,9 +435,10 @@ Public Class EditaMaterial_old
 
         Try
             LerPeca(CodigoPeca)
-            ' PecaAtual is set only after LerPeca returns, and the save keys its deletes and
-            ' updates on it.
+            ' PecaAtual and TipoAtual are set only after LerPeca returns, and the save keys its
+            ' deletes and updates on them.
             PecaAtual = CodigoPeca
+            TipoAtual = Tipo
         Catch ex As Autodesk.AutoCAD.Runtime.Exception
             MsgBox(ex.Message)
         End Try
