@@ -228,6 +228,15 @@ Public Class EditaListaTests
     End Sub
 
     <Test>
+    Public Sub LtabEditaSelecionaAChapaDaUltimaLinha()
+        Lista()
+        Exec("INSERT INTO Chapas (Codigo,Descricao,Base,Altura,Espessura,Preco,Textura,Fita) VALUES ('MDF25','MDF Carvalho 25',2750,1850,25,300,'','FITA1')")
+        Dim f As New EditaMaterial_old With {.NomeTabela = "cozinha", .CodigoPeca = "ptabrir", .Tipo = "INF", .Chapa = "MDF25"}
+        f.Show()
+        Assert.That(Ctl(Of DataGridView)(f, "DtvChapas").CurrentRow.Cells(1).Value.ToString.Trim, [Is].EqualTo("MDF25"))
+    End Sub
+
+    <Test>
     Public Sub LtabEditaComOutroTipoNoComboGravaAPecaCarregada()
         Lista()
         Dim f As New EditaMaterial_old With {.NomeTabela = "cozinha", .CodigoPeca = "ptabrir", .NomePeca1 = "Porta de abrir", .Tipo = "INF", .Chapa = "MDF25",

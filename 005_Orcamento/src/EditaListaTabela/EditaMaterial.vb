@@ -518,7 +518,7 @@ Public Class EditaMaterial
         Dim r = DtvChapas.Rows.Count - 1
 
         If r > 0 Then
-            While i < r
+            While i <= r
                 nome = DtvChapas.Rows(i).Cells(1).Value.ToString
                 If String.Compare(RTrim(LTrim(nome)), LTrim(RTrim(Me.Chapa))) = 0 Then
                     ' A matching sheet row that is hidden is left unselected.

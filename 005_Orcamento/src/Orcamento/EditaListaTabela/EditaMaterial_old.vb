@@ -464,9 +464,7 @@ Public Class EditaMaterial_old
         'Em primeiro lugar, seleciona a chapa que esta no banco de Dados-----
         I = 0
         If DtvChapas.Rows.Count - 1 > 0 Then
-            ' Only rows 0 to Count-2 are compared. A match in the last row leaves the current cell
-            ' unchanged.
-            Do While I < DtvChapas.Rows.Count - 1
+            Do While I < DtvChapas.Rows.Count
                 If String.Compare(LTrim(RTrim(DtvChapas.Rows(I).Cells(1).Value.ToString)), LTrim(RTrim(Chapa))) = 0 Then
                     ' A row hidden by FiltrarChapas cannot become current, so the search stops
                     ' here without selecting it.
