@@ -120,7 +120,7 @@ Partial Public Class FrmAplicar
                 Dim sset As SelectionSet = SS.Value
                 For Each ItemSelecionado As SelectedObject In sset
                     If Not IsDBNull(ItemSelecionado) Then
-                        Dim ent As Entity = accTrans.GetObject(ItemSelecionado.ObjectId, OpenMode.ForWrite)
+                        Dim ent As Entity = accTrans.GetObject(ItemSelecionado.ObjectId, OpenMode.ForRead)
                         ' When several objects are picked, ModSelect keeps the last non-empty
                         ' group found. Picks with no group leave it unchanged.
                         selgroup = FindGroup(ent, db)
