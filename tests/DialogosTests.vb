@@ -139,12 +139,15 @@ Public Class DialogosTests
     End Sub
 
     ''' <summary>Edit that changes the code renames the sheet and keeps the other edits; a failed save
-    ''' (a code already taken) clears the dialog's result, so it stays open to correct it.</summary>
+    ''' (a code too long or already taken) clears the dialog's result, so it stays open to correct it.</summary>
     <Test>
     Public Sub Chapas_EditaMudaCodigo()
         Dim d As New Dialogos()
-        Dim aposFalha As DialogResult
+        Dim aposFalha, aposLongo As DialogResult
         d.Acoes("frmDadosChapa") = Sub(f)
+                                       Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF15BX7890X"
+                                       Ctl(Of Button)(f, "btnSalvar").PerformClick()
+                                       aposLongo = f.DialogResult
                                        Ctl(Of TextBox)(f, "txtCodigo").Text = "MDF18CV"
                                        Ctl(Of TextBox)(f, "txtPreco").Text = "199,90"
                                        Ctl(Of Button)(f, "btnSalvar").PerformClick()
@@ -153,7 +156,7 @@ Public Class DialogosTests
                                        Ctl(Of Button)(f, "btnSalvar").PerformClick()
                                    End Sub
         NaTelaDeChapas("MDF15BR", "btnEditar", d)
-        Assert.AreEqual(DialogResult.None, aposFalha)
+        Assert.AreEqual({DialogResult.None, DialogResult.None}, {aposLongo, aposFalha})
         Assert.IsNull(Ler(cs, "SELECT * FROM Chapas WHERE Codigo = 'MDF15BR'"))
         Dim r = Ler(cs, "SELECT Descricao, Preco, SubGrupo FROM Chapas WHERE Codigo = 'MDF15BX'")
         Assert.IsNotNull(r)

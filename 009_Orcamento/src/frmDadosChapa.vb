@@ -81,6 +81,7 @@ Public Class frmDadosChapa
                 If a > 10 Then
                     MsgBox("Codigo pode conter até 10 caracteres")
                     conexão.Close()
+                    Me.DialogResult = DialogResult.None
                     Exit Sub
                 End If
                 Dim sqry As String
@@ -123,7 +124,7 @@ Public Class frmDadosChapa
                 Dim retorno = cm.ExecuteNonQuery()
                 conexão.Close()
                 ' The form closes after a successful update. A failure clears the result the button
-                ' set, which keeps the dialog open to correct the entry (Mono closes it all the same).
+                ' set, which keeps the dialog open to correct the entry.
                 Close()
             Catch ex As Exception
                 MsgBox(ex.Message)
