@@ -80,29 +80,20 @@ Public Class AcadTests
         Assert.That(doc.PendingCommands, [Is].EqualTo({"ATL "}))
     End Sub
 
-    <Test>
-    Public Sub LnvDeixaOTampoDeForaQuandoPedido()
+    ''' <summary>"Tampos" = 1 leaves the top out of the list; with no Parametros table "Tampos" reads as
+    ''' absent (0) and the top stays in the list.</summary>
+    <TestCase("UPDATE Parametros SET Valor = '1' WHERE Codigo = 'Tampos'", False)>
+    <TestCase("DROP TABLE Parametros", True)>
+    Public Sub LnvListaOTampoConformeOsParametros(sql As String, listado As Boolean)
         Using cn As New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")
             cn.Open()
-            Call New SqlCommand("UPDATE Parametros SET Valor = '1' WHERE Codigo = 'Tampos'", cn).ExecuteNonQuery()
+            Call New SqlCommand(sql, cn).ExecuteNonQuery()
         End Using
         Abrir("modulo-nomeado.dwg")
         Call New Orcamento.ListarEntidades().Entidades()
         Dim linhas = File.ReadAllLines(Arquivo("listaelementos.txt"))
-        Assert.That(linhas, Has.Length.EqualTo(5))
-        Assert.That(linhas.Any(Function(l) l.Contains(",TAMPO,")), [Is].False)
-    End Sub
-
-    <Test>
-    Public Sub LnvSemTabelaDeParametrosListaOTampo()
-        ' With no Parametros table "Tampos" reads as absent (0): the top stays in the list.
-        Using cn As New SqlConnection("Data Source=(local); Initial Catalog=Orcamento.mdf;Integrated Security=True")
-            cn.Open()
-            Call New SqlCommand("DROP TABLE Parametros", cn).ExecuteNonQuery()
-        End Using
-        Abrir("modulo-nomeado.dwg")
-        Call New Orcamento.ListarEntidades().Entidades()
-        Assert.That(File.ReadAllLines(Arquivo("listaelementos.txt")).Any(Function(l) l.Contains(",TAMPO,")))
+        Assert.That(linhas, Has.Length.EqualTo(If(listado, 6, 5)))
+        Assert.That(linhas.Any(Function(l) l.Contains(",TAMPO,")), [Is].EqualTo(listado))
     End Sub
 
     <Test>
